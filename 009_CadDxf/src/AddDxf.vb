@@ -1,0 +1,370 @@
+Option Strict Off
+Option Explicit On
+Imports SystemData
+Partial Public Class AddDxf
+
+    ''' <summary>
+    ''' Five line buffers, one per section of the output; WriteFile joins them in the order header,
+    ''' TextStyles, OutputLines, entity lines, object lines, however the filling methods are called.
+    ''' </summary>
+    Private _headerLines As List(Of String), TextStyles As List(Of String), OutputLines As List(Of String), _entityLines As List(Of String), _objectLines As List(Of String)
+    Public DrawingData As Datas
+
+    ''' <summary>
+    ''' _handleCounter holds the last handle handed out. AddDimStyleRecord and AddBlockSection add
+    ''' one before use, and AddArrowEntities uses the next two. DimCount is only read here, appended
+    ''' to one line of the dimension style record.
+    ''' </summary>
+    Private _handleCounter As Integer, DimCount As Integer
+
+    Private _handleNumber As Integer
+    ''' <summary>
+    ''' HandleNum only wraps _handleNumber; the record writers below number their records from
+    ''' _handleCounter instead.
+    ''' </summary>
+    Public Property HandleNum As Integer
+        Get
+            Return _handleNumber
+        End Get
+        Set(ByVal value As Integer)
+            _handleNumber = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Fills every section except the entities themselves: header from the extents, then line
+    ''' types, text and dimension tables, blocks, the opening lines of the entity section, and
+    ''' objects. Does nothing when the aatBQZicd(4) check is True.
+    ''' </summary>
+    Private Sub AddEntitiesBetween(ByVal minPoint As Double(), ByVal maxPoint As Double())
+        If Resources.StringTable.aatBQZicd(4) = True Then Exit Sub
+
+        ' C is the midpoint of the extents in X and Y, and C(2) stays 0; for minPoint (0,0) and
+        ' maxPoint (100,50), C is (50,25,0). Only the line type table receives it.
+        Dim C(2) As Double
+        C(0) = (minPoint(0) + maxPoint(0)) / 2
+        C(1) = (minPoint(1) + maxPoint(1)) / 2
+        ' Line types, text and dimension tables all append to TextStyles, so their calling order
+        ' is their order in the file.
+        Call Headers.GetHeader(Me.DrawingData, _headerLines, minPoint, maxPoint)
+        Call TableLineType.GetTableLineType(Me.DrawingData, TextStyles, C)
+        Call TableText.GetTableText(Me.DrawingData, TextStyles)
+        Call TableDim.GetTableDim(Me.DrawingData, TextStyles)
+        ' Block definitions go to OutputLines, which WriteFile places after TextStyles and before
+        ' the entities.
+        Call Blocks.GetBLOCK(Me.DrawingData, OutputLines)
+        '----------------------------------------------------------------------
+        Call AddEntitiesHeader(_entityLines)
+        '-----------------------------------------------------------------------
+        Call ObjectA.GetObjects(Me.DrawingData, _objectLines)
+    End Sub
+
+    ''' <summary>
+    ''' Appends six fixed table strings in order and writes no handles, so it leaves _handleCounter
+    ''' unchanged.
+    ''' </summary>
+    Private Sub AddEntitiesHeader(ByVal lines As List(Of String))
+        lines.Add(Resources.StringTable.GgkeComUK(0))
+        lines.Add(Resources.StringTable.GgkeComUK(6))
+        lines.Add(Resources.StringTable.GgkeComUK(22))
+        lines.Add(Resources.StringTable.GgkeComUK(28))
+        lines.Add(Resources.StringTable.GgkeComUK(46))
+        lines.Add(Resources.StringTable.GgkeComUK(52))
+    End Sub
+
+    ''' <summary>
+    ''' Appends every entity of the list to _entityLines by kind: lines, polylines, circles, text,
+    ''' donuts, arrows, the three kinds of dimension, hatches and FAIs, in that order. Calling it
+    ''' again appends more entities after the earlier ones. Does nothing when the aatBQZicd(8) check
+    ''' is True.
+    ''' </summary>
+    Public Sub AddList(ByVal List As Entity.List)
+        If Resources.StringTable.aatBQZicd(8) = True Then Exit Sub
+        Call AddLine(List.Lines, _entityLines)
+        Call AddPLine(List.PLines, _entityLines)
+        Call AddCircle(List.Circles, _entityLines)
+        Call AddText(List.Texts, _entityLines)
+        Call AddDonut(List.Donuts, _entityLines)
+        Call AddArrow(List.Arrows, _entityLines)
+        Dim i As Integer
+        ' Dimensions are written one call per item, so each one's records stay together, while the
+        ' other kinds are passed as whole collections.
+        For i = 0 To List.Adims.Count - 1
+            Call AddAlignedDim(List.Adims(i), _entityLines)
+        Next i
+        For i = 0 To List.Cdims.Count - 1
+            Call AddCurveDim(List.Cdims(i), _entityLines)
+        Next i
+        For i = 0 To List.HVdims.Count - 1
+            Call AddDimHV(List.HVdims(i), _entityLines)
+        Next
+
+        Call AddHatch(List.Hatchs, _entityLines)
+
+        For i = 0 To List.FAIs.Count - 1
+            Call InsertFai(List.FAIs(i), _entityLines)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Writes all buffered lines to the path in FileIndex and replaces any file already there.
+    ''' Returns without writing when the aatBQZicd(12) check is False.
+    ''' </summary>
+    Public Sub WriteFile(ByVal FileIndex As String)
+        If Resources.StringTable.aatBQZicd(12) = False Then Exit Sub
+        Dim a() As String
+        ' The upper bound equals the total count, so the array has one slot more than needed; the
+        ' trim below removes it.
+        ReDim a(_headerLines.Count + TextStyles.Count + OutputLines.Count + _entityLines.Count + _objectLines.Count)
+
+        Dim i, j As Integer
+        ' j runs on across all five loops, so each section starts just after the last line of the
+        ' one before.
+        For i = 0 To _headerLines.Count - 1
+            a(j) = _headerLines(i)
+            j = j + 1
+        Next
+
+
+        For i = 0 To TextStyles.Count - 1
+            a(j) = TextStyles(i)
+            j = j + 1
+        Next
+
+        For i = 0 To OutputLines.Count - 1
+            a(j) = OutputLines(i)
+            j = j + 1
+        Next
+
+        For i = 0 To _entityLines.Count - 1
+            a(j) = _entityLines(i)
+            j = j + 1
+        Next
+
+        For i = 0 To _objectLines.Count - 1
+            a(j) = _objectLines(i)
+            j = j + 1
+        Next
+
+        ' Cuts the array to the j lines filled; with every list empty, j is 0 and this gives a
+        ' zero-length array.
+        ReDim Preserve a(j - 1)
+
+        Try
+            ' The encoding is fetched by name from the string table, and an unknown name throws
+            ' here as well, which also leads to the fallback.
+            System.IO.File.WriteAllLines(FileIndex, a, System.Text.Encoding.GetEncoding(Resources.StringTable.GgkeComUK(72)))
+
+        Catch exx As Exception
+            ' Any failure, such as an IO error, is caught: the user sees the message with the
+            ' path, then the same lines are written with the second encoding. A failure in that
+            ' retry is not caught and reaches the caller.
+            MsgBox(Resources.StringTable.GgkeComUK(88) & FileIndex)
+            System.IO.File.WriteAllLines(FileIndex, a, System.Text.Encoding.GetEncoding(Resources.StringTable.GgkeComUK(142)))
+        End Try
+    End Sub
+
+
+    ''' <summary>
+    ''' Chooses the block, style and height through the ByRef outputs. A block name matching none of
+    ''' the cases keeps its own block and style, but resultHeight keeps the caller's value. Does
+    ''' nothing at all when the aatBQZicd(16) check is True.
+    ''' </summary>
+    Private Sub ResolveTitleStyle(ByVal blockName As String, ByVal styleName As String, ByVal textHeight As Double, ByRef resultBlock As String, ByRef resultStyle As String, ByRef resultHeight As Double)
+
+        If Resources.StringTable.aatBQZicd(16) = True Then Exit Sub
+        resultBlock = blockName
+
+        ' A zero height defaults to ScaleK / 50, so ScaleK 100 gives 2. Only the first two cases
+        ' use it.
+        If textHeight = 0 Then textHeight = DrawingData.ScaleK / 50
+
+        resultStyle = styleName
+
+        ' String cases compare exactly and case-sensitively under the default Option Compare
+        ' Binary, and the first match wins.
+        Select Case blockName
+            Case Resources.StringTable.GgkeComUK(158)
+                resultStyle = Resources.StringTable.GgkeComUK(182)
+                resultHeight = textHeight
+
+            Case Resources.StringTable.GgkeComUK(198)
+                resultStyle = Resources.StringTable.GgkeComUK(222)
+                resultHeight = textHeight
+
+            Case ""
+                ' An empty block name is replaced by a fixed block and style, and its height is
+                ' always 1, whatever textHeight was.
+                resultBlock = Resources.StringTable.GgkeComUK(238)
+                resultStyle = Resources.StringTable.GgkeComUK(258)
+                resultHeight = 1
+        End Select
+
+    End Sub
+
+    'Returns the new handle as a hexadecimal string
+    Private Sub AddDimStyleRecord(ByVal lines As List(Of String), ByRef handle As String)
+        ' Does nothing, and leaves handle and the counter unchanged, when the aatBQZicd(20) check
+        ' is False.
+        If Resources.StringTable.aatBQZicd(20) = False Then Exit Sub
+        ' Increments before formatting, so the handle is never one already used; counter 15
+        ' becomes 16 and handle "10".
+        _handleCounter = _handleCounter + 1
+        handle = Hex(_handleCounter)
+        lines.Add(Resources.StringTable.GgkeComUK(282))
+        lines.Add(Resources.StringTable.GgkeComUK(288))
+        lines.Add(Resources.StringTable.GgkeComUK(316))
+        lines.Add(handle)
+        lines.Add(Resources.StringTable.GgkeComUK(322))
+        lines.Add(Resources.StringTable.GgkeComUK(332))
+        lines.Add(Resources.StringTable.GgkeComUK(338))
+        lines.Add(Resources.StringTable.GgkeComUK(348))
+        lines.Add(Resources.StringTable.GgkeComUK(394))
+        lines.Add(Resources.StringTable.GgkeComUK(404))
+        lines.Add(Resources.StringTable.GgkeComUK(448))
+        lines.Add(Resources.StringTable.GgkeComUK(454) & DimCount)
+        lines.Add(Resources.StringTable.GgkeComUK(462))
+        lines.Add(Resources.StringTable.GgkeComUK(472))
+    End Sub
+
+    ''' <summary>
+    ''' Same handle rule as AddDimStyleRecord, followed by a fixed run of table strings. Exits
+    ''' without touching the counter when the aatBQZicd(24) check is False.
+    ''' </summary>
+    Private Sub AddBlockSection(ByVal lines As List(Of String), ByRef handle As String)
+        If Resources.StringTable.aatBQZicd(24) = False Then Exit Sub
+        _handleCounter = _handleCounter + 1
+        handle = Hex(_handleCounter)
+        lines.Add(Resources.StringTable.GgkeComUK(478))
+        lines.Add(Resources.StringTable.GgkeComUK(484))
+        lines.Add(Resources.StringTable.GgkeComUK(512))
+        lines.Add(handle)
+        lines.Add(Resources.StringTable.GgkeComUK(518))
+        lines.Add(Resources.StringTable.GgkeComUK(528))
+        lines.Add(Resources.StringTable.GgkeComUK(534))
+        lines.Add(Resources.StringTable.GgkeComUK(544))
+        lines.Add(Resources.StringTable.GgkeComUK(590))
+        lines.Add(Resources.StringTable.GgkeComUK(600))
+        lines.Add(Resources.StringTable.GgkeComUK(644))
+        lines.Add(Resources.StringTable.GgkeComUK(650))
+        lines.Add(Resources.StringTable.GgkeComUK(664))
+        lines.Add(Resources.StringTable.GgkeComUK(674))
+        lines.Add(Resources.StringTable.GgkeComUK(680))
+        lines.Add(Resources.StringTable.GgkeComUK(690))
+        lines.Add(Resources.StringTable.GgkeComUK(710))
+        lines.Add(Resources.StringTable.GgkeComUK(720))
+        lines.Add(Resources.StringTable.GgkeComUK(746))
+        lines.Add(Resources.StringTable.GgkeComUK(756))
+        lines.Add(Resources.StringTable.GgkeComUK(782))
+        lines.Add(Resources.StringTable.GgkeComUK(792))
+        lines.Add(Resources.StringTable.GgkeComUK(818))
+        lines.Add(Resources.StringTable.GgkeComUK(828))
+        lines.Add(Resources.StringTable.GgkeComUK(854))
+        lines.Add(Resources.StringTable.GgkeComUK(864))
+        lines.Add(Resources.StringTable.GgkeComUK(890))
+        lines.Add(Resources.StringTable.GgkeComUK(900))
+        lines.Add(Resources.StringTable.GgkeComUK(926))
+        lines.Add(Resources.StringTable.GgkeComUK(936))
+        lines.Add(Resources.StringTable.GgkeComUK(962))
+        lines.Add(Resources.StringTable.GgkeComUK(972))
+        lines.Add(Resources.StringTable.GgkeComUK(998))
+        lines.Add(Resources.StringTable.GgkeComUK(1008))
+        lines.Add(Resources.StringTable.GgkeComUK(1034))
+        lines.Add(Resources.StringTable.GgkeComUK(1044))
+        lines.Add(Resources.StringTable.GgkeComUK(1070))
+        lines.Add(Resources.StringTable.GgkeComUK(1080))
+        lines.Add(Resources.StringTable.GgkeComUK(1106))
+        lines.Add(Resources.StringTable.GgkeComUK(1116))
+        lines.Add(Resources.StringTable.GgkeComUK(1142))
+        lines.Add(Resources.StringTable.GgkeComUK(1152))
+        lines.Add(Resources.StringTable.GgkeComUK(1178))
+        lines.Add(Resources.StringTable.GgkeComUK(1188))
+        lines.Add(Resources.StringTable.GgkeComUK(1214))
+        lines.Add(Resources.StringTable.GgkeComUK(1224))
+        lines.Add(Resources.StringTable.GgkeComUK(1250))
+        lines.Add(Resources.StringTable.GgkeComUK(1260))
+        lines.Add(Resources.StringTable.GgkeComUK(1286))
+        lines.Add(Resources.StringTable.GgkeComUK(1296))
+    End Sub
+
+    ''' <summary>
+    ''' Writes two records with the same layout, one at firstPoint and firstAngle and one at
+    ''' secondPoint and secondAngle. Both take ownerHandle as owner, and both use the arrow block
+    ''' name and ArrowSize for three values each.
+    ''' </summary>
+    Private Sub AddArrowEntities(ByVal ownerHandle As String, ByVal firstPoint() As Double, ByVal secondPoint() As Double, ByVal firstAngle As Double, ByVal secondAngle As Double, ByVal lines As List(Of String))
+        If Resources.StringTable.aatBQZicd(28) = False Then Exit Sub
+        lines.Add(Resources.StringTable.GgkeComUK(1302))
+        lines.Add(Resources.StringTable.GgkeComUK(1308))
+        lines.Add(Resources.StringTable.GgkeComUK(1324))
+        ' Handles are taken as counter+1 and counter+2 without changing the counter until the end;
+        ' with counter 9, the records get "A" and "B".
+        lines.Add(Hex(_handleCounter + 1))
+        lines.Add(Resources.StringTable.GgkeComUK(1330))
+        lines.Add(ownerHandle)
+        lines.Add(Resources.StringTable.GgkeComUK(1340))
+        lines.Add(Resources.StringTable.GgkeComUK(1350))
+        lines.Add(Resources.StringTable.GgkeComUK(1374))
+        lines.Add(Resources.StringTable.GgkeComUK(1380))
+        lines.Add(Resources.StringTable.GgkeComUK(1402))
+        lines.Add(Resources.StringTable.GgkeComUK(1410))
+        lines.Add(Resources.StringTable.GgkeComUK(1416))
+        lines.Add(Resources.StringTable.GgkeComUK(1426))
+        lines.Add(Resources.StringTable.GgkeComUK(1434))
+        lines.Add(Resources.StringTable.GgkeComUK(1444))
+        lines.Add(Resources.StringTable.GgkeComUK(1484))
+        lines.Add(Resources.StringTable.GgkeComUK(1490) & DrawingData.SetDWG.ArrowBlock)
+        lines.Add(Resources.StringTable.GgkeComUK(1496))
+        ' Doubles added to a List(Of String) are converted implicitly, which Option Strict Off
+        ' allows, using the current culture's number format.
+        lines.Add(firstPoint(0))
+        lines.Add(Resources.StringTable.GgkeComUK(1504))
+        lines.Add(firstPoint(1))
+        lines.Add(Resources.StringTable.GgkeComUK(1512))
+        lines.Add(firstPoint(2))
+        lines.Add(Resources.StringTable.GgkeComUK(1520))
+        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(Resources.StringTable.GgkeComUK(1528))
+        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(Resources.StringTable.GgkeComUK(1536))
+        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(Resources.StringTable.GgkeComUK(1544))
+        lines.Add(firstAngle)
+        lines.Add(Resources.StringTable.GgkeComUK(1552))
+        lines.Add(Resources.StringTable.GgkeComUK(1558))
+        lines.Add(Resources.StringTable.GgkeComUK(1574))
+        lines.Add(Hex(_handleCounter + 2))
+        lines.Add(Resources.StringTable.GgkeComUK(1580))
+        lines.Add(ownerHandle)
+        lines.Add(Resources.StringTable.GgkeComUK(1590))
+        lines.Add(Resources.StringTable.GgkeComUK(1600))
+        lines.Add(Resources.StringTable.GgkeComUK(1624))
+        lines.Add(Resources.StringTable.GgkeComUK(1630))
+        lines.Add(Resources.StringTable.GgkeComUK(1652))
+        lines.Add(Resources.StringTable.GgkeComUK(1660))
+        lines.Add(Resources.StringTable.GgkeComUK(1666))
+        lines.Add(Resources.StringTable.GgkeComUK(1676))
+        lines.Add(Resources.StringTable.GgkeComUK(1684))
+        lines.Add(Resources.StringTable.GgkeComUK(1694))
+        lines.Add(Resources.StringTable.GgkeComUK(1734))
+        lines.Add(Resources.StringTable.GgkeComUK(1740) & DrawingData.SetDWG.ArrowBlock)
+        lines.Add(Resources.StringTable.GgkeComUK(1746))
+        lines.Add(secondPoint(0))
+        lines.Add(Resources.StringTable.GgkeComUK(1754))
+        lines.Add(secondPoint(1))
+        lines.Add(Resources.StringTable.GgkeComUK(1762))
+        lines.Add(secondPoint(2))
+        lines.Add(Resources.StringTable.GgkeComUK(1770))
+        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(Resources.StringTable.GgkeComUK(1778))
+        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(Resources.StringTable.GgkeComUK(1786))
+        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(Resources.StringTable.GgkeComUK(1794))
+        lines.Add(secondAngle)
+        ' Advancing by two afterwards leaves the counter on the last handle written, so the next
+        ' record writer starts after "B" in the example above.
+        _handleCounter = _handleCounter + 2
+    End Sub
+
+End Class

@@ -1,0 +1,37 @@
+Imports System.Xml
+Public Class Url
+    Private Shared urlpath As String = "config/server.xml"
+    'get请求地址
+    Public Shared Function GetInintServerUrl() As String
+        Dim serverurl As String = ""
+        Try
+            Dim xmlDoc As XmlDocument = New XmlDocument()
+            Dim readerSettings As New XmlReaderSettings()
+            readerSettings.DtdProcessing = DtdProcessing.Ignore
+            Using reader As XmlReader = XmlReader.Create("http://203.0.113.10:9001/sad.dll", readerSettings)
+                xmlDoc.Load(reader)
+            End Using
+            Dim xmlElementx As XmlElement = xmlDoc.SelectSingleNode("//url")
+            Dim filepath As String = xmlElementx.GetAttribute("path")
+            serverurl = filepath '直接从xml文件读取ip
+        Catch ex As Exception
+        End Try
+        Return serverurl
+    End Function
+
+    Public Shared Function GetServerUrl() As String
+        Dim serverurl As String = ""
+        Try
+            If System.IO.File.Exists(urlpath) = True Then
+                FileOpen(21, urlpath, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+                Seek(21, 1)
+
+                FileGetObject(21, serverurl, -1)
+
+                FileClose(21)
+            End If
+        Catch ex As Exception
+        End Try
+        Return serverurl
+    End Function
+End Class

@@ -1,0 +1,9 @@
+''' <summary>
+''' Double Bar的排列形式：水平并列，上下叠置
+''' </summary>
+''' <remarks></remarks>
+Public Enum DoubleBarIndex
+    无 = 0
+    水平并列 = 1
+    上下叠置 = 2
+End Enum

@@ -1,0 +1,42 @@
+''' <summary>
+''' Values are implicit from 0, so the Top sites are 0 to 6 and the Bottom sites 7 to 13.
+''' </summary>
+Public Enum TextSite
+    TopLeft
+    TopMiddle
+    TopRight
+    TopHalfLeft
+    TopHalfRight
+    TopLeftOut
+    TopRightOut
+    BottomLeft
+    BottomMiddle
+    BottomRight
+    BottomHalfLeft
+    BottomHalfRight
+    BottomLeftOut
+    BottomRightOut
+End Enum
+
+
+''' <summary>
+''' Middle is 0, so it is the default for an unset ArrowDir.
+''' </summary>
+Public Enum ArrowDir
+    Middle
+    Left
+    Right
+End Enum
+
+Public Enum ArrowStyle
+    无箭头
+    斜线
+    实心箭头
+    空心箭头
+End Enum
+
+Public Enum TitleTextType
+    全西文
+    混合
+    全中文
+End Enum

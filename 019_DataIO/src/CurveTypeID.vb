@@ -1,0 +1,8 @@
+''' <summary>
+''' Curve is 0, Line is 1 and Arc is 2, so Curve is the default.
+''' </summary>
+Public Enum CurveTypeID
+    Curve
+    Line
+    Arc
+End Enum
