@@ -8,7 +8,7 @@ Public Class Url
             Dim xmlDoc As XmlDocument = New XmlDocument()
             Dim readerSettings As New XmlReaderSettings()
             readerSettings.DtdProcessing = DtdProcessing.Ignore
-            Using reader As XmlReader = XmlReader.Create("http://203.0.113.10:9001/sad.dll", readerSettings)
+            Using reader As XmlReader = XmlReader.Create(My.Settings.RouteServerConfigUrl, readerSettings)
                 xmlDoc.Load(reader)
             End Using
             Dim xmlElementx As XmlElement = xmlDoc.SelectSingleNode("//url")

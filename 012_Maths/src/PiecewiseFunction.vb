@@ -1,4 +1,4 @@
-Public Class PiecewiseFunction
+Public Class Fx
 
 ''' <summary>
 ''' Number of stored points; Input reads it and Write uses it as the loop bound, and Copy leaves it
@@ -6,13 +6,13 @@ Public Class PiecewiseFunction
 ''' </summary>
 Public Count As Integer
 ''' <summary>
-''' Abscissas matched by index with YValues; the lookup methods assume they ascend, as OrderXi
+''' Abscissas matched by index with Yi; the lookup methods assume they ascend, as OrderXi
 ''' leaves them.
 ''' </summary>
-Public XValues() As Double
-Public YValues() As Double
+Public Xi() As Double
+Public Yi() As Double
 
-Property Scale As Double
+Property K As Double
 Property Area As Double
 Property Index As String
 
@@ -25,15 +25,15 @@ Sub OrderXi()
     Dim i As Integer, j As Integer
     Dim Tempx As Double, Tempy As Double
 
-    For i = 0 To UBound(XValues) - 1
-        For j = i + 1 To UBound(XValues)
-            If XValues(j) < XValues(i) Then
-                Tempx = XValues(i)
-                Tempy = YValues(i)
-                XValues(i) = XValues(j)
-                XValues(j) = Tempx
-                YValues(i) = YValues(j)
-                YValues(j) = Tempy
+    For i = 0 To UBound(Xi) - 1
+        For j = i + 1 To UBound(Xi)
+            If Xi(j) < Xi(i) Then
+                Tempx = Xi(i)
+                Tempy = Yi(i)
+                Xi(i) = Xi(j)
+                Xi(j) = Tempx
+                Yi(i) = Yi(j)
+                Yi(j) = Tempy
             End If
         Next j
     Next i
@@ -50,15 +50,15 @@ Sub OrderYi()
     Dim i As Integer, j As Integer
     Dim Tempx As Double, Tempy As Double
 
-    For i = 0 To UBound(YValues) - 1
-        For j = i + 1 To UBound(YValues)
-            If YValues(j) < YValues(i) Then
-                Tempx = XValues(i)
-                XValues(i) = XValues(j)
-                XValues(j) = Tempx
-                Tempy = YValues(i)
-                YValues(i) = YValues(j)
-                YValues(j) = Tempy
+    For i = 0 To UBound(Yi) - 1
+        For j = i + 1 To UBound(Yi)
+            If Yi(j) < Yi(i) Then
+                Tempx = Xi(i)
+                Xi(i) = Xi(j)
+                Xi(j) = Tempx
+                Tempy = Yi(i)
+                Yi(i) = Yi(j)
+                Yi(j) = Tempy
             End If
         Next j
     Next i
@@ -71,23 +71,23 @@ End Sub
 ''' </summary>
 Function GetMidY(Xk As Double) As Double
 
-    If XValues Is Nothing Then
+    If Xi Is Nothing Then
         GetMidY = 0
         Exit Function
     End If
 
     ' Out of range counts as zero, so the area methods add nothing beyond the curve's ends.
-    If Xk < XValues(0) - 0.0005 Or Xk > XValues(UBound(XValues)) + 0.0005 Then
+    If Xk < Xi(0) - 0.0005 Or Xk > Xi(UBound(Xi)) + 0.0005 Then
         GetMidY = 0
         Exit Function
     End If
 
     Dim i As Integer
 
-    For i = 0 To UBound(XValues) - 1
-        If Xk >= XValues(i) - 0.0005 And Xk <= XValues(i + 1) + 0.0005 Then
+    For i = 0 To UBound(Xi) - 1
+        If Xk >= Xi(i) - 0.0005 And Xk <= Xi(i + 1) + 0.0005 Then
             ' Adding 1E-20 keeps a segment of zero width from dividing by zero.
-            GetMidY = YValues(i) + (YValues(i + 1) - YValues(i)) * (Xk - XValues(i)) / (XValues(i + 1) - XValues(i) + 1E-20)
+            GetMidY = Yi(i) + (Yi(i + 1) - Yi(i)) * (Xk - Xi(i)) / (Xi(i + 1) - Xi(i) + 1E-20)
             Exit Function
         End If
     Next i
@@ -119,7 +119,7 @@ End Function
 ''' Trapezoid areas of only the parts of this curve above zero, clipped to the range, in element 0.
 ''' Elements 1 and 2 add FA and FB over the same widths, with the same AmplifyK factors.
 ''' </summary>
-Function GetMaxArea(AmplifyK As PiecewiseFunction, ByRef FA As PiecewiseFunction, ByRef FB As PiecewiseFunction, StartX As Double, EndX As Double) As Double()
+Function GetMaxArea(AmplifyK As Fx, ByRef FA As Fx, ByRef FB As Fx, StartX As Double, EndX As Double) As Double()
 
     Dim i As Integer
     Dim x As Double
@@ -131,15 +131,15 @@ Function GetMaxArea(AmplifyK As PiecewiseFunction, ByRef FA As PiecewiseFunction
     Dim tmpArea() As Double
 
     ' The range is clamped to the curve's own ends, so nothing is counted outside them.
-    tmpStartX = System.Math.Max(StartX, XValues(0))
-    tmpEndX = System.Math.Min(EndX, XValues(UBound(XValues)))
+    tmpStartX = System.Math.Max(StartX, Xi(0))
+    tmpEndX = System.Math.Min(EndX, Xi(UBound(Xi)))
 
     ReDim tmpArea(2)
 
-    For i = 0 To UBound(XValues) - 1
+    For i = 0 To UBound(Xi) - 1
 
-        AreaA = System.Math.Max(XValues(i), tmpStartX)
-        AreaB = System.Math.Min(XValues(i + 1), tmpEndX)
+        AreaA = System.Math.Max(Xi(i), tmpStartX)
+        AreaB = System.Math.Min(Xi(i + 1), tmpEndX)
 
         Areat = GetMidY(AreaA)
         AreaA0 = GetMidY(AreaB)
@@ -223,7 +223,7 @@ End Function
 ''' <summary>
 ''' Counterpart of GetMaxArea for the parts below zero, so element 0 comes out zero or negative.
 ''' </summary>
-Function GetMinArea(AmplifyK As PiecewiseFunction, ByRef FA As PiecewiseFunction, ByRef FB As PiecewiseFunction, StartX As Double, EndX As Double) As Double()
+Function GetMinArea(AmplifyK As Fx, ByRef FA As Fx, ByRef FB As Fx, StartX As Double, EndX As Double) As Double()
 
     Dim i As Integer
     Dim x As Double
@@ -234,17 +234,17 @@ Function GetMinArea(AmplifyK As PiecewiseFunction, ByRef FA As PiecewiseFunction
     Dim Axi As Double, tmpK1 As Double
     Dim tmpArea() As Double
 
-    tmpStartX = System.Math.Max(StartX, XValues(0))
+    tmpStartX = System.Math.Max(StartX, Xi(0))
 
-    tmpEndX = System.Math.Min(EndX, XValues(UBound(XValues)))
+    tmpEndX = System.Math.Min(EndX, Xi(UBound(Xi)))
 
     ReDim tmpArea(2)
 
-    For i = 0 To UBound(XValues) - 1
+    For i = 0 To UBound(Xi) - 1
 
-        AreaA = System.Math.Max(XValues(i), tmpStartX)
+        AreaA = System.Math.Max(Xi(i), tmpStartX)
 
-        AreaB = System.Math.Min(XValues(i + 1), tmpEndX)
+        AreaB = System.Math.Min(Xi(i + 1), tmpEndX)
 
         Areat = GetMidY(AreaA)
 
@@ -330,20 +330,20 @@ Public Function GetMidXi(StartX As Double, EndX As Double) As Double()
     Dim tmpArray() As Double
 
     ' Room for one entry per knot; i0 counts the entries filled so far.
-    ReDim tmpArray(UBound(XValues))
+    ReDim tmpArray(UBound(Xi))
 
-    If StartX >= XValues(0) Then
+    If StartX >= Xi(0) Then
 
         tmpArray(i0) = StartX
 
         i0 += 1
     End If
 
-    For i = 0 To UBound(XValues)
+    For i = 0 To UBound(Xi)
 
-        If XValues(i) > StartX And XValues(i) < EndX Then
+        If Xi(i) > StartX And Xi(i) < EndX Then
 
-            tmpArray(i0) = XValues(i)
+            tmpArray(i0) = Xi(i)
 
             i0 += 1
 
@@ -351,7 +351,7 @@ Public Function GetMidXi(StartX As Double, EndX As Double) As Double()
 
     Next i
 
-    If EndX <= XValues(UBound(XValues)) Then
+    If EndX <= Xi(UBound(Xi)) Then
 
         tmpArray(i0) = EndX
 
@@ -376,21 +376,21 @@ Public Function GetMidXi(StartX As Double, EndX As Double) As Double()
 End Function
 ''' <summary>
 ''' Inverse lookup: the X where the curve reaches Yk, found by interpolating along ascending
-''' YValues. It returns 0 when Yk is outside the Y range.
+''' Yi. It returns 0 when Yk is outside the Y range.
 ''' </summary>
 Function GetMidX(Yk As Double) As Double
 
-    If Yk < YValues(0) Or Yk > YValues(UBound(YValues)) Then
+    If Yk < Yi(0) Or Yk > Yi(UBound(Yi)) Then
 
         GetMidX = 0
     Else
         Dim i As Integer
 
-        For i = 0 To UBound(YValues) - 1
+        For i = 0 To UBound(Yi) - 1
 
-            If Yk >= YValues(i) And Yk <= YValues(i + 1) Then
+            If Yk >= Yi(i) And Yk <= Yi(i + 1) Then
 
-                GetMidX = XValues(i) + (XValues(i + 1) - XValues(i)) * (Yk - YValues(i)) / (YValues(i + 1) - YValues(i) + 1E-20)
+                GetMidX = Xi(i) + (Xi(i + 1) - Xi(i)) * (Yk - Yi(i)) / (Yi(i + 1) - Yi(i) + 1E-20)
                 Exit Function
 
             End If
@@ -399,14 +399,14 @@ Function GetMidX(Yk As Double) As Double
 End Function
 
 ''' <summary>
-''' Clones only the two arrays; Count, Scale, Area and Index keep their default values.
+''' Clones only the two arrays; Count, K, Area and Index keep their default values.
 ''' </summary>
-Function Copy() As PiecewiseFunction
+Function Copy() As Fx
 
-    Copy = New PiecewiseFunction
+    Copy = New Fx
 
-    If Not XValues Is Nothing Then Copy.XValues = XValues.Clone
-    If Not YValues Is Nothing Then Copy.YValues = YValues.Clone
+    If Not Xi Is Nothing Then Copy.Xi = Xi.Clone
+    If Not Yi Is Nothing Then Copy.Yi = Yi.Clone
 
 End Function
 
@@ -435,15 +435,15 @@ Sub Input(FileIndex As String)
 
     ' A count of zero or less clears both arrays.
     If Count > 0 Then
-        ReDim XValues(Count - 1)
-        ReDim YValues(Count - 1)
+        ReDim Xi(Count - 1)
+        ReDim Yi(Count - 1)
         For i = 0 To Count - 1
-            FileGetObject(2, XValues(i))
-            FileGetObject(2, YValues(i))
+            FileGetObject(2, Xi(i))
+            FileGetObject(2, Yi(i))
         Next
     Else
-        Erase XValues
-        Erase YValues
+        Erase Xi
+        Erase Yi
     End If
     FileClose(2)
 
@@ -462,8 +462,8 @@ Sub Write(FileIndex As String)
     FilePutObject(3, Count)
     If Count > 0 Then
         For i = 0 To Count - 1
-            FilePutObject(3, XValues(i))
-            FilePutObject(3, YValues(i))
+            FilePutObject(3, Xi(i))
+            FilePutObject(3, Yi(i))
         Next
     End If
     FileClose(3)

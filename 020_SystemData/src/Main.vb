@@ -14,6 +14,27 @@ Public Class Main
 
     Public Const CadVersion As String = "AutoCAD.Application.17"
 
+    ''' <summary>Program switch for the developers' own runs; shipped off.</summary>
+    Public Const BeDeveloper As Boolean = False
+
+    ''' <summary>
+    ''' The user's system-data folder (the System folder that InitUserPath fills), with a trailing
+    ''' separator, as Params\..., Data\... are appended to it directly.
+    ''' </summary>
+    Friend Const IO_PATH_SAVE_VPRE As String = "\System\"
+    Friend Const COMMON_FOLDER_NAME As String = "\"
+    Friend Const CAD_FOLDER_NAME As String = "\CAD\"
+
+    ''' <summary>
+    ''' File name endings. PRE is the ending vPreStress writes, so GetVpreFiles lists the records
+    ''' that vPreStress.AutoData creates.
+    ''' </summary>
+    Friend NotInheritable Class Extension
+        Friend Const PRE As String = ".DAT"
+        Friend Const DXF As String = ".dxf"
+        Friend Const DWG As String = ".dwg"
+    End Class
+
     ''' <summary>
     ''' The path is plain string concatenation of UserID and IO_PATH_SAVE_VPRE, so any separator
     ''' must already be in those values.

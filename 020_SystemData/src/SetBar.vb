@@ -19,6 +19,8 @@ Public Class SetBar
     Public OverlapType As OverlapTypeID      '重叠的柱子类型
     Public AutoSpace As Boolean    '绘制箍筋时是否智能地选择间距
     Public GuideArrow As ArrowStyle        '指引线箭头样式
+    Public TextLayer As String             '指引线图层
+    Public MainReinLyr As String           '主筋图层
     Public BarGuide As BarGuideStyle             '钢筋指示线类型
     Public DrawingHook As HookStyle           '钢筋着色形式
     Public WebXBarStyle As WebXBarID      '腰筋的画法

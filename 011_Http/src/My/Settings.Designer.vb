@@ -42,6 +42,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        '''<summary>Where Url.GetInintServerUrl reads the route server's address (this machine).</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:9001/sad.dll")> _
+        Public ReadOnly Property RouteServerConfigUrl() As String
+            Get
+                Return CType(Me("RouteServerConfigUrl"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

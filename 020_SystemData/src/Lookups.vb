@@ -1,0 +1,32 @@
+''' <summary>
+''' Hidden-string table of this assembly (its data is gone): a string key gives a placeholder made
+''' from the key alone, and a flag key gives False. Varibles_Pub serves both kinds; its string keys
+''' are 17, 18, 19, 37 and 44, the others are flags.
+''' </summary>
+Friend Module Lookups
+    Friend Function Varibles_Pub(ByVal Key As Integer) As Object
+        Select Case Key
+            Case 17, 18, 19, 37, 44
+                Return "S" & Key
+            Case Else
+                Return False
+        End Select
+    End Function
+
+    Friend Function Varibles_Ent(ByVal Key As Integer) As String
+        Return "S" & Key
+    End Function
+
+    Friend Function S4345325() As String
+        Return "S4345325"
+    End Function
+
+    Friend Function S4211324() As String
+        Return "S4211324"
+    End Function
+End Module
+
+''' <summary>Program switch: the material tables are withheld when it is on; shipped off.</summary>
+Friend NotInheritable Class MaterialData
+    Friend Const PrivateAccess As Boolean = False
+End Class

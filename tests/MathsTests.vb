@@ -1,0 +1,28 @@
+Imports Xunit
+Imports Maths
+
+Public Class MathsTests
+
+    ''' <summary>Fx interpolates straight between knots and counts zero outside its ends.</summary>
+    <Fact>
+    Public Sub FxInterpolatesBetweenKnotsAndIsZeroOutside()
+        Dim F As New Fx
+        F.Xi = {0.0, 10.0, 20.0}
+        F.Yi = {0.0, 5.0, 1.0}
+        Assert.Equal(2.5, F.GetMidY(5), 9)
+        Assert.Equal(3.0, F.GetMidY(15), 9)
+        Assert.Equal(0.0, F.GetMidY(25), 9)
+    End Sub
+
+    ''' <summary>OrderXi sorts by X and keeps each Y with its X.</summary>
+    <Fact>
+    Public Sub OrderXiKeepsPairs()
+        Dim F As New Fx
+        F.Xi = {20.0, 0.0, 10.0}
+        F.Yi = {1.0, 0.0, 5.0}
+        F.OrderXi()
+        Assert.Equal({0.0, 10.0, 20.0}, F.Xi)
+        Assert.Equal({0.0, 5.0, 1.0}, F.Yi)
+    End Sub
+
+End Class
