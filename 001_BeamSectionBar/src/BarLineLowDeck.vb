@@ -328,7 +328,7 @@ Public Class BarLineLowDeck
 
         ' The hook flags, the scale and the hook style are all assigned before this call, so
         ' the detail is computed with them.
-        Dim Detail As Bar.BarLine.Detail = BarLine.GetDetail(Line)
+        Dim Detail As Entity.Pline = BarLine.GetDetail(Line)
         BarLine.DetailLine = Detail
 
         Return BarLine

@@ -154,18 +154,18 @@ Public Class BarAmout
             Index(i) = Sample(i).Data.Index
             Diameter(i) = Sample(i).Data.Diameter
             Length(i) = FormatNumber(Sample(i).SumLength, 3)
-            If _Sys.Unit = DrawingUnit.Metric Then
+            If _Sys.Unit = DrawingUnit.cm Then
                 Length(i) = Length(i) * 100
 
-            ElseIf _Sys.Unit = DrawingUnit.英制 Then
+            ElseIf _Sys.Unit = DrawingUnit.mm Then
                 Length(i) = Length(i) * 1000
 
             End If
             Count(i) = Sample(i).Count
-            If _Sys.Unit = DrawingUnit.Metric Then
+            If _Sys.Unit = DrawingUnit.cm Then
                 SumLength(i) = Count(i) * Length(i) / 100
 
-            ElseIf _Sys.Unit = DrawingUnit.英制 Then
+            ElseIf _Sys.Unit = DrawingUnit.mm Then
                 SumLength(i) = Count(i) * Length(i) / 1000
 
             End If
@@ -285,7 +285,7 @@ Public Class BarAmout
     Public Sub GetCell(ByVal DataT As DataGridView)
         Dim I, J As Integer
         Dim SumLengthTemp As String = SysCAD.IniText(100)
-        If _Sys.Unit = DrawingUnit.英制 Then
+        If _Sys.Unit = DrawingUnit.mm Then
             SumLengthTemp = SysCAD.IniText(112)
         End If
         ' The scratch grid gets a fixed 100 rows here, and Mergecell later trims it. Row 0 is the
@@ -403,7 +403,7 @@ Public Class BarAmout
         If _Sys.SetTable.TotleAmountWidth > 0.1 Then
             ' Lists main volume, grid volume and their sum only in the 表示计算体积 mode with GridValume
             ' above 0.1; otherwise only the sum appears.
-            If _Sys.SetTable.ConcreteAmount = ConcreteAmountID.表示计算体积 And GridValume > 0.1 Then
+            If _Sys.SetTable.ConcreteAmount = ConcreteAmountID.分离隔板数量 And GridValume > 0.1 Then
                 SCon = StructureID & ConcreteID & SysCAD.IniText(426) & MainValume & SysCAD.IniText(436) & ConcreteID & SysCAD.IniText(450) & GridValume & SysCAD.IniText(460) & StructureID & ConcreteID & SysCAD.IniText(470) & MainValume + GridValume & SysCAD.IniText(484)
             Else
                 SCon = StructureID & ConcreteID & SysCAD.IniText(492) & MainValume + GridValume & SysCAD.IniText(506)
@@ -426,7 +426,7 @@ Public Class BarAmout
             Table.Union.Add(UnionCell)
 
         Else
-            If _Sys.SetTable.ConcreteAmount = ConcreteAmountID.表示计算体积 And GridValume > 0.1 Then
+            If _Sys.SetTable.ConcreteAmount = ConcreteAmountID.分离隔板数量 And GridValume > 0.1 Then
                 SCon = StructureID & ConcreteID & SysCAD.IniText(668) & MainValume & SysCAD.IniText(676) & ConcreteID & SysCAD.IniText(692) & GridValume & SysCAD.IniText(700) & ConcreteID & SysCAD.IniText(712) & MainValume + GridValume & SysCAD.IniText(724)
 
             Else

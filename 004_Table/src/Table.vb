@@ -377,7 +377,7 @@ Public Class Table
         Pt(1) = RowY(0) + 3
 
         Dim SectionTitle As New Block.SectionTitle(Pt, Title, TextHeight + 1.5, 2, 0, 0.6)
-        SectionTitle.TextType = Block.TitleTextType.Text
+        SectionTitle.TextType = Block.TitleTextType.混合
         List.PLines.Add(SectionTitle.Pline)
         List.Lines.Add(SectionTitle.Line)
 

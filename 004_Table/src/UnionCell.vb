@@ -154,7 +154,7 @@ Public Class UnionCell
         InsertPt(1) = RichTextBoxA.Top + RichTextBoxA.Height / 2
         Dim ATextPoint As New Entity.Text()
         ATextPoint.InsertPt = InsertPt
-        ATextPoint.Alignment = Entity.Text.acAlignment.acAlignBottomCenter
+        ATextPoint.Alignment = Entity.Text.acAlignment.BottomCenter
         Return ATextPoint
     End Function
 

@@ -26,7 +26,7 @@ Public Class DimHVGroup
     ''' Filled by GetDimSingle and trimmed to the dimensions actually built; AddList and the shared
     ''' GetDim helpers read it.
     ''' </summary>
-    Public AllDim() As Entity.HorizontalVerticalDimension
+    Public AllDim() As Entity.DimHV
     Friend Label As String
     Private mLeftLineLength As Double
     Private mRightLineLength As Double
@@ -291,7 +291,7 @@ Public Class DimHVGroup
                         ' Only dimensions whose DimLine is longer than 0.001 are stored, and j
                         ' packs them to the front of AllDim without gaps.
                         If s IsNot Nothing AndAlso s.DimLine IsNot Nothing AndAlso s.DimLine.Length > 1 / 1000 Then
-                            AllDim(j) = New HorizontalVerticalDimension(SystemContext)
+                            AllDim(j) = New DimHV(SystemContext)
                             If BaseLineChanged Then
                                 AllDim(j).BaseLine = s.BaseLine.Copy
                             Else
@@ -476,7 +476,7 @@ Public Class DimHVGroup
     ''' Uses the caller's labels for each spacing without merging runs. Pt2 only sets a horizontal
     ''' line through Y0; the dimension ends come from the cumulative spacings given to PointAtLine.
     ''' </summary>
-    Public Shared Function GetDimH(ByVal Xi() As Double, ByVal StartX As Double, ByVal Y0 As Double, ByVal H As Double, ByVal MySys As Datas, ByVal TextReplace() As String, Optional ByVal BaseLineChanged As Boolean = False) As Entity.HorizontalVerticalDimension()
+    Public Shared Function GetDimH(ByVal Xi() As Double, ByVal StartX As Double, ByVal Y0 As Double, ByVal H As Double, ByVal MySys As Datas, ByVal TextReplace() As String, Optional ByVal BaseLineChanged As Boolean = False) As Entity.DimHV()
         Dim Space() As Double = GetSpaceFromXi(Xi)
 
         ' Fewer than two coordinates give no spacings, so the result is Nothing rather than an
@@ -504,7 +504,7 @@ Public Class DimHVGroup
     ''' With GetTextReplaceNX, the labels come from GetSpread.ChangeTextReplace with no end
     ''' spacings; otherwise, a label array with one blank entry per spacing is used.
     ''' </summary>
-    Public Shared Function GetDimH(ByVal Xi() As Double, ByVal StartX As Double, ByVal Y0 As Double, ByVal H As Double, ByVal MySys As Datas, Optional ByVal BaseLineChanged As Boolean = False, Optional ByVal GetTextReplaceNX As Boolean = True) As Entity.HorizontalVerticalDimension()
+    Public Shared Function GetDimH(ByVal Xi() As Double, ByVal StartX As Double, ByVal Y0 As Double, ByVal H As Double, ByVal MySys As Datas, Optional ByVal BaseLineChanged As Boolean = False, Optional ByVal GetTextReplaceNX As Boolean = True) As Entity.DimHV()
         Dim Space() As Double = GetSpaceFromXi(Xi)
 
         If Space Is Nothing OrElse Space.Length = 0 Then Return Nothing
@@ -535,7 +535,7 @@ Public Class DimHVGroup
     ''' one. GetSpread.ChangeTextReplace receives both end spacings so that they become the first
     ''' and last dimensions.
     ''' </summary>
-    Public Shared Function GetDimH(ByVal Xi() As Double, ByVal StartSpace As Double, ByVal EndSpace As Double, ByVal Y0 As Double, ByVal H As Double, ByVal MySys As Datas, Optional ByVal BaseLineChanged As Boolean = False) As Entity.HorizontalVerticalDimension()
+    Public Shared Function GetDimH(ByVal Xi() As Double, ByVal StartSpace As Double, ByVal EndSpace As Double, ByVal Y0 As Double, ByVal H As Double, ByVal MySys As Datas, Optional ByVal BaseLineChanged As Boolean = False) As Entity.DimHV()
         ' Only a Nothing array is rejected here; a single coordinate reaches GetSpread with no
         ' gaps between points.
         If Xi Is Nothing Then Return Nothing
@@ -565,7 +565,7 @@ Public Class DimHVGroup
     ''' Vertical counterpart of the horizontal overload with the optional label flag: the baseline
     ''' runs along +Y at X0, starting at StartY.
     ''' </summary>
-    Public Shared Function GetDimV(ByVal Yi() As Double, ByVal StartY As Double, ByVal X0 As Double, ByVal H As Double, ByVal MySys As Datas, Optional ByVal BaseLineChanged As Boolean = False, Optional ByVal GetTextReplaceNX As Boolean = True) As Entity.HorizontalVerticalDimension()
+    Public Shared Function GetDimV(ByVal Yi() As Double, ByVal StartY As Double, ByVal X0 As Double, ByVal H As Double, ByVal MySys As Datas, Optional ByVal BaseLineChanged As Boolean = False, Optional ByVal GetTextReplaceNX As Boolean = True) As Entity.DimHV()
         Dim Space() As Double = GetSpaceFromXi(Yi)
 
         If Space Is Nothing OrElse Space.Length = 0 Then Return Nothing
@@ -599,10 +599,10 @@ Public Class DimHVGroup
     ''' Builds the chain in three parts: one dimension from Yi(0) - StartSpace up to Yi(0), the
     ''' chain through all of Yi, and one dimension from the last Yi up by EndSpace.
     ''' </summary>
-    Public Shared Function GetDimV(ByVal Yi() As Double, ByVal StartSpace As Double, ByVal EndSpace As Double, ByVal X0 As Double, ByVal H As Double, ByVal MySys As Datas, Optional ByVal BaseLineChanged As Boolean = False) As Entity.HorizontalVerticalDimension()
+    Public Shared Function GetDimV(ByVal Yi() As Double, ByVal StartSpace As Double, ByVal EndSpace As Double, ByVal X0 As Double, ByVal H As Double, ByVal MySys As Datas, Optional ByVal BaseLineChanged As Boolean = False) As Entity.DimHV()
 
-        Dim myedim() As HorizontalVerticalDimension
-        Dim Alldims() As Entity.HorizontalVerticalDimension
+        Dim myedim() As DimHV
+        Dim Alldims() As Entity.DimHV
 
         If Yi Is Nothing Then Return Nothing
         ' n coordinates give at most n - 1 chain dimensions plus the two end dimensions, so n + 2
@@ -618,7 +618,7 @@ Public Class DimHVGroup
 
         ' j starts at 0 because Integer locals are zero-initialised, so the leading end dimension
         ' takes slot 0.
-        Alldims(j) = Entity.HorizontalVerticalDimension.GetDimV(MySys, StartY, Yi(0), X0, H, BaseLineChanged)
+        Alldims(j) = Entity.DimHV.GetDimV(MySys, StartY, Yi(0), X0, H, BaseLineChanged)
 
         j = j + 1
         StartY = Yi(0)
@@ -637,7 +637,7 @@ Public Class DimHVGroup
 
         StartY = Yi(UBound(Yi))
 
-        Alldims(j) = Entity.HorizontalVerticalDimension.GetDimV(MySys, StartY, StartY + EndSpace, X0, H, BaseLineChanged)
+        Alldims(j) = Entity.DimHV.GetDimV(MySys, StartY, StartY + EndSpace, X0, H, BaseLineChanged)
         j = j + 1
         ReDim Preserve Alldims(j - 1)
         Return Alldims
@@ -664,7 +664,7 @@ Public Class DimHVGroup
     ''' </summary>
     Public Shared Sub AddDimH(ByVal List As Entity.List, ByVal MySys As SystemData.Datas, ByVal Y0 As Double, ByVal Xi() As Double, ByVal D1 As Double, ByVal D2 As Double, ByVal TextDistance As Double)
         If Xi Is Nothing Then Exit Sub
-        Dim myDimAutoSpace() As Entity.HorizontalVerticalDimension = Entity.DimHVGroup.GetDimH(Xi, D1, D2, Y0, TextDistance, MySys, False)
+        Dim myDimAutoSpace() As Entity.DimHV = Entity.DimHVGroup.GetDimH(Xi, D1, D2, Y0, TextDistance, MySys, False)
 
         If Not myDimAutoSpace Is Nothing Then
             Dim i As Integer

@@ -151,7 +151,7 @@ Public Class Drawing
         For Each Adim As DimAligned In List.Adims
             AddDimAligned(Adim)
         Next
-        For Each HV As HorizontalVerticalDimension In List.HVdims
+        For Each HV As DimHV In List.HVdims
             AddDimHV(HV)
         Next
         For Each Fai1 As GreekF In List.FAIs
@@ -387,15 +387,15 @@ Public Class Drawing
     ''' extension and text gap grow with TextScale, arrows are oblique, a dot is the decimal
     ''' separator and trailing zeros are kept.
     ''' </summary>
-    Sub AddDimHV(ByVal Dimension As HorizontalVerticalDimension)
+    Sub AddDimHV(ByVal Dimension As DimHV)
         If Dimension Is Nothing Then Exit Sub
         Dim TextCenter As Double() = Dimension.TextPt
         Dim NewDim As AcadDimAligned = ThisDrawing.ModelSpace.AddDimAligned(Dimension.BaseLine.Pt1, Dimension.BaseLine.Pt2, TextCenter)
         ' Turns drawing units into the shown value. With ScaleK 50 the factor is 100/50 = 2, or
         ' 1000/50 = 20 for millimetres, or 1/50 = 0.02 for metres.
         NewDim.LinearScaleFactor = 100 / MySys.ScaleK
-        If MySys.Unit = SystemData.DrawingUnit.Milimeter Then NewDim.LinearScaleFactor = 1000 / MySys.ScaleK
-        If MySys.Unit = SystemData.DrawingUnit.Meter Then NewDim.LinearScaleFactor = 1 / MySys.ScaleK
+        If MySys.Unit = SystemData.DrawingUnit.mm Then NewDim.LinearScaleFactor = 1000 / MySys.ScaleK
+        If MySys.Unit = SystemData.DrawingUnit.m Then NewDim.LinearScaleFactor = 1 / MySys.ScaleK
         NewDim.TextMovement = AcDimTextMovement.acMoveTextNoLeader
         NewDim.DimensionLineExtend = 0
         NewDim.DimLineInside = False
@@ -420,8 +420,8 @@ Public Class Drawing
         NewDim.PrimaryUnitsPrecision = AcDimPrecision.acDimPrecisionOne
         NewDim.VerticalTextPosition = AcDimVerticalJustification.acAbove
         NewDim.HorizontalTextPosition = AcDimHorizontalJustification.acHorzCentered
-        If MySys.Unit = SystemData.DrawingUnit.Milimeter Then NewDim.PrimaryUnitsPrecision = AcDimPrecision.acDimPrecisionZero
-        If MySys.Unit = SystemData.DrawingUnit.Meter Then NewDim.PrimaryUnitsPrecision = AcDimPrecision.acDimPrecisionThree
+        If MySys.Unit = SystemData.DrawingUnit.mm Then NewDim.PrimaryUnitsPrecision = AcDimPrecision.acDimPrecisionZero
+        If MySys.Unit = SystemData.DrawingUnit.m Then NewDim.PrimaryUnitsPrecision = AcDimPrecision.acDimPrecisionThree
         ' TextOverride replaces the measured value only when a replacement text is given.
         If Not (Dimension.TextReplace Is Nothing) Then NewDim.TextOverride = Dimension.TextReplace
         NewDim.Layer = "KOTA_DELENI"
@@ -438,8 +438,8 @@ Public Class Drawing
         If Dimension Is Nothing Then Exit Sub
         Dim NewDim As AcadDimAligned = ThisDrawing.ModelSpace.AddDimAligned(Dimension.BaseLine.Pt1, Dimension.BaseLine.Pt2, Dimension.TextPt)
         NewDim.LinearScaleFactor = 100 / MySys.ScaleK
-        If MySys.Unit = SystemData.DrawingUnit.Milimeter Then NewDim.LinearScaleFactor = 1000 / MySys.ScaleK
-        If MySys.Unit = SystemData.DrawingUnit.Meter Then NewDim.LinearScaleFactor = 1 / MySys.ScaleK
+        If MySys.Unit = SystemData.DrawingUnit.mm Then NewDim.LinearScaleFactor = 1000 / MySys.ScaleK
+        If MySys.Unit = SystemData.DrawingUnit.m Then NewDim.LinearScaleFactor = 1 / MySys.ScaleK
         NewDim.TextMovement = AcDimTextMovement.acMoveTextNoLeader
         NewDim.DimensionLineExtend = 0
         NewDim.DimLineInside = False
@@ -457,8 +457,8 @@ Public Class Drawing
         NewDim.UnitsFormat = AcDimLUnits.acDimLDecimal
         NewDim.DecimalSeparator = ","
         NewDim.PrimaryUnitsPrecision = AcDimPrecision.acDimPrecisionOne
-        If MySys.Unit = SystemData.DrawingUnit.Milimeter Then NewDim.PrimaryUnitsPrecision = AcDimPrecision.acDimPrecisionZero
-        If MySys.Unit = SystemData.DrawingUnit.Meter Then NewDim.PrimaryUnitsPrecision = AcDimPrecision.acDimPrecisionThree
+        If MySys.Unit = SystemData.DrawingUnit.mm Then NewDim.PrimaryUnitsPrecision = AcDimPrecision.acDimPrecisionZero
+        If MySys.Unit = SystemData.DrawingUnit.m Then NewDim.PrimaryUnitsPrecision = AcDimPrecision.acDimPrecisionThree
         If Not (Dimension.TextReplace Is Nothing) Then NewDim.TextOverride = Dimension.TextReplace
         NewDim.Layer = "KOTA_SROVNANI"
         NewDim.TextStyle = "KOT_NEPR"
@@ -767,10 +767,10 @@ Public Class Drawing
         ' the rounded value without trailing zeros: 1.0 becomes "1".
         L1 = FormatNumber(100 * Math.Abs(A1 - A2) / ScaleK, 1)
 
-        If MySys.Unit = SystemData.DrawingUnit.Milimeter Then
+        If MySys.Unit = SystemData.DrawingUnit.mm Then
             L1 = FormatNumber(1000 * Math.Abs(A1 - A2) / ScaleK, 0)
         End If
-        If MySys.Unit = SystemData.DrawingUnit.Meter Then
+        If MySys.Unit = SystemData.DrawingUnit.m Then
             L1 = FormatNumber(Math.Abs(A1 - A2) / ScaleK, 3)
         End If
 

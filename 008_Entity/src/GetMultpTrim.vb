@@ -25,7 +25,7 @@ Public Class GetMultpTrim
         ' same Pline1 instance, not a copy.
         If TrimLine Is Nothing OrElse TrimLine.Pt1 Is Nothing OrElse TrimLine.Pt2 Is Nothing Then
             ReDim MultipleTrimRight(0)
-            MultipleTrimRight(0) = Pline1
+            MultipleTrimRight = New Pline() {Pline1}
             Exit Function
         End If
 
@@ -219,7 +219,7 @@ Public Class GetMultpTrim
         ' array.
         If TrimLine Is Nothing OrElse TrimLine.Pt1 Is Nothing OrElse TrimLine.Pt2 Is Nothing Then
             ReDim MultipleTrimLeft(0)
-            MultipleTrimLeft(0) = Pline1
+            MultipleTrimLeft = New Pline() {Pline1}
             Exit Function
         End If
 
@@ -329,7 +329,7 @@ Public Class GetMultpTrim
         ' A missing cutter leaves Pline1 untouched and returned as the only element.
         If TrimPline Is Nothing Then
             ReDim MultipleTrimRight(0)
-            MultipleTrimRight(0) = Pline1
+            MultipleTrimRight = New Pline() {Pline1}
             Exit Function
         End If
 
@@ -425,7 +425,7 @@ Public Class GetMultpTrim
         If Pline1 Is Nothing OrElse Pline1.PtNum = 0 Then Return Nothing
         If TrimPline Is Nothing Then
             ReDim MultipleTrimLeft(0)
-            MultipleTrimLeft(0) = Pline1
+            MultipleTrimLeft = New Pline() {Pline1}
             Exit Function
         End If
 

@@ -64,7 +64,7 @@ Public Class GreekF
         Dist = Cha * Height * 0.5        '距离线一半单元
 
         Dim TempPt As Double()
-        TempPt = Maths.Geometry.PointAtLine(Dist / 2, MidPt, line.Pt1())
+        TempPt = Maths.Geometry.PointAtLine(Dist / 2, MidPt, line.Pt1)
 
         GetInsertPtAtLine = Maths.Geometry.RightPoint(MidPt, TempPt, 0.2)
     End Function

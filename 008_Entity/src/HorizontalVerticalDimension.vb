@@ -5,11 +5,11 @@ Imports SystemData
 ''' stored values: the base line, the offset TextDistance, the extension-line lengths, the text move
 ''' direction and the shared Datas settings. DimLine is the base line shifted by TextDistance. The
 ''' length, text string, extension lines, arrowheads and text position are all derived from DimLine
-''' plus sizes read from _settings.SetDWG, so changing BaseLine or TextDistance moves everything at
+''' plus sizes read from DimSettings.SetDWG, so changing BaseLine or TextDistance moves everything at
 ''' once. GetDimH and GetDimV build the base line from drawing coordinates, map it through the scale
 ''' and base point, and set the offset. Copy transfers the stored values into a DimAligned.
 ''' </summary>
-Public Class HorizontalVerticalDimension
+Public Class DimHV
 
 #Region "Parent which reference"
 
@@ -19,7 +19,7 @@ Public Class HorizontalVerticalDimension
     ''' at call time, so later changes to those settings show up in dimensions that were already
     ''' built.
     ''' </summary>
-    Friend _settings As Datas
+    Friend DimSettings As Datas
     ''' <summary>
     ''' Copied from ScaleK at construction. TextString divides the drawn dimension-line length by it
     ''' to get the value shown; for example, a drawn length of 50 with a factor of 0.5 yields 100.
@@ -46,7 +46,7 @@ Public Class HorizontalVerticalDimension
     ''' which GetDimH and GetDimV do for non-exchanged dimensions.
     ''' </summary>
     Sub New(ByVal MySys As Datas)
-        Me._settings = MySys
+        Me.DimSettings = MySys
         Me.ScaleFactor = MySys.ScaleK
         Me.Unit = Unit
         'TextHeight will be automatic get dimstyle, but may get change by coder:
@@ -183,7 +183,7 @@ Public Class HorizontalVerticalDimension
             ' verbatim, even if it no longer matches the measured length.
             If Me.TextReplace = Nothing Or Me.TextReplace = "" Then 'public dim text
                 'Take from System
-                Return Me._settings.DimTextReplace(Me.DimLine.Length / Me.ScaleFactor)
+                Return Me.DimSettings.DimTextReplace(Me.DimLine.Length / Me.ScaleFactor)
             Else
                 Return Me.TextReplace
             End If
@@ -200,7 +200,7 @@ Public Class HorizontalVerticalDimension
         Dim NewDimDistance As Double
         NewDimDistance = Me.DimLine.Length
         Dim NeedSpace As Double
-        NeedSpace = Len(Me.TextString) * Me.m_DimTextH * Me._settings.SetDWG.TextWidth * 0.7
+        NeedSpace = Len(Me.TextString) * Me.m_DimTextH * Me.DimSettings.SetDWG.TextWidth * 0.7
         GetTextMovement = False
         If NeedSpace > NewDimDistance Then GetTextMovement = True
     End Function
@@ -324,7 +324,7 @@ Public Class HorizontalVerticalDimension
     Public Overridable Function GetLeftLine() As Object
         Dim DimOffset As Double
         Dim NewLine As New Line
-        DimOffset = Me._settings.SetDWG.DimOffset
+        DimOffset = Me.DimSettings.SetDWG.DimOffset
         If Me.LeftLineLength < -0.00001 Then
             NewLine.Pt1 = Maths.Geometry.PointAtLine(Math.Abs(Me.LeftLineLength), Me.BaseLine.Pt1, Me.DimLine.Pt1)
         ElseIf Me.LeftLineLength > 0.00001 Then
@@ -332,7 +332,7 @@ Public Class HorizontalVerticalDimension
         Else
             NewLine.Pt1 = Maths.Geometry.PointAtLine(DimOffset, Me.BaseLine.Pt1, Me.DimLine.Pt1)
         End If
-        NewLine.Pt2 = Maths.Geometry.PointAtLine(-Me._settings.SetDWG.DimExtend, Me.DimLine.Pt1, Me.BaseLine.Pt1)
+        NewLine.Pt2 = Maths.Geometry.PointAtLine(-Me.DimSettings.SetDWG.DimExtend, Me.DimLine.Pt1, Me.BaseLine.Pt1)
         Return NewLine
     End Function
 
@@ -344,7 +344,7 @@ Public Class HorizontalVerticalDimension
     Public Overridable Function GetRightLine() As Object
         Dim DimOffset As Double
         Dim NewLine As New Line
-        DimOffset = Me._settings.SetDWG.DimOffset
+        DimOffset = Me.DimSettings.SetDWG.DimOffset
         If Me.RightLineLength < -0.00001 Then
             NewLine.Pt1 = Maths.Geometry.PointAtLine(Math.Abs(Me.RightLineLength), Me.BaseLine.Pt2, Me.DimLine.Pt2)
         ElseIf Me.RightLineLength > 0.00001 Then
@@ -352,7 +352,7 @@ Public Class HorizontalVerticalDimension
         Else
             NewLine.Pt1 = Maths.Geometry.PointAtLine(DimOffset, Me.BaseLine.Pt2, Me.DimLine.Pt2)
         End If
-        NewLine.Pt2 = Maths.Geometry.PointAtLine(-Me._settings.SetDWG.DimExtend, Me.DimLine.Pt2, Me.BaseLine.Pt2)
+        NewLine.Pt2 = Maths.Geometry.PointAtLine(-Me.DimSettings.SetDWG.DimExtend, Me.DimLine.Pt2, Me.BaseLine.Pt2)
         Return NewLine
     End Function
 
@@ -366,9 +366,9 @@ Public Class HorizontalVerticalDimension
         Dim Pos() As Double = Nothing
         Dim DLine As Line = Me.DimLine
         Dim MidPt() As Double = DLine.MidPoint
-        Dim TextLen As Double = Len(Me.TextString) * Me._settings.SetDWG.DimTextH * Me._settings.SetDWG.TextWidth * 0.8
+        Dim TextLen As Double = Len(Me.TextString) * Me.DimSettings.SetDWG.DimTextH * Me.DimSettings.SetDWG.TextWidth * 0.8
         Dim Ang As Double = Me.BaseLine.Angle
-        Dim Gap As Double = Me.m_DimTextH / 2 + Me._settings.SetDWG.DimTextGap * 2
+        Dim Gap As Double = Me.m_DimTextH / 2 + Me.DimSettings.SetDWG.DimTextGap * 2
         ' The ends are cloned so the points handed to PointAtLine in the left-down and right-down
         ' branches are separate arrays from DLine's own.
         Dim StartPt() As Double = CType(DLine.Pt1.Clone(), Double())
@@ -406,9 +406,9 @@ Public Class HorizontalVerticalDimension
             If Ang > 2 * Math.Atan(1) + 0.001 And Ang < 6 * Math.Atan(1) + 0.001 Then
                 ' Lifts the text further than NoMove does, by a quarter text height plus half of
                 ' DimExtend; MoveUpUp below simply doubles Gap.
-                Pos = Maths.Geometry.RightPoint(DLine.Pt1, MidPt, Gap + Me.m_DimTextH / 4 + Me._settings.SetDWG.DimExtend / 2)
+                Pos = Maths.Geometry.RightPoint(DLine.Pt1, MidPt, Gap + Me.m_DimTextH / 4 + Me.DimSettings.SetDWG.DimExtend / 2)
             Else
-                Pos = Maths.Geometry.LeftPoint(DLine.Pt1, MidPt, Gap + Me.m_DimTextH / 4 + Me._settings.SetDWG.DimExtend / 2)
+                Pos = Maths.Geometry.LeftPoint(DLine.Pt1, MidPt, Gap + Me.m_DimTextH / 4 + Me.DimSettings.SetDWG.DimExtend / 2)
             End If
         ElseIf Me.TextMoveDir = TextMoveDirection.MoveUpUp Then
             If Ang > 2 * Math.Atan(1) + 0.001 And Ang < 6 * Math.Atan(1) + 0.001 Then
@@ -421,15 +421,15 @@ Public Class HorizontalVerticalDimension
                 ' The down moves use the side opposite to NoMove and ignore DimTextGap. They
                 ' offset by half a text height plus DimExtend, or by one and a half heights plus
                 ' DimExtend for MoveDownDown.
-                Pos = Maths.Geometry.LeftPoint(DLine.Pt1, MidPt, Me.m_DimTextH / 2 + Me._settings.SetDWG.DimExtend)
+                Pos = Maths.Geometry.LeftPoint(DLine.Pt1, MidPt, Me.m_DimTextH / 2 + Me.DimSettings.SetDWG.DimExtend)
             Else
-                Pos = Maths.Geometry.RightPoint(DLine.Pt1, MidPt, Me.m_DimTextH / 2 + Me._settings.SetDWG.DimExtend)
+                Pos = Maths.Geometry.RightPoint(DLine.Pt1, MidPt, Me.m_DimTextH / 2 + Me.DimSettings.SetDWG.DimExtend)
             End If
         ElseIf Me.TextMoveDir = TextMoveDirection.MoveDownDown Then
             If Ang > 2 * Math.Atan(1) + 0.001 And Ang < 6 * Math.Atan(1) + 0.001 Then
-                Pos = Maths.Geometry.LeftPoint(DLine.Pt1, MidPt, 1.5 * Me.m_DimTextH + Me._settings.SetDWG.DimExtend)
+                Pos = Maths.Geometry.LeftPoint(DLine.Pt1, MidPt, 1.5 * Me.m_DimTextH + Me.DimSettings.SetDWG.DimExtend)
             Else
-                Pos = Maths.Geometry.RightPoint(DLine.Pt1, MidPt, 1.5 * Me.m_DimTextH + Me._settings.SetDWG.DimExtend)
+                Pos = Maths.Geometry.RightPoint(DLine.Pt1, MidPt, 1.5 * Me.m_DimTextH + Me.DimSettings.SetDWG.DimExtend)
             End If
         ElseIf Me.TextMoveDir = TextMoveDirection.MoveLeftDown Then
             If Ang > 2 * Math.Atan(1) + 0.001 And Ang < 6 * Math.Atan(1) + 0.001 Then
@@ -470,16 +470,16 @@ Public Class HorizontalVerticalDimension
         Arrow(0).Pt(2) = Me.DimLine.Pt1(2)
         Dim ArrowWidth As Double
         Dim BackPt() As Double
-        If Me.DimLine.Length < 2 * Me._settings.SetDWG.ArrowSize Then
-            BackPt = Maths.Geometry.PointAtLine(-Me._settings.SetDWG.ArrowSize, Me.DimLine.Pt1, Me.DimLine.Pt2)
+        If Me.DimLine.Length < 2 * Me.DimSettings.SetDWG.ArrowSize Then
+            BackPt = Maths.Geometry.PointAtLine(-Me.DimSettings.SetDWG.ArrowSize, Me.DimLine.Pt1, Me.DimLine.Pt2)
         Else
-            BackPt = Maths.Geometry.PointAtLine(Me._settings.SetDWG.ArrowSize, Me.DimLine.Pt1, Me.DimLine.Pt2)
+            BackPt = Maths.Geometry.PointAtLine(Me.DimSettings.SetDWG.ArrowSize, Me.DimLine.Pt1, Me.DimLine.Pt2)
         End If
         ' The barb half-width is a sixth of the arrow size, or a quarter when the configured arrow
         ' block equals this particular name.
-        ArrowWidth = Me._settings.SetDWG.ArrowSize / 6
-        If Me._settings.SetDWG.ArrowBlock = "ARROW_BLOCK_NAME_1" Then
-            ArrowWidth = Me._settings.SetDWG.ArrowSize / 4
+        ArrowWidth = Me.DimSettings.SetDWG.ArrowSize / 6
+        If Me.DimSettings.SetDWG.ArrowBlock = "ARROW_BLOCK_NAME_1" Then
+            ArrowWidth = Me.DimSettings.SetDWG.ArrowSize / 4
         End If
         Arrow(1).Pt = Maths.Geometry.LeftPoint(Arrow(0).Pt, BackPt, ArrowWidth)
         Arrow(2).Pt = Maths.Geometry.RightPoint(Arrow(0).Pt, BackPt, ArrowWidth)
@@ -500,14 +500,14 @@ Public Class HorizontalVerticalDimension
         Arrow(0).Pt(0) = Me.DimLine.Pt2(0)
         Arrow(0).Pt(1) = Me.DimLine.Pt2(1)
         Arrow(0).Pt(2) = Me.DimLine.Pt2(2)
-        If Me.DimLine.Length < 2 * Me._settings.SetDWG.ArrowSize Then
-            BackPt = Maths.Geometry.PointAtLine(-Me._settings.SetDWG.ArrowSize, Me.DimLine.Pt2, Me.DimLine.Pt1)
+        If Me.DimLine.Length < 2 * Me.DimSettings.SetDWG.ArrowSize Then
+            BackPt = Maths.Geometry.PointAtLine(-Me.DimSettings.SetDWG.ArrowSize, Me.DimLine.Pt2, Me.DimLine.Pt1)
         Else
-            BackPt = Maths.Geometry.PointAtLine(Me._settings.SetDWG.ArrowSize, Me.DimLine.Pt2, Me.DimLine.Pt1)
+            BackPt = Maths.Geometry.PointAtLine(Me.DimSettings.SetDWG.ArrowSize, Me.DimLine.Pt2, Me.DimLine.Pt1)
         End If
-        ArrowWidth = Me._settings.SetDWG.ArrowSize / 6
-        If Me._settings.SetDWG.ArrowBlock = "ARROW_BLOCK_NAME_2" Then
-            ArrowWidth = Me._settings.SetDWG.ArrowSize / 4
+        ArrowWidth = Me.DimSettings.SetDWG.ArrowSize / 6
+        If Me.DimSettings.SetDWG.ArrowBlock = "ARROW_BLOCK_NAME_2" Then
+            ArrowWidth = Me.DimSettings.SetDWG.ArrowSize / 4
         End If
         Arrow(1).Pt = Maths.Geometry.LeftPoint(Arrow(0).Pt, BackPt, ArrowWidth)
         Arrow(2).Pt = Maths.Geometry.RightPoint(Arrow(0).Pt, BackPt, ArrowWidth)
@@ -515,8 +515,8 @@ Public Class HorizontalVerticalDimension
     End Function
 
     'Instance:
-    Public Shared Function GetDimH(ByVal MySys As Datas, ByVal X1 As Double, ByVal X2 As Double, ByVal Y0 As Double, ByVal H As Double, Optional ByVal Exchanged As Boolean = False) As HorizontalVerticalDimension
-        Dim NewDimHV As New HorizontalVerticalDimension(MySys)
+    Public Shared Function GetDimH(ByVal MySys As Datas, ByVal X1 As Double, ByVal X2 As Double, ByVal Y0 As Double, ByVal H As Double, Optional ByVal Exchanged As Boolean = False) As DimHV
+        Dim NewDimHV As New DimHV(MySys)
         NewDimHV.Exchang = Exchanged
         Dim BLine As New Line
         'Check the whether the line is horizontal
@@ -541,8 +541,8 @@ Public Class HorizontalVerticalDimension
     ''' Vertical counterpart of GetDimH. The base line runs from (X0, Y1) to (X0, Y2), Nothing is
     ''' returned when Y1 and Y2 are within 0.001 of each other, and the same Exchanged rule applies.
     ''' </summary>
-    Public Shared Function GetDimV(MySys As Datas, ByVal Y1 As Double, ByVal Y2 As Double, ByVal X0 As Double, ByVal H As Double, Optional Exchanged As Boolean = False) As HorizontalVerticalDimension
-        Dim NewDimHV As New HorizontalVerticalDimension(MySys)
+    Public Shared Function GetDimV(MySys As Datas, ByVal Y1 As Double, ByVal Y2 As Double, ByVal X0 As Double, ByVal H As Double, Optional Exchanged As Boolean = False) As DimHV
+        Dim NewDimHV As New DimHV(MySys)
         NewDimHV.Exchang = Exchanged
         Dim BLine As New Line
         'Vertical Line Pt1 must as BasePt:
@@ -567,7 +567,7 @@ Public Class HorizontalVerticalDimension
     ''' DimStyle are not among the values copied.
     ''' </summary>
     Public Function Copy() As DimAligned
-        Dim NewDim As New DimAligned(Me._settings)
+        Dim NewDim As New DimAligned(Me.DimSettings)
         With NewDim
             .BaseLine = BaseLine.Copy
             .DimLine1Suppress = DimLine1Suppress
@@ -583,3 +583,27 @@ Public Class HorizontalVerticalDimension
     End Function
 
 End Class
+
+''' <summary>
+''' Where a dimension text goes (DimHV.GetTextPosition, DimCurve.GetTextPosition): NoMove at the
+''' middle of the dimension line, MoveLeft/MoveRight past its start/end, MoveUp/MoveDown beside it,
+''' MoveLeftDown/MoveRightDown past an end on the far side, MoveUpUp/MoveDownDown one step further
+''' out. Left, Right, Up and Down are the names other parts give the same moves; NewPoint means the
+''' position is set by the caller (matches no branch).
+''' </summary>
+Public Enum TextMoveDirection
+    NoMove
+    MoveLeft
+    MoveRight
+    MoveUp
+    MoveDown
+    MoveLeftDown
+    MoveRightDown
+    MoveUpUp
+    MoveDownDown
+    NewPoint
+    Left = MoveLeft
+    Right = MoveRight
+    Up = MoveUp
+    Down = MoveDown
+End Enum

@@ -30,7 +30,7 @@ Public Class List
     Public Texts As New List(Of Text)
     Public Adims As New List(Of DimAligned)
     Public Cdims As New List(Of DimCurve)
-    Public HVdims As New List(Of HorizontalVerticalDimension)
+    Public HVdims As New List(Of DimHV)
     Public Donuts As New List(Of Donut)
     Public Hatchs As New List(Of Hatch)
     Public FAIs As New List(Of GreekF)
@@ -81,7 +81,7 @@ Public Class List
             Adims.Add(Ents(i))
         Next
     End Sub
-    Public Sub Add(ByVal Ents As List(Of HorizontalVerticalDimension))
+    Public Sub Add(ByVal Ents As List(Of DimHV))
         If Ents Is Nothing Then Exit Sub
         If Ents.Count = 0 Then Exit Sub
         For i As Integer = 0 To Ents.Count - 1
@@ -168,7 +168,7 @@ Public Class List
         CTR.GetData()
         Dim i, j, k As Integer
         Dim iLine, iPLine, iText, iADim, iHATCH, iDonut As Integer
-        Dim tLine As Line, tPline As Pline, ts As Line, tCircle As Circle, tText As Text, tADim As DimAligned, tHVDim As HorizontalVerticalDimension, tHatch As Hatch, tOutPline As Pline
+        Dim tLine As Line, tPline As Pline, ts As Line, tCircle As Circle, tText As Text, tADim As DimAligned, tHVDim As DimHV, tHatch As Hatch, tOutPline As Pline
         Dim tDonut As Donut
         Dim FAI As GreekF
         Dim iFAI As Integer
@@ -305,7 +305,7 @@ Public Class List
                 For i = 0 To iADim - 1
                     ' Unlike the aligned dimensions, each horizontal/vertical dimension gets a
                     ' fresh Line, and its coordinates are read straight into it.
-                    tHVDim = New HorizontalVerticalDimension(CTR)
+                    tHVDim = New DimHV(CTR)
                     tHVDim.BaseLine = New Line
                     FileGetObject(11, tHVDim.BaseLine.Pt1(0))
                     FileGetObject(11, tHVDim.BaseLine.Pt1(1))
@@ -507,7 +507,7 @@ Public Class List
 
         FilePutObject(12, HVdims.Count)
         If HVdims.Count > 0 Then
-            For Each tHVDim As HorizontalVerticalDimension In HVdims
+            For Each tHVDim As DimHV In HVdims
                 FilePutObject(12, tHVDim.BaseLine.Pt1(0))
                 FilePutObject(12, tHVDim.BaseLine.Pt1(1))
                 FilePutObject(12, tHVDim.BaseLine.Pt2(0))

@@ -166,6 +166,14 @@ Public Class Text
         BottomLeft
         BottomCenter
         BottomRight
+        ' The AutoCAD names (AcAlignment) that callers also use for the same values.
+        acAlignmentLeft = Left
+        acAlignmentCenter = Center
+        acAlignmentRight = Right
+        acAlignmentMiddle = Middle
+        acAlignmentFit = Fit
+        acAlignmentMiddleLeft = MiddleLeft
+        acAlignmentMiddleCenter = MiddleCenter
     End Enum
 
     ''' <summary>

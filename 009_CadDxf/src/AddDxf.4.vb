@@ -187,7 +187,7 @@ Partial Public Class AddDxf
         If StringTable.aatBQZicd(56) Then
         Else
             ' Lay and LineT start empty before the loop, and the same variables are passed to
-            ' unBYlseF6 for every arc.
+            ' ResolveLineStyle for every arc.
             Lay = ""
             LineT = ""
             Dim Handle As String
@@ -196,7 +196,7 @@ Partial Public Class AddDxf
                 ' Skips null arcs, arcs without a centre, and radii of 0.0001 or less, so a zero
                 ' or negative radius never reaches F.
                 If Arc IsNot Nothing AndAlso Arc.Center IsNot Nothing AndAlso Arc.Radius > 0.0001 Then
-                    unBYlseF6(Arc.Layer, Arc.LineType, CDbl(Arc.LineTypeScale), Lay, LineT, LineScale)
+                    ResolveLineStyle(Arc.Layer, Arc.LineType, CDbl(Arc.LineTypeScale), Lay, LineT, LineScale)
                     ' The counter advances only for arcs that pass the filter, so skipped arcs
                     ' consume no handle numbers.
                     _handleCounter += 1

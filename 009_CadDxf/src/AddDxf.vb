@@ -32,6 +32,23 @@ Partial Public Class AddDxf
     End Property
 
     ''' <summary>
+    ''' Starts the five buffers and fills every section but the entities for the drawing settings
+    ''' MySys and the extents MinPt, MaxPt; callers without extents pass Nothing, which counts as
+    ''' the origin.
+    ''' </summary>
+    Public Sub New(ByVal MySys As Datas, ByVal MinPt As Double(), ByVal MaxPt As Double())
+        DrawingData = MySys
+        _headerLines = New List(Of String)
+        TextStyles = New List(Of String)
+        OutputLines = New List(Of String)
+        _entityLines = New List(Of String)
+        _objectLines = New List(Of String)
+        If MinPt Is Nothing Then MinPt = New Double(2) {}
+        If MaxPt Is Nothing Then MaxPt = New Double(2) {}
+        Call AddEntitiesBetween(MinPt, MaxPt)
+    End Sub
+
+    ''' <summary>
     ''' Fills every section except the entities themselves: header from the extents, then line
     ''' types, text and dimension tables, blocks, the opening lines of the entity section, and
     ''' objects. Does nothing when the aatBQZicd(4) check is True.
@@ -170,7 +187,7 @@ Partial Public Class AddDxf
     ''' the cases keeps its own block and style, but resultHeight keeps the caller's value. Does
     ''' nothing at all when the aatBQZicd(16) check is True.
     ''' </summary>
-    Private Sub ResolveTitleStyle(ByVal blockName As String, ByVal styleName As String, ByVal textHeight As Double, ByRef resultBlock As String, ByRef resultStyle As String, ByRef resultHeight As Double)
+    Private Sub ResolveLineStyle(ByVal blockName As String, ByVal styleName As String, ByVal textHeight As Double, ByRef resultBlock As String, ByRef resultStyle As String, ByRef resultHeight As Double)
 
         If Resources.StringTable.aatBQZicd(16) = True Then Exit Sub
         resultBlock = blockName
@@ -203,7 +220,7 @@ Partial Public Class AddDxf
     End Sub
 
     'Returns the new handle as a hexadecimal string
-    Private Sub AddDimStyleRecord(ByVal lines As List(Of String), ByRef handle As String)
+    Private Sub GetArrowBlockName(ByVal lines As List(Of String), ByRef handle As String)
         ' Does nothing, and leaves handle and the counter unchanged, when the aatBQZicd(20) check
         ' is False.
         If Resources.StringTable.aatBQZicd(20) = False Then Exit Sub

@@ -31,6 +31,19 @@ Public Class SolidUnit
     Private mID As Short
 
     ''' <summary>
+    ''' Outline PLineI at level Zi and PLineJ at level Zj, with the slopes of the two level planes.
+    ''' </summary>
+    Public Sub New(ByVal PLineI As Entity.Pline, ByVal PLineJ As Entity.Pline, ByVal Zi As Double, ByVal Zj As Double, ByVal SlopeYi As Double, ByVal SlopeYj As Double)
+        Me.PLineI = PLineI
+        Me.PLineJ = PLineJ
+        Me.Zi = Zi
+        Me.Zj = Zj
+        Me.SlopeYi = SlopeYi
+        Me.SlopeYj = SlopeYj
+        InitializeSlopeLine()
+    End Sub
+
+    ''' <summary>
     ''' Each point is replaced by a new Point built from a clone of its coordinates with Z set
     ''' to Zk. The Point objects the outline held before are left unchanged.
     ''' </summary>

@@ -34,7 +34,7 @@ Public Class BarDivide
 
         ' In Short style the web side bars are divided by DataX.GetWebXbarDivideBars, there is no
         ' long bar, and InWebSideXbars refers to the same array as InWebSideShortXbars.
-        If BarSet.InWebXBarDivide = InWebBarDivideStyle.Short Then
+        If BarSet.InWebXBarDivide = InWebBarDivideStyle.分段加通长 Then
             XBar.InWebSideShortXbars = DataX.GetWebXbarDivideBars(BeamX, XBar.WebLoopXBar)
             XBar.InWebSideLongXbar = Nothing
             XBar.InWebSideXbars = XBar.InWebSideShortXbars
@@ -116,7 +116,7 @@ Public Class BarHook
         ' Only an index whose first character is a digit gets the prefix, and only in Index123
         ' style.
         Dim LeftStr As Char = Left(GetBarHook.Index, 1)
-        If (BarSet.IndexStyle = BarIndexStyle.Index123 And Asc(LeftStr) >= Asc("0") And Asc(LeftStr) <= Asc("9")) Then
+        If (BarSet.IndexStyle = BarIndexStyle.N字头 And Asc(LeftStr) >= Asc("0") And Asc(LeftStr) <= Asc("9")) Then
             GetBarHook.Index = FeatureFlags.FeatureFlags.GetText(0) & GetBarHook.Index
         End If
     End Function
@@ -231,10 +231,10 @@ Public Class BarHook
         ' can build up across them; the right arm array is not passed.
         For k = 0 To UBound(BarStr)
             BarNum = 0
-            RebarLayout.BarSectionTools.GetBarData(BarStr(k), TopHookBar, BarNum)
-            RebarLayout.BarSectionTools.GetBarData(BarStr(k), LowHookBar, BarNum)
-            RebarLayout.BarSectionTools.GetBarData(BarStr(k), WebHookBar, BarNum)
-            RebarLayout.BarSectionTools.GetBarData(BarStr(k), LeftArmHookBar, BarNum)
+            RebarLayout.BarSectionTools.CopyBar_Index(BarStr(k), TopHookBar, BarNum)
+            RebarLayout.BarSectionTools.CopyBar_Index(BarStr(k), LowHookBar, BarNum)
+            RebarLayout.BarSectionTools.CopyBar_Index(BarStr(k), WebHookBar, BarNum)
+            RebarLayout.BarSectionTools.CopyBar_Index(BarStr(k), LeftArmHookBar, BarNum)
         Next
         ' After the loop, the right arm array is replaced by a clone of the left arm array; an
         ' array Clone copies the element references, not the DataHook objects.

@@ -15,7 +15,7 @@ Public Class BarGroup
         MiddleSide
         RightSide
     End Enum
-    Public PlineLengths() As Double
+    Public L0() As Double
     Public Pline0 As List(Of Pline)
     Public Sample() As SampleU
     Public SpreadXi() As Double

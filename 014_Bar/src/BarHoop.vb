@@ -71,7 +71,7 @@ Public Class BarHoop
         Dim c As Char = Left(Bar.Index, 1)
         ' Character codes 48 to 57 are the digits 0 to 9, so only digit-led indexes get the
         ' prefix, and only under the 数字标签 style.
-        If Me.BarSettings.IndexStyle = SystemData.BarIndexStyle.数字标签 And _
+        If Me.BarSettings.IndexStyle = SystemData.BarIndexStyle.N字头 And _
             Asc(c) >= 48 And Asc(c) <= 57 Then
             Bar.Index = SystemBase.Test.ExchangeZbar & Bar.Index
         End If
@@ -128,7 +128,7 @@ Public Class BarHoop
         For j = 0 To UBound(IndexList)
             ' n restarts at zero for each distinct index.
             n = 0
-            Call RebarLayout.BarSectionTools.MK_SetBarsBar(IndexList(j), HoopBar, n)
+            Call RebarLayout.BarSectionTools.CopyBar_Index(IndexList(j), HoopBar, n)
         Next
 
         ' Runs last so the diameter-based renaming overwrites any index set earlier.

@@ -60,9 +60,9 @@ Public Class BarLineX
         Dim BaseLineTrim As Object = GetTrim.Trim(BaseLine, StartLine, EndLine)
         ' The side flag only chooses the offset direction.
         If AtBaseLineRight Then
-            MidPLine = GetOffset.OffsetRight(BaseLineTrim, CenterToEdge)
+            MidPLine = Entity.OffSet.OffsetAtRight(BaseLineTrim, CenterToEdge)
         Else
-            MidPLine = GetOffset.OffsetLeft(BaseLineTrim, CenterToEdge)
+            MidPLine = Entity.OffSet.OffsetAtLeft(BaseLineTrim, CenterToEdge)
         End If
         StartAnchorLength = Data.StartAnchorLength
         EndAnchorLength = Data.EndAnchorLength

@@ -434,14 +434,14 @@ Public Class BarSample
 
         Dim ReturnSample As BarSample
 
-        If BarLines Is Nothing OrElse BarLines.PlineLengths Is Nothing Then Return Nothing
+        If BarLines Is Nothing OrElse BarLines.L0 Is Nothing Then Return Nothing
 
         ReturnSample = New BarSample(BarLines.Bar)
         ReturnSample.MaxSample = New SampleU
         ReturnSample.MinSample = New SampleU
         ReturnSample.Sample = New SampleU
 
-        GetPlineLength(BarLines.PlineLengths, ReturnSample.MinSample.Length, ReturnSample.MaxSample.Length, ReturnSample.Sample.Length, ReturnSample.Count)
+        GetPlineLength(BarLines.L0, ReturnSample.MinSample.Length, ReturnSample.MaxSample.Length, ReturnSample.Sample.Length, ReturnSample.Count)
 
         Return ReturnSample
 
@@ -650,7 +650,7 @@ Public Class BarSample
 
         ' Circle-style marks use IndexInCircle; otherwise IndexAtLine is used with automatic text
         ' length. Both take the bar mark and diameter from Data and the text sizes from MySys.
-        If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.InCircle Then
+        If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
             BarIndex = New Block.IndexInCircle(IndexPt, GuideLine.Pt1, GuideLine.Pt2)
         Else
             BarIndex = New Block.IndexAtLine(IndexPt, GuideLine.Pt1, GuideLine.Pt2)

@@ -95,7 +95,7 @@ Public Class BarX
             Case 1
                 k.TheDouble = DoubleBarIndex.无
             Case Else
-                If _barSet.OverlapType = SystemData.OverlapTypeID.我国习惯 Then
+                If _barSet.OverlapType = SystemData.OverlapTypeID.水平并列 Then
                     k.TheDouble = DoubleBarIndex.水平并列
                 Else
                     k.TheDouble = DoubleBarIndex.上下叠置
@@ -344,7 +344,7 @@ Public Class BarX
     End Sub
 
     ''' <summary>
-    ''' Gathers the indexes of all groups and removes repeats. It then calls GetBarInXi once per
+    ''' Gathers the indexes of all groups and removes repeats. It then calls CopyBar_Index once per
     ''' distinct index on six groups, with a counter m that restarts at 0 for each index and
     ''' carries across the six calls.
     ''' </summary>
@@ -375,12 +375,12 @@ Public Class BarX
         ' An index found in several groups is handled once here, since repeats were removed.
         For n = 0 To UBound(st)
             m = 0
-            BarSectionTools.GetBarInXi(st(n), TopTopXBar, m)
-            BarSectionTools.GetBarInXi(st(n), TopLowX, m)
-            BarSectionTools.GetBarInXi(st(n), LowLowXBar, m)
-            BarSectionTools.GetBarInXi(st(n), LowTopX, m)
-            BarSectionTools.GetBarInXi(st(n), OutWebXBar, m)
-            BarSectionTools.GetBarInXi(st(n), WebLoopXBar, m)
+            BarSectionTools.CopyBar_Index(st(n), TopTopXBar, m)
+            BarSectionTools.CopyBar_Index(st(n), TopLowX, m)
+            BarSectionTools.CopyBar_Index(st(n), LowLowXBar, m)
+            BarSectionTools.CopyBar_Index(st(n), LowTopX, m)
+            BarSectionTools.CopyBar_Index(st(n), OutWebXBar, m)
+            BarSectionTools.CopyBar_Index(st(n), WebLoopXBar, m)
         Next n
     End Sub
 

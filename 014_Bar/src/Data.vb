@@ -532,7 +532,7 @@ Public Class Data
     ''' Returns copies of the bars whose span contains X0, or Nothing when the input is empty or
     ''' none match. Bar(0) and every element must be non-null, since all are dereferenced.
     ''' </summary>
-    Public Shared Function GetSectionBars(ByVal Beam As Datas, ByVal Bar As Data(), ByVal X0 As Double) As Data()
+    Public Shared Function GetSectionBars(ByVal Beam As BeamData.Datas, ByVal Bar As Data(), ByVal X0 As Double) As Data()
 
         Dim I As Integer, J As Integer
 
@@ -572,7 +572,7 @@ Public Class Data
     ''' Returns the first non-null bar whose span contains X0, or Nothing. It returns the original
     ''' object, not a copy, and unlike GetSectionBars it applies no 1 mm tolerance.
     ''' </summary>
-    Public Shared Function GetSectionBarI(ByVal Beam As Datas, ByVal Bar As Data(), ByVal X0 As Double)
+    Public Shared Function GetSectionBarI(ByVal Beam As BeamData.Datas, ByVal Bar As Data(), ByVal X0 As Double)
 
         Dim I As Integer
         If Bar Is Nothing OrElse Bar.Length = 0 Then Exit Function
@@ -607,7 +607,7 @@ Public Class Data
     ''' by the same cover margin as the single-section lookup. The original objects are returned, so
     ''' edits change the caller's bars.
     ''' </summary>
-    Public Shared Function GetSectionBars(ByVal Beam As Datas, ByVal Bar As Data(), ByVal Xi As Double, ByVal Xj As Double) As Data()
+    Public Shared Function GetSectionBars(ByVal Beam As BeamData.Datas, ByVal Bar As Data(), ByVal Xi As Double, ByVal Xj As Double) As Data()
 
         Dim I As Integer, J As Integer
         If Bar Is Nothing OrElse Bar.Length = 0 Then Exit Function

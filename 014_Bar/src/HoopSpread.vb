@@ -54,7 +54,7 @@ Public Class HoopSpread
     Public Sub GetHoopSpread()
         OutHoopSpace = GetOutSpace(MyBars.WebBar.HoopBars, StartX, EndX)
         MidHoopSpace = GetMidSpace(OutHoopSpace, SysDatas.ScaleK)
-        If SysDatas.SetBar.DoubleHoopStyle = SystemData.DoubleHoopStyleID.分开设置 Then
+        If SysDatas.SetBar.DoubleHoopStyle = SystemData.DoubleHoopStyleID.大箍套小箍 Then
             For i As Integer = 0 To UBound(MidHoopSpace)
                 For j As Integer = 0 To MidHoopSpace(i).Count - 1
                     ' Index is a String, so + concatenates. For example, "N5" becomes "N51000" for

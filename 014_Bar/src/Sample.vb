@@ -17,7 +17,7 @@ Public Class Sample
     ''' Source record for the bar. The constructor sets it, and ADDToSample copies it from the
     ''' first operand.
     ''' </summary>
-    Public Data As BeamData.Data
+    Public Data As Bar.Data
 
 #End Region
 
@@ -64,7 +64,7 @@ Public Class Sample
     ''' Shapes starts as an empty array with upper bound -1, so For loops up to UBound(Shapes)
     ''' run zero times until shapes are added.
     ''' </summary>
-    Public Sub New(ByVal Data As BeamData.Data, ByVal Shape0 As Shape.Curve)
+    Public Sub New(ByVal Data As Bar.Data, ByVal Shape0 As Shape.Curve)
         Me.Data = Data
         Me.Shape0 = Shape0
 
@@ -286,14 +286,14 @@ Public Class Sample
     ''' </summary>
     Public Shared Function GetL0BulkSample(ByVal BarLines As BarGroup, ByVal MySys As SystemData.Datas) As BarSample
         If BarLines Is Nothing Then Return Nothing
-        If BarLines.PlineLengths Is Nothing Then Return Nothing
+        If BarLines.L0 Is Nothing Then Return Nothing
 
         GetL0BulkSample = New BarSample(BarLines.Bar)
         GetL0BulkSample.MaxSample = New SampleU
         GetL0BulkSample.MinSample = New SampleU
         GetL0BulkSample.Sample = New SampleU
 
-        Sample.GetPlineLength(BarLines.PlineLengths, GetL0BulkSample.MinSample.Length, GetL0BulkSample.MaxSample.Length, GetL0BulkSample.Sample.Length, GetL0BulkSample.Count)
+        Sample.GetPlineLength(BarLines.L0, GetL0BulkSample.MinSample.Length, GetL0BulkSample.MaxSample.Length, GetL0BulkSample.Sample.Length, GetL0BulkSample.Count)
     End Function
     ''' <summary>
     ''' Same as GetL0BulkSample, but measures the group's polylines. That overload ignores
@@ -494,7 +494,7 @@ Public Class Sample
         V0 = Entity.Point.ChangeCoordinates(V0, MySys.ScaleK, MySys.BasePt)
         ArowLine = Entity.Line.ChangeCoordinates(ArowLine, MySys.ScaleK, MySys.BasePt)
         '---------------------调用编号模块将编号添加到列表----------------------
-        If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.Group Then
+        If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
             IndexAtLine = New Block.IndexInCircle(V0, ArowLine.Pt1, ArowLine.Pt2)
         Else
             IndexAtLine = New Block.IndexAtLine(V0, ArowLine.Pt1, ArowLine.Pt2)

@@ -502,7 +502,7 @@ Public Class SampleU
             ML_TextLine.Pt1(1) = pt(1) + dT_
             ML_TextLine.Pt2(0) = ML_TextLine.Pt1(0) + 5
             ML_TextLine.Pt2(1) = ML_TextLine.Pt1(1)
-            If mSys.SetBar.IndexStyle = BarIndexStyle.居中编号 Then
+            If mSys.SetBar.IndexStyle = BarIndexStyle.园圈 Then
                 ML_TextLine.Pt2(0) = ML_TextLine.Pt1(0) + 3 * mSys.SetDWG.DimTextH
             End If
         Else
@@ -510,14 +510,14 @@ Public Class SampleU
             ML_TextLine.Pt1(1) = pt(1) + dT_
             ML_TextLine.Pt2(0) = ML_TextLine.Pt1(0) - 10
             ML_TextLine.Pt2(1) = ML_TextLine.Pt1(1)
-            If mSys.SetBar.IndexStyle = BarIndexStyle.居中编号 Then
+            If mSys.SetBar.IndexStyle = BarIndexStyle.园圈 Then
                 ML_TextLine.Pt2(0) = ML_TextLine.Pt1(0) - 3 * mSys.SetDWG.DimTextH
             End If
         End If
         Dim IndexAt As IndexAtLine
         ' The 居中编号 style draws the index in a circle; other styles use IndexAtLine with
         ' AutoTextLength set.
-        If mSys.SetBar.IndexStyle = BarIndexStyle.居中编号 Then
+        If mSys.SetBar.IndexStyle = BarIndexStyle.园圈 Then
             IndexAt = New Block.IndexInCircle(pt, ML_TextLine.Pt1, ML_TextLine.Pt2)
         Else
             IndexAt = New Block.IndexAtLine(pt, ML_TextLine.Pt1, ML_TextLine.Pt2)

@@ -195,7 +195,7 @@ Public Class SpreadWeb
                                                   Me.X0)
 
         Dim BottomBarData As Data
-        If Me.BarGroup.BarSet.InWebXBarDivide = SystemData.InWebBarDivideStyle.总根数不变 Then
+        If Me.BarGroup.BarSet.InWebXBarDivide = SystemData.InWebBarDivideStyle.分段搭接 Then
             BottomBarData = Me.BarGroup.XBar.InWebSideXbars(0)
         Else
             BottomBarData = Nothing

@@ -536,7 +536,7 @@ finish:
         ' side, while CenterZi repeats the centre for each: 1.20 gives drawing values 1.185
         ' and 1.215 and centres 1.20 and 1.20. Otherwise both arrays are plain clones of the
         ' source.
-        If BarI.Bar.TheDouble = DoubleBarIndex.Zero Then
+        If BarI.Bar.TheDouble = DoubleBarIndex.无 Then
             ReDim OutSpreadZi(UBound(lszi) * 2 + 1), CenterSpread(UBound(lszi) * 2 + 1)
             For ii = 0 To UBound(lszi)
                 OutSpreadZi(Ziii) = lszi(ii) - (0.02 * 0.75)

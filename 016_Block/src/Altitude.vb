@@ -358,11 +358,11 @@ Public Class Altitude
         If Me.m_LeftDir Then
             Pt(0) = Me.TextLine.Pt1(0) + 0.1
             Pt(1) = Me.TextLine.Pt1(1) + y
-            GetText.Alignment = Entity.Text.acAlignment.acAlignmentLeft
+            GetText.Alignment = Entity.Text.acAlignment.Left
         Else
             Pt(0) = Me.TextLine.Pt1(0) + x
             Pt(1) = Me.TextLine.Pt1(1) + y
-            GetText.Alignment = Entity.Text.acAlignment.acAlignmentLeft
+            GetText.Alignment = Entity.Text.acAlignment.Left
         End If
         GetText.InsertPt = Pt
         GetText.Height = Me.m_TextHeight

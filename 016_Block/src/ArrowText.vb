@@ -140,7 +140,7 @@ Public Class ArrowText
         Text.SecondPt = Geometry.LeftPoint(Pt1, Pt6, m_TextHeight / 6)
         Text.Angle = Math.Atan(Me.m_Slope)
         Text.Height = m_TextHeight
-        Text.Alignment = Entity.Text.acAlignment.acAlignmentBaselineMid
+        Text.Alignment = Entity.Text.acAlignment.Center
     End Sub
 
 End Class

@@ -258,7 +258,7 @@ Public Class Guide
             Dim Index As IndexAtLine
             ' The circle style is given the fixed CircleRadius of 1.5, not the value from
             ' ComputeCircleRadius.
-            If BarSettings.IndexStyle = BarIndexStyle.CircleIndex Then
+            If BarSettings.IndexStyle = BarIndexStyle.园圈 Then
                 Index = New IndexInCircle(B, Pt1, Pt2)
                 CType(Index, IndexInCircle).Radius = Me.CircleRadius
             Else
@@ -327,7 +327,7 @@ Public Class Guide
         ' In text style, a horizontal line starts at the offset point and runs TextL in the
         ' direction of TextLineDX. A TextLineDX of 0 gives a zero-length line, because
         ' Math.Sign(0) is 0.
-        If SetBar.IndexStyle = BarIndexStyle.TextIndex Then
+        If SetBar.IndexStyle = BarIndexStyle.N字头 Then
             TextLineEnd.Pt1(0) = DimX + TextLineDX
             TextLineEnd.Pt1(1) = BasePt(1) + TextLineDY
             TextLineEnd.Pt2(0) = TextLineEnd.Pt1(0) + Math.Sign(TextLineDX) * TextL

@@ -440,13 +440,13 @@ Public Class GuideLines
         IndexLine = New Entity.Line()
 
         Dim P2 As Double
-        If Me.BarSettings.IndexStyle = SystemData.BarIndexStyle.IndexInline Then
+        If Me.BarSettings.IndexStyle = SystemData.BarIndexStyle.N字头 Then
             P2 = 5 / p
         Else
             P2 = ComputeCircleRadius() / p
         End If
 
-        If Me.BarSettings.IndexStyle = SystemData.BarIndexStyle.IndexInline Then
+        If Me.BarSettings.IndexStyle = SystemData.BarIndexStyle.N字头 Then
             IndexLine.Pt1 = GuideLine.Pts(0).Pt.Clone()
             IndexLine.Pt2 = Maths.Geometry.PointAtLine(-1 * Me.CircleRadius / p, GuideLine.Pts(0).Pt, GuideLine.Pts(1).Pt)
         Else
@@ -465,7 +465,7 @@ Public Class GuideLines
     ''' these three add nothing.
     ''' </summary>
     Private Sub AddGuideLine(ByVal L As Entity.Line, ByVal List As Entity.List)
-        If Me.BarSettings.GuideArrow = SystemData.ArrowStyle.Dash Then
+        If Me.BarSettings.GuideArrow = SystemData.ArrowStyle.空心箭头 Then
             Dim PL As Entity.Pline = New Entity.Pline()
             Dim P As Entity.Point = New Entity.Point()
             P.Pt = L.Pt1.Clone()
@@ -480,7 +480,7 @@ Public Class GuideLines
             ' and the two side points at 0.2.
             PL.Pts.Add(PL.Pts.Item(0))
             List.PLines.Add(PL)
-        ElseIf Me.BarSettings.GuideArrow = SystemData.ArrowStyle.SolidArrow Then
+        ElseIf Me.BarSettings.GuideArrow = SystemData.ArrowStyle.实心箭头 Then
             ' A solid arrow with its vertex at the crossing and its end at the tick end, 0.4
             ' wide at the end.
             Dim arr As Entity.Arrow = New Entity.Arrow()
@@ -489,7 +489,7 @@ Public Class GuideLines
             arr.ArrowEndWidth = 0.4
             arr.AddLine = False
             List.Arrows.Add(arr)
-        ElseIf Me.BarSettings.GuideArrow = SystemData.ArrowStyle.OptArrow Then
+        ElseIf Me.BarSettings.GuideArrow = SystemData.ArrowStyle.斜线 Then
             Dim PL As Entity.Pline = New Entity.Pline()
             Dim P As Entity.Point = New Entity.Point()
             P.Pt = L.Pt1.Clone()

@@ -333,7 +333,7 @@ Public Class GuidePoints
             If Not IndexLine Is Nothing _
             AndAlso Not IndexLine.Pt1 Is Nothing _
             AndAlso Not IndexLine.Pt2 Is Nothing _
-            AndAlso BarSettings.IndexStyle = BarIndexStyle.Normal _
+            AndAlso BarSettings.IndexStyle = BarIndexStyle.N字头 _
             AndAlso TextAtIndexLineTop = False Then
                 ' In Normal index style with the text below, the index line is shifted sideways by
                 ' 1.4 text heights in drawing units. For example, TextH = 3 and ScaleK = 2 give a
@@ -348,7 +348,7 @@ Public Class GuidePoints
     ''' applied first, then scaling about MySys.BasePt, so after this call the fields hold converted
     ''' coordinates.
     ''' </summary>
-    Public Overrides Sub AddList(ByVal List As Entity.List, ByVal Exchange As BeamData.PlaneExchange, ByVal MySys As Datas)
+    Public Overrides Sub AddList(ByVal List As Entity.List, ByVal Exchange As BeamData.PlaneExchange, ByVal MySys As SystemData.Datas)
         If Not (m_GuideLine Is Nothing) Then
             If Not (Exchange Is Nothing) Then m_GuideLine = Exchange.CoodinatesExchange(m_GuideLine)
             If Not (MySys Is Nothing) Then
@@ -377,7 +377,7 @@ Public Class GuidePoints
         End If
         ' In SingleLine style, any existing index line forces the base class to draw its text
         ' line, whatever the index builders set.
-        If (BarSettings.IndexStyle = BarIndexStyle.SingleLine) And (Not IndexLine Is Nothing) Then
+        If (BarSettings.IndexStyle = BarIndexStyle.园圈) And (Not IndexLine Is Nothing) Then
             AddTextLine = True
         End If
         MyBase.AddList(List, Exchange, MySys)
@@ -785,7 +785,7 @@ Public Class GuidePoints
         ' The first segment is shortened to length k1 / k2, measured from its start. For example,
         ' k1 = 8 and k2 = 2 leave a piece 4 long, whose midpoint lies 2 from the start.
         ptGuideLine1.Pt2 = PointAtLine(k1 / k2, ptGuideLine1.Pt1, ptGuideLine1.Pt2)
-        If BarSettings.IndexStyle = BarIndexStyle.SingleLine Then
+        If BarSettings.IndexStyle = BarIndexStyle.园圈 Then
             IndexLine = New Line()
             IndexLine.Pt1 = ptGuideLine1.MidPoint
             If Not TextAtIndexLineTop Then
@@ -815,7 +815,7 @@ Public Class GuidePoints
         ' Measured back from the guide end (Pt2) by k1 / k2, so the index piece sits at the far
         ' end of the guide.
         SourceLine.Pt1 = PointAtLine(k1 / k2, ptGuideLine2.Pt2, ptGuideLine2.Pt1)
-        If BarSettings.IndexStyle = BarIndexStyle.SingleLine Then
+        If BarSettings.IndexStyle = BarIndexStyle.园圈 Then
             IndexLine = New Line()
             IndexLine.Pt1 = SourceLine.MidPoint
             If Not TextAtIndexLineTop Then
@@ -847,7 +847,7 @@ Public Class GuidePoints
         ' 2. It spans k1 / k2 in all, so k1 = 8 and k2 = 2 give 2 on each side.
         SourceLine.Pt1 = Maths.Geometry.LeftPoint(MidLine.Pt2, MidLine.Pt1, k1 / k2 / 2)
         SourceLine.Pt2 = Maths.Geometry.RightPoint(MidLine.Pt2, MidLine.Pt1, k1 / k2 / 2)
-        If BarSettings.IndexStyle = BarIndexStyle.SingleLine Then
+        If BarSettings.IndexStyle = BarIndexStyle.园圈 Then
             IndexLine = New Line()
             IndexLine.Pt1 = MidLine.Pt1
             ' In SingleLine style, the index line starts on the guide at MidLine.Pt1 and runs (1 +

@@ -113,6 +113,16 @@ Public Class IndexAtLine
     Public Property AddTextLine As Boolean
 
     ''' <summary>
+    ''' The layer of the leader and of the hollow arrowhead.
+    ''' </summary>
+    Public Property LineLayer As String
+
+    ''' <summary>
+    ''' The text style of the lower text.
+    ''' </summary>
+    Public Property LeftMidPointMultiStyle As String
+
+    ''' <summary>
     ''' Builds the leader as anchor, then the nearer of A and B, then the farther one. Missing
     ''' points are skipped. The swap only reassigns the local parameters, so callers' arrays
     ''' keep their order.
@@ -206,7 +216,7 @@ Public Class IndexAtLine
             Pt = Geometry.PointAtLine((Line.Length / 2) - 0.5, Line.Pt1, Line.Pt2)
             Fai.InsertPt = Geometry.LeftPoint(Line.Pt1, Pt, Deta)
             TextA.InsertPt = Geometry.LeftPoint(Line.Pt1, Pt, TextDY)
-            TextA.Alignment = Entity.Text.acAlignment.MjustifyLeft
+            TextA.Alignment = Entity.Text.acAlignment.Left
         End If
 
         If LowTextString <> "" Then
@@ -218,7 +228,7 @@ Public Class IndexAtLine
             ' The offset is TextDY + TextHeight on the RightPoint side, which is 2.5 with
             ' default heights. Bottom-centre alignment puts the text's base at that point.
             TextB.InsertPt = Geometry.RightPoint(Line.Pt1, Pt, TextDY + TextHeight)
-            TextB.Alignment = Entity.Text.acAlignment.MjustifyBottomCenter
+            TextB.Alignment = Entity.Text.acAlignment.BottomCenter
         End If
     End Sub
 

@@ -83,7 +83,7 @@ Public Class Ruler
             ' Labels sit right of the bar with a gap of 0.5·ScaleK/1000.
             .InsertPt(0) = CenterX + Width / 2 + 0.5 * ScaleK / 1000
             .InsertPt(1) = MyEndHeight - TextHeight / 2
-            .Alignment = Entity.Text.acAlignment.acAlignmentMiddleLeft
+            .Alignment = Entity.Text.acAlignment.MiddleLeft
         End With
 
         k = 1
@@ -116,7 +116,7 @@ Public Class Ruler
                 .TextString = MyStartHeight + (k - 1) * HeightStep
                 .InsertPt(0) = CenterX + Width / 2 + 0.5 * ScaleK / 1000
                 .InsertPt(1) = MyStartHeight + (k - 1) * HeightStep - TextHeight / 2
-                .Alignment = Entity.Text.acAlignment.acAlignmentLeft
+                .Alignment = Entity.Text.acAlignment.Left
             End With
 
             k = k + 1

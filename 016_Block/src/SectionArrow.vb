@@ -129,7 +129,7 @@ Public Class SectionArrow
         ' Text follows the base line's angle unless TextHorizontal is set.
         If Not TextHorizontal Then LeftText.Angle = MyAngle
         LeftText.Height = 3.5
-        LeftText.Alignment = Entity.Text.acAlignment.acAlignmentMiddle
+        LeftText.Alignment = Entity.Text.acAlignment.Middle
         LeftText.TextString = MyTextString
         ' Each label is centred WideLineLength/2 from its end of the offset line, beside the
         ' middle of that end's stroke; with the default length of 5 that is 2.5 in from the end.
@@ -138,7 +138,7 @@ Public Class SectionArrow
         RightText.TextString = MyTextString
         If Not TextHorizontal Then RightText.Angle = MyAngle
         RightText.Height = 3.5
-        RightText.Alignment = Entity.Text.acAlignment.acAlignmentMiddle
+        RightText.Alignment = Entity.Text.acAlignment.Middle
         RightText.InsertPt = PointAtLine(Me.WideLineLength / 2, P1, P0)
     End Sub
 

@@ -115,7 +115,7 @@ Public Class SectionIndex
             Dim Pline As Entity.Pline = Recs(i).GetOutLine()
             List.PLines.Add(Pline)
             Dim Text As Entity.Text = Recs(i).GetTextEntity()
-            Text.Alignment = Entity.Text.acAlignment.acAlignmentMiddle
+            Text.Alignment = Entity.Text.acAlignment.Middle
             Text.TextStyle = "HZ-0021-标注"
             List.Texts.Add(Text)
         Next

@@ -72,7 +72,7 @@ Public Class SectionTitle
         Text.TextStyle = "HZ-0021-标注"
         Text.Height = TitleH
         Text.Width = 0.75
-        Text.Alignment = Entity.Text.acAlignment.acAlignmentMiddleCenter
+        Text.Alignment = Entity.Text.acAlignment.MiddleCenter
         Return Text
     End Function
     Public Function GetTextB() As Entity.Text
@@ -87,7 +87,7 @@ Public Class SectionTitle
         Text.TextStyle = "HZ-0021-标注"
         Text.Height = ScaleTextH
         Text.Width = 0.75
-        Text.Alignment = Entity.Text.acAlignment.acAlignmentLeft
+        Text.Alignment = Entity.Text.acAlignment.Left
         Return Text
     End Function
     ''' <summary>

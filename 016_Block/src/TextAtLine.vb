@@ -38,7 +38,7 @@ Public Class TextAtLine
             Text.TextString = TwoTextString
             Text.Height = TextHeight * 0.8
             Text.InsertPt = Pt.Clone
-            Text.Alignment = Entity.Text.acAlignment.acAlignmentLeft
+            Text.Alignment = Entity.Text.acAlignment.Left
             List.Texts.Add(Text)
         End If
     End Sub
@@ -100,7 +100,7 @@ Public Class TextAtLine
         Text.Height = TextHeight
         Text.InsertPt = Pt1.Clone
         Text.SecondPt = Pt2.Clone
-        Text.Alignment = Entity.Text.acAlignment.acAlignmentMiddleCenter
+        Text.Alignment = Entity.Text.acAlignment.MiddleCenter
         Return Text
     End Function
 

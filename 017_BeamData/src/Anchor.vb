@@ -274,7 +274,7 @@ Public Class Anchor
                 ' height and PipeWidth the width. For example, flat anchor A with 3 strands
                 ' (PipeDiameter 60, PipeWidth 19) gives height 0.06, width 0.019, PipeCrossLX
                 ' 0.038 and PipeCrossHY 0.12.
-                If Location = PreLocation.Top Then
+                If Location = PreLocation.顶板纵向束 Then
                     fillet.Height = PipeDiameter / 1000
                     fillet.Width = PipeWidth / 1000
                     PipeCrossLX = 2 * PipeWidth / 1000
@@ -373,7 +373,7 @@ Public Class Anchor
         ' At the top, AnchorWidth runs vertically. For example, flat anchor A with 3 strands
         ' (AnchorWidth 200, AnchorHeight 80) gives height 0.2, width 0.08, AnchorCrossLX 0.12 and
         ' AnchorCrossHY 0.3.
-        If location = PreLocation.Top Then
+        If location = PreLocation.顶板纵向束 Then
 
             anchorO.Height = AnchorWidth / 1000
             anchorO.Width = AnchorHeight / 1000
@@ -398,7 +398,7 @@ Public Class Anchor
         Dim fillet As New RectangleFillet
         ' At the top, CircleDiameter is the height and BoxHeight the width; otherwise the two are
         ' swapped.
-        If location = PreLocation.Top Then
+        If location = PreLocation.顶板纵向束 Then
             fillet.Height = CircleDiameter / 1000
             fillet.Width = BoxHeight / 1000
         Else

@@ -200,23 +200,23 @@ Public Class BeamLowLine
                With LowCurve(0)
                    ' Each unit gets its own copy of the point arrays, because XI, XJ, YI and XK
                    ' are reused by several units.
-                   .PtI = XI.Clone
-                   .PtJ = XJ.Clone
-                   .ID = 0
+                   .StartPt = XI.Clone
+                   .EndPt = XJ.Clone
+                   .CurveType = 0
                End With
                LowCurve(1) = New CurveUnit
                With LowCurve(1)
                    .DirPt = XI.Clone
-                   .PtI = XJ.Clone
-                   .PtJ = YI.Clone
-                   .ID = GetCurveID(Type)
+                   .StartPt = XJ.Clone
+                   .EndPt = YI.Clone
+                   .CurveType = GetCurveID(Type)
                    .Power = Type
                End With
                LowCurve(2) = New CurveUnit
                With LowCurve(2)
-                   .PtI = YI.Clone
-                   .PtJ = XK.Clone
-                   .ID = 0
+                   .StartPt = YI.Clone
+                   .EndPt = XK.Clone
+                   .CurveType = 0
                End With
            ElseIf SpanID = UBound(Size.LowCurve) Then
                ' The last span subtracts the same offsets from SumL. With SumL = 30 and the
@@ -232,19 +232,19 @@ Public Class BeamLowLine
                XK(1) = -H3
                ReDim LowCurve(2)
                LowCurve(0) = New CurveUnit
-               LowCurve(0).PtI = XK.Clone
-               LowCurve(0).PtJ = YI.Clone
-               LowCurve(0).ID = 0
+               LowCurve(0).StartPt = XK.Clone
+               LowCurve(0).EndPt = YI.Clone
+               LowCurve(0).CurveType = 0
                LowCurve(1) = New CurveUnit
                LowCurve(1).DirPt = XI.Clone
-               LowCurve(1).PtI = XJ.Clone
-               LowCurve(1).PtJ = YI.Clone
-               LowCurve(1).ID = GetCurveID(Type)
+               LowCurve(1).StartPt = XJ.Clone
+               LowCurve(1).EndPt = YI.Clone
+               LowCurve(1).CurveType = GetCurveID(Type)
                LowCurve(1).Power = Type
                LowCurve(2) = New CurveUnit
-               LowCurve(2).PtI = XJ.Clone
-               LowCurve(2).PtJ = XI.Clone
-               LowCurve(2).ID = 0
+               LowCurve(2).StartPt = XJ.Clone
+               LowCurve(2).EndPt = XI.Clone
+               LowCurve(2).CurveType = 0
            Else
                ' An interior span has a level run at H1, a curve down to H2, a level run, a curve
                ' to H3, and a final level run whose length repeats A1.
@@ -263,31 +263,31 @@ Public Class BeamLowLine
                XM(1) = -H3
                ReDim LowCurve(4)
                LowCurve(0) = New CurveUnit
-               LowCurve(0).PtI = XI.Clone
-               LowCurve(0).PtJ = XJ.Clone
-               LowCurve(0).ID = 0
+               LowCurve(0).StartPt = XI.Clone
+               LowCurve(0).EndPt = XJ.Clone
+               LowCurve(0).CurveType = 0
                LowCurve(1) = New CurveUnit
                ' The two curves use opposite neighbours as their direction point: this one uses
                ' XK and runs from YI back to XJ, while the second uses YI and runs from XK to XL.
                LowCurve(1).DirPt = XK.Clone
-               LowCurve(1).PtI = YI.Clone
-               LowCurve(1).PtJ = XJ.Clone
-               LowCurve(1).ID = GetCurveID(Type)
+               LowCurve(1).StartPt = YI.Clone
+               LowCurve(1).EndPt = XJ.Clone
+               LowCurve(1).CurveType = GetCurveID(Type)
                LowCurve(1).Power = Type
                LowCurve(2) = New CurveUnit
-               LowCurve(2).PtI = YI.Clone
-               LowCurve(2).PtJ = XK.Clone
-               LowCurve(2).ID = 0
+               LowCurve(2).StartPt = YI.Clone
+               LowCurve(2).EndPt = XK.Clone
+               LowCurve(2).CurveType = 0
                LowCurve(3) = New CurveUnit
                LowCurve(3).DirPt = YI.Clone
-               LowCurve(3).PtI = XK.Clone
-               LowCurve(3).PtJ = XL.Clone
-               LowCurve(3).ID = GetCurveID(Type)
+               LowCurve(3).StartPt = XK.Clone
+               LowCurve(3).EndPt = XL.Clone
+               LowCurve(3).CurveType = GetCurveID(Type)
                LowCurve(3).Power = Type
                LowCurve(4) = New CurveUnit
-               LowCurve(4).PtI = XL.Clone
-               LowCurve(4).PtJ = XM.Clone
-               LowCurve(4).ID = 0
+               LowCurve(4).StartPt = XL.Clone
+               LowCurve(4).EndPt = XM.Clone
+               LowCurve(4).CurveType = 0
            End If
            Return LowCurve
        End Function
@@ -355,18 +355,18 @@ Public Class BeamLowLine
        End Function
 
        ''' <summary>
-       ''' Maps curve type 0 to ArcAgainstCW and 1 to ArcAlongCW; any other value, including 2,
-       ''' gives Ellipse1To4. The value comes back without a declared return type and is stored in
-       ''' a unit's ID.
+       ''' Maps curve type 0 (arc against the clock) and 1 (arc along the clock) to Arc; any other value, including 2,
+       ''' gives nPower (the quarter-ellipse power curve). The value comes back without a declared return type and is stored in
+       ''' a unit's CurveType.
        ''' </summary>
        Public Shared Function GetCurveID(ByVal CurveType As Integer)
            Dim Result As CurveUnit.CurveIndex
            If CurveType = 0 Then
-               Result = CurveUnit.CurveIndex.ArcAgainstCW
+               Result = CurveUnit.CurveIndex.Arc
            ElseIf CurveType = 1 Then
-               Result = CurveUnit.CurveIndex.ArcAlongCW
+               Result = CurveUnit.CurveIndex.Arc
            Else
-               Result = CurveUnit.CurveIndex.Ellipse1To4
+               Result = CurveUnit.CurveIndex.nPower
            End If
            Return Result
        End Function

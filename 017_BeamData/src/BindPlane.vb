@@ -101,7 +101,7 @@ Public Class BindPlane
         Dim Align As Boolean
         ' GetPlaneZi already uses the profile top for Top whatever Align is, so Align only matters
         ' for Down, where True keeps the height passed in.
-        If Data.Location = PreLocation.Top Then
+        If Data.Location = PreLocation.顶板纵向束 Then
             Align = False
         Else
             Align = True
@@ -118,7 +118,7 @@ Public Class BindPlane
             Dim xiSec As DataOutSec = OutSec.GetMidOutSecData(BaseMileDis, Edge.Datas.OutSec)
             Dim TopL As Entity.Pline = ForOutLine.GetTrueTopLine(xiSec)
             Dim IndexNum As Integer = 0
-            If Data.Location = PreLocation.Middle Then
+            If Data.Location = PreLocation.腹板纵向束 Then
                 BaseYi = 0
                 Do   '迭代
                     ' A profile value below 0.0001 is a depth under the top line; otherwise it is
@@ -147,7 +147,7 @@ Public Class BindPlane
                 BaseYi = GetPlaneZi(Edge, Me.nCurve, TopYi, pCurve, CurveOFF, tPt.Pt(0), Data.Location, Align)
                 ' Top heights are measured down from zero at the top line, and Down heights up
                 ' from the bottom line at that station.
-                If Data.Location = PreLocation.Top Then
+                If Data.Location = PreLocation.顶板纵向束 Then
                     Yi = 0
                     TopYi = Yi - Math.Abs(YiMin) + InsertPt(1)
                 Else
@@ -225,9 +225,9 @@ Public Class BindPlane
         End If
         ' Top tendons, and Down tendons not aligned to the web, take this top height instead of
         ' the Yi passed in.
-        If Location = PreLocation.Top Then   '内高
+        If Location = PreLocation.顶板纵向束 Then   '内高
             Yi = TopYi
-        ElseIf Location = PreLocation.Down And AlignWeb = False Then   '内低
+        ElseIf Location = PreLocation.底板纵向束 And AlignWeb = False Then   '内低
             Yi = TopYi
         End If
         Dim RLocation As Double = WebLine.GetXi(Yi)

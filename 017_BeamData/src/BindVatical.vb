@@ -37,11 +37,11 @@ Public Class BindVatical
             ' Lower keeps the stored Y as a positive magnitude and Wait keeps it as a negative
             ' one. For Top, a Y below 0.0001 counts down from TopLine and any other Y counts up
             ' from LowLine. For example, Y = -0.3 where TopLine is 2.0 gives 1.7.
-            If Data.Location = PreLocation.Lower Then
+            If Data.Location = PreLocation.底板纵向束 Then
                 Y = Math.Abs(corner.Pt(1))
-            ElseIf Data.Location = PreLocation.Wait Then
+            ElseIf Data.Location = PreLocation.顶板纵向束 Then
                 Y = -Math.Abs(corner.Pt(1))
-            ElseIf Data.Location = PreLocation.Top Then
+            ElseIf Data.Location = PreLocation.腹板纵向束 Then
                 If corner.Pt(1) < 0.0001 Then
                     Y = Vsection.TopLine.GetMidYFromX(corner.Pt(0)) - Math.Abs(corner.Pt(1))
                 Else
@@ -53,7 +53,7 @@ Public Class BindVatical
             PreStrss.Corner.Add(corner)
         Next
         PreStrss = PreStrss.Clears
-        If Data.Location = PreLocation.Lower Then
+        If Data.Location = PreLocation.底板纵向束 Then
             ' Arc properties are computed at step 0.1 before the bottom correction, because
             ' ModifyPreStressBottom reads each corner's tangent points. They are computed again
             ' afterwards because the corner list has been rebuilt.

@@ -144,13 +144,13 @@ Public Class CenterLine
         OffsetData = New DataIO.OffsetData
         OffsetData.MileX = MileI : OffsetData.Ki = MileI
         OffsetData.OffsetD = Site.CenterOffsetD
-        If Site.LineBeam Then OffsetData.LineType = DataIO.CurveTypeID.GB_Circle Else OffsetData.LineType = DataIO.CurveTypeID.GB_Line
+        If Site.LineBeam Then OffsetData.LineType = DataIO.CurveTypeID.Line Else OffsetData.LineType = DataIO.CurveTypeID.Curve
         GetOffset.Add(OffsetData)
 
         OffsetData = New DataIO.OffsetData
         OffsetData.MileX = MileJ : OffsetData.Ki = MileJ
         OffsetData.OffsetD = Site.CenterOffsetD
-        If Site.LineBeam Then OffsetData.LineType = DataIO.CurveTypeID.GB_Circle Else OffsetData.LineType = DataIO.CurveTypeID.GB_Line
+        If Site.LineBeam Then OffsetData.LineType = DataIO.CurveTypeID.Line Else OffsetData.LineType = DataIO.CurveTypeID.Curve
         GetOffset.Add(OffsetData)
 
     End Function

@@ -216,6 +216,21 @@ Public Class DeckSawBlock
         Private SawWL, IniW, D1, D2, HalfH0, HalfH1 As Double      '斜切块平面几何尺寸
         Private pline2, pline1, pline12, pline0, pline11 As Pline      '左腹板线/右腹板线
         ''' <summary>
+        ''' The cut width is the block width B0; D1 and D2 widen it at the anchor line. pline0 is
+        ''' the cross line at CenterXi, pline12 the cross line HalfH0 back toward the beam end,
+        ''' pline1 the cross line HalfH1 + Length into the beam, and pline11 the centre line.
+        ''' </summary>
+        Public Sub New(ByVal Edge As PlaneSide, ByVal CenterXi As Double, ByVal StartSide As Boolean, ByVal Length As Double, ByVal Width As Double,
+                       ByVal LeftDX As Double, ByVal RightDX As Double, ByVal HalfH0 As Double, ByVal HalfH1 As Double)
+            Dim Dir As Double = If(StartSide, 1.0, -1.0)
+            SawWL = Width : IniW = Width : D1 = LeftDX : D2 = RightDX
+            Me.HalfH0 = HalfH0 : Me.HalfH1 = HalfH1
+            pline0 = Edge.GetCrossLine(CenterXi, False)
+            pline12 = Edge.GetCrossLine(CenterXi - Dir * HalfH0, False)
+            pline1 = Edge.GetCrossLine(CenterXi + Dir * (HalfH1 + Length), False)
+            pline11 = Edge.PlaneCenter.CenterHLine
+        End Sub
+        ''' <summary>
         ''' 获取切割位置
         ''' </summary>
         ''' <param name="OffY"></param>
@@ -282,7 +297,7 @@ Public Class DeckSawBlock
             If Pre Is Nothing Then
                 Return 0
             End If
-            If Location = PreLocation.Wait Then
+            If Location = PreLocation.顶板纵向束 Then
                 CoV = Pre.GetPLine(0.1)
                 YY = CoV.GetMidYFromX(X)
             Else

@@ -265,12 +265,12 @@ Public Class GetData
         Dim vOutLine As Pline = Nothing
         ' Only mLeft needs the true top outline; mRight reads lHO directly. Other locations
         ' add no term.
-        If Bix.Location = PreLocation.mLeft Then
+        If Bix.Location = PreLocation.顶板纵向束 Then
             '边梁
             lHO = OutSec.GetMidOutSecData(Xk, Edge.Datas.OutSec)
             vOutLine = ForOutLine.GetTrueTopLine(lHO)
 
-        ElseIf Bix.Location = PreLocation.mRight Then
+        ElseIf Bix.Location = PreLocation.底板纵向束 Then
             '辅翼缘梁
             lHO = OutSec.GetMidOutSecData(Xk, Edge.Datas.OutSec)
         End If
@@ -283,11 +283,11 @@ Public Class GetData
 
             For i As Integer = 0 To UBound(nYs)
                 Dim Ys As Double = 0
-                If Bix.Location = PreLocation.mLeft Then
+                If Bix.Location = PreLocation.顶板纵向束 Then
                     ' For mLeft, the added term is the outline's Y at the tendon's plan
                     ' offset. For mRight it is LeftLOWi times that offset.
                     Ys = vOutLine.GetMidYFromX(nYs(i))
-                ElseIf Bix.Location = PreLocation.mRight Then
+                ElseIf Bix.Location = PreLocation.底板纵向束 Then
                     '辅翼缘梁
                     Ys = lHO.LeftLOWi * nYs(i)
                 End If

@@ -338,7 +338,7 @@ Public Class Group
         If pBaseCurve IsNot Nothing Then
             ' mRight groups keep the vertical curve unchanged. Other locations recompute it
             ' from the plan route and the first plane site, so the profile follows the plan.
-            If Shape.Location <> PreLocation.mRight Then
+            If Shape.Location <> PreLocation.底板纵向束 Then
                 vBaseCurve = bind.GetVerticalCurve(Edge, InsertPt, pBaseCurve, Shape.pSite(0))
             Else
                 vBaseCurve = vBaseCurve0
@@ -372,7 +372,7 @@ Public Class Group
                 ' Each tendon's plan curve is the base shape placed by that tendon's own plane
                 ' site.
                 pCurve(i) = bind.GetBaseCuve(Shape.pSite(i))    'i1.2.2
-                If Shape.Location = PreLocation.mRight Then
+                If Shape.Location = PreLocation.底板纵向束 Then
                     vCurve(i) = vBaseCurve
                 Else
                     ' Non-mRight tendons get a vertical curve fitted to their own plan curve

@@ -64,6 +64,13 @@ Public Class InLine
 
     End Sub
 
+    ''' <summary>
+    ''' Takes the top slab, bottom slab and web sections of the beam at Xi.
+    ''' </summary>
+    Public Sub New(ByVal OutSection As OutLine, ByVal Edge As PlaneSide, ByVal Xi As Double)
+        Me.New(OutSection, Edge.Datas.TopDeck.GetMidDeck(Xi), Edge.Datas.LowDeck.GetMidDeck(Xi), Web.GetMidWeb(Edge, Xi))
+    End Sub
+
     Public Property ReferenceX As Double
 
     ''' <summary>

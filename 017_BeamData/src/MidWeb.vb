@@ -292,7 +292,7 @@ Public Class Web
         For I = 0 To Data.Count - 1
             If Data(I).WebLineTypeID = 0 Then
                 Xi = Data(I).X0
-                Data(I).LineType = CurveTypeID.直线
+                Data(I).LineType = CurveTypeID.Curve
                 Xis(CountN) = Xi
                 Zis(CountN) = Data(I).ToBeamCenterD
                 CountN += 1
@@ -301,7 +301,7 @@ Public Class Web
 
 
         Dim RstIsOK As Boolean = False
-        LineType = CurveTypeID.直线
+        LineType = CurveTypeID.Curve
         JiaOffset = Edge.Datas.BeamStartSideX
 
         If CountN > 0 Then
@@ -344,7 +344,7 @@ Public Class Web
                             Zk = -Math.Abs(Zk)
                         End If
 
-                        LineType = CurveTypeID.折线
+                        LineType = CurveTypeID.Line
                     Else
                         If Xj - Xi > 0.0001 Then
                             ' Plain linear interpolation: Xis = [0, 10], Zis = [2, 4], Xk = 5
@@ -354,7 +354,7 @@ Public Class Web
                             Zk = Zis(I)
                         End If
 
-                        LineType = CurveTypeID.直线
+                        LineType = CurveTypeID.Curve
                     End If
 
                     RstIsOK = True

@@ -137,7 +137,7 @@ Public Class Pipe
             ' At the mMid location the rectangle stands with Diameter vertical and Depth
             ' horizontal. Other locations lay it flat, and the cross extents follow the same
             ' orientation.
-            If Location = PreLocation.mMid Then
+            If Location = PreLocation.腹板纵向束 Then
                 pRectangle.Height = Diameter / 1000
                 pRectangle.Width = Depth / 1000
                 PipeCrossLX = 2 * Depth / 1000

@@ -901,7 +901,7 @@ Public Class PlaneSide
 
         Dim Angle(Datas.Grids.Count - 1) As Double
 
-        If Me.BeamSite.StartSideID = BeamStartEndID.梁位左边 Then
+        If Me.BeamSite.StartSideID = BeamStartEndID.直线斜交 Then
 
             Angle(0) = BeamSite.StartLeftSideAngle
 
@@ -911,7 +911,7 @@ Public Class PlaneSide
 
         End If
 
-        If Me.BeamSite.EndSideID = BeamStartEndID.梁位左边 Then
+        If Me.BeamSite.EndSideID = BeamStartEndID.直线斜交 Then
 
             Angle(Datas.Grids.Count - 1) = BeamSite.EndLeftSideAngle
 

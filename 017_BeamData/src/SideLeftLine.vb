@@ -157,7 +157,7 @@ Public Class SideLeftLine
     ''' Falls back to −LeftH3 and switches to the y of the web top point only when the section
     ''' returns one.
     ''' </summary>
-    Friend Overridable Function LeftSideTopF3(ByVal OutSec As DataOutSec) As Double
+    Friend Overridable Function GetTopMidPt(ByVal OutSec As DataOutSec) As Double
         Dim LeftWebTopPt() As Double
         Dim D As Double = -OutSec.LeftH3
         LeftWebTopPt = OutSec.GetLeftWebTopPt()
@@ -463,7 +463,7 @@ Public Class SideLeftLine
             d1 = PLine.Pts(K).Mile - Me.BeamDatas.BeamStartSideX
             Dim OutSec0 As DataOutSec = OutSec.GetMidOutSecData(d1, Me.SidePlane)
             '轴线边缘处，则附加钢筋离轴线的距离由腹板圆面确定
-            d2 = Me.LeftSideTopF3(OutSec0)
+            d2 = Me.GetTopMidPt(OutSec0)
 
             PLine.Pts(K).Pt(2) = d2
         Next

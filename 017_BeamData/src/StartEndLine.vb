@@ -35,6 +35,24 @@ Public Class StartEndLine
     Dim Side As PlaneSide
     Public Datas As Datas
     ''' <summary>
+    ''' Takes the end mileages and angles from the beam site; SideCenterLine is the route centre
+    ''' curve whose cross lines and points GetPline uses.
+    ''' </summary>
+    Public Sub New(ByVal BeamSite As DataIO.BeamSite, ByVal Side As PlaneSide, ByVal SideCenterLine As Object)
+        Me.Side = Side
+        Me.Datas = Side.Datas
+        Me.BeamSize = Side.Datas.SizeData
+        Me.ByData = SideCenterLine
+        StartLeftSideK = BeamSite.StartLeftSideK : StartRightSideK = BeamSite.StartRightSideK
+        EndLeftSideK = BeamSite.EndLeftSideK : EndRightSideK = BeamSite.EndRightSideK
+        StartLeftSideMile = DataIO.RouteMain.GetMileX(StartLeftSideK)
+        StartRightSideMile = DataIO.RouteMain.GetMileX(StartRightSideK)
+        EndLeftSideMile = DataIO.RouteMain.GetMileX(EndLeftSideK)
+        EndRightSideMile = DataIO.RouteMain.GetMileX(EndRightSideK)
+        StartLeftSideAngle = BeamSite.StartLeftSideAngle : StartRightSideAngle = BeamSite.StartRightSideAngle
+        EndLeftSideAngle = BeamSite.EndLeftSideAngle : EndRightSideAngle = BeamSite.EndRightSideAngle
+    End Sub
+    ''' <summary>
     ''' The mile and angle fields must be set before this runs. For each end, it builds cross
     ''' lines at the left-side and right-side mileages and cuts each between the extended edges.
     ''' GetPierCenterLine joins them into a pier line, which is then offset by BeamSize.LeftGap

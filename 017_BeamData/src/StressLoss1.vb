@@ -89,7 +89,7 @@ Public Class StressLoss1
         Loss.Xi = PLine3D.GetXi
         ReDim Preserve Loss.Xi(UBound(Loss.Xi) + 1)
         Loss.Xi(UBound(Loss.Xi)) = X0
-        Loss.Xi = RejectSame(Loss.Xi)
+        Loss.Xi = RejectSame(Loss.Xi, 0.001)
         Call MintoMax(Loss.Xi)
         ' The first and last stations move 0.0001 inward, so every station lies strictly
         ' inside the tendon's x range.

@@ -222,7 +222,7 @@ Public Class vSection
         TmpJ = 0
         For I As Integer = 1 To UBound(X)
             If X(I - 1) + 0.001 > StartX And X(I) - 0.001 < EndX Then Dis(TmpJ) = X(I) - X(I - 1) : TmpJ += 1
-            If Mysys.DrawingRange = SystemData.DrawingRangeID.All Then
+            If Mysys.DrawingRange = SystemData.DrawingRangeID.全绘 Then
                 If X(I - 1) + 0.001 < EndX And X(I) - 0.001 > EndX Then Dis(TmpJ) = (X(I) - X(I - 1)) / 2 : TmpJ += 1
             End If
         Next

@@ -5,4 +5,5 @@ Public Enum CurveTypeID
     Curve
     Line
     Arc
+    三次曲线 = Curve
 End Enum

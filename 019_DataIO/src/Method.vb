@@ -265,7 +265,7 @@ Public Class Method
         FileIndex = ""
         For i = 1 To Len(FileName)
             strTemp = Mid(FileName, i, 1)
-            If strTemp = CAD_NULL Then
+            If strTemp = "." Then
                 pointer = i
                 FileIndex = Left(FileName, i - 1)
                 Exit For

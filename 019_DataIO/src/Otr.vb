@@ -14,10 +14,10 @@ Public Class Holes
     Public WindHoleY2 As Double
     '通水孔
     Public WaterHoleDiameter As Double
-    Friend _UserID As String
-    Friend _BeamDir As String
-    Friend _BeamID As String
-    Friend _RailWay As Boolean
+    Friend UserID As String
+    Friend BeamDir As String
+    Friend BeamID As String
+    Friend RailWay As Boolean
 
     ''' <summary>
     ''' The four values are kept only to build FileName through BeamMain.GetDataPath, so they must
@@ -25,10 +25,10 @@ Public Class Holes
     ''' </summary>
     Sub New(ByVal UserID As String, ByVal BeamDir As String, ByVal BeamID As String, ByVal RailWay As Boolean)
         MyBase.New()
-        _UserID = UserID
-        _BeamDir = BeamDir
-        _BeamID = BeamID
-        _RailWay = RailWay
+        Me.UserID = UserID
+        Me.BeamDir = BeamDir
+        Me.BeamID = BeamID
+        Me.RailWay = RailWay
     End Sub
 
     Sub New()
@@ -37,7 +37,7 @@ Public Class Holes
     
     Public ReadOnly Property FileName() As String
         Get
-            Return BeamMain.GetDataPath(_UserID, _BeamDir, _BeamID, _RailWay) & DataFileID.OtrFileID
+            Return BeamMain.GetDataPath(Me.UserID, Me.BeamDir, Me.BeamID, Me.RailWay) & DataFileID.OtrFileID
         End Get
     End Property
     ''' <summary>
@@ -133,36 +133,36 @@ Public Class ModelGrid
     '中间网格数据
     Public MidSpanData As DataIO.DataGrid
 
-    Friend _UserID As String
-    Friend _BeamDir As String
-    Friend _BeamID As String
-    Friend _FileID As String
-    Friend _RailWay As Boolean
+    Friend UserID As String
+    Friend BeamDir As String
+    Friend BeamID As String
+    Friend FileID As String
+    Friend RailWay As Boolean
 
     Sub New(ByVal UserID As String, ByVal BeamDir As String, ByVal BeamID As String, ByVal RailWay As Boolean, ByVal FileID As String)
         MyBase.New()
-        _UserID = UserID
-        _BeamDir = BeamDir
-        _BeamID = BeamID
-        _RailWay = RailWay
-        _FileID = FileID
+        Me.UserID = UserID
+        Me.BeamDir = BeamDir
+        Me.BeamID = BeamID
+        Me.RailWay = RailWay
+        Me.FileID = FileID
     End Sub
     Sub New()
         MyBase.New()
     End Sub
     Public ReadOnly Property FileName0() As String
         Get
-            Return BeamMain.GetModelPath(_UserID, _RailWay) & "\" & _FileID & DataFileID.ModelGridFileID(0)
+            Return BeamMain.GetModelPath(Me.UserID, Me.RailWay) & "\" & Me.FileID & DataFileID.ModelGridFileID(0)
         End Get
     End Property
     Public ReadOnly Property FileName1() As String
         Get
-            Return BeamMain.GetModelPath(_UserID, _RailWay) & "\" & _FileID & DataFileID.ModelGridFileID(1)
+            Return BeamMain.GetModelPath(Me.UserID, Me.RailWay) & "\" & Me.FileID & DataFileID.ModelGridFileID(1)
         End Get
     End Property
     Public ReadOnly Property FileName2() As String
         Get
-            Return BeamMain.GetModelPath(_UserID, _RailWay) & "\" & _FileID & DataFileID.ModelGridFileID(2)
+            Return BeamMain.GetModelPath(Me.UserID, Me.RailWay) & "\" & Me.FileID & DataFileID.ModelGridFileID(2)
         End Get
     End Property
     ''' <summary>

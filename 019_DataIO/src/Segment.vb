@@ -22,12 +22,12 @@ Public Class Segment
     ''' Only Line or Curve comes out. A spiral reports Curve, and Line needs both radii above
     ''' 99999, which the setters have already turned into 1.0E+20.
     ''' </summary>
-    Public ReadOnly Property CurveType As Entity.CurveTypeID
+    Public ReadOnly Property CurveType As CurveTypeID
         Get
             If Ri > 99999 And Rj > 99999 Then
-                CurveType = Entity.CurveTypeID.Line
+                CurveType = CurveTypeID.Line
             Else
-                CurveType = Entity.CurveTypeID.Curve
+                CurveType = CurveTypeID.Curve
             End If
         End Get
     End Property

@@ -22,6 +22,24 @@ Public Class FolderEdit
     Public ServerFilePath As String
     Public Property CurrentNode As TreeNode
     ''' <summary>
+    ''' Edits the folders under Path through the tree: a hidden text box over the tree takes new
+    ''' names (committed by SetDir when it loses focus), and the tree's context menu offers the
+    ''' folder actions. The combo box is kept in step with the folders.
+    ''' </summary>
+    Public Sub New(ByVal GroupBoxA As GroupBox, ByVal Tree As TreeView, ByVal Path As String, ByVal PathComboBox As ComboBox)
+        GroupBox1 = GroupBoxA
+        TreeA = Tree
+        CurrentPath = Path
+        ComboBoxA = PathComboBox
+        TextBox = New TextBox
+        TextBox.Visible = False
+        TextBox.Parent = TreeA
+        AddHandler TextBox.LostFocus, AddressOf TextBox_LostFocus
+        ContextMenu = New ContextMenuStrip
+        TreeA.ContextMenuStrip = ContextMenu
+        GetToolStripMenuItem_ClickEvent()
+    End Sub
+    ''' <summary>
     ''' Must run once ContextMenu has been assigned and before the menu is shown, because the Opened
     ''' and ItemClicked handlers index into the items it adds.
     ''' </summary>

@@ -172,7 +172,7 @@ Public Class FormMethod
     Public Shared Sub Prepare()
         Try
             Dim npp As New System.Guid("00020813-0000-0000-C000-000000000046") 'Excel.Application
-            MainExl = CType(Activator.CreateInstance(System.Type.GetTypeFromCLSID(npp)), Excel.Application)
+            MainExl = CType(CreateObject("Excel.Application"), Excel.Application)
             MainExl.Visible = False
         Catch ex As Exception
         End Try

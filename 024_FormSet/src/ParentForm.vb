@@ -25,6 +25,14 @@ Public Class ParentForm
     ''' </summary>
     Public Property hWnd As Integer
 
+    ''' <summary>
+    ''' The panel that the window is docked into.
+    ''' </summary>
+    Public Sub New(ByVal Panel As Panel)
+        BasePanel = Panel
+        MyPanel = Panel
+    End Sub
+
     Public Sub SetForm()
         ' Both a handle and a target panel are required; otherwise the call has no effect.
         If hWnd <> 0 And MyPanel IsNot Nothing Then

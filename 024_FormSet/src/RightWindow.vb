@@ -95,7 +95,7 @@ Public Class RightWindow
         Dim excelClass As New Guid(InstanceReference.Instance.GetString(3566))
         Dim oexcel As Microsoft.Office.Interop.Excel.Application
         Dim hostForm As ParentForm
-        oexcel = Activator.CreateInstance(Type.GetTypeFromCLSID(excelClass))
+        oexcel = CreateObject("Excel.Application")
         ' Excel stays hidden while its Hwnd is passed to ParentForm and SetForm runs. A workbook
         ' is added afterwards, and only then is Visible set to True, so the window first appears
         ' already inside Panel2.

@@ -82,7 +82,7 @@ Public Class ShowMsg
     ''' Overwrites the last buffered line instead of adding one, which suits progress updates. It
     ''' creates a single empty line if the buffer is empty, and it never trims.
     ''' </summary>
-    Public Sub i(Text As String, Optional IsServerMsg As Boolean = False)
+    Public Sub ShowMsg(Text As String, Optional IsServerMsg As Boolean = False)
         If Not IsServerMsg Then
             If sMsg Is Nothing Then
                 ReDim sMsg(0)

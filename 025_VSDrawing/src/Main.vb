@@ -139,7 +139,7 @@ Public Class Main
         ' zero therefore produces vertically drawn text.
         TextL.Angle = BaseLine.Angle
         TextL.Height = DimTextHeight
-        TextL.Alignment = Entity.Text.acAlignment.AcAlignmentMiddleCenter
+        TextL.Alignment = Entity.Text.acAlignment.MiddleCenter
         AddText(TextL, Graph)
 
         ' Each tick is built from two points that Maths.Geometry derives from one end of DimLine
@@ -303,7 +303,7 @@ Public Class Main
         If Math.Abs(Text.Angle) > 0.001 Then
             Angle = Text.Angle * 180 / (4 * Math.Atan(1))
             MyForm = New System.Drawing.StringFormat
-            If Text.Alignment = Entity.Text.acAlignment.AcAlignmentLeft Then
+            If Text.Alignment = Entity.Text.acAlignment.Left Then
                 MyForm.Alignment = StringAlignment.Far
             Else
                 MyForm.Alignment = StringAlignment.Near
@@ -313,7 +313,7 @@ Public Class Main
             MyForm.FormatFlags = StringFormatFlags.DirectionVertical
         Else
             MyForm.LineAlignment = StringAlignment.Center
-            If Text.Alignment = Entity.Text.acAlignment.AcAlignmentLeft Then
+            If Text.Alignment = Entity.Text.acAlignment.Left Then
                 MyForm.Alignment = StringAlignment.Near
             Else
                 MyForm.Alignment = StringAlignment.Center

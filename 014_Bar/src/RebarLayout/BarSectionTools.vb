@@ -108,7 +108,7 @@ Module BarSectionTools
     ''' call. A bar that has been suffixed no longer equals STR, so later entries cannot suffix it
     ''' again.
     ''' </summary>
-    Public Sub NumberBarsByDiameter(ByVal STR As String, ByRef Bars() As Bar.Data, ByRef D%)
+    Public Sub CopyBar_Index(ByVal STR As String, ByRef Bars() As Bar.Data, ByRef D%)
         Dim DList(1000) As Integer, DDiff() As Integer
         Dim i0%, i1%, N0%
         '在测试时发现相同直径钢筋的序号一致时在截面中序号不能正确排列，故在此子程序中将相同序号根据所带的直径加下标，第一个序号无下标。

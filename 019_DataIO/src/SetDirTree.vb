@@ -1,6 +1,10 @@
 Imports DataIO
 Imports Maths
 
+' Moved here from 024_FormSet to break the DataIO/FormSet cycle: it builds its trees from
+' DataIO.BeamMain/RouteMain/PierMain, and keeps its name FormSet.SetDirTree for its callers.
+Namespace Global.FormSet
+
 ''' <summary>
 ''' Builds a two-pane view inside the given panel. The left tree lists the component folders under
 ''' DirPath. The right tree lists the folders under FilePath for the chosen component. Left clicks
@@ -205,3 +209,4 @@ Public Class SetDirTree
 
     End Sub
 End Class
+End Namespace

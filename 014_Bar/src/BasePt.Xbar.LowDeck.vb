@@ -1,9 +1,9 @@
 Imports System.Math
 
-Imports Bar.BeamData
-Imports Bar.Entity
-Imports Bar.Entity.Cross
-Imports Bar.Entity.Intersection
+Imports BeamData
+Imports Entity
+Imports Entity.Cross
+Imports Entity.Intersection
 
 '''<summary>支座横断面钢筋的基点</summary>
 Partial Public Class BasePtLowDeckLow
@@ -28,33 +28,33 @@ Partial Public Class BasePtLowDeckLow
     ''' Only stores the section data in the base class; no point arrays exist until GetBasePt is
     ''' called.
     ''' </summary>
-    Public Sub New(ByVal X0 As Double, ByVal Bars As Bars, ByVal Edge As Bar.BeamData.PlaneSide, ByVal OutLine As Bar.BeamData.OutLine, ByVal InLine As Bar.BeamData.InLine)
+    Public Sub New(ByVal X0 As Double, ByVal Bars As Bars, ByVal Edge As BeamData.PlaneSide, ByVal OutLine As BeamData.OutLine, ByVal InLine As BeamData.InLine)
         MyBase.New(X0, Bars, Edge, OutLine, InLine)
     End Sub
 
     '''<summary>Z筋</summary>
-    Public Overridable ReadOnly Property Zbar() As Bar.BarBase.Data()
+    Public Overridable ReadOnly Property Zbar() As Data()
         Get
             ' Returns the LowLowZBar bars that are present at station X0.
-            Return Bar.BarBase.Data.GetSectionBars(Beam, Bars.Zbar.LowLowZBar, X0)
+            Return Data.GetSectionBars(Beam, Bars.Zbar.LowLowZBar, X0)
         End Get
     End Property
 
     '''<summary>侧面筋</summary>
-    Public Overridable ReadOnly Property InWebXbar() As Bar.BarBase.Data()
+    Public Overridable ReadOnly Property InWebXbar() As Data()
         Get
             ' Returns the in-web bars at X0. Both offset computations read element 0, so at
             ' least one bar must be present at the section.
-            Return Bar.BarBase.Data.GetSectionBars(Beam, Bars.XBar.LowLowInWebXBar, X0)
+            Return Data.GetSectionBars(Beam, Bars.XBar.LowLowInWebXBar, X0)
         End Get
     End Property
 
     '''<summary>箍筋</summary>
-    Public Overridable ReadOnly Property Hoopbar() As Bar.BarBase.Data()
+    Public Overridable ReadOnly Property Hoopbar() As Data()
         Get
             ' Can return Nothing when no hoop bar reaches X0; ComputeWebBaseOffset handles
             ' that case.
-            Return Bar.BarBase.Data.GetSectionBars(Beam, Bars.WebBar.HoopBar, X0)
+            Return Data.GetSectionBars(Beam, Bars.WebBar.HoopBar, X0)
         End Get
     End Property
 
@@ -68,7 +68,7 @@ Partial Public Class BasePtLowDeckLow
     Friend Function ComputeWebBaseOffset() As Double
         Dim CoverS As Double
 
-        Dim v As Bar.BarBase.Data() = Hoopbar
+        Dim v As Data() = Hoopbar
         ' Falls back to the full hoop bar set when none is found at this section, so v(0)
         ' still has a diameter to read.
         If v Is Nothing Then v = Bars.WebBar.HoopBar
@@ -377,7 +377,7 @@ Partial Public Class BasePtLowDeckTop
     ''' Builds the upper layer on top of the lower-layer logic. Points are created only when
     ''' GetBasePt is called.
     ''' </summary>
-    Public Sub New(ByVal X0 As Double, ByVal Bars As Bars, ByVal Edge As Bar.BeamData.PlaneSide, ByVal OutLine As Bar.BeamData.OutLine, ByVal InLine As Bar.BeamData.InLine)
+    Public Sub New(ByVal X0 As Double, ByVal Bars As Bars, ByVal Edge As BeamData.PlaneSide, ByVal OutLine As BeamData.OutLine, ByVal InLine As BeamData.InLine)
         MyBase.New(X0, Bars, Edge, OutLine, InLine)
     End Sub
 
@@ -447,18 +447,18 @@ Partial Public Class BasePtLowDeckTop
     End Property
 
     '''<summary>侧面筋</summary>
-    Public Overrides ReadOnly Property InWebXbar() As Bar.BarBase.Data()
+    Public Overrides ReadOnly Property InWebXbar() As Data()
         Get
             ' Because this override switches to LowTopXBars, the inherited
             ' ComputeWebBaseOffset and ComputeAdjustedBaseOffset measure the upper-layer bars.
-            Return Bar.BarBase.Data.GetSectionBars(Beam, Bars.XBar.LowTopXBars, X0)
+            Return Data.GetSectionBars(Beam, Bars.XBar.LowTopXBars, X0)
         End Get
     End Property
 
     '''<summary>底板负筋</summary>
-    Public Overrides ReadOnly Property Zbar() As Bar.BarBase.Data()
+    Public Overrides ReadOnly Property Zbar() As Data()
         Get
-            Return Bar.BarBase.Data.GetSectionBars(Beam, Bars.Zbar.LowTopZBar, X0)
+            Return Data.GetSectionBars(Beam, Bars.Zbar.LowTopZBar, X0)
         End Get
     End Property
 

@@ -1,0 +1,26 @@
+''' <summary>
+''' Hidden-string lookup of this part (GUIDE 1): the table is gone, so a string key gives a
+''' placeholder made from the key alone and a flag key gives False.
+''' </summary>
+Friend Class InstanceReference
+    Friend Shared ReadOnly Instance As New InstanceReference
+
+    Friend Function GetString(ByVal Key As Integer) As String
+        Return "S" & Key
+    End Function
+
+    Friend Function Check(ByVal Key As Integer) As Boolean
+        Return False
+    End Function
+End Class
+
+''' <summary>
+''' Loaded the string table of InstanceReference before first use; with the table gone there is
+''' nothing to load.
+''' </summary>
+Friend Class RuntimeInitializer
+    Friend Shared ReadOnly Instance As New RuntimeInitializer
+
+    Friend Sub Initialize()
+    End Sub
+End Class
