@@ -1,10 +1,17 @@
-Imports Entity
+﻿Imports Entity
 Imports DataIO
 Imports Sysdata
 Imports Maths
 
 Public Class DataElement
     Inherits DataMain
+    ''' <summary>单元、单元数、节点、箍筋、竖向预应力、是否释放</summary>
+    Public Eles As List(Of Element2D)
+    Public EleNum As Integer
+    Public Nodes As DataNodes
+    Public HoopData As HoopBar
+    Public vPreData As vPreStress
+    Public Releave As Boolean
 
     Sub New(ByVal Size As BeamSize)
         MyBase.New(Size)

@@ -1,9 +1,31 @@
-Imports BeamData
+﻿Imports BeamData
 Imports DataIO
 Imports Maths.Array
 ''' <summary>数据模块</summary>
 Partial Public Class DataMain
     Implements IData
+    ''' <summary>梁段数据与文件标识(用户、目录、梁号、铁路)</summary>
+    Public Size As BeamSize
+    Public UserID As String
+    Public BeamDir As String
+    Public BeamID As String
+    Public RailWay As Boolean
+
+    ''' <summary>Data-file read/write switches, at their shipped value: files are read and written.</summary>
+    Protected Function NoSub() As Boolean
+        Return False
+    End Function
+    Protected Function NoPut() As Boolean
+        Return False
+    End Function
+    Protected Function NoEmpty() As Boolean
+        Return True
+    End Function
+    Protected Const CanInput As Boolean = True
+    Protected Const CanOutput As Boolean = True
+    Protected Const CanPrint As Boolean = True
+    Protected Const CanGetDATA As Boolean = True
+    Protected Const CanCal As Boolean = True
     ''' <summary>加载强度值</summary>
     Public ForceValue As Double
 
@@ -61,7 +83,7 @@ Partial Public Class DataMain
             End If
         End Get
     End Property
-    Friend Overridable ReadOnly Property FileName As String
+    Friend Overridable ReadOnly Property FileName As String Implements IData.FileName
         Get
             Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "Force.dat"
         End Get
@@ -79,7 +101,7 @@ Partial Public Class DataMain
         Me.RailWay = Size.RailWay
 
     End Sub
-    Public Overridable Sub Input()
+    Public Overridable Sub Input() Implements IData.Input
         If NoSub() Then Exit Sub
         ' Any failing read skips only that statement. Fields read before a failure keep their new
         ' values, the rest keep their old ones, and RHnoSet still runs at the end.
@@ -131,7 +153,7 @@ Partial Public Class DataMain
         If MaxInfluenceLength < 1 Then MaxInfluenceLength = 2#
         If WeightK < 1 Then WeightK = 1.04
     End Sub
-    Public Overridable Sub Write()
+    Public Overridable Sub Write() Implements IData.Write
         If NoPut() Then Exit Sub
         On Error Resume Next
         ' The count is always written, but the indices that follow are bounded by the array's own
@@ -165,9 +187,9 @@ Partial Public Class DataMain
     ''' The base GetArray and GetData do nothing. Derived classes such as DataNodes override them to
     ''' turn their data into string tables and back.
     ''' </summary>
-    Public Overridable Sub GetArray(ByRef Array As List(Of String), ByRef Arrays() As List(Of String), Optional ByRef ArrayB() As List(Of String) = Nothing)
+    Public Overridable Sub GetArray(ByRef Array As List(Of String), ByRef Arrays() As List(Of String), Optional ByRef ArrayB() As List(Of String) = Nothing) Implements IData.GetArray
     End Sub
-    Public Overridable Sub GetData(ByVal Array As List(Of String), ByVal Arrays() As List(Of String), Optional ByVal ByvalArrayB() As List(Of String) = Nothing)
+    Public Overridable Sub GetData(ByVal Array As List(Of String), ByVal Arrays() As List(Of String), Optional ByVal ByvalArrayB() As List(Of String) = Nothing) Implements IData.GetData
     End Sub
     Public Overridable Sub Input(ByRef Array As List(Of String), ByRef ArrayA() As List(Of String), Optional ByRef ArrayB() As List(Of String) = Nothing) Implements IData.Input
         ' Loading must come before GetArray, so that the tables are built from the values just

@@ -1,8 +1,16 @@
-Imports System.IO
+﻿Imports System.IO
 Imports Shape
 
 Public Class DataSec : Inherits DataMain
    Private _BeamH As Double
+   ''' <summary>截面说明、截面个数、截面数据、主截面与附加截面及其材料</summary>
+   Public Description As String
+   Public SecCount As Integer
+   Public SecData() As SectionData
+   Public MainSEC() As SectionData
+   Public AddSEC() As SectionData
+   Public MainMat As SystemData.Properties
+   Public AddMat As SystemData.Properties
    ''' <summary>
    ''' The beam size is handed to DataMain. Size is what SecFileIndex and the material lookups
    ''' read later.

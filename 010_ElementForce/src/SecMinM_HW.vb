@@ -89,13 +89,13 @@ Public Class SecMinM_HW
         End Get
     End Property
 
-    Public Overridable ReadOnly Property fpd_(ByVal Mat As Prestress) As Double
+    Public Overridable ReadOnly Property fpd_(ByVal Mat As SystemData.Prestress) As Double
         Get
             If Mat Is Nothing Then Return 0
             Return Mat.fpd_fp_
         End Get
     End Property
-    Public Overridable ReadOnly Property fpd(ByVal Mat As Prestress) As Double
+    Public Overridable ReadOnly Property fpd(ByVal Mat As SystemData.Prestress) As Double
         Get
             If Mat Is Nothing Then Return 0
             Return Mat.fpd_fp

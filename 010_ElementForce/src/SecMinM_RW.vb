@@ -41,7 +41,7 @@ Public Class SecMinM_RW : Inherits SecMinM_HW
             Return Mat.fs_
         End Get
     End Property
-    Public Overrides ReadOnly Property fpd_(ByVal Mat As Prestress) As Double
+    Public Overrides ReadOnly Property fpd_(ByVal Mat As SystemData.Prestress) As Double
         Get
             If Mat Is Nothing Then Return 0
             Return Mat.fpd_fp_
@@ -50,7 +50,7 @@ Public Class SecMinM_RW : Inherits SecMinM_HW
     ''' <summary>
     ''' Tendon tension strength is 0.9 × fpk; for example fpk 1860 gives 1674.
     ''' </summary>
-    Public Overrides ReadOnly Property fpd(ByVal Mat As Prestress) As Double
+    Public Overrides ReadOnly Property fpd(ByVal Mat As SystemData.Prestress) As Double
         Get
             If Mat Is Nothing Then Return 0
             Return 0.9 * Mat.fpk

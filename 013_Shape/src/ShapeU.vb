@@ -24,7 +24,7 @@ Public Class ShapeU
     ''' GetMidShapeU compares this with the requested level to find the bracketing pair, and
     ''' interpolate overwrites it with the requested level.
     ''' </summary>
-    Public Level As Double
+    Public Yi As Double
     ''' <summary>
     ''' Opening of the groove along the edge; the corner methods put the two side walls at XText
     ''' minus and plus half of it.
@@ -37,11 +37,11 @@ Public Class ShapeU
     Public Height As Double
     ''' <summary>
     ''' Inner corner sizes at the groove bottom. When both exceed 1e-7, each bottom corner becomes
-    ''' two points, cut back by InOffsetX along the bottom and by InOffsetY up the wall. Otherwise
-    ''' each corner is one point that carries |InOffsetY| as its radius.
+    ''' two points, cut back by InDX along the bottom and by InDY up the wall. Otherwise
+    ''' each corner is one point that carries |InDY| as its radius.
     ''' </summary>
-    Public InOffsetX As Double
-    Public InOffsetY As Double
+    Public InDX As Double
+    Public InDY As Double
     ''' <summary>
     ''' Outer corner sizes where the groove meets the face, handled the same way: a two-point cut
     ''' when both are nonzero, else one point with radius |OutDY|.
@@ -71,11 +71,11 @@ Public Class ShapeU
             ' The Double is stored as text here; the corner methods convert it back when they
             ' compute the wall positions.
             W(i).XText = Zi(i)
-            W(i).Level = U.Level
+            W(i).Yi = U.Yi
             W(i).Width = U.Width
             W(i).Height = U.Height
-            W(i).InOffsetX = U.InOffsetX
-            W(i).InOffsetY = U.InOffsetY
+            W(i).InDX = U.InDX
+            W(i).InDY = U.InDY
             W(i).OutDX = U.OutDX
             W(i).OutDY = U.OutDY
         Next
@@ -85,8 +85,8 @@ Public Class ShapeU
 
     ''' <summary>
     ''' Builds the copies for level Yk by blending the two stored profiles whose levels bracket it.
-    ''' The list is walked in order and the first adjacent pair with U(i).Level &gt;= Yk &gt;=
-    ''' U(i+1).Level wins, so the list must be ordered by falling level for the search to work.
+    ''' The list is walked in order and the first adjacent pair with U(i).Yi &gt;= Yk &gt;=
+    ''' U(i+1).Yi wins, so the list must be ordered by falling level for the search to work.
     ''' Returns Nothing for a null or empty list, for a single entry, and when Yk lies outside every
     ''' pair.
     ''' </summary>
@@ -98,12 +98,12 @@ Public Class ShapeU
         For i = 0 To U.Count - 2
             ' Both bounds are inclusive, so a Yk equal to a stored level matches. If that level is
             ' shared by two pairs, the earlier pair is used.
-            If Yk <= U(i).Level And Yk >= U(i + 1).Level Then
+            If Yk <= U(i).Yi And Yk >= U(i + 1).Yi Then
                 Uj = GetShapeU(U(i))
                 Ui = GetShapeU(U(i + 1))
 
                 ' The upper profile is passed as j and the lower as o, so the blend ratio runs
-                ' from 0 at U(i).Level to 1 at U(i+1).Level.
+                ' from 0 at U(i).Yi to 1 at U(i+1).Yi.
                 Return interpolate(Yk, Uj, Ui)
             End If
         Next i
@@ -114,7 +114,7 @@ Public Class ShapeU
     ''' <summary>
     ''' Blends two expanded profiles entry by entry at level i, pairing the x-th entry of j with the
     ''' x-th entry of o; o must have at least as many entries as j. The position and every size move
-    ''' linearly by the ratio r, and the result's Level is set to i. Example: j at level 100 with
+    ''' linearly by the ratio r, and the result's Yi is set to i. Example: j at level 100 with
     ''' width 10, o at level 0 with width 20, and i = 25 give r = (25 - 100) / (0 - 100) = 0.75 and
     ''' width 10 + 10 × 0.75 = 17.5.
     ''' </summary>
@@ -127,8 +127,8 @@ Public Class ShapeU
             ' When the two levels differ by no more than 1e-8, the division is skipped and r is 0,
             ' so the j entry is copied unchanged. Otherwise the 1e-20 added to the divisor is far
             ' below the gap and does not change r noticeably.
-            If Math.Abs(o(x).Level - j(x).Level) > 0.00000001 Then
-                r = (i - j(x).Level) / (o(x).Level - j(x).Level + 1.0E-20)
+            If Math.Abs(o(x).Yi - j(x).Yi) > 0.00000001 Then
+                r = (i - j(x).Yi) / (o(x).Yi - j(x).Yi + 1.0E-20)
             Else
                 r = 0
             End If
@@ -137,11 +137,11 @@ Public Class ShapeU
             ' The subtraction converts both position strings to Double. The + then adds
             ' numerically because one operand is a number, and the result is stored back as text.
             W(x).XText = j(x).XText + (o(x).XText - j(x).XText) * r
-            W(x).Level = i
+            W(x).Yi = i
             W(x).Width = j(x).Width + (o(x).Width - j(x).Width) * r
             W(x).Height = j(x).Height + (o(x).Height - j(x).Height) * r
-            W(x).InOffsetX = j(x).InOffsetX + (o(x).InOffsetX - j(x).InOffsetX) * r
-            W(x).InOffsetY = j(x).InOffsetY + (o(x).InOffsetY - j(x).InOffsetY) * r
+            W(x).InDX = j(x).InDX + (o(x).InDX - j(x).InDX) * r
+            W(x).InDY = j(x).InDY + (o(x).InDY - j(x).InDY) * r
             W(x).OutDX = j(x).OutDX + (o(x).OutDX - j(x).OutDX) * r
             W(x).OutDY = j(x).OutDY + (o(x).OutDY - j(x).OutDY) * r
         Next
@@ -200,12 +200,12 @@ Public Class ShapeU
 
             ' The bottom corners are cut only when both inner offsets exceed 1e-7. The four points
             ' run from the left wall across the bottom to the right wall.
-            If (Math.Abs(U(i).InOffsetX)) > 0.0000001 And (Math.Abs(U(i).InOffsetY)) > 0.0000001 Then
+            If (Math.Abs(U(i).InDX)) > 0.0000001 And (Math.Abs(U(i).InDY)) > 0.0000001 Then
 
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = U(i).XText - U(i).Width / 2
-                CnPt.Pt(1) = LateralLeftX + U(i).Height - Math.Abs(U(i).InOffsetY)
+                CnPt.Pt(1) = LateralLeftX + U(i).Height - Math.Abs(U(i).InDY)
 
                 CnPt.Pt(2) = Yi
                 CnPt.Radius = 0
@@ -213,7 +213,7 @@ Public Class ShapeU
 
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
-                CnPt.Pt(0) = U(i).XText - U(i).Width / 2 + Math.Abs(U(i).InOffsetX)
+                CnPt.Pt(0) = U(i).XText - U(i).Width / 2 + Math.Abs(U(i).InDX)
                 CnPt.Pt(1) = LateralLeftX + U(i).Height
 
                 CnPt.Pt(2) = Yi
@@ -222,7 +222,7 @@ Public Class ShapeU
 
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
-                CnPt.Pt(0) = U(i).XText + U(i).Width / 2 - Math.Abs(U(i).InOffsetX)
+                CnPt.Pt(0) = U(i).XText + U(i).Width / 2 - Math.Abs(U(i).InDX)
                 CnPt.Pt(1) = LateralLeftX + U(i).Height
 
                 CnPt.Pt(2) = Yi
@@ -232,17 +232,17 @@ Public Class ShapeU
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = U(i).XText + U(i).Width / 2
-                CnPt.Pt(1) = LateralLeftX + U(i).Height - Math.Abs(U(i).InOffsetY)
+                CnPt.Pt(1) = LateralLeftX + U(i).Height - Math.Abs(U(i).InDY)
 
                 CnPt.Pt(2) = Yi
                 CnPt.Radius = 0
                 W.Add(CnPt)
 
             Else
-                ' Otherwise each bottom corner is one point at full depth with |InOffsetY| as its
-                ' radius. An InOffsetX of zero with a nonzero InOffsetY therefore gives rounded
+                ' Otherwise each bottom corner is one point at full depth with |InDY| as its
+                ' radius. An InDX of zero with a nonzero InDY therefore gives rounded
                 ' bottom corners.
-                Dim r As Double = Math.Abs(U(i).InOffsetY)
+                Dim r As Double = Math.Abs(U(i).InDY)
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = U(i).XText - U(i).Width / 2
@@ -343,14 +343,14 @@ Public Class ShapeU
                 W.Add(CnPt)
             End If
 
-            If (Math.Abs(U(i).InOffsetX)) > 0.0000001 And (Math.Abs(U(i).InOffsetY)) > 0.0000001 Then
+            If (Math.Abs(U(i).InDX)) > 0.0000001 And (Math.Abs(U(i).InDY)) > 0.0000001 Then
 
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = U(i).XText - U(i).Width / 2
-                ' The bottom is at LateralRightX − Height, so adding |InOffsetY| moves the wall
+                ' The bottom is at LateralRightX − Height, so adding |InDY| moves the wall
                 ' point of an inner cut back toward the face.
-                CnPt.Pt(1) = LateralRightX - U(i).Height + Math.Abs(U(i).InOffsetY)
+                CnPt.Pt(1) = LateralRightX - U(i).Height + Math.Abs(U(i).InDY)
 
                 CnPt.Pt(2) = Yi
                 CnPt.Radius = 0
@@ -358,7 +358,7 @@ Public Class ShapeU
 
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
-                CnPt.Pt(0) = U(i).XText - U(i).Width / 2 + Math.Abs(U(i).InOffsetX)
+                CnPt.Pt(0) = U(i).XText - U(i).Width / 2 + Math.Abs(U(i).InDX)
                 CnPt.Pt(1) = LateralRightX - U(i).Height
 
                 CnPt.Pt(2) = Yi
@@ -367,7 +367,7 @@ Public Class ShapeU
 
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
-                CnPt.Pt(0) = U(i).XText + U(i).Width / 2 - Math.Abs(U(i).InOffsetX)
+                CnPt.Pt(0) = U(i).XText + U(i).Width / 2 - Math.Abs(U(i).InDX)
                 CnPt.Pt(1) = LateralRightX - U(i).Height
 
                 CnPt.Pt(2) = Yi
@@ -377,14 +377,14 @@ Public Class ShapeU
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = U(i).XText + U(i).Width / 2
-                CnPt.Pt(1) = LateralRightX - U(i).Height + Math.Abs(U(i).InOffsetY)
+                CnPt.Pt(1) = LateralRightX - U(i).Height + Math.Abs(U(i).InDY)
 
                 CnPt.Pt(2) = Yi
                 CnPt.Radius = 0
                 W.Add(CnPt)
 
             Else
-                Dim r As Double = Math.Abs(U(i).InOffsetY)
+                Dim r As Double = Math.Abs(U(i).InDY)
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = U(i).XText - U(i).Width / 2
@@ -483,11 +483,11 @@ Public Class ShapeU
                 W.Add(CnPt)
             End If
 
-            If (Math.Abs(U(i).InOffsetX)) > 0.0000001 And (Math.Abs(U(i).InOffsetY)) > 0.0000001 Then
+            If (Math.Abs(U(i).InDX)) > 0.0000001 And (Math.Abs(U(i).InDY)) > 0.0000001 Then
 
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
-                CnPt.Pt(0) = FrontLeftX + U(i).Height - Math.Abs(U(i).InOffsetY)
+                CnPt.Pt(0) = FrontLeftX + U(i).Height - Math.Abs(U(i).InDY)
                 CnPt.Pt(1) = U(i).XText - U(i).Width / 2
 
                 CnPt.Pt(2) = Yi
@@ -497,7 +497,7 @@ Public Class ShapeU
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = FrontLeftX + U(i).Height
-                CnPt.Pt(1) = U(i).XText - U(i).Width / 2 + Math.Abs(U(i).InOffsetX)
+                CnPt.Pt(1) = U(i).XText - U(i).Width / 2 + Math.Abs(U(i).InDX)
 
                 CnPt.Pt(2) = Yi
                 CnPt.Radius = 0
@@ -506,7 +506,7 @@ Public Class ShapeU
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = FrontLeftX + U(i).Height
-                CnPt.Pt(1) = U(i).XText + U(i).Width / 2 - Math.Abs(U(i).InOffsetX)
+                CnPt.Pt(1) = U(i).XText + U(i).Width / 2 - Math.Abs(U(i).InDX)
 
                 CnPt.Pt(2) = Yi
                 CnPt.Radius = 0
@@ -514,7 +514,7 @@ Public Class ShapeU
 
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
-                CnPt.Pt(0) = FrontLeftX + U(i).Height - Math.Abs(U(i).InOffsetY)
+                CnPt.Pt(0) = FrontLeftX + U(i).Height - Math.Abs(U(i).InDY)
                 CnPt.Pt(1) = U(i).XText + U(i).Width / 2
 
                 CnPt.Pt(2) = Yi
@@ -522,7 +522,7 @@ Public Class ShapeU
                 W.Add(CnPt)
 
             Else
-                Dim r As Double = Math.Abs(U(i).InOffsetY)
+                Dim r As Double = Math.Abs(U(i).InDY)
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = FrontLeftX + U(i).Height
@@ -618,11 +618,11 @@ Public Class ShapeU
                 W.Add(CnPt)
             End If
 
-            If (Math.Abs(U(i).InOffsetX)) > 0.0000001 And (Math.Abs(U(i).InOffsetY)) > 0.0000001 Then
+            If (Math.Abs(U(i).InDX)) > 0.0000001 And (Math.Abs(U(i).InDY)) > 0.0000001 Then
 
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
-                CnPt.Pt(0) = FrontRightX - U(i).Height + Math.Abs(U(i).InOffsetY)
+                CnPt.Pt(0) = FrontRightX - U(i).Height + Math.Abs(U(i).InDY)
                 CnPt.Pt(1) = U(i).XText - U(i).Width / 2
 
                 CnPt.Pt(2) = Yi
@@ -632,7 +632,7 @@ Public Class ShapeU
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = FrontRightX - U(i).Height
-                CnPt.Pt(1) = U(i).XText - U(i).Width / 2 + Math.Abs(U(i).InOffsetX)
+                CnPt.Pt(1) = U(i).XText - U(i).Width / 2 + Math.Abs(U(i).InDX)
 
                 CnPt.Pt(2) = Yi
                 CnPt.Radius = 0
@@ -641,7 +641,7 @@ Public Class ShapeU
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = FrontRightX - U(i).Height
-                CnPt.Pt(1) = U(i).XText + U(i).Width / 2 - Math.Abs(U(i).InOffsetX)
+                CnPt.Pt(1) = U(i).XText + U(i).Width / 2 - Math.Abs(U(i).InDX)
 
                 CnPt.Pt(2) = Yi
                 CnPt.Radius = 0
@@ -649,7 +649,7 @@ Public Class ShapeU
 
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
-                CnPt.Pt(0) = FrontRightX - U(i).Height + Math.Abs(U(i).InOffsetY)
+                CnPt.Pt(0) = FrontRightX - U(i).Height + Math.Abs(U(i).InDY)
                 CnPt.Pt(1) = U(i).XText + U(i).Width / 2
 
                 CnPt.Pt(2) = Yi
@@ -657,7 +657,7 @@ Public Class ShapeU
                 W.Add(CnPt)
 
             Else
-                Dim r As Double = Math.Abs(U(i).InOffsetY)
+                Dim r As Double = Math.Abs(U(i).InDY)
                 CnPt = New CornerPt
                 CnPt.Pt = New Double(2) {}
                 CnPt.Pt(0) = FrontRightX - U(i).Height

@@ -7,7 +7,7 @@ Public Class DataPile
 		' Builds MySys from the user's ID and loads it at once, because the cover properties below
 		' read MySys.SetBar.PierNetCover and need it filled before they are used.
 		Me.PierMain = PierMain
-		MySys = New Datas(PierMain.UserID)
+		MySys = New SystemData.Datas(PierMain.UserID)
 		MySys.GetData()
 	End Sub
 	'设定资料
@@ -52,7 +52,7 @@ Public Class DataPile
 
 	' 下列全部都是由上列变数 计算出的
 
-	Public MySys As Datas
+	Public MySys As SystemData.Datas
 	Public PierMain As PierMain
 
 	''' <summary>
@@ -186,7 +186,7 @@ Public Class DataPile
 		Else
 			L -= 0.1
 		End If
-		Dim a() As Double = Entity.GetSpread.GetSpreadSpace(0, L, HoopSpace, 0.5 * HoopSpace, 0.5 * HoopSpace)
+		Dim a() As Double = Entity.GetSpread.GetSpreadSpace(0, L, HoopSpace, 0.5 * HoopSpace, 0.5 * HoopSpace, 0, True, True)
 		Return UBound(a) + 1
 	End Function
 
@@ -251,7 +251,7 @@ Public Class DataPile
 		' Reads SetBar fresh instead of using MySys.SetBar.
 		Dim SysBar As New SystemData.SetBar(PierMain.UserID)
 		SysBar.Input()
-		If SysBar.IndexStyle = BarIndexStyle.ABC Then
+		If SysBar.IndexStyle = BarIndexStyle.N字头 Then
 			MainBarIndex = "A"
 			SecondBarIndex = "B"
 			HoopBarIndex = "C"

@@ -218,14 +218,14 @@ Loca1:
     End Function
 
     '左侧求点
-    Public Function GetLeftPoint(ByVal MileX As Double, ByVal Distance As Double, ByRef BasePt() As Double) As Double()
+    Public Function GetLeftPoint(ByVal MileX As Double, ByVal Distance As Double, Optional ByRef BasePt() As Double = Nothing) As Double()
         ' The sign of Distance is ignored here: both 3 and -3 become -3, and GetRightPoint
         ' likewise always passes +3.
         Return GetSidePoint(MileX, -Abs(Distance), BasePt)
     End Function
 
     '右侧求点
-    Public Function GetRightPoint(ByVal MileX As Double, ByVal Distance As Double, ByRef BasePt() As Double) As Double()
+    Public Function GetRightPoint(ByVal MileX As Double, ByVal Distance As Double, Optional ByRef BasePt() As Double = Nothing) As Double()
         Return GetSidePoint(MileX, Abs(Distance), BasePt)
     End Function
 
@@ -290,7 +290,7 @@ Loca1:
         Line = Line.Extend(100, 100)
         Line.Pt2 = I1.Clone
         If OffD.LineType = CurveTypeID.Curve Then
-            Dim K0 As Double = System.Convert.ToDouble(GetCrossLine(Mile).K)
+            Dim K0 As Double = System.Convert.ToDouble(GetCrossLine(Mile).Slope)
             ' K1 is perpendicular to the cross-line slope K0; the 1.0E-20 avoids division by zero
             ' when K0 is 0.
             Dim K1 As Double = -1 / (K0 + 1.0E-20)

@@ -5,6 +5,14 @@ Imports System.IO
 ''' these fields directly, so they stay at zero unless Input or the caller fills them.
 ''' </summary>
 Public Class ModelColumn
+    ''' <summary>
+    ''' Guard of the column file and geometry: on while data IO is on (DataIOModeIO).
+    ''' </summary>
+    Private Shared ReadOnly Property SystemData As Boolean
+        Get
+            Return DataIOModeIO
+        End Get
+    End Property
     Public UserID As String
     Public FileID As String
     Public Type As PierType  '墩类型
@@ -72,7 +80,7 @@ Public Class ModelColumn
     ''' value shifts.
     ''' </summary>
     Public Sub Input()
-        If Not Entity.SystemData Then Exit Sub
+        If Not SystemData Then Exit Sub
         ' From here on, any runtime error skips to the next statement. A short or damaged file
         ' therefore leaves the remaining fields at their earlier values instead of raising.
         On Error Resume Next

@@ -17,6 +17,10 @@ Public Class RouteMain
     Public FileDir As String    '文件目录
     Public FileID As String     '文件名称
     Public RailWay As Boolean   '铁路
+    ''' <summary>
+    ''' Route kept in a database instead of the binary route file (Datas.Write then writes nothing); off.
+    ''' </summary>
+    Public DBFormat As Boolean
 
     '****************************************************************************************************************************************
     Public Sub New(ByVal UserID As String, ByVal FileDir As String, ByVal FileID As String, ByVal RailWay As Boolean)

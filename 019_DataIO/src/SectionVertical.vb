@@ -224,7 +224,7 @@ Public Class PreSite
                 ' The group handed to PreShape holds copies, so PreShape never holds Site's own
                 ' objects.
                 PreShape.vSite = GetVSite(FileID(i))
-                ArrayA = PreShape.GetVSite(PreShape.vSite)
+                ArrayA = PreShape.GetVSiteArray(PreShape.vSite)
                 PreShape.WriteVSite(ArrayA)
             Next
         End If

@@ -38,7 +38,7 @@ Public Class ModelWeb
     ''' </summary>
     Public Overrides ReadOnly Property FileName As String
         Get
-            Return GetModelPath(UserID, RailWay) & "&" & DataID & "Web.del"
+            Return BeamMain.GetModelPath(UserID, RailWay) & "&" & DataID & "Web.del"
         End Get
     End Property
 #End Region

@@ -19,3 +19,11 @@ Public Class AppName
         Return False
     End Function
 End Class
+
+''' <summary>
+''' Names used when sending data to the data centre: datacenterUpFile is the file name under which
+''' the packed beam folder (Pack.xy) is stored there.
+''' </summary>
+Public Class FormDns
+    Public Const datacenterUpFile As String = "Pack.xy"
+End Class
