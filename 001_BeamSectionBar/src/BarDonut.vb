@@ -43,7 +43,7 @@ Public Class BarDonut
       TopDeckTop.GetArmSidePt()
       ' The spacing object is built only from the computed BasePt. GetBasePt and the point getters
       ' on the line above must therefore run before it is constructed.
-      TopDeckTopSpace = New XSpaceTopDeckTop(TopDeckTop.BasePt, MySys)
+      TopDeckTopSpace = New XSpaceTopDeckTop(TopDeckTop, MySys)
       TopDeckTopSpace.GetSpaces()
       TopDeckTopSpace.GetDonut()
 
@@ -51,14 +51,14 @@ Public Class BarDonut
       Dim LowDeckLow As New BasePtLowDeckLow(宽, 柱筋, 正面, 外包柱框, 箍筋内框)
       LowDeckLow.GetBasePt()
       LowDeckLow.GetInHoopPt()
-      LowDeckLowSpace = New XSpaceLowDeckLow(LowDeckLow.BasePt, MySys)
+      LowDeckLowSpace = New XSpaceLowDeckLow(LowDeckLow, MySys)
       LowDeckLowSpace.GetSpaces()
       LowDeckLowSpace.GetDonut()
 
       Dim LowDeckTop As New BasePtLowDeckTop(宽, 柱筋, 正面, 外包柱框, 箍筋内框)
       LowDeckTop.GetBasePt()
       LowDeckTop.GetCharmferPt()
-      LowDeckTopSpace = New XSpaceLowDeckTop(LowDeckTop.BasePt, MySys)
+      LowDeckTopSpace = New XSpaceLowDeckTop(LowDeckTop, MySys)
       LowDeckTopSpace.GetSpaces()
       ' The bars of this group are placed using the DimXi of the bottom layer, so LowDeckLowSpace
       ' must already be filled.
@@ -68,7 +68,7 @@ Public Class BarDonut
       TopDeckLow.GetBasePt()
       TopDeckLow.GetCharmferPt()
       TopDeckLow.GetArmSidePt()
-      TopDeckLowSpace = New XSpaceTopDeckLow(TopDeckLow.BasePt, MySys)
+      TopDeckLowSpace = New XSpaceTopDeckLow(TopDeckLow, MySys)
       TopDeckLowSpace.GetSpaces()
       ' The haunch-arm group is placed using the DimXi of the top layer, so TopDeckTopSpace must
       ' already be filled.
@@ -79,7 +79,7 @@ Public Class BarDonut
 
       ' The web points come from the base points of the three groups built above. WebDonuts
       ' therefore depends on every earlier step.
-      WebDonuts.GetWebPt(TopDeckLow.BasePt, LowDeckTop.BasePt, LowDeckLow.BasePt)
+      WebDonuts.GetWebPt(TopDeckLow, LowDeckTop, LowDeckLow)
       WebDonuts.GetSpaces()
 
       WebDonuts.GetDonut(柱筋.BarSet.XBarAlign)

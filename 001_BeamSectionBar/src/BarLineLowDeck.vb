@@ -16,12 +16,27 @@ Public Class BarLineLowDeck
     ''' decides which web bounds the first and the last box.
     ''' </summary>
     Friend BoxNum As Integer
-    Friend Data As BeamData.Datas
+    Friend Datas As BeamData.Datas
     ''' <summary>
     ''' Passed to GetSectionBar and GetOutWebSlope, so it selects which section face the bars
     ''' and the web slopes are taken for.
     ''' </summary>
-    Friend FaceStyle As Double
+    Friend ChamferID As Double
+
+    ''' <summary>
+    ''' Builds the section at station Xk: its outline and inner outline, and the bar data of Edge.
+    ''' </summary>
+    Public Sub New(ByVal Bars As Bar.Bars, ByVal Edge As BeamData.PlaneSide, ByVal Xk As Double)
+        Me.Bars = Bars
+        Me.Datas = Edge.Datas
+        Me.ChamferID = Xk
+        Me.OutSec = BeamData.OutSec.GetMidOutSecData(Xk, Edge)
+        Me.OutLine = New BeamData.OutLine(Me.OutSec, Datas.vSection.GetBeamHeight(Xk))
+        Me.OutLine.GetOutPLine()
+        Me.InLine = New BeamData.InLine(Me.OutLine, Edge, Xk)
+        Me.InLine.GetInPLines()
+        Me.BoxNum = Me.InLine.BoxNum
+    End Sub
 
     '输出条件----------------------------------------------------------------------
     '底部筋:
@@ -46,20 +61,20 @@ Public Class BarLineLowDeck
     Public RightChrmferBar() As Bar.BarLine
     ''' <summary>
     ''' The order is ZBar0, then ZBar1, then the chamfer bars of every box. Each bar's data
-    ''' comes from GetSectionBar for the same FaceStyle and the same Data.SizeData.SumL.
+    ''' comes from GetSectionBar for the same FaceStyle and the same Datas.SizeData.SumL.
     ''' </summary>
     Public Overridable Sub GetZBar(ByVal HookStyle As SystemData.HookStyle)
         Dim Bar As Bar.Data
-        Bar = Method.GetSectionBar(Bars.Zbar.LowLowZBar, FaceStyle, Data.SizeData.SumL)
+        Bar = Method.GetSectionBar(Bars.Zbar.LowLowZBar, ChamferID, Datas.SizeData.SumL)
         ZBar0 = LowLowZBarLine(Bar)
 
-        Bar = Method.GetSectionBar(Bars.Zbar.LowTopZBar, FaceStyle, Data.SizeData.SumL)
+        Bar = Method.GetSectionBar(Bars.Zbar.LowTopZBar, ChamferID, Datas.SizeData.SumL)
         ZBar1 = LowTopZBarLine(Bar)
 
         Call GetImpostLeftCharmferBar()
     End Sub
     Public Overridable Function GetCharmferBar() As Bar.Data
-        Return Method.GetSectionBar(Bars.Zbar.LowInChamferZBar, FaceStyle, Data.SizeData.SumL)
+        Return Method.GetSectionBar(Bars.Zbar.LowInChamferZBar, ChamferID, Datas.SizeData.SumL)
     End Function
     ''' <summary>
     ''' When this debug switch is on, it leaves without rebuilding, so both arrays keep their
@@ -174,7 +189,7 @@ Public Class BarLineLowDeck
             Pt.Pt = RightLine.Pt2.Clone
             BaseLine.Pts.Add(Pt)
         Next
-        Dim Slope() As Double = BeamData.OutSec.GetOutWebSlope(FaceStyle, Data.OutSec)
+        Dim Slope() As Double = BeamData.OutSec.GetOutWebSlope(ChamferID, Datas.OutSec)
         ' A web slope with an absolute value above 0.01 gets a 45-degree hook at that end. A
         ' slope of 0.005 leaves the hook angle the bar data already had. This must be set
         ' before GetDetail reads the bar.
@@ -204,7 +219,7 @@ Public Class BarLineLowDeck
         BaseLine = Entity.GetTrim.TrimRight(BaseLine, TopLine1)
 
         ' Both hooks of this bar are set to point down.
-        Dim BarLine As Bar.BarLine = GetDetail(Bar, BaseLine, True, True, Data.MySys.ScaleK)
+        Dim BarLine As Bar.BarLine = GetDetail(Bar, BaseLine, True, True, Datas.MySys.ScaleK)
 
         Return BarLine
     End Function
@@ -212,7 +227,7 @@ Public Class BarLineLowDeck
         If Bar Is Nothing Then Return Nothing
         ' The average bottom deck thickness drives the curve shape that SpecialZbarLine builds
         ' for this bar.
-        Dim AvThickness As Double = DataIO.DataLowDeck.GetAverageBottomDeckThickness(Data.LowDeck.Datas)
+        Dim AvThickness As Double = DataIO.DataLowDeck.GetAverageBottomDeckThickness(Datas.LowDeck.Datas)
 
         Dim C As Shape.Curve = SpecialZbarLine.LowLowZBarLine(
                 Bar, OutLine, AvThickness)
@@ -222,7 +237,7 @@ Public Class BarLineLowDeck
         ' Unlike ZBar1, this bar has both hooks up, and its hook angles are not adjusted for
         ' the web slope.
         Dim BarLine As Bar.BarLine = GetDetail(Bar, BaseLine, False,
-                           False, Data.MySys.ScaleK)
+                           False, Datas.MySys.ScaleK)
         Return BarLine
     End Function
     ''' <summary>
@@ -272,7 +287,7 @@ Public Class BarLineLowDeck
 
         '创建配筋线
         Dim BarLine As Bar.BarLine = GetDetail(Bar, BaseLine,
-                        LeftCharmferHookDown, LeftCharmferHookDown, Data.MySys.ScaleK)
+                        LeftCharmferHookDown, LeftCharmferHookDown, Datas.MySys.ScaleK)
         Return BarLine
     End Function
 
@@ -305,7 +320,7 @@ Public Class BarLineLowDeck
 
         '创建配筋线
         Dim BarLine As Bar.BarLine = GetDetail(Bar, BaseLine,
-                        RightCharmferHookDown, RightCharmferHookDown, Data.MySys.ScaleK)
+                        RightCharmferHookDown, RightCharmferHookDown, Datas.MySys.ScaleK)
         Return BarLine
     End Function
 

@@ -87,7 +87,7 @@ Public Class DonutWeb
         ReDim MidWebPt(WebNum)
         For i = 0 To WebNum
             MidWebPt(i) = New BasePtWeb(i)
-            MidWebPt(i).GetBasePt(TopDeckLowWebBasePt.BasePt, LowDeckTopWebBasePt.BasePt, LowDeckLowWebBasePt.BasePt)
+            MidWebPt(i).GetBasePt(TopDeckLowWebBasePt, LowDeckTopWebBasePt, LowDeckLowWebBasePt)
         Next i
     End Sub
     ''' <summary>

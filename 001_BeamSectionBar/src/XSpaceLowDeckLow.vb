@@ -1,7 +1,7 @@
 Imports Bar
 
 Public Class XSpaceLowDeckLow
-    Public BasePt As BeamSectionBar.BasePt
+    Public BasePt As BasePt
     ''' <summary>
     ''' The "0" lists hold the spread data built by GetSpreadData before combining; the lists
     ''' without the suffix are filled only by GetDonut, so GetSpaces must run first.
@@ -25,7 +25,7 @@ Public Class XSpaceLowDeckLow
     ''' so calling it changes that setting for all other users of the same system data.
     ''' </summary>
     Friend MySys As SystemData.Datas
-    Public Sub New(ByVal BasePt As BeamSectionBar.BasePt, MySys As SystemData.Datas)
+    Public Sub New(ByVal BasePt As BasePt, MySys As SystemData.Datas)
         Me.MySys = MySys
         Me.BasePt = BasePt
         Me.Bars = BasePt.Bars
@@ -148,7 +148,7 @@ Public Class XSpaceLowDeckLow
             DeckInWebXBar0 = Data.GetSectionBars(BasePt.Edge.Datas, Bars.XBar.LowLowInWebXBar, BasePt.X0)
         End Get
     End Property
-    Friend Function GetInWebSpace(ByVal MyBasePt As BeamSectionBar.BasePt) As BarSpace()
+    Friend Function GetInWebSpace(ByVal MyBasePt As BasePt) As BarSpace()
         Dim Ls0 As Double
         Dim Ls As Double
         Dim Ds As Double()
@@ -196,7 +196,7 @@ Public Class XSpaceLowDeckLow
     ''' <summary>
     ''' 获取箱内下排分布筋的K分布
     ''' </summary>
-    Friend Function GetInBoxSpace(ByVal MyBasePt As BeamSectionBar.BasePt) As BarSpace()
+    Friend Function GetInBoxSpace(ByVal MyBasePt As BasePt) As BarSpace()
         Dim MyXBars As Data() = DeckXBar0
         GetInBoxSpace = New BarSpace(100) {}
         Dim A As Double, B As Double

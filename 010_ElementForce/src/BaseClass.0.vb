@@ -1,4 +1,4 @@
-'梁上单元数据组
+﻿'梁上单元数据组
 Public Class LoadGroup
     '组号
     Public GroupNum As Integer
@@ -584,7 +584,7 @@ Public Class SpVehicle
     Public Overrides Sub GetLiveLoad()
         If LoadType = LoadTypeID.无 Then Load = Nothing : Exit Sub
         Load = Nothing
-        If IsRoadWay = False Then
+        If bRail = False Then
             Select Case LoadType
                 Case LoadTypeID.自定义公路特载1, LoadTypeID.自定义公路特载2
                     Load = New LiveLoad
@@ -622,7 +622,7 @@ Public Class SpVehicle
                     Load.ImpactK = Me.ImpactK
                     Load.TransverseFx = Me.TransverseFx
                     ' ForceID is 6 when IsRoadWay is True and 7 otherwise.
-                    If IsRoadWay = True Then
+                    If bRail = True Then
                         Load.ForceID = 6
                     Else
                         Load.ForceID = 7

@@ -1,4 +1,4 @@
-Imports DataIO
+﻿Imports DataIO
 Imports Maths
 
 ''' <summary>
@@ -44,7 +44,7 @@ Public Class Crowd
 
     Public Overridable ReadOnly Property Type As LoadTypeID
         Get
-            Return ForceAll.LoadTypeID.人行道人群
+            Return LoadTypeID.人行道人群
         End Get
     End Property
 
@@ -131,7 +131,7 @@ Public Class CrowdFull
     End Property
     Public Overrides ReadOnly Property Type As LoadTypeID
         Get
-            Return ForceAll.LoadTypeID.满人人群
+            Return LoadTypeID.满人人群
         End Get
     End Property
 

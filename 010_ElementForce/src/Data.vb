@@ -147,7 +147,7 @@ Public Structure SecPreV
     Public Xi, Xj As Double     '端点在梁端截面钢筋数
     Public Z_Count As Integer   '与主桁面平行方向的长度内排列的预应力管数目
     Public X_Space As Double    '管道间距
-    Public Mat As vPreStress
+    Public Mat As SystemData.vPreStress
 End Structure
 #End Region
 #Region "单元刚度、内力"

@@ -1,4 +1,4 @@
-Public Class 单元特性
+﻿Public Class 单元特性
     Private strTag As String
     ''' <summary>
     ''' Beam side data passed with the loaded elements to PreBind.GetPreBinds to build EleSecData.
@@ -14,6 +14,7 @@ Public Class 单元特性
     ''' only when it holds at least one entry.
     ''' </summary>
     Private EleSecData As List(Of PreBind)
+    Private giElement As DataElement
     ''' <summary>
     ''' Backing store for MenuID; it starts as the first MenuIndex member, 纵向钢筋, so the first
     ''' element loaded shows the longitudinal rebar table.

@@ -11,7 +11,7 @@ Public Class DataSupport
     Private mEnabled As Boolean
 
     Private mPt() As Double
-    Private Datas As List(Of SupportData)   '桩柱支承信息
+    Public Datas As List(Of SupportData)   '桩柱支承信息
 
     ''' <summary>
     ''' StageID becomes DataID, which selects the file name in DataIndex.

@@ -1,7 +1,13 @@
-Imports System.IO
+﻿Imports System.IO
 
 Public Class DataWidth
     Inherits DataMain
+    ''' <summary>宽度总值、分段数、顶板(t)与底板(d)的中、左、右有效宽度</summary>
+    Public SumWidth As Double
+    Public ID As Integer
+    Public Count As Integer
+    Public tB0() As Double, tBmL() As Double, tBmR() As Double
+    Public dB0() As Double, dBmL() As Double, dBmR() As Double
     ''' <summary>
     ''' Stores Size through the base constructor; SecFileIndex and GetKB read the beam's identity
     ''' and geometry from it.

@@ -1,4 +1,4 @@
-Imports BeamData
+﻿Imports BeamData
 Imports Entity
 Imports ModelData
 Imports SystemData
@@ -39,6 +39,9 @@ Partial Public Class EleSec
     Public OutPts As Curve()
     Public InPts As Curve()
     Public OutPt As Curve
+    ''' <summary>截面形状数据与有效宽度数据</summary>
+    Public SecData As DataSec
+    Public WidethData As DataWidth
     ''' <summary>
     ''' The constructor only stores the keys and the rail flag. Nothing is read until GetSection
     ''' runs.

@@ -1,4 +1,4 @@
-Imports DataIO
+﻿Imports DataIO
 Imports BeamData
 Imports System.IO
 Imports Entity
@@ -12,6 +12,9 @@ Imports SystemData
 ''' <remarks></remarks>
 Public Class HoopBar
     Inherits DataMain
+    ''' <summary>箍筋组数与箍筋组</summary>
+    Public DataNum As Integer
+    Public Hoops As List(Of SecHoop)
     ''' <summary>
     ''' The beam size goes to DataMain, and the file path and position lookups below read it
     ''' back through Size.
@@ -390,6 +393,9 @@ End Class
 ''' <remarks></remarks>
 Public Class DataSecXBar
     Inherits DataMain
+    ''' <summary>断面钢筋根数与钢筋</summary>
+    Public BarCount As Integer
+    Public BarData As List(Of SecXBar)
     Public Sub New(ByVal Size As BeamSize)
         MyBase.New(Size)
     End Sub

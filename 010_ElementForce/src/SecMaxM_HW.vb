@@ -1,4 +1,4 @@
-Imports System.Math
+﻿Imports System.Math
 Imports Entity.Element2D
 Imports SystemData.Reinforce
 Imports SystemData.Prestress
@@ -14,16 +14,16 @@ Public Class SecMaxM_HW : Inherits SecMinM_HW
     Overridable Function GetMaxM(ByRef Yc As Double, ByRef H0 As Double) As Double
         '获取受压区高度
         Dim N, Ma, Mb, Mc, Mpj, Fap, Faz, Fbp, Fcp, Fcz, M0 As Double
-        Fstate = New GetSite(AddressOf AtLow)
-        Ystate = New GetSite(AddressOf AtTop)
+        _GetTopSite = New GetSite(AddressOf AtLow)
+        _GetLowSite = New GetSite(AddressOf AtTop)
         '获取本身力，然后计算偏心力的弯矩
         Dim X_H0 As Double = 0 : H0 = 0
-        GetLowCompressX_H0(SecBinds, Bars, X_H0, H0)
+        GetLowCompressX_H0(_SecBind, _SecBar, X_H0, H0)
 
         ' X_H0 is measured from BottomY; Yc passes it on as -(H - X_H0), the level at which
         ' GetForceBasic is evaluated.
         Yc = -(H - X_H0)
-        GetForceBasic(Fstate, Ystate, Yc, N, Faz, Fap, Ma, Fbp, Mb, Fcp, Mc, Fcz, Mpj)
+        GetSectionForce(_GetTopSite, _GetLowSite, Yc, N, Faz, Fap, Ma, Fbp, Mb, Fcp, Mc, Fcz, Mpj)
         M0 = Ma + Mb + Mc + Mpj + Faz
         Dim Ap, Bp, Cp, BigM As Double
         If Abs(N) > 10 ^ -5 Then
@@ -44,8 +44,8 @@ Public Class SecMaxM_HW : Inherits SecMinM_HW
     '获取低应力一侧受拉区域高度，最小抗压区对应的数值，还有换算高度
     Sub GetLowCompressX_H0(ByVal SecBinds As List(Of SecBind), ByVal Bar As List(Of SecXBar), ByRef X As Double, ByRef H0 As Double)
         Dim SJ, X1 As Double
-        Fstate = New GetSite(AddressOf AtLow)
-        Ystate = New GetSite(AddressOf AtTop)
+        _GetTopSite = New GetSite(AddressOf AtLow)
+        _GetLowSite = New GetSite(AddressOf AtTop)
         Dim DeltX, MM As Double
         Dim Ma, Mb, Mc As Double
 
@@ -55,13 +55,13 @@ Public Class SecMaxM_HW : Inherits SecMinM_HW
         Dim Mpj As Double
         Jk = 0
         Do
-            GetForceBasic(Fstate, Ystate, X1, DeltN, Faz, Fap, Ma, Fbp, Mb, Fcp, Mc, Fcz, Mpj)
+            GetSectionForce(_GetTopSite, _GetLowSite, X1, DeltN, Faz, Fap, Ma, Fbp, Mb, Fcp, Mc, Fcz, Mpj)
             ' If the tension-side forces fall short, Fcz is dropped first, and Fcp is dropped only
             ' if they still fall short.
             If Fap + Fbp < Fcp + Fcz Then Fcz = 0
             If Fap + Fbp < Fcp + Fcz Then Fcp = 0
             DeltX = Fap + Fbp - (Fcp + Fcz + DeltN)
-            SJ = GetWebWidth(Sec, X1)
+            SJ = GetWebWidth(_EpsSec, X1)
             ' The step is the imbalance divided by web width, fcd and 2000, so 600/0.3/20/2000 =
             ' 0.05; the level is clamped to the section, and the loop stops at |DeltX| < 1 or
             ' after 101 passes.
@@ -116,6 +116,6 @@ Public Class SecMaxM_HW : Inherits SecMinM_HW
                 Traps.Add(HTz)
             End If
         Next
-        GetForce(Traps, Fc, Mc)
+        SumTrapezoidForce(Traps, Fc, Mc)
     End Sub
 End Class

@@ -1,4 +1,4 @@
-Imports System.Math
+﻿Imports System.Math
 Imports Entity.Element2D
 Imports SystemData
 
@@ -19,7 +19,7 @@ Public Class SecMaxM_RW : Inherits SecMinM_HW
         Get
             ' Because fcd is overridden, fck_fc also scales the balance step in
             ' GetLowCompressX_H0.
-            Return Sec.MainMat.fck_fc
+            Return _EpsSec.MainMat.fck_fc
         End Get
     End Property
     Default Public Overrides Overloads ReadOnly Property fsd(ByVal Mat As Reinforce) As Double
@@ -51,15 +51,15 @@ Public Class SecMaxM_RW : Inherits SecMinM_HW
     Overridable Function GetMaxM(ByRef Yc As Double, ByRef H0 As Double) As Double
         '获取受压区高度
         Dim N, Ma, Mb, Mc, Mpj, Fap, Faz, Fbp, Fcp, Fcz, M0 As Double
-        Fstate = New GetSite(AddressOf AtLow)
-        Ystate = New GetSite(AddressOf AtTop)
+        _GetTopSite = New GetSite(AddressOf AtLow)
+        _GetLowSite = New GetSite(AddressOf AtTop)
         '获取本身力，然后计算偏心力的弯矩
         Dim X_H0 As Double = 0 : H0 = 0
-        GetLowCompressX_H0(SecBinds, Bars, X_H0, H0)
+        GetLowCompressX_H0(_SecBind, _SecBar, X_H0, H0)
         ' The sequence matches the highway class, but here H0 comes from tendons alone, so bars no
         ' longer shift the H0 line.
         Yc = -(H - X_H0)
-        GetForceBasic(Fstate, Ystate, Yc, N, Faz, Fap, Ma, Fbp, Mb, Fcp, Mc, Fcz, Mpj)
+        GetSectionForce(_GetTopSite, _GetLowSite, Yc, N, Faz, Fap, Ma, Fbp, Mb, Fcp, Mc, Fcz, Mpj)
         M0 = Ma + Mb + Mc + Mpj + Faz
         Dim Ap, Bp, Cp, BigM As Double
         If Abs(N) > 10 ^ -5 Then
@@ -78,8 +78,8 @@ Public Class SecMaxM_RW : Inherits SecMinM_HW
     '获取低应力一侧受拉区域高度，最小抗压区对应的数值，还有换算高度
     Sub GetLowCompressX_H0(ByVal SecBinds As List(Of SecBind), ByVal Bar As List(Of SecXBar), ByRef X As Double, ByRef H0 As Double)
         Dim SJ, X1 As Double
-        Fstate = New GetSite(AddressOf AtLow)
-        Ystate = New GetSite(AddressOf AtTop)
+        _GetTopSite = New GetSite(AddressOf AtLow)
+        _GetLowSite = New GetSite(AddressOf AtTop)
         Dim DeltX, MM As Double
         Dim Ma, Mb, Mc As Double
 
@@ -89,11 +89,11 @@ Public Class SecMaxM_RW : Inherits SecMinM_HW
         Dim Mpj As Double
         Jk = 0
         Do
-            GetForceBasic(Fstate, Ystate, X1, DeltN, Faz, Fap, Ma, Fbp, Mb, Fcp, Mc, Fcz, Mpj)
+            GetSectionForce(_GetTopSite, _GetLowSite, X1, DeltN, Faz, Fap, Ma, Fbp, Mb, Fcp, Mc, Fcz, Mpj)
             If Fap + Fbp < Fcp + Fcz Then Fcz = 0
             If Fap + Fbp < Fcp + Fcz Then Fcp = 0
             DeltX = Fap + Fbp - (Fcp + Fcz + DeltN)
-            SJ = GetWebWidth(Sec, X1)
+            SJ = GetWebWidth(_EpsSec, X1)
             ' An imbalance of 800 with web width 0.4 and fcd 25 moves the level by 800/0.4/25/2000
             ' = 0.04.
             MM = DeltX / SJ / fcd / 2000
@@ -139,7 +139,7 @@ Public Class SecMaxM_RW : Inherits SecMinM_HW
                 Traps.Add(HTz)
             End If
         Next
-        GetForce(Traps, Fc, Mc)
+        SumTrapezoidForce(Traps, Fc, Mc)
     End Sub
 
     ''' <summary>

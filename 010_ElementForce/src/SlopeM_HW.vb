@@ -1,4 +1,4 @@
-Partial Public Class SlopeM_HW
+﻿Partial Public Class SlopeM_HW
     ''' <summary>
     ''' Computes the ultimate bending resistance of an inclined section and the shear resistance
     ''' along a section line for one beam section. GetSlopeM stores the section in mSec and picks a
@@ -11,6 +11,8 @@ Partial Public Class SlopeM_HW
     Friend mBeamSize As DataIO.BeamSize
     Friend mSection As BeamData.vSection
     Friend mStageBinds As List(Of PreBind)
+    Private mFVYqbm1Mo As HoopBar
+    Private GMgYRagMVI As vPreStress
 
     ''' <summary>
     ''' Only stores the section, the staged tendon layouts, the hoop data and the vertical prestress
@@ -210,7 +212,7 @@ Partial Public Class SlopeM_HW
         Dim H0 As Double
         Dim SecMin As SecMinM_RW
         SecMin = New SecMinM_RW(Sec)
-        SecMin.fXFYbbX5Xo = Sec
+        SecMin._EpsSec = Sec
         SecMin.GetTopCompressX_H0(SecBinds, Bar, SlopeIgnore, H0) 'solve
         ' Depth taken straight from the solved value and forced negative: SlopeIgnore 400 gives X
         ' = -400.

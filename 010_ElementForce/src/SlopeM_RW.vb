@@ -1,4 +1,4 @@
-Imports BeamData
+﻿Imports BeamData
 Imports Entity
 
 Partial Public Class SlopeM_RW
@@ -16,6 +16,8 @@ Partial Public Class SlopeM_RW
 
     Friend mSection As vSection
     Friend mStageBinds As List(Of PreBind)
+    Private XyxYdyNclD As HoopBar
+    Private OrWYSy1kQq As vPreStress
 
     ''' <summary>
     ''' X and H0 are handed to the compression-depth routines and read right after, for the slope
@@ -193,7 +195,7 @@ Out:
         Dim SlopeSecSite As SlopeSecSite = StrengthQ_HW.GetSlopeSecSite(SecSite, mSection.Size, SecX)
 
         Dim SecStrengthM As New SecMinM_RW(mSec)
-        SecStrengthM.fXFYbbX5Xo = mSec
+        SecStrengthM._EpsSec = mSec
         SecStrengthM.GetTopCompressX_H0(SecBinds, Bar, X, H0)
 
         Dim SlopeSlope As Double = Math.Abs(Md / (Vd * H0))

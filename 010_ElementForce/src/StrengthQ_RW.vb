@@ -165,7 +165,7 @@ Public Class StrengthQ_RW
         ' _EleSec, so GetStrengthQ must already have set it.
         If Compress = CompressSite.AtTop Then
             Dim SecMax As New SecMinM_RW(Sec)
-            SecMax._EleSec = Me._EleSec
+            SecMax._EpsSec = Me._EleSec
             SecMax.GetTopCompressX_H0(Sec.SecBind, Sec.SecBar, X, H0)
 
         Else

@@ -1,5 +1,10 @@
-Public Class vPreStress
+﻿Public Class vPreStress
     Inherits DataMain
+    ''' <summary>材料编号、组数、材料、竖向预应力组</summary>
+    Public MatID As String
+    Public DataNum As Integer
+    Public Mat As SystemData.vPreStress
+    Public vPREs As List(Of SecPreV)
     Sub New(ByVal Size As DataIO.BeamSize)
         MyBase.New(Size)
     End Sub

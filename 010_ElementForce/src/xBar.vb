@@ -1,4 +1,4 @@
-Imports DataIO
+﻿Imports DataIO
 Imports BeamData
 Imports BeamSectionBar
 Imports Entity
@@ -12,6 +12,9 @@ Imports DataIO.xSectionShape
 ''' </remarks>
 Public Class xBar
     Inherits DataMain
+    ''' <summary>钢筋组数与直钢筋</summary>
+    Public DataNum As Integer
+    Public Bars As List(Of xBarData)
 
 #Region "属性"
 

@@ -31,6 +31,17 @@ Public Class GridLine
     Public HoleLines() As Pline
 
     ''' <summary>
+    ''' Builds the inner outlines and the holes of the grid in the boxes of InSec.
+    ''' </summary>
+    Public Sub New(ByVal InSec As InLine, ByVal Grid As DataIO.DataGrid)
+        GP = InSec
+        Me.Grid = Grid
+        Webpaths = InSec.InPLines
+        MakeChamferLines()
+        MakeHoleLines()
+    End Sub
+
+    ''' <summary>
     ''' For each box, offsets its outer lines inward, lets the two SetChamfer routines trim or
     ''' collapse the offset chamfers against the mid lines and webs, then walks the trimmed lines
     ''' into a closed outline and adds the joining corner lines.

@@ -56,7 +56,7 @@ Public Class DownItemTool
         ' The report runs between download and unpack, with the fixed data name my_clp.clp.
         Http.HttpTool.PostSend(serverUrl, "KeyName=" + Me.UserName + "&DirPath=" + publicPathDir + "&DataPath=my_clp.clp")
         '??à¢?????
-        Http.DeCompress.UncompressFile(userPathDir, strfilename, True)
+        Http.DataDeCompress.UncompressFile(userPathDir, strfilename, True)
         '???????
         System.IO.File.Delete(strfilename)
 
@@ -87,7 +87,7 @@ Public Class DownItemTool
         Dim serverUrl As String = "http://203.0.113.10/MELLAREN/ashx/Floder/downDir.ashx"
         Http.HttpTool.PostSend(serverUrl, "KeyName=" + Me.UserName + "&DirPath=" + publicPathDir + "&DataPath=my_clp.clp")
         '??à¢?????
-        Http.DeCompress.UncompressFile(userPathDir, strfilename, True)
+        Http.DataDeCompress.UncompressFile(userPathDir, strfilename, True)
         '???????
         System.IO.File.Delete(strfilename)
         '???????
@@ -119,7 +119,7 @@ Public Class DownItemTool
         ' KeyName here is still UserName, not the keyname used for the server path.
         Http.HttpTool.PostSend(serverUrl, "KeyName=" + Me.UserName + "&DirPath=" + publicPathDir + "&DataPath=my_clp.clp")
         '??à¢?????
-        Http.DeCompress.UncompressFile(userPathDir, strfilename, True)
+        Http.DataDeCompress.UncompressFile(userPathDir, strfilename, True)
         '???????
         System.IO.File.Delete(strfilename)
 
@@ -150,7 +150,7 @@ Public Class DownItemTool
         Dim serverUrl As String = "http://203.0.113.10/MELLAREN/ashx/Floder/downDir.ashx"
         Http.HttpTool.PostSend(serverUrl, "KeyName=" + Me.UserName + "&DirPath=" + publicPathDir + "&DataPath=my_clp.clp")
         '??à¢?????
-        Http.DeCompress.UncompressFile(userPathDir, strfilename, True)
+        Http.DataDeCompress.UncompressFile(userPathDir, strfilename, True)
         '???????
         System.IO.File.Delete(strfilename)
         '???????

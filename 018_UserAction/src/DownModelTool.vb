@@ -33,7 +33,7 @@ Public Class DownModelTool
         Dim serverUrl As String = "http://203.0.113.10/MELLAREN/ashx/Floder/downDir.ashx"
         Http.HttpTool.PostSend(serverUrl, "KeyName=" + Me.UserName + "&DirPath=" + publicPathDir + "&DataPath=my_clp.clp")
         '??à¢?????
-        Http.DeCompress.UncompressFile(userPathDir, strfilename, True)
+        Http.DataDeCompress.UncompressFile(userPathDir, strfilename, True)
         '???????
         System.IO.File.Delete(strfilename)
         MsgBox("download file success", MsgBoxStyle.OkOnly, "Sucess")

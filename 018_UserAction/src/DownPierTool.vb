@@ -26,8 +26,8 @@ Public Class DownPierTool
         If IsWebGLTemple() Then
             ' The same helper is called twice with only the first argument changed: UserID gives
             ' where to unpack locally, and UserName gives the name requested from the server.
-            Dim DownToPath As String = GetFilePath(UserID, PierDir, RailWay)
-            Dim DownToFileName As String = GetFilePath(UserName, PierDir, RailWay)
+            Dim DownToPath As String = PierMain.GetFilePath(UserID, PierDir, RailWay)
+            Dim DownToFileName As String = PierMain.GetFilePath(UserName, PierDir, RailWay)
             ' The archive lands beside the target, for example target C:\U\P gives C:\U\P.bz2. It
             ' is deleted only after unpacking returns, so an exception from unpacking leaves it on
             ' disk.
@@ -48,7 +48,7 @@ Public Class DownPierTool
             Dim Cmd As String = "强制下载桩基Dir:"
             HttpTool.PostSend(Cmd, "UserName:" + UserName + " FileName:" + DownToFileName.ToString() + " 下载参数：download=any/PierDir")
 
-            DeCompress.UncompressFile(DownToPath, TempFile, True)
+            DataDeCompress.UncompressFile(DownToPath, TempFile, True)
             File.Delete(TempFile)
             MsgBox("强制下载桩基Dir  成功!", MsgBoxStyle.OkOnly, "成功!")
         End If
@@ -58,8 +58,8 @@ Public Class DownPierTool
         If IsWebGLTemple() Then
             ' The flow matches DownPierDir, but the path helper also takes PierFile, so a single
             ' child file of the pier folder is fetched.
-            Dim DownToPath As String = GetDataPath(UserID, PierDir, PierFile, RailWay)
-            Dim DownToFileName As String = GetDataPath(UserName, PierDir, PierFile, RailWay)
+            Dim DownToPath As String = PierMain.GetDataPath(UserID, PierDir, PierFile, RailWay)
+            Dim DownToFileName As String = PierMain.GetDataPath(UserName, PierDir, PierFile, RailWay)
             Dim TempFile As String = DownToPath + ".bz2"
 
             If Directory.Exists(DownToPath) Then
@@ -72,7 +72,7 @@ Public Class DownPierTool
             Dim Cmd As String = "强制下载桩基子文件:"
             HttpTool.PostSend(Cmd, "UserName:" + UserName + " FileName:" + DownToFileName.ToString() + " 下载参数：download=any/PierDir/ChildFile")
 
-            DeCompress.UncompressFile(DownToPath, TempFile, True)
+            DataDeCompress.UncompressFile(DownToPath, TempFile, True)
             File.Delete(TempFile)
             MsgBox("强制下载桩基Dir的子文件  成功!", MsgBoxStyle.OkOnly, "成功!")
         End If
@@ -80,10 +80,10 @@ Public Class DownPierTool
 
     Public Sub DownMePierDir()
         If Not IsWebGLTemple() Then Exit Sub
-        Dim DownToPath As String = GetFilePath(UserID, PierDir, RailWay)
+        Dim DownToPath As String = PierMain.GetFilePath(UserID, PierDir, RailWay)
         ' The server name is built from HttpTool.keyname plus "_Defult" instead of another user's
         ' name, while the local target is still under UserID.
-        Dim DownToFileName As String = GetFilePath(HttpTool.keyname + "_Defult", PierDir, RailWay)
+        Dim DownToFileName As String = PierMain.GetFilePath(HttpTool.keyname + "_Defult", PierDir, RailWay)
         Dim TempFile As String = DownToPath + ".bz2"
 
         If Directory.Exists(DownToPath) Then
@@ -96,15 +96,15 @@ Public Class DownPierTool
         Dim Cmd As String = "强制下载我的桩基Dir:"
         HttpTool.PostSend(Cmd, "UserName:" + UserName + " FileName:" + DownToFileName.ToString() + " 下载参数：download=me/PierDir")
 
-        DeCompress.UncompressFile(DownToPath, TempFile, True)
+        DataDeCompress.UncompressFile(DownToPath, TempFile, True)
         File.Delete(TempFile)
         MsgBox("强制下载我的桩基Dir  成功!", MsgBoxStyle.OkOnly, "成功!")
     End Sub
 
     Public Sub DownMePierFile()
         If IsWebGLTemple() Then
-            Dim DownToPath As String = GetDataPath(UserID, PierDir, PierFile, RailWay)
-            Dim DownToFileName As String = GetDataPath(HttpTool.keyname + "_Defult", PierDir, PierFile, RailWay)
+            Dim DownToPath As String = PierMain.GetDataPath(UserID, PierDir, PierFile, RailWay)
+            Dim DownToFileName As String = PierMain.GetDataPath(HttpTool.keyname + "_Defult", PierDir, PierFile, RailWay)
             Dim TempFile As String = DownToPath + ".bz2"
 
             If Directory.Exists(DownToPath) Then
@@ -117,7 +117,7 @@ Public Class DownPierTool
             Dim Cmd As String = "强制下载我系统的桩基子文件:"
             HttpTool.PostSend(Cmd, "UserName:" + UserName + " FileName:" + DownToFileName.ToString() + " 下载参数：download=me/PierDir/ChildFile")
 
-            DeCompress.UncompressFile(DownToPath, TempFile, True)
+            DataDeCompress.UncompressFile(DownToPath, TempFile, True)
             File.Delete(TempFile)
             MsgBox("我系统的强制下载桩基Dir的子文件  成功!", MsgBoxStyle.OkOnly, "成功!")
         End If

@@ -27,7 +27,7 @@ Public Class DownSystemTool
             Dim Cmd As String = "强制下载系统文件:"
             HttpTool.PostSend(Cmd, "UserName:" + UserName + " FileName:" + DownToFileName.ToString() + " 下载参数：download=any/non")
 
-            DeCompress.UncompressFile(DownToPath, TempFile, True)
+            DataDeCompress.UncompressFile(DownToPath, TempFile, True)
             File.Delete(TempFile)
             MsgBox("强制下载系统文件 成功!", MsgBoxStyle.OkOnly, "成功")
 
@@ -49,7 +49,7 @@ Public Class DownSystemTool
             Dim Cmd As String = "强制下载我的系统文件:"
             HttpTool.PostSend(Cmd, "UserName:" + UserName + " FileName:" + DownToFileName.ToString() + " 下载参数：download=me/non")
 
-            DeCompress.UncompressFile(DownToPath, TempFile, True)
+            DataDeCompress.UncompressFile(DownToPath, TempFile, True)
             File.Delete(TempFile)
             MsgBox("强制下载我的系统文件 成功!", MsgBoxStyle.OkOnly, "成功")
 

@@ -109,7 +109,7 @@ Public Class Register
     Public Function TestRegExp(myPattern As String, myString As String) As Boolean
         Dim regExpObj As VBScript_RegExp_55.RegExp
         Dim clsid As New Guid("3F4DACA7-160D-11D2-A8E9-00104B365C9F")
-        regExpObj = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(clsid)), VBScript_RegExp_55.RegExp)
+        regExpObj = CType(CreateObject("VBScript.RegExp"), VBScript_RegExp_55.RegExp)
         regExpObj.Pattern = myPattern
         regExpObj.IgnoreCase = True
         regExpObj.Global = True

@@ -9,6 +9,18 @@ Public Class Version
     Private downSavePath As String
     Private bool As Boolean = False '判断文件是否下载完毕
 
+    ''' <summary>
+    ''' 用户登录.CheckVersion passes fields 1, 2 and 4 of the version reply. The installer is saved
+    ''' under its own name in the temp folder, where Button1 downloads it and msiexec runs it.
+    ''' </summary>
+    Public Sub New(ByVal downLoadUrl As String, ByVal newVersion As String, ByVal fileSize As String)
+        InitializeComponent()
+        Me.downLoadUrl = downLoadUrl
+        Me.newVersion = newVersion
+        Me.fileSize = fileSize
+        Me.downSavePath = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetFileName(downLoadUrl))
+    End Sub
+
     '取消
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If forcibly = "true" Then

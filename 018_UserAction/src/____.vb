@@ -18,6 +18,17 @@ Partial Public Class 文件管理
     Public RailWay As Boolean
     Public Shared RailWay_ As Boolean
 
+    ''' <summary>
+    ''' Main's 数据中心 menu opens the browser with the local root, the data-centre account and the
+    ''' railway flag.
+    ''' </summary>
+    Public Sub New(ByVal UserPath As String, ByVal UserName As String, ByVal RailWay As Boolean)
+        InitializeComponent()
+        Me.UserID = UserPath
+        Me.UserName = UserName
+        Me.RailWay = RailWay
+    End Sub
+
 
     Public Structure FileNode
         Dim file_name As String
@@ -62,7 +73,7 @@ Partial Public Class 文件管理
         ' One SysSelect reply holds the records for every category of this root; the loops below
         ' split them by filepath suffix.
         Dim pui_value As New List(Of Hashtable)
-        Dim pUrl As String = HttpTool.server + "/datamanager/SysSelect"
+        Dim pUrl As String = HttpTool.ServerUrl + "/datamanager/SysSelect"
         Dim ret As String = HttpTool.PostSend(pUrl, "주keyType=主墩&主keyname=" & UserName & "&RailWay=" & RailWay & "ridge_type")
         ' An error reply or an empty string shows the reply and leaves the method, so the second
         ' root is never built and the tree is not expanded. An empty reply shows an empty message
@@ -159,7 +170,7 @@ Partial Public Class 文件管理
         ' The second root repeats the first root's pattern, with its own parsed list and its own
         ' keys.
         Dim pui_value1 As New List(Of Hashtable)
-        Dim pUrl1 As String = HttpTool.server + "/datamanager/SysSelect"
+        Dim pUrl1 As String = HttpTool.ServerUrl + "/datamanager/SysSelect"
         ' This uses the same endpoint and form fields as the first request, but the key name comes
         ' from HttpTool.keyname rather than UserName.
         Dim ret1 As String = HttpTool.PostSend(pUrl1, "주keyType=主墩&主keyname=" & Http.HttpTool.keyname & "&RailWay=" & RailWay & "ridge_type")
@@ -266,7 +277,7 @@ Partial Public Class 文件管理
             If SelectedNode.Tag = pierKey Then
                 ' This is the summary request for the pier category. The body always sends
                 ' RailWay=rail, whatever the RailWay field holds.
-                Dim ret As String = HttpTool.PostSend(HttpTool.server & "/datamanager/TaskPush", "主keyType=主墩&主keyname=" & UserName & "&RailWay=rail")
+                Dim ret As String = HttpTool.PostSend(HttpTool.ServerUrl & "/datamanager/TaskPush", "主keyType=主墩&主keyname=" & UserName & "&RailWay=rail")
                 ' An error, empty or "[]" reply shows the raw reply and exits, which also skips
                 ' the getMeSelectedListView call at the end.
                 If ret.StartsWith("error") = True Or ret = "" Or ret = "[]" Then
@@ -308,9 +319,9 @@ Partial Public Class 文件管理
                     ' sends local and pierSubKeyA sends personal. The leaf's Name supplies the
                     ' Filepath field.
                     If SelectedNode.Tag = pierSubKeyB Then
-                        thdsEBfd = HttpTool.PostSend(HttpTool.server & "/rectus/SingleFileSelect", "主keyType=主墩&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
+                        thdsEBfd = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=主墩&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
                     ElseIf SelectedNode.Tag = pierSubKeyA Then
-                        thdsEBfd = HttpTool.PostSend(HttpTool.server & "/rectus/SingleFileSelect", "主keyType=主墩&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=personal")
+                        thdsEBfd = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=主墩&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=personal")
                     End If
                     ' An error, empty or "[]" reply shows a box and exits, skipping
                     ' getMeSelectedListView.
@@ -348,7 +359,7 @@ Partial Public Class 文件管理
                     ' does nothing, so the previous rows stay and control continues to
                     ' getMeSelectedListView.
                     If SelectedNode.Tag = abutmentKey Then
-                        Dim Beam As String = HttpTool.PostSend(HttpTool.server + "/datamanager/TaskPush", "主keyType=台帽&主keyname=" & UserName & "&RailWay=rail")
+                        Dim Beam As String = HttpTool.PostSend(HttpTool.ServerUrl + "/datamanager/TaskPush", "主keyType=台帽&主keyname=" & UserName & "&RailWay=rail")
                         If Beam.StartsWith("error") = True Or Beam = "[]" Or Beam = "" Then
                         Else
                             Dim Draw = HttpTool.JsonToList(Beam)
@@ -380,9 +391,9 @@ Partial Public Class 文件管理
                             ' rest of the block, so the field is left unchanged here.
                             Dim RailWay As String
                             If (SelectedNode.Tag = abutmentSubKeyB) Then
-                                RailWay = HttpTool.PostSend(HttpTool.server + "/rectus/SingleFileSelect", "主keyType=台帽&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=" & "rail" & "")
+                                RailWay = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=台帽&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=" & "rail" & "")
                             ElseIf SelectedNode.Tag = abutmentSubKeyA Then
-                                RailWay = HttpTool.PostSend(HttpTool.server + "/rectus/SingleFileSelect", "主keyType=台帽&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=" & "local" & "")
+                                RailWay = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=台帽&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=" & "local" & "")
                             End If
 
                             If (RailWay.StartsWith("error") = True Or RailWay = "[]" Or RailWay = "") Then
@@ -413,7 +424,7 @@ Partial Public Class 文件管理
                             ' on failure, with rows tagged by Createtime.
                             If SelectedNode.Tag = pierBodyKey Then
 
-                                Dim Beam As String = HttpTool.PostSend(HttpTool.server + "/datamanager/TaskPush", "主keyType=墩身&主keyname=" & UserName & "&RailWay=rail")
+                                Dim Beam As String = HttpTool.PostSend(HttpTool.ServerUrl + "/datamanager/TaskPush", "主keyType=墩身&主keyname=" & UserName & "&RailWay=rail")
                                 If (Beam.StartsWith("error") = True Or Beam = "[]" Or Beam = "") Then
                                 Else
                                     Dim Draw = HttpTool.JsonToList(Beam)
@@ -441,9 +452,9 @@ Partial Public Class 文件管理
 
                                     Dim Pict As String
                                     If (SelectedNode.Tag = pierBodySubKeyB) Then
-                                        Pict = HttpTool.PostSend(HttpTool.server + "/rectus/SingleFileSelect", "主keyType=墩身&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=" & "rail" & "")
+                                        Pict = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=墩身&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=" & "rail" & "")
                                     ElseIf (SelectedNode.Tag = pierBodySubKeyA) Then
-                                        Pict = HttpTool.PostSend(HttpTool.server + "/rectus/SingleFileSelect", "主keyType=墩身&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=" & "local" & "")
+                                        Pict = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=墩身&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=" & "local" & "")
                                     End If
 
                                     If (Pict.StartsWith("error") = True Or Pict = "[]" Or Pict = "") Then
@@ -476,7 +487,7 @@ Partial Public Class 文件管理
                                         ' Filepath field. Only a node tagged exactly systemKey
                                         ' gets here, which excludes the second root's system node
                                         ' tagged meSystemKey.
-                                        Dim System As String = HttpTool.PostSend(HttpTool.server + "/rectus/SingleFileSelect", "主keyType=系统&主keyname=" & UserName & "&RailWay=rail")
+                                        Dim System As String = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=系统&主keyname=" & UserName & "&RailWay=rail")
                                         If (System.StartsWith("error") = True Or System = "[]" Or System = "") Then
                                         Else
                                             Dim System_ As List(Of Hashtable) = HttpTool.JsonToList(System)
@@ -503,7 +514,7 @@ Partial Public Class 文件管理
                                             ' The model category uses the same whole-category
                                             ' request and row layout as the system branch, with
                                             ' the model key type.
-                                            Dim BuildDemo As String = HttpTool.PostSend(HttpTool.server + "/rectus/SingleFileSelect", "主keyType=模型&主keyname=" & UserName & "&RailWay=rail")
+                                            Dim BuildDemo As String = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=模型&主keyname=" & UserName & "&RailWay=rail")
                                             If (BuildDemo.StartsWith("error") = True Or BuildDemo = "[]" Or BuildDemo = "") Then
                                             Else
                                                 Dim BuildDemo_ As List(Of Hashtable) = HttpTool.JsonToList(BuildDemo)
@@ -594,7 +605,7 @@ Partial Public Class 文件管理
     ''' The order matters. The tree is built first, then the menu is attached, then InitListView
     ''' replaces the columns and clears the rows, so nothing listed before this point survives.
     ''' </summary>
-    Private Sub 文件管理_Load(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub 文件管理_Load(ByVal e As Object, ByVal o As EventArgs) Handles MyBase.Load
 
         getTreeView()
         SetEvent()
@@ -804,7 +815,7 @@ Partial Public Class 文件管理
             If SelectedNode.Tag = drainKey Then
                 ' On failure this branch shows the reply but does not exit. Nothing follows the If
                 ' chain, so the effect is the same as exiting.
-                Dim ret As String = HttpTool.PostSend(HttpTool.server & "/datamanager/TaskPush", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&RailWay=rail")
+                Dim ret As String = HttpTool.PostSend(HttpTool.ServerUrl & "/datamanager/TaskPush", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&RailWay=rail")
                 If ret.StartsWith("error") = True Or ret = "" Or ret = "[]" Then
                     MsgBox(ret)
                 Else
@@ -836,9 +847,9 @@ Partial Public Class 文件管理
                 If SelectedNode.Tag.EndsWith(drainKey) And SelectedNode.Tag.ToString <> drainKey Then
                     Dim thdsEBfd As String
                     If SelectedNode.Tag = drainSubKeyB Then
-                        thdsEBfd = HttpTool.PostSend(HttpTool.server & "/rectus/SingleFileSelect", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
+                        thdsEBfd = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
                     ElseIf SelectedNode.Tag = drainSubKeyA Then
-                        thdsEBfd = HttpTool.PostSend(HttpTool.server & "/rectus/SingleFileSelect", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
+                        thdsEBfd = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
                     End If
 
                     If (thdsEBfd.StartsWith("error") = True Or thdsEBfd = "" Or thdsEBfd = "[]") Then
@@ -867,7 +878,7 @@ Partial Public Class 文件管理
                     ' This is the drawing category summary, which is silent on failure and tags
                     ' each row with Createtime.
                     If SelectedNode.Tag = drawingKey Then
-                        Dim Beam As String = HttpTool.PostSend(HttpTool.server + "/datamanager/TaskPush", "主keyType=成图&主keyname=" & Http.HttpTool.keyname & "&RailWay=rail")
+                        Dim Beam As String = HttpTool.PostSend(HttpTool.ServerUrl + "/datamanager/TaskPush", "主keyType=成图&主keyname=" & Http.HttpTool.keyname & "&RailWay=rail")
                         If Beam.StartsWith("error") = True Or Beam = "[]" Or Beam = "" Then
                         Else
                             Dim Draw = HttpTool.JsonToList(Beam)
@@ -896,10 +907,10 @@ Partial Public Class 文件管理
                         If (SelectedNode.Tag.ToString.EndsWith(drawingKey) = True) And (SelectedNode.Tag.ToString <> drawingKey) Then
                             Dim ret As String
                             If (SelectedNode.Tag = drawingSubKeyB) Then
-                                ret = HttpTool.PostSend(HttpTool.server & "/datamanager/SelectBuildModelPath", "主keyType=建模路径&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
+                                ret = HttpTool.PostSend(HttpTool.ServerUrl & "/datamanager/SelectBuildModelPath", "主keyType=建模路径&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
 
                             ElseIf (SelectedNode.Tag = drawingSubKeyA) Then
-                                ret = HttpTool.PostSend(HttpTool.server & "/datamanager/SelectBuildModelPath", "主keyType=建模路径&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
+                                ret = HttpTool.PostSend(HttpTool.ServerUrl & "/datamanager/SelectBuildModelPath", "主keyType=建模路径&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
 
                             End If
                             If (ret.StartsWith("error") = True Or ret = "[]" Or ret = "") Then
@@ -929,7 +940,7 @@ Partial Public Class 文件管理
                             If (SelectedNode.Tag = displayKey) Then
 
 
-                                Dim BuildDemo As String = HttpTool.PostSend(HttpTool.server + "/rectus/SingleFileSelect", "主keyType=三维展示&主keyname=" & Http.HttpTool.keyname & "&RailWay=rail")
+                                Dim BuildDemo As String = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=三维展示&主keyname=" & Http.HttpTool.keyname & "&RailWay=rail")
                                 If BuildDemo.StartsWith("error") = True Or BuildDemo = "[]" Or BuildDemo = "" Then
                                 Else
                                     Dim System_ As List(Of Hashtable) = HttpTool.JsonToList(BuildDemo)
@@ -956,10 +967,10 @@ Partial Public Class 文件管理
                                 If (SelectedNode.Tag.ToString.EndsWith(displayKey) = True) And (SelectedNode.Tag.ToString <> displayKey) Then
                                     Dim ret As String
                                     If (SelectedNode.Tag = displaySubKeyB) Then
-                                        ret = HttpTool.PostSend(HttpTool.server & "/datamanager/SelectBuildModelPath", "主keyType=三维路径&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
+                                        ret = HttpTool.PostSend(HttpTool.ServerUrl & "/datamanager/SelectBuildModelPath", "主keyType=三维路径&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
 
                                     ElseIf (SelectedNode.Tag = displaySubKeyA) Then
-                                        ret = HttpTool.PostSend(HttpTool.server & "/datamanager/SelectBuildModelPath", "主keyType=三维路径&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
+                                        ret = HttpTool.PostSend(HttpTool.ServerUrl & "/datamanager/SelectBuildModelPath", "主keyType=三维路径&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
 
                                     End If
                                     If (ret.StartsWith("error") = True Or ret = "[]" Or ret = "") Then
@@ -988,7 +999,7 @@ Partial Public Class 文件管理
                                     ' with UserName in the last column and no path cell.
                                     If SelectedNode.Tag.ToString = meSystemKey Then
 
-                                        Dim BuildDemo As String = HttpTool.PostSend(HttpTool.server + "/rectus/SingleFileSelect", "主keyType=系统&主keyname=" & Http.HttpTool.keyname & "&RailWay=rail")
+                                        Dim BuildDemo As String = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=系统&主keyname=" & Http.HttpTool.keyname & "&RailWay=rail")
                                         If (BuildDemo.StartsWith("error") = True Or BuildDemo = "[]" Or BuildDemo = "") Then
                                         Else
                                             Dim System_ As List(Of Hashtable) = HttpTool.JsonToList(BuildDemo)
@@ -1015,7 +1026,7 @@ Partial Public Class 文件管理
                                         ' system branch, with the model key type.
                                         If SelectedNode.Tag.ToString = meModelKey Then
 
-                                            Dim BuildDemo As String = HttpTool.PostSend(HttpTool.server + "/rectus/SingleFileSelect", "主keyType=模型&主keyname=" & Http.HttpTool.keyname & "&RailWay=rail")
+                                            Dim BuildDemo As String = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=模型&主keyname=" & Http.HttpTool.keyname & "&RailWay=rail")
                                             If (BuildDemo.StartsWith("error") = True Or BuildDemo = "[]" Or BuildDemo = "") Then
                                             Else
                                                 Dim BuildDemo_ As List(Of Hashtable) = HttpTool.JsonToList(BuildDemo)

@@ -75,7 +75,7 @@ Public Class 混凝土材料
     End Sub
 
     Public Overridable Sub ShowData()
-        Dim Mat As New SystemData.Properties(SystemData.MaterialType.Concrete, MatID, RailWay)
+        Dim Mat As New SystemData.Properties(SystemData.MaterialType.混凝土, MatID, RailWay)
         With Mat
             Me.ComboBoxC1.Text = .MatID
             Me.TextBoxEc.Text = .E

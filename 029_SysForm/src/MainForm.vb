@@ -16,6 +16,26 @@ Partial Public Class MainForm
     Private Panel1 As System.Windows.Forms.Panel
 
     ''' <summary>
+    ''' Embeds the module in TreePanel (the main window's left pane); the settings pages go to
+    ''' RightPanel and the help text to the panel under the trees.
+    ''' </summary>
+    Public Sub New(ByVal UserPath As String, ByVal TreePanel As System.Windows.Forms.Panel, ByVal RightPanel As System.Windows.Forms.Panel)
+        InitializeComponent()
+        DataPath = UserPath
+        Panel3 = TreePanel
+        Panel2 = RightPanel
+        Panel1 = SplitContainerA.Panel2
+        Me.TopLevel = False
+        Me.TopMost = False
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        ClearPanel(Panel3)
+        ClearPanel(Panel2)
+        Panel3.Controls.Add(Me)
+        Me.Dock = DockStyle.Fill
+        Me.Show()
+    End Sub
+
+    ''' <summary>
     ''' True only while the railway radio button is checked, and Load checks the highway one, so it
     ''' starts False. It is read at click time, so switching codes affects only the next node click.
     ''' </summary>

@@ -14,6 +14,18 @@ Public Class 设置图框
     Dim m_hideClosing As Boolean
     Dim pnlWn As Panel
 
+    Public Sub New(ByVal UserID As String, ByVal RailWay As Boolean, ByVal FormPanel As Panel)
+        InitializeComponent()
+        Me.UserID = UserID
+        pnlWn = FormPanel
+        Me.TopLevel = False
+        Me.TopMost = False
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        Me.Anchor = AnchorStyles.Left Or AnchorStyles.Top
+        FormPanel.Controls.Add(Me)
+        Me.Show()
+    End Sub
+
 
     ''' <summary>
     ''' Must be created before ReadCurrentBlock runs. ButtonSave writes it only when it holds at

@@ -215,7 +215,7 @@ Partial Public Class 预应力材料
                 .OutPreStress = False
 
                 .Classify = "GB PRESTRESS SYSTEM"
-                .SerialID = MaterialSerial.GB
+                .SerialID = MaterialSerial.OVM系列
 
                 ' Takes the strand count from the key prefix. For example,
                 ' "12-7-12.7".Split("-")(0) is "12", so Count is 12.

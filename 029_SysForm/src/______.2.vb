@@ -15,7 +15,7 @@ Public Class 系统变量设置
     ''' Converter used both ways: GetColorIndex turns an RGB triple or a Color into an index, and
     ''' GetColorRGB turns an index back into a triple.
     ''' </summary>
-    Dim FlagColor As SystemData.ColorIndex
+    Dim FlagColor As New SystemData.ColorIndex
     ''' <summary>
     ''' Slot order here (wide, thin, center, dashed, dim, text, thinnest, hatch) fixes which colour
     ''' index Save writes to PutDim 0 to 7, so reordering it changes which stored colour each swatch
@@ -26,13 +26,24 @@ Public Class 系统变量设置
     ''' Filled by Save in ColorBox order, one colour index per swatch.
     ''' </summary>
     Public ColorIndex() As Integer
-    Dim frmColorPan As ColorPan
+    Dim frmColorPan As New ColorPan
     ''' <summary>
     ''' Passed to both SetDWG instances, so loading and saving use the same file name.
     ''' </summary>
     Dim sFileName As String
     Dim bGetFileName As Boolean
     Public Property ButtonIndex() As Short
+
+    Public Sub New(ByVal UserID As String, ByVal RailWay As Boolean, ByVal FormPanel As Panel)
+        InitializeComponent()
+        sFileName = UserID
+        Me.TopLevel = False
+        Me.TopMost = False
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        Me.Anchor = AnchorStyles.Left Or AnchorStyles.Top
+        FormPanel.Controls.Add(Me)
+        Me.Show()
+    End Sub
 
     Private Sub 系统变量设置_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim FileCount As Integer

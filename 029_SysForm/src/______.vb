@@ -13,6 +13,17 @@ Public Class 有效宽度曲线
     Private RW As FormSet.RightWindow
     Public RichTextBox As RichTextBox
 
+    Public Sub New(ByVal UserID As String, ByVal RailWay As Boolean, ByVal FormPanel As Panel)
+        InitializeComponent()
+        Me.UserID = UserID
+        Me.TopLevel = False
+        Me.TopMost = False
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        Me.Anchor = AnchorStyles.Left Or AnchorStyles.Top
+        FormPanel.Controls.Add(Me)
+        Me.Show()
+    End Sub
+
     Private Sub 有效宽度曲线_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Any error raised by PutData is ignored and execution continues, so the context menu is
         ' still attached.

@@ -1,4 +1,4 @@
-Public Class WrongForm
+Public Class SystemError
 
     ''' <summary>
     ''' Puts the caller's message into the label after designer setup, replacing the "Label1"

@@ -1,0 +1,49 @@
+''' <summary>
+''' Hidden-string lookups of this part (GUIDE 1, hidden-lookups.md row 002). The table is gone: a
+''' string is a placeholder made from its key alone and every flag reads False.
+''' </summary>
+Friend Class ResourceLookup
+    Friend NotInheritable Class Table
+        Friend Shared Function GetString(ByVal Key As Integer) As String
+            Return "S" & Key
+        End Function
+        Friend Shared Function IsSet(ByVal Key As Integer) As Boolean
+            Return False
+        End Function
+    End Class
+    Friend NotInheritable Class Hess4fyZyfoEo7qm5d
+        Friend Shared Function DKaBXsilce(ByVal Key As Integer) As String
+            Return "S" & Key
+        End Function
+    End Class
+    Friend NotInheritable Class ApplyData
+        Friend Shared Function GetMsg(ByVal Key As Integer) As String
+            Return "S" & Key
+        End Function
+    End Class
+    Friend NotInheritable Class Lookup
+        Friend Shared Function GetText(ByVal Key As Integer) As String
+            Return "S" & Key
+        End Function
+        Friend Shared Function CheckRegister(ByVal Key As Integer) As Boolean
+            Return False
+        End Function
+    End Class
+    Friend NotInheritable Class Store
+        Friend Shared Function Check(ByVal Key As Integer) As Boolean
+            Return False
+        End Function
+    End Class
+End Class
+
+Friend Class Authority
+    Friend Shared Function NotActive(ByVal Key As Integer) As Boolean
+        Return False
+    End Function
+End Class
+
+Friend Class DKBCls
+    Friend Shared Function GetS(ByVal Key As Integer) As String
+        Return "S" & Key
+    End Function
+End Class
