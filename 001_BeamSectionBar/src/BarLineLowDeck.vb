@@ -61,7 +61,7 @@ Public Class BarLineLowDeck
     Public RightChrmferBar() As Bar.BarLine
     ''' <summary>
     ''' The order is ZBar0, then ZBar1, then the chamfer bars of every box. Each bar's data
-    ''' comes from GetSectionBar for the same FaceStyle and the same Datas.SizeData.SumL.
+    ''' comes from GetSectionBar for the same ChamferID and the same Datas.SizeData.SumL.
     ''' </summary>
     Public Overridable Sub GetZBar(ByVal HookStyle As SystemData.HookStyle)
         Dim Bar As Bar.Data

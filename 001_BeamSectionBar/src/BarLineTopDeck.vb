@@ -115,7 +115,7 @@ Public Class BarLineTopDeck
     ''' <summary>
     ''' Selects each bar from Bars.Zbar by ChamferID and SumL, builds its outline and stores it.
     ''' Arm and armpit bars take their shapes from SampleArmLowZ rather than from a selected
-    ''' bar. GetSurfaceZBar runs last, after every field here is set.
+    ''' bar. GetImpostLeftCharmferBar (the chamfer bars) runs last, after every field here is set.
     ''' </summary>
     Public Overrides Sub GetZBar(ByVal HookStyle As SystemData.HookStyle)
         ' A TopUniteZBar entry takes precedence; TopTopZBar supplies ZBar0 only when none is
@@ -149,7 +149,7 @@ Public Class BarLineTopDeck
 
         Me.RightLowCharmferArmBar = GetRightLowCharmferArmBar()
 
-        Me.GetSurfaceZBar()
+        Me.GetImpostLeftCharmferBar()
     End Sub
 
     ''' <summary>

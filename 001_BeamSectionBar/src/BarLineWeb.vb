@@ -25,6 +25,21 @@ Public Class BarLineWeb
     Private Yr As Double
 
     ''' <summary>
+    ''' Builds the section at station Xk: its outline and inner outline, and the bar data of Edge.
+    ''' </summary>
+    Public Sub New(ByVal Bars As Bar.Bars, ByVal Edge As BeamData.PlaneSide, ByVal Xk As Double)
+        Me.Bars = Bars
+        Me.RebarSys = Edge.Datas
+        Me.ChamferID = Xk
+        Me.OutSec = BeamData.OutSec.GetMidOutSecData(Xk, Edge)
+        Me.OutLine = New BeamData.OutLine(Me.OutSec, RebarSys.vSection.GetBeamHeight(Xk))
+        Me.OutLine.GetOutPLine()
+        Me.InLine = New BeamData.InLine(Me.OutLine, Edge, Xk)
+        Me.InLine.GetInPLines()
+        Me.Boxnum = Me.InLine.BoxNum
+    End Sub
+
+    ''' <summary>
     ''' When no stirrup bar exists for ChamferID, it exits before allocating, leaving both
     ''' arrays Nothing, which AddLine skips.
     ''' </summary>

@@ -10,6 +10,17 @@ Public Class SampleArmLowZ
     Dim OutLine As BeamData.OutLine
     Dim DataSeg As DataIO.DataOutSec
     Dim DataBar As SystemData.SetBar
+
+    ''' <summary>
+    ''' The bar is the left arm's low Z bar; the section data and the bar settings come with it.
+    ''' </summary>
+    Public Sub New(ByVal OutLine As BeamData.OutLine, ByVal Bars As Bar.Bars)
+        MyBase.New(Bars.Zbar.LArmLowZBar(0))
+        Me.Zbar = Bars
+        Me.OutLine = OutLine
+        Me.DataSeg = OutLine.OutSec
+        Me.DataBar = Bars.BarSet
+    End Sub
     ''' <summary>
     ''' GetLeftShape and GetRightShape set each of these to a curve or to Nothing, depending on the
     ''' branch they take.

@@ -13,30 +13,6 @@ Partial Public Class 等高度梁模板
     ''' the file named by the combo text plus suffix, then refresh the list. LoadForm must run
     ''' first, because ModeName and CurrentPlaneSide are set only there.
     ''' </summary>
-    Friend WithEvents _label54 As System.Windows.Forms.Label
-    Friend WithEvents _comboBoxLeftAnchorB As System.Windows.Forms.ComboBox
-    Friend WithEvents _tableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents _textBoxD2Rb As System.Windows.Forms.TextBox
-    Friend WithEvents _label60 As System.Windows.Forms.Label
-    Friend WithEvents _label43 As System.Windows.Forms.Label
-    Friend WithEvents _comboBoxMatB As System.Windows.Forms.ComboBox
-    Friend WithEvents _textBoxD1Rb As System.Windows.Forms.TextBox
-    Friend WithEvents _label16 As System.Windows.Forms.Label
-    Friend WithEvents _textBoxNb As System.Windows.Forms.TextBox
-    Friend WithEvents _label44 As System.Windows.Forms.Label
-    Friend WithEvents _textBoxR2b As System.Windows.Forms.TextBox
-    Friend WithEvents _label46 As System.Windows.Forms.Label
-    Friend WithEvents _label47 As System.Windows.Forms.Label
-    Friend WithEvents _textBoxR1b As System.Windows.Forms.TextBox
-    Friend WithEvents _pictureBoxC As System.Windows.Forms.PictureBox
-    Friend WithEvents _tableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents _label12 As System.Windows.Forms.Label
-    Friend WithEvents _comboBoxId As System.Windows.Forms.ComboBox
-    Friend WithEvents _buttonCancel As System.Windows.Forms.Button
-    Friend WithEvents _buttonAuto As System.Windows.Forms.Button
-    Friend WithEvents _buttonOk As System.Windows.Forms.Button
-    Friend WithEvents _buttonSave As System.Windows.Forms.Button
-    Friend WithEvents _buttonDel As System.Windows.Forms.Button
 
     Public Sub LoadForm()
 

@@ -86,7 +86,7 @@ Public Class DataElement
             For i As Integer = 0 To EleNum - 1
                 Dim M As New Element2D(Size) : With M
                     FileGet(2, .ID) : FileGet(2, .NI) : FileGet(2, .NJ) : FileGet(2, .SecI) : FileGet(2, .SecJ)
-                    FileGet(2, .WidethI) : FileGet(2, .WidethJ) : FileGet(2, .WeightK) : FileGet(2, .Type)
+                    FileGet(2, .WidethI) : FileGet(2, .WidethJ) : FileGet(2, .WeightK) : Dim Tp As Integer : FileGet(2, Tp) : .Type = Tp
                     FileGet(2, .StartStage) : FileGet(2, .EndStage)
                 End With
                 Eles.Add(M)

@@ -352,7 +352,7 @@ r:          Width2 = SecV.WebWidth(i + 1)
                 ' Each centre from GetSecPrestressCenter for the given side gets its own copy of
                 ' the duct polyline, moved with the all-zero vector and that centre. The tendon's
                 ' Enabled flag is copied to each copy.
-                Cs = GetSecPrestressCenter(Edge, Binds(i).Bind, SecX0)
+                Cs = BeamData.GetData.GetSecPrestressCenter(Edge, Binds(i).Bind, SecX0)
                 For k = 0 To UBound(Cs)
                     Dim Cr = cls.Move(matrixh, Cs(k).Center)
                     Cr.Enabled = Binds(i).Enabled

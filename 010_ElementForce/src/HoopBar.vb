@@ -251,7 +251,7 @@ Public Class HoopBar
     ''' <param name="Xj"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function GetRangeCount(ByVal Xi As Double, ByVal Xj As Double, ByRef AverageSpace As Double) As Integer
+    Public Function GetRangeCount(ByVal Xi As Double, ByVal Xj As Double, Optional ByRef AverageSpace As Double = 0) As Integer
         ' Returns the stirrup total over Xi to Xj, and through AverageSpace the spacing
         ' averaged over the counted stretches; with no stirrups or no overlap, AverageSpace is
         ' left unchanged.

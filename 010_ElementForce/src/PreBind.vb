@@ -210,7 +210,7 @@ Partial Public Class PreBind
         Loss2 = New StressLoss2(PLine3D, Mat)
         Loss2.LeftAnchor = LeftAnchor
         Loss2.RightAnchor = RightAnchor
-        Loss2.GetLoss(Mat, X0)
+        Loss2.GetLoss2(Mat, X0)
     End Sub
    
     '-------------------------------------------------

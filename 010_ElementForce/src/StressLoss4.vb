@@ -1,4 +1,4 @@
-Imports BeamData
+﻿Imports BeamData
 Imports Entity
 Imports SystemData
 
@@ -222,17 +222,18 @@ Public Class StressLoss4
         Dim X1 As Double
 
         X1 = Line1.Pt1(0)
-        GetPeakForce = New Double(2) {}
+        Dim P As Double() = New Double(2) {}
 
-        GetPeakForce(0) = Line1.Pt2(0) - Line1.Pt1(0)
-        GetPeakForce(1) = Line1.Pt2(1) - Line1.Pt1(1)
-        GetPeakForce(2) = GetPeakForce(0) * (Line1.Pt1(1) - Y0)
+        P(0) = Line1.Pt2(0) - Line1.Pt1(0)
+        P(1) = Line1.Pt2(1) - Line1.Pt1(1)
+        P(2) = P(0) * (Line1.Pt1(1) - Y0)
 
         If IsTail Then
-            GetPeakForce(0) = -GetPeakForce(0)
-            GetPeakForce(2) = -GetPeakForce(2)
+            P(0) = -P(0)
+            P(2) = -P(2)
         End If
 
+        Return P
     End Function
 
     Public Structure NodeForcce

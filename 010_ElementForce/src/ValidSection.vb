@@ -1,4 +1,4 @@
-'过滤部分无用部位
+﻿'过滤部分无用部位
 Public Class ValidSection
     ''' <summary>
     ''' Number of inner openings. The section splits into m_Count + 1 segments, so every per-segment
@@ -54,6 +54,16 @@ Public Class ValidSection
         ' All segment geometry is computed once here; the public methods only read the cached
         ' arrays.
         InitSection(group, uid, system, bIsColumn)
+    End Sub
+
+    ''' <summary>
+    ''' Outline and openings from the main sections of Sec; the width tables are the user's.
+    ''' </summary>
+    Public Sub New(ByVal Sec As DataSec, ByVal Size As DataIO.BeamSize)
+        m_Size = Size
+        m_OutSecs = DataSec.GetOutSecPt(Sec.MainSEC)
+        m_InSecs = DataSec.GetInSecPt(Sec.MainSEC)
+        InitSection(Size.UserID, "", "", False)
     End Sub
 
     Private Sub InitSection(ByVal group As String, ByVal uid As String, ByVal system As String, ByVal bIsColumn As Boolean)

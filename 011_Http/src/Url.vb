@@ -1,6 +1,13 @@
 Imports System.Xml
 Public Class Url
-    Private Shared urlpath As String = "config/server.xml"
+    ''' <summary>The main-server address file that the login writes and GetServerUrl reads.</summary>
+    Public Shared ServerUrlPath As String = "config/server.xml"
+    ''' <summary>The route server (sign-in route and version check); a setting points it at this machine.</summary>
+    Public Shared ReadOnly Property ServerRouteUrl As String
+        Get
+            Return My.Settings.RouteServerConfigUrl
+        End Get
+    End Property
     'get请求地址
     Public Shared Function GetInintServerUrl() As String
         Dim serverurl As String = ""
@@ -8,7 +15,7 @@ Public Class Url
             Dim xmlDoc As XmlDocument = New XmlDocument()
             Dim readerSettings As New XmlReaderSettings()
             readerSettings.DtdProcessing = DtdProcessing.Ignore
-            Using reader As XmlReader = XmlReader.Create(My.Settings.RouteServerConfigUrl, readerSettings)
+            Using reader As XmlReader = XmlReader.Create(ServerRouteUrl, readerSettings)
                 xmlDoc.Load(reader)
             End Using
             Dim xmlElementx As XmlElement = xmlDoc.SelectSingleNode("//url")
@@ -22,8 +29,8 @@ Public Class Url
     Public Shared Function GetServerUrl() As String
         Dim serverurl As String = ""
         Try
-            If System.IO.File.Exists(urlpath) = True Then
-                FileOpen(21, urlpath, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+            If System.IO.File.Exists(ServerUrlPath) = True Then
+                FileOpen(21, ServerUrlPath, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
                 Seek(21, 1)
 
                 FileGetObject(21, serverurl, -1)

@@ -411,7 +411,7 @@ Public Class BarGroup
         For I = 0 To UBound(PLines)
             If PLines(I) Is Nothing Then Continue For
             MyLayer = PLines(I).Layer
-            If MyLayer = "" Then MyLayer = MySys.Steels.DrawingBarLayer
+            If MyLayer = "" Then MyLayer = MySys.SetBar.MainReinLyr
             List.Add(PLines(I), MySys, MyLayer)
         Next
     End Sub

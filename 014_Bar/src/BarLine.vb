@@ -673,7 +673,7 @@ Public Class BarLine
         ' onto that parallel, and the 1.0E-20 keeps -1/K finite when K is zero.
         InterSectionPt = Entity.Cross.GetIntersection(HeadLine, HookFirstPline)
         '求垂线
-        Dim InterSectionPt360 As Double() = Entity.Cross.GetIntersection(InterSectionPt, HookFirstPline.K, NewPt, -1 / (HookFirstPline.K + 1.0E-20))
+        Dim InterSectionPt360 As Double() = Entity.Cross.GetIntersection(InterSectionPt, HookFirstPline.Slope, NewPt, -1 / (HookFirstPline.Slope + 1.0E-20))
         '求另一个尾点
         Dim Pt As Double() = Maths.Geometry.PointAtLine(-HeadLength, InterSectionPt360, InterSectionPt)
         '生成钩头

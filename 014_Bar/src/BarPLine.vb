@@ -509,7 +509,7 @@ Public Class BarPLine
         CrossPt = Entity.Cross.GetIntersection(HeadLine, line1)
         ' Pt3 is where the line through CrossPt with the diagonal's slope K meets the line through
         ' VerticalPt with slope -1/K. The 1.0E-20 keeps -1/K finite when K is zero.
-        Pt3 = Entity.Cross.GetIntersection(CrossPt, line1.K, VerticalPt, -1 / (line1.K + 1.0E-20))
+        Pt3 = Entity.Cross.GetIntersection(CrossPt, line1.Slope, VerticalPt, -1 / (line1.Slope + 1.0E-20))
 
         ' The tip lies HookHeadLength beyond Pt3 along the diagonal, away from CrossPt.
         CurvePt = Maths.Geometry.PointAtLine(-HookHeadLength, Pt3, CrossPt)

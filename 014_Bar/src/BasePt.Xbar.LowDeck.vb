@@ -130,13 +130,13 @@ Partial Public Class BasePtLowDeckLow
             ' 0.05 back to the right.
             If WebId = InLine.BoxNum Then
 
-                vWebLine = vWebLine.OffsetAtLeft(WebD)
+                vWebLine = Entity.OffSet.OffsetAtLeft(vWebLine, WebD)
             ElseIf WebId > 0 Then
                 '影响配筋
-                vWebLine = vWebLine.OffsetAtLeft(WebD / 2)
+                vWebLine = Entity.OffSet.OffsetAtLeft(vWebLine, WebD / 2)
             End If
 
-            GetWebLeftDonutLine = vWebLine.OffsetAtRight(CenterToSide)
+            GetWebLeftDonutLine = Entity.OffSet.OffsetAtRight(vWebLine, CenterToSide)
             ' Extending both ends by 10 lets the short web line still reach the track polyline
             ' when they are intersected.
             If Not GetWebLeftDonutLine Is Nothing Then GetWebLeftDonutLine = GetWebLeftDonutLine.Extend(10, 10)
@@ -156,11 +156,11 @@ Partial Public Class BasePtLowDeckLow
         Else
             Dim vWebLine As Entity.Line = InLine.WebCenterLine(WebId)
             If WebId = 0 Then
-                vWebLine = vWebLine.OffsetAtRight(WebD)
+                vWebLine = Entity.OffSet.OffsetAtRight(vWebLine, WebD)
             ElseIf WebId < InLine.BoxNum Then
-                vWebLine = vWebLine.OffsetAtRight(WebD / 2)
+                vWebLine = Entity.OffSet.OffsetAtRight(vWebLine, WebD / 2)
             End If
-            GetWebRightDonutLine = vWebLine.OffsetAtLeft(CenterToSide)
+            GetWebRightDonutLine = Entity.OffSet.OffsetAtLeft(vWebLine, CenterToSide)
             If Not GetWebRightDonutLine Is Nothing Then GetWebRightDonutLine = GetWebRightDonutLine.Extend(10, 10)
         End If
     End Function

@@ -93,7 +93,7 @@ Public Class Hook45 'Hook 钩子
         ' point that lies one radius from each line. The bend is built from that point.
         Dim MinStartLine As Entity.Line = Entity.OffSet.OffsetAtRight(StartLine, NewHookRadius)
         Dim MinEndLine As Entity.Line = Entity.OffSet.OffsetAtRight(EndLine, NewHookRadius)
-        IntersectionPt = Entity.Cross.GetIntersection(MinStartLine.Extend(, 100), MinEndLine.Extend(, 100))
+        IntersectionPt = Entity.Cross.GetIntersection(MinStartLine.Extend(0, 100), MinEndLine.Extend(0, 100))
 
         ' CenterLine runs from the start of StartLine to that intersection. Offsetting it by the
         ' radius again gives EndHookPt as its far end, and StartHookPt where it crosses StartLine.
@@ -102,7 +102,7 @@ Public Class Hook45 'Hook 钩子
         CenterLine.Pt2 = IntersectionPt.Clone
         Dim MinCenterLine As Entity.Line = Entity.OffSet.OffsetAtRight(CenterLine, NewHookRadius)
         Dim EndHookPt() As Double = MinCenterLine.Pt2.Clone
-        Dim StartHookPt() As Double = Entity.Cross.GetIntersection(MinCenterLine.Extend(, 100), StartLine.Extend(, 100))
+        Dim StartHookPt() As Double = Entity.Cross.GetIntersection(MinCenterLine.Extend(0, 100), StartLine.Extend(0, 100))
         ' The head point lies on the line through EndHookPt and StartHookPt. The head length is
         ' passed negated, so the point is placed against the sense running from EndHookPt toward
         ' StartHookPt.

@@ -71,7 +71,7 @@ Public Class InLine
         Me.New(OutSection, Edge.Datas.TopDeck.GetMidDeck(Xi), Edge.Datas.LowDeck.GetMidDeck(Xi), Web.GetMidWeb(Edge, Xi))
     End Sub
 
-    Public Property ReferenceX As Double
+    Public Property X0 As Double
 
     ''' <summary>
     ''' Must run before any of the geometry arrays is read. Each call re-sizes every array and
