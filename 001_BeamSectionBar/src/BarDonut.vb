@@ -20,6 +20,31 @@ Public Class BarDonut
 
   Private MySys As SystemData.Datas
 
+  ''' <summary>
+  ''' Builds the section at station Xk (outline and inner outline) and lays out its donut bars.
+  ''' </summary>
+  Public Sub New(ByVal Bars As Bar.Bars, ByVal Edge As BeamData.PlaneSide, ByVal Xk As Double)
+    柱筋 = Bars
+    正面 = Edge
+    数据 = Edge.Datas
+    宽 = Xk
+    MySys = 数据.MySys
+    截面配筋 = BeamData.OutSec.GetMidOutSecData(Xk, Edge)
+    外包柱框 = New BeamData.OutLine(截面配筋, 数据.vSection.GetBeamHeight(Xk))
+    外包柱框.GetOutPLine()
+    箍筋内框 = New BeamData.InLine(外包柱框, Edge, Xk)
+    箍筋内框.GetInPLines()
+    筋数 = 箍筋内框.BoxNum
+    GetDonut(0)
+  End Sub
+
+  ''' <summary>
+  ''' DonutRadius follows MySys.ScaleK: this sets that scale.
+  ''' </summary>
+  Friend Sub SetRadius(ByVal ScaleK As Double)
+    MySys.ScaleK = ScaleK
+  End Sub
+
   ''返回环型接头半径(m)
   Public ReadOnly Property DonutRadius() As Double
     Get
@@ -37,7 +62,7 @@ Public Class BarDonut
     ' haunch groups that follow.
     If TEST(312) Then
 
-      Dim TopDeckTop As New BasePtTopDeckTop(宽, 柱筋, 正面, 外包柱框, 箍筋内框)
+      Dim TopDeckTop As New Bar.BasePtTopDeckTop(宽, 柱筋, 正面, 外包柱框, 箍筋内框)
       TopDeckTop.GetBasePt()
       TopDeckTop.GetInHoopPt()
       TopDeckTop.GetArmSidePt()
@@ -48,14 +73,14 @@ Public Class BarDonut
       TopDeckTopSpace.GetDonut()
 
 
-      Dim LowDeckLow As New BasePtLowDeckLow(宽, 柱筋, 正面, 外包柱框, 箍筋内框)
+      Dim LowDeckLow As New Bar.BasePtLowDeckLow(宽, 柱筋, 正面, 外包柱框, 箍筋内框)
       LowDeckLow.GetBasePt()
       LowDeckLow.GetInHoopPt()
       LowDeckLowSpace = New XSpaceLowDeckLow(LowDeckLow, MySys)
       LowDeckLowSpace.GetSpaces()
       LowDeckLowSpace.GetDonut()
 
-      Dim LowDeckTop As New BasePtLowDeckTop(宽, 柱筋, 正面, 外包柱框, 箍筋内框)
+      Dim LowDeckTop As New Bar.BasePtLowDeckTop(宽, 柱筋, 正面, 外包柱框, 箍筋内框)
       LowDeckTop.GetBasePt()
       LowDeckTop.GetCharmferPt()
       LowDeckTopSpace = New XSpaceLowDeckTop(LowDeckTop, MySys)
@@ -64,7 +89,7 @@ Public Class BarDonut
       ' must already be filled.
       LowDeckTopSpace.GetDonut(LowDeckLowSpace.DimXi)
 
-      Dim TopDeckLow As New BasePtTopDeckLow(宽, 柱筋, 正面, 外包柱框, 箍筋内框)
+      Dim TopDeckLow As New Bar.BasePtTopDeckLow(宽, 柱筋, 正面, 外包柱框, 箍筋内框)
       TopDeckLow.GetBasePt()
       TopDeckLow.GetCharmferPt()
       TopDeckLow.GetArmSidePt()

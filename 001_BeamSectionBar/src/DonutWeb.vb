@@ -21,12 +21,12 @@ Public Class DonutWeb
     ''' One entry per box, indexes 0 to BoxNum. Entry 0 holds the left outer web and entry BoxNum
     ''' the right outer web.
     ''' </summary>
-    Public WebPt() As BasePtWeb
+    Public WebPt() As Bar.BasePtWeb
     ''' <summary>
     ''' Built from a separate mid-section outline rather than the section at X0. It is sized by the
     ''' number of web sections in that outline, not by BoxNum.
     ''' </summary>
-    Private MidWebPt() As BasePtWeb
+    Private MidWebPt() As Bar.BasePtWeb
     Private Sys As SystemData.Datas
 
     ''' <summary>
@@ -63,7 +63,7 @@ Public Class DonutWeb
         BoxNum = InLine.BoxNum
         ReDim WebPt(BoxNum)
         For i = 0 To BoxNum
-            WebPt(i) = New BasePtWeb(i)
+            WebPt(i) = New Bar.BasePtWeb(i)
             WebPt(i).GetBasePt(TopLowPt, LowTopPt, LowLowPt)
         Next
         ' The mid section uses the largest web height at X0. Its outline must run GetOutPLine
@@ -75,18 +75,18 @@ Public Class DonutWeb
         MidInLine.GetInPLines()
 
 
-        Dim TopDeckLowWebBasePt As New BasePtTopDeckLow(MaxWebHeight, Bars, PlaneSide, MidOutLine, MidInLine)
+        Dim TopDeckLowWebBasePt As New Bar.BasePtTopDeckLow(MaxWebHeight, Bars, PlaneSide, MidOutLine, MidInLine)
         TopDeckLowWebBasePt.GetBasePt()
-        Dim LowDeckTopWebBasePt As New BasePtLowDeckTop(MaxWebHeight, Bars, PlaneSide, MidOutLine, MidInLine)
+        Dim LowDeckTopWebBasePt As New Bar.BasePtLowDeckTop(MaxWebHeight, Bars, PlaneSide, MidOutLine, MidInLine)
         LowDeckTopWebBasePt.GetBasePt()
-        Dim LowDeckLowWebBasePt As New BasePtLowDeckLow(MaxWebHeight, Bars, PlaneSide, MidOutLine, MidInLine)
+        Dim LowDeckLowWebBasePt As New Bar.BasePtLowDeckLow(MaxWebHeight, Bars, PlaneSide, MidOutLine, MidInLine)
         LowDeckLowWebBasePt.GetBasePt()
         ' The count minus one gives an upper bound, so MidWebPt gets exactly one entry per web
         ' section.
         Dim WebNum = MidInLine.WebSec.Count - 1
         ReDim MidWebPt(WebNum)
         For i = 0 To WebNum
-            MidWebPt(i) = New BasePtWeb(i)
+            MidWebPt(i) = New Bar.BasePtWeb(i)
             MidWebPt(i).GetBasePt(TopDeckLowWebBasePt, LowDeckTopWebBasePt, LowDeckLowWebBasePt)
         Next i
     End Sub
@@ -238,7 +238,7 @@ Public Class DonutWeb
         GetLeftWebSpace.Zj = Zj
         GetLeftWebSpace.IncludeZi = False
         GetLeftWebSpace.IncludeZj = True
-        GetLeftWebSpace.AlignMode = Entity.Method.Alignment.Higher
+        GetLeftWebSpace.AlignMode = Entity.Alignment.Higher
     End Function
     ''' <summary>
     ''' Mirror of GetLeftWebSpace for the right outer web, ending at the top-low point of box
@@ -256,7 +256,7 @@ Public Class DonutWeb
         GetRightWebSpace.Zj = Zj
         GetRightWebSpace.IncludeZi = False
         GetRightWebSpace.IncludeZj = True
-        GetRightWebSpace.AlignMode = Entity.Method.Alignment.Higher
+        GetRightWebSpace.AlignMode = Entity.Alignment.Higher
     End Function
     ''' <summary>
     ''' zi is the top-low height and zj the low-top height. Candidates are kept only when they lie

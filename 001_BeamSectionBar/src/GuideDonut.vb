@@ -75,14 +75,14 @@ Public Class GuideDonut
         ' already be set.
         Me.BarDonut = XBar
         Me.RectangleSize = RectangleSize
-        Me.XBar = XBar.XBar
-        Me.Outline = XBar.Outline
-        Me.InLine = XBar.InLine
-        Me.OutSect = XBar.OutSect
-        Me.BeamDatas = XBar.BeamDatas
-        Me.sys = Me.Outline.FloorData.Sys
-        Me.nDonut = XBar.nDonut
-        Me.sectionBarIndex = XBar.sectionBarIndex
+        Me.XBar = XBar.柱筋
+        Me.Outline = XBar.外包柱框
+        Me.InLine = XBar.箍筋内框
+        Me.OutSect = XBar.截面配筋
+        Me.BeamDatas = XBar.数据
+        Me.sys = Me.BeamDatas.MySys
+        Me.nDonut = XBar.筋数
+        Me.sectionBarIndex = XBar.宽
     End Sub
     ''' <summary>
     ''' 标注信息
@@ -109,10 +109,10 @@ Public Class GuideDonut
         Me.X1grade1 = Me.XBar.XBar.OutWebXBar(0)
         ' Selects the inner web side bar for this section from InWebSideXbars using the deck data
         ' and sectionBarIndex.
-        Me.X1grade = CType(Bar.Data.GetSectionBarI(BarDonut.LineTopDeck.Datas, CType(Me.XBar.XBar.InWebSideXbars, Bar.Data()), Me.sectionBarIndex), Bar.Data)
-        Dim TopTopBar As Bar.Data = Method.GetSectionBar(Me.XBar.XBar.TopTopXBar, sectionBarIndex, BarDonut.LineTopDeck.Datas.SizeData.SumL)
-        Dim LeftArmTopBar As Bar.Data = Method.GetSectionBar(Me.XBar.XBar.LArmTopXBar, sectionBarIndex, BarDonut.LineTopDeck.Datas.SizeData.SumL)
-        Dim RightArmTopBar As Bar.Data = Method.GetSectionBar(Me.XBar.XBar.RArmTopXBar, sectionBarIndex, BarDonut.LineTopDeck.Datas.SizeData.SumL)
+        Me.X1grade = CType(Bar.Data.GetSectionBarI(BarDonut.数据, CType(Me.XBar.XBar.InWebSideXbars, Bar.Data()), Me.sectionBarIndex), Bar.Data)
+        Dim TopTopBar As Bar.Data = Method.GetSectionBar(Me.XBar.XBar.TopTopXBar, sectionBarIndex, BarDonut.数据.SizeData.SumL)
+        Dim LeftArmTopBar As Bar.Data = Method.GetSectionBar(Me.XBar.XBar.LArmTopXBar, sectionBarIndex, BarDonut.数据.SizeData.SumL)
+        Dim RightArmTopBar As Bar.Data = Method.GetSectionBar(Me.XBar.XBar.RArmTopXBar, sectionBarIndex, BarDonut.数据.SizeData.SumL)
 
         If Me.RectangleSize > 0 Then
             Call GuideDonutAtRectangleTopSpaceInfor(List)
@@ -161,12 +161,12 @@ Public Class GuideDonut
         ' Offset is four text heights, not divided by ScaleK as the other offsets in this class
         ' are.
         mOffset = sys.SetDWG.DimTextH * 4
-        Pts = Method.GetPts(Me.BarDonut.TopSpace.DeckSpace)
+        Pts = Method.GetPts(Me.BarDonut.TopDeckTopSpace.DeckSpace)
         TextSite.DrawingTopIndex(i, sys, TopPline, Pts, mOffset)
         '
         TopPline = Me.Outline.BottomLine
         mOffset = sys.SetDWG.DimTextH * 4
-        Pts = Method.GetPts(Me.BarDonut.BottomSpace.DeckSpace)
+        Pts = Method.GetPts(Me.BarDonut.LowDeckLowSpace.DeckSpace)
         ' Same offset as the top row, but measured from the bottom outline using the BottomSpace
         ' deck points.
         TextSite.DrawingBottomIndex(i, sys, TopPline, Pts, mOffset)
@@ -183,9 +183,9 @@ Public Class GuideDonut
         Dim mOffset As Double
 
         Dim BarNum As Integer
-        If Me.BarDonut.TopSpace.LeftArmSpace Is Nothing Then
+        If Me.BarDonut.TopDeckTopSpace.LeftArmSpace Is Nothing Then
 
-        ElseIf Me.BarDonut.TopSpace.LeftArmSpace.Count = 0 Then
+        ElseIf Me.BarDonut.TopDeckTopSpace.LeftArmSpace.Count = 0 Then
             Exit Sub
         Else
             '
@@ -198,11 +198,11 @@ Public Class GuideDonut
                 mOffset1(BarNum) = mOffset1(BarNum - 1) + (sys.SetDWG.DimTextH + 1) / (sys.ScaleK)
             Next
 
-            TopPline = Me.BarDonut.Outline.TopLine
+            TopPline = Me.BarDonut.外包柱框.TopLine
             Pts = Nothing
-            For BarNum = 0 To Me.BarDonut.TopSpace.LeftArmSpace.Count - 1
-                Pts = Me.BarDonut.TopSpace.LeftArmSpace(BarNum).DrawingCenter
-                XBar = Me.BarDonut.TopSpace.LeftArmSpace(BarNum).Bar
+            For BarNum = 0 To Me.BarDonut.TopDeckTopSpace.LeftArmSpace.Count - 1
+                Pts = Me.BarDonut.TopDeckTopSpace.LeftArmSpace(BarNum).DrawingCenter
+                XBar = Me.BarDonut.TopDeckTopSpace.LeftArmSpace(BarNum).Bar
                 ' Left arm labels put text on the left with the arrow pointing in the -1
                 ' direction.
                 Me.TextLineSite = TextSite.Left
@@ -229,9 +229,9 @@ Public Class GuideDonut
         Dim mOffset As Double
 
         Dim BarNum As Integer
-        If Me.BarDonut.TopSpace.RightArmSpace Is Nothing Then
+        If Me.BarDonut.TopDeckTopSpace.RightArmSpace Is Nothing Then
 
-        ElseIf Me.BarDonut.TopSpace.RightArmSpace.Count = 0 Then
+        ElseIf Me.BarDonut.TopDeckTopSpace.RightArmSpace.Count = 0 Then
             Exit Sub
         Else
             '
@@ -241,11 +241,11 @@ Public Class GuideDonut
                 mOffset1(BarNum) = mOffset1(BarNum - 1) + (sys.SetDWG.DimTextH + 1) / (sys.ScaleK)
             Next
 
-            TopPline = Me.BarDonut.Outline.TopLine
+            TopPline = Me.BarDonut.外包柱框.TopLine
             Pts = Nothing
-            For BarNum = 0 To Me.BarDonut.TopSpace.RightArmSpace.Count - 1
-                Pts = Me.BarDonut.TopSpace.RightArmSpace(BarNum).DrawingCenter
-                XBar = Me.BarDonut.TopSpace.RightArmSpace(BarNum).Bar
+            For BarNum = 0 To Me.BarDonut.TopDeckTopSpace.RightArmSpace.Count - 1
+                Pts = Me.BarDonut.TopDeckTopSpace.RightArmSpace(BarNum).DrawingCenter
+                XBar = Me.BarDonut.TopDeckTopSpace.RightArmSpace(BarNum).Bar
 
                 Me.TextLineSite = TextSite.Right
                 Me.ArrowDirStr = 1
@@ -270,7 +270,7 @@ Public Class GuideDonut
         Dim CircleAtTextStartPt As Boolean
         Dim mOffset As Double
 
-        If Me.BarDonut.TopSpace.InBox_WebSpace Is Nothing Then
+        If Me.BarDonut.TopDeckTopSpace.InBox_WebSpace Is Nothing Then
             Exit Sub
         End If
         Dim TopPline1 As Pline
@@ -285,23 +285,23 @@ Public Class GuideDonut
         Next
         Dim ZbarSide As Double
 
-        TopPline = Me.BarDonut.Outline.TopLine
+        TopPline = Me.BarDonut.外包柱框.TopLine
         Pts = Nothing
-        For BarNum = 0 To Me.BarDonut.TopSpace.InBox_WebSpace.Count - 1
-            If Not Me.BarDonut.TopSpace.InBox_WebSpace(BarNum) Is Nothing Then
-                If Not Me.BarDonut.TopSpace.InBox_WebSpace(BarNum).DrawingCenter Is Nothing Then
-                    If Me.BarDonut.TopSpace.InBox_WebSpace(BarNum).DrawingCenter.Count > 0 Then
+        For BarNum = 0 To Me.BarDonut.TopDeckTopSpace.InBox_WebSpace.Count - 1
+            If Not Me.BarDonut.TopDeckTopSpace.InBox_WebSpace(BarNum) Is Nothing Then
+                If Not Me.BarDonut.TopDeckTopSpace.InBox_WebSpace(BarNum).DrawingCenter Is Nothing Then
+                    If Me.BarDonut.TopDeckTopSpace.InBox_WebSpace(BarNum).DrawingCenter.Count > 0 Then
                         Pts = New List(Of Point)
-                        For n = 0 To Me.BarDonut.TopSpace.InBox_WebSpace(BarNum).DrawingCenter.Count - 1
+                        For n = 0 To Me.BarDonut.TopDeckTopSpace.InBox_WebSpace(BarNum).DrawingCenter.Count - 1
                             Dim TextPt As Point = New Point
                             ' Each centre's coordinate array is cloned into a new Point, so the
                             ' list sorted below holds its own points rather than the space's
                             ' objects.
-                            TextPt.Pt = CType(Me.BarDonut.TopSpace.InBox_WebSpace(BarNum).DrawingCenter(n).Pt.Clone, Double())
+                            TextPt.Pt = CType(Me.BarDonut.TopDeckTopSpace.InBox_WebSpace(BarNum).DrawingCenter(n).Pt.Clone, Double())
                             Pts.Add(TextPt)
                         Next
                         Call SortPtsByX(Pts)
-                        XBar = Me.BarDonut.TopSpace.InBox_WebSpace(BarNum).Bar
+                        XBar = Me.BarDonut.TopDeckTopSpace.InBox_WebSpace(BarNum).Bar
                         Dim leftWeb As Double
                         Dim RightWeb As Double
                         Dim WebX As Double
@@ -312,8 +312,8 @@ Public Class GuideDonut
                         ' e.g. RightWeb = 0 and leftWeb = 4 give X = 1 or X = 3.
                         If BarNum = 1 Or BarNum = 3 Or BarNum = 5 Then
                             BoxNum = 1
-                            RightWeb = Me.BarDonut.TopSpace.BasePt.WebRightMaxPt2(BoxNum - 1).Pt(0)
-                            leftWeb = Me.BarDonut.TopSpace.BasePt.WebLeftMaxPt2(BoxNum).Pt(0)
+                            RightWeb = Me.BarDonut.TopDeckTopSpace.BasePt.WebRightMaxPt2(BoxNum - 1).Pt(0)
+                            leftWeb = Me.BarDonut.TopDeckTopSpace.BasePt.WebLeftMaxPt2(BoxNum).Pt(0)
                             If Me.InLine.BoxNum > 1 Then
                                 WebX = (leftWeb + RightWeb) / 2
                             Else
@@ -321,8 +321,8 @@ Public Class GuideDonut
                             End If
                         Else
                             BoxNum = Me.InLine.BoxNum
-                            RightWeb = Me.BarDonut.TopSpace.BasePt.WebRightMaxPt2(BoxNum - 1).Pt(0)
-                            leftWeb = Me.BarDonut.TopSpace.BasePt.WebLeftMaxPt2(BoxNum).Pt(0)
+                            RightWeb = Me.BarDonut.TopDeckTopSpace.BasePt.WebRightMaxPt2(BoxNum - 1).Pt(0)
+                            leftWeb = Me.BarDonut.TopDeckTopSpace.BasePt.WebLeftMaxPt2(BoxNum).Pt(0)
                             If Me.InLine.BoxNum > 1 Then
                                 WebX = (leftWeb + RightWeb) / 2
                             Else
@@ -367,7 +367,7 @@ Public Class GuideDonut
     ''' TextLineSite unless nDonut is 2, 4 or 6, keep the values left by earlier routines.
     ''' </summary>
     Private Sub GuideTopSpaceInfor(ByVal i As List)
-        If Me.BarDonut.BottomSpace.DeckSpace Is Nothing Then
+        If Me.BarDonut.LowDeckLowSpace.DeckSpace Is Nothing Then
             Exit Sub
         End If
         Dim TextAtRectangle As Boolean
@@ -386,17 +386,17 @@ Public Class GuideDonut
         Next
         ' The text side is forced to the right only for these donut counts; otherwise the previous
         ' routine's side is kept.
-        If Me.BarDonut.nDonut = 2 Or Me.BarDonut.nDonut = 4 Or Me.BarDonut.nDonut = 6 Then
+        If Me.BarDonut.筋数 = 2 Or Me.BarDonut.筋数 = 4 Or Me.BarDonut.筋数 = 6 Then
             Me.TextLineSite = TextSite.Right
         End If
-        Topdeck = Me.BarDonut.Outline.BottomLine.Copy(False)
+        Topdeck = Me.BarDonut.外包柱框.BottomLine.Copy(False)
         DeckOffset = 5 / sys.ScaleK
 
-        If Me.BarDonut.BottomSpace.DeckSpace Is Nothing Then
+        If Me.BarDonut.LowDeckLowSpace.DeckSpace Is Nothing Then
         Else
-            For BarNum = 0 To Me.BarDonut.BottomSpace.DeckSpace.Count - 1
-                Dim TextPt As List(Of Point) = Me.BarDonut.BottomSpace.DeckSpace(BarNum).DrawingCenter
-                XBar = Me.BarDonut.BottomSpace.DeckSpace(BarNum).Bar
+            For BarNum = 0 To Me.BarDonut.LowDeckLowSpace.DeckSpace.Count - 1
+                Dim TextPt As List(Of Point) = Me.BarDonut.LowDeckLowSpace.DeckSpace(BarNum).DrawingCenter
+                XBar = Me.BarDonut.LowDeckLowSpace.DeckSpace(BarNum).Bar
                 ' Each group's baseline is the bottom outline shifted by that group's offset, so
                 ' rows stack 0.025, 0.05, ... apart at ScaleK = 100.
                 TopPline1 = Entity.OffSet.OffsetAtRight(Topdeck, mOffset1(BarNum))
@@ -409,8 +409,8 @@ Public Class GuideDonut
                     BoxNum = Me.InLine.BoxNum
                     Dim leftWeb As Double
                     Dim RightWeb As Double
-                    RightWeb = Me.BarDonut.BottomSpace.BasePt.WebRightMaxPt2(BoxNum - 1).Pt(0)
-                    leftWeb = Me.BarDonut.BottomSpace.BasePt.WebLeftMaxPt2(BoxNum).Pt(0)
+                    RightWeb = Me.BarDonut.LowDeckLowSpace.BasePt.WebRightMaxPt2(BoxNum - 1).Pt(0)
+                    leftWeb = Me.BarDonut.LowDeckLowSpace.BasePt.WebLeftMaxPt2(BoxNum).Pt(0)
                     If Me.InLine.BoxNum > 1 Then
                         WebX = (leftWeb + RightWeb) / 2
                     Else
@@ -420,8 +420,8 @@ Public Class GuideDonut
                     BoxNum = 1
                     Dim leftWeb As Double
                     Dim RightWeb As Double
-                    RightWeb = Me.BarDonut.BottomSpace.BasePt.WebRightMaxPt2(BoxNum - 1).Pt(0)
-                    leftWeb = Me.BarDonut.BottomSpace.BasePt.WebLeftMaxPt2(BoxNum).Pt(0)
+                    RightWeb = Me.BarDonut.LowDeckLowSpace.BasePt.WebRightMaxPt2(BoxNum - 1).Pt(0)
+                    leftWeb = Me.BarDonut.LowDeckLowSpace.BasePt.WebLeftMaxPt2(BoxNum).Pt(0)
                     If Me.InLine.BoxNum > 1 Then
                         WebX = (leftWeb + RightWeb) / 2
                     Else
@@ -468,7 +468,7 @@ Public Class GuideDonut
         Dim TextPts As List(Of Point)
         Dim mOffset As Double = sys.ScaleK
         '
-        ArmLowBar = Method.GetSectionBar(Me.XBar.XBar.LArmLowXBar, sectionBarIndex, BarDonut.LineTopDeck.Datas.SizeData.SumL)
+        ArmLowBar = Method.GetSectionBar(Me.XBar.XBar.LArmLowXBar, sectionBarIndex, BarDonut.数据.SizeData.SumL)
         ZbarBarSide = Me.XBar.Zbar.TopLowZbarOutDiameter
         ' Side clearance is half the bar's outer diameter plus the stirrup diameter, both divided
         ' down by 1000 to match BeamNetCover, plus the cover. E.g. bar 25, stirrup 12 and cover
@@ -476,8 +476,8 @@ Public Class GuideDonut
         WebSys = ArmLowBar.OutDiameter / 2000 + ZbarBarSide / 1000 + sys.SetBar.BeamNetCover
         LeftSide = 1.5 / sys.ScaleK + WebSys
         '
-        If Not ArmLowBar Is Nothing And Not Me.BarDonut.TopLowSpace.LeftArmSpace Is Nothing Then
-            TextPts = Me.BarDonut.TopLowSpace.LeftArmSpace(0).DrawingCenter
+        If Not ArmLowBar Is Nothing And Not Me.BarDonut.TopDeckLowSpace.LeftArmSpace Is Nothing Then
+            TextPts = Me.BarDonut.TopDeckLowSpace.LeftArmSpace(0).DrawingCenter
             '
             Me.ArrowDirStr = -1
 
@@ -493,9 +493,9 @@ Public Class GuideDonut
             ' start.
             Call GuideSectionGradeDonut(i, ArmLowBar, TextPts, LeftSide, Me.ArrowDirStr, Me.TextLineSite, Nothing, True, True)
         End If
-        ArmLowBar = Method.GetSectionBar(Me.XBar.XBar.RArmLowXBar, sectionBarIndex, BarDonut.LineTopDeck.Datas.SizeData.SumL)
-        If Not ArmLowBar Is Nothing And Not Me.BarDonut.TopLowSpace.RightArmSpace Is Nothing Then
-            TextPts = Me.BarDonut.TopLowSpace.RightArmSpace(0).DrawingCenter
+        ArmLowBar = Method.GetSectionBar(Me.XBar.XBar.RArmLowXBar, sectionBarIndex, BarDonut.数据.SizeData.SumL)
+        If Not ArmLowBar Is Nothing And Not Me.BarDonut.TopDeckLowSpace.RightArmSpace Is Nothing Then
+            TextPts = Me.BarDonut.TopDeckLowSpace.RightArmSpace(0).DrawingCenter
             '
             Me.ArrowDirStr = 1
             If Me.Outline.OutSec.LeftD2 > 0.001 And Me.Outline.OutSec.LeftD1 - Me.Outline.OutSec.LeftD2 > 0.01 Then
@@ -519,13 +519,13 @@ Public Class GuideDonut
         Dim TopdeckNet As Pline
         Dim TopBarNum As Integer
         Dim showGuide As Boolean = True
-        XBar = Method.GetSectionBar(Me.XBar.XBar.TopLowXBars, sectionBarIndex, BarDonut.LineTopDeck.Datas.SizeData.SumL)
+        XBar = Method.GetSectionBar(Me.XBar.XBar.TopLowXBars, sectionBarIndex, BarDonut.数据.SizeData.SumL)
 
         LeftRectangeMax = True
         Dim mOffset1 As Double = (1.5 + 0.01 * sys.ScaleK) / (sys.ScaleK)
 
-        If Not Me.BarDonut.TopLowSpace.InBoxDonut Is Nothing Then
-            Dim Pts1() As List(Of Point) = Me.BarDonut.TopLowSpace.InBox_CharmferDonut
+        If Not Me.BarDonut.TopDeckLowSpace.InBoxDonut Is Nothing Then
+            Dim Pts1() As List(Of Point) = Me.BarDonut.TopDeckLowSpace.InBox_CharmferDonut
             Me.ArrowDirStr = -1
             Me.TextLineSite = TextSite.Top
             For TopBarNum = 0 To UBound(Pts1)
@@ -548,13 +548,13 @@ Public Class GuideDonut
         Dim TopBarNum As Integer
         Dim showGuide As Boolean = True
 
-        XBar = Method.GetSectionBar(Me.XBar.XBar.LowTopXBars, sectionBarIndex, BarDonut.LineTopDeck.Datas.SizeData.SumL)
+        XBar = Method.GetSectionBar(Me.XBar.XBar.LowTopXBars, sectionBarIndex, BarDonut.数据.SizeData.SumL)
         ' A negative base offset, the sign opposite to the top-side routine, is applied with
         ' OffsetAtLeft to the box bottom lines.
         Dim mOffset1 As Double = -(1.5 + 0.01 * sys.ScaleK) / (sys.ScaleK)
 
-        If Not Me.BarDonut.LowTopSpace.InBoxDonut Is Nothing Then
-            Dim Pts1() As List(Of Point) = Me.BarDonut.LowTopSpace.InBox_CharmferDonut
+        If Not Me.BarDonut.LowDeckTopSpace.InBoxDonut Is Nothing Then
+            Dim Pts1() As List(Of Point) = Me.BarDonut.LowDeckTopSpace.InBox_CharmferDonut
             Me.TextLineSite = TextSite.Bottom
 
             For TopBarNum = 0 To UBound(Pts1)
@@ -576,16 +576,16 @@ Public Class GuideDonut
         Dim BarNum As Integer
         Dim AutoRange As Boolean = False
         Dim mOffset As Double = 4 / sys.ScaleK + Me.XBar.BarSet.BeamNetCover + Me.XBar.Zbar.LowLowZbarOutDiameter / 1000 + Me.XBar.XBar.LowLowXBarDiameter / 2000
-        BottomPline = Me.BarDonut.Outline.BottomLine.Copy(False)
+        BottomPline = Me.BarDonut.外包柱框.BottomLine.Copy(False)
         BottomPline = Entity.OffSet.OffsetAtRight(BottomPline, mOffset)
-        If Not Me.BarDonut.BottomSpace.InWebSpace Is Nothing Then
+        If Not Me.BarDonut.LowDeckLowSpace.InWebSpace Is Nothing Then
             Dim Pts As List(Of Point)
-            For BarNum = 0 To Me.BarDonut.BottomSpace.InWebSpace.Count - 1
-                Pts = Me.BarDonut.BottomSpace.InWebSpace(BarNum).DrawingCenter
-                XBar = Me.BarDonut.BottomSpace.InWebSpace(BarNum).Bar
+            For BarNum = 0 To Me.BarDonut.LowDeckLowSpace.InWebSpace.Count - 1
+                Pts = Me.BarDonut.LowDeckLowSpace.InWebSpace(BarNum).DrawingCenter
+                XBar = Me.BarDonut.LowDeckLowSpace.InWebSpace(BarNum).Bar
                 Me.TextLineSite = TextSite.Left
                 CircleAtTextStartPt = True
-                If BarNum = Me.BarDonut.BottomSpace.InWebSpace.Count - 1 Then
+                If BarNum = Me.BarDonut.LowDeckLowSpace.InWebSpace.Count - 1 Then
                     Me.TextLineSite = TextSite.Right
                     CircleAtTextStartPt = False
                 End If
@@ -607,13 +607,13 @@ Public Class GuideDonut
         ZxBar = Me.X1grade.OutDiameter / 2000 + topbar / 1000 + sys.SetBar.BeamNetCover
         Dim TextPts As List(Of Point)
         Dim IndexLine As Line = Nothing
-        If Not Me.BarDonut.WebSpace.WebLeftDonut(0) Is Nothing Then
+        If Not Me.BarDonut.WebDonuts.WebLeftDonut(0) Is Nothing Then
             ' A rounded left corner (LeftR1 above 0.001) puts the text beside the web, switching
             ' to plain Left when the left web has no incline. Otherwise the points are reversed,
             ' so labelling starts from the other end, and the text goes above, or below for a
             ' vertical web in the normal style.
             If Me.Outline.OutSec.LeftR1 > 0.001 Then
-                TextPts = Me.BarDonut.WebSpace.WebLeftDonut(0)
+                TextPts = Me.BarDonut.WebDonuts.WebLeftDonut(0)
                 Me.TextLineSite = TextSite.LeftSide
                 If sys.SetBar.IndexStyle = BarIndexStyle.NormalBar Then
                     mOffset = 2.2 / sys.ScaleK + ZxBar
@@ -625,7 +625,7 @@ Public Class GuideDonut
                 End If
 
             Else
-                TextPts = ReversePts(Me.BarDonut.WebSpace.WebLeftDonut(0))
+                TextPts = ReversePts(Me.BarDonut.WebDonuts.WebLeftDonut(0))
                 mOffset = 2 / sys.ScaleK + ZxBar
                 Me.TextLineSite = TextSite.Top
                 If Abs(Me.OutSect.LeftWEBi) < 0.001 Then
@@ -641,8 +641,8 @@ Public Class GuideDonut
             GuideSectionGradeDonut(i, Me.X1grade1, TextPts, mOffset, Me.ArrowDirStr, Me.TextLineSite, Nothing, showGuide, False)
         End If
 
-        If Not Me.BarDonut.WebSpace.WebRightDonut(0) Is Nothing Then '
-            TextPts = Me.BarDonut.WebSpace.WebRightDonut(0)
+        If Not Me.BarDonut.WebDonuts.WebRightDonut(0) Is Nothing Then '
+            TextPts = Me.BarDonut.WebDonuts.WebRightDonut(0)
             ' An inclined left web puts the right web text below in the normal style and above
             ' otherwise; a vertical left web always puts it above.
             If Abs(Me.OutSect.LeftWEBi) > 0.001 Then
@@ -679,14 +679,14 @@ Public Class GuideDonut
         Dim LineSite As Block.TextSite
         ' The last array slot is found with UBound, so this reads the final web group whatever the
         ' array length.
-        If Not Me.BarDonut.WebSpace.WebRightDonut(UBound(Me.BarDonut.WebSpace.WebRightDonut)) Is Nothing Then
+        If Not Me.BarDonut.WebDonuts.WebRightDonut(UBound(Me.BarDonut.WebDonuts.WebRightDonut)) Is Nothing Then
             showtext = True
             If Me.Outline.OutSec.RightR1 < 0.001 Then
-                TextPts = Me.BarDonut.WebSpace.WebRightDonut(UBound(Me.BarDonut.WebSpace.WebRightDonut))
+                TextPts = Me.BarDonut.WebDonuts.WebRightDonut(UBound(Me.BarDonut.WebDonuts.WebRightDonut))
                 LineSite = TextSite.Top
                 mOffset = 2 / sys.ScaleK + ZxBar
             Else
-                TextPts = ReversePts(Me.BarDonut.WebSpace.WebRightDonut(UBound(Me.BarDonut.WebSpace.WebRightDonut)))
+                TextPts = ReversePts(Me.BarDonut.WebDonuts.WebRightDonut(UBound(Me.BarDonut.WebDonuts.WebRightDonut)))
                 If sys.SetBar.IndexStyle = BarIndexStyle.NormalBar Then
                     mOffset = 2.2 / sys.ScaleK + ZxBar
                 Else
@@ -697,8 +697,8 @@ Public Class GuideDonut
             GuideSectionGradeDonut(i, Me.X1grade1, TextPts, mOffset, Arrowdir, LineSite, Nothing, showtext, False)
         End If
 
-        If Not Me.BarDonut.WebSpace.WebLeftDonut(UBound(Me.BarDonut.WebSpace.WebLeftDonut)) Is Nothing Then '
-            TextPts = Me.BarDonut.WebSpace.WebLeftDonut(UBound(Me.BarDonut.WebSpace.WebLeftDonut))
+        If Not Me.BarDonut.WebDonuts.WebLeftDonut(UBound(Me.BarDonut.WebDonuts.WebLeftDonut)) Is Nothing Then '
+            TextPts = Me.BarDonut.WebDonuts.WebLeftDonut(UBound(Me.BarDonut.WebDonuts.WebLeftDonut))
             showtext = True
             LineSite = TextSite.Bottom
             mOffset = -2 / sys.ScaleK - ZxBar
@@ -721,8 +721,8 @@ Public Class GuideDonut
         mOffset = 4 / sys.ScaleK + ZxBar
         Dim Pts As List(Of Point)
         For count = 1 To Me.nDonut - 1
-            If Not Me.BarDonut.WebSpace.WebLeftDonut(count) Is Nothing Then
-                Pts = Me.BarDonut.WebSpace.WebLeftDonut(count)
+            If Not Me.BarDonut.WebDonuts.WebLeftDonut(count) Is Nothing Then
+                Pts = Me.BarDonut.WebDonuts.WebLeftDonut(count)
                 mOffset = -2 / sys.ScaleK - ZxBar
                 Me.TextLineSite = TextSite.Bottom
                 GuideSectionGradeDonut(i, Me.X1grade, Pts, mOffset, Me.ArrowDirStr, Me.TextLineSite, Nothing, showGuide, False)
@@ -730,8 +730,8 @@ Public Class GuideDonut
         Next
 
         For count = 1 To Me.nDonut - 1
-            If Not Me.BarDonut.WebSpace.WebRightDonut(count) Is Nothing Then
-                Pts = Me.BarDonut.WebSpace.WebRightDonut(count)
+            If Not Me.BarDonut.WebDonuts.WebRightDonut(count) Is Nothing Then
+                Pts = Me.BarDonut.WebDonuts.WebRightDonut(count)
                 mOffset = 2 / sys.ScaleK + ZxBar
                 Me.TextLineSite = TextSite.LeftSide
                 GuideSectionGradeDonut(i, Me.X1grade, Pts, mOffset, Me.ArrowDirStr, Me.TextLineSite, Nothing, showGuide, False)

@@ -49,13 +49,13 @@ Public Class GuideLine
     Sub New(XBar As BarDonut, ZBar As BarZLine)
         xBars = XBar
         zBars = ZBar
-        Me.barsDOUT = XBar.Bars
-        Me.beamDatas = XBar.Datas.Datas
+        Me.barsDOUT = XBar.柱筋
+        Me.beamDatas = XBar.正面.Datas
         Me.sysDatas = Me.beamDatas.MySys
-        Me.hoopsCount = XBar.HoopNum
-        Me.midHoopLevel = XBar.MidHoopLevel
-        Me.InLine = XBar.InLine
-        Me.OutLine = XBar.OutLine
+        Me.hoopsCount = XBar.筋数
+        Me.midHoopLevel = XBar.宽
+        Me.InLine = XBar.箍筋内框
+        Me.OutLine = XBar.外包柱框
     End Sub
 #Region "轴网数据"
     ''' <summary>
@@ -79,8 +79,8 @@ Public Class GuideLine
 
             ' The flag records whether the bar exists, not whether its label was drawn.
             ' AddLeftArmFBar can still exit on its own switch 532 after the flag has gone False.
-            If zBars.AllBarZBar.LeftArmLowZBar IsNot Nothing Then
-                If zBars.AllBarZBar.LeftArmLowZBar.DetailLine IsNot Nothing Then
+            If zBars.TopDeck.LeftArmLowZBar IsNot Nothing Then
+                If zBars.TopDeck.LeftArmLowZBar.DetailLine IsNot Nothing Then
                     Me.AddLeftArmFBar(List)
                     leftsideFlag = False
                 End If
@@ -92,8 +92,8 @@ Public Class GuideLine
             ' Mirror of leftsideFlag for the right side; it drives the suffix from system value
             ' 569 in AddBoxRightDeck.
             Dim rightsideFlag = True '没有右托圆管
-            If zBars.AllBarZBar.RightArmLowZBar IsNot Nothing Then
-                If zBars.AllBarZBar.RightArmLowZBar.DetailLine IsNot Nothing Then
+            If zBars.TopDeck.RightArmLowZBar IsNot Nothing Then
+                If zBars.TopDeck.RightArmLowZBar.DetailLine IsNot Nothing Then
                     Call Me.AddRightArmFBar(List)
                     rightsideFlag = False
                 End If
@@ -136,7 +136,7 @@ Public Class GuideLine
         ' element 1 its right side line, the pair handed to GuideLines.GetGuides.
         DetailLine = New Entity.Line(1) {}
         Dim webSlope() As Double = BeamData.OutSec.GetOutWebSlope(midHoopLevel, beamDatas.OutSec)
-        With zBars.AllHoopBar
+        With zBars.Web
             If .OutWebHoop IsNot Nothing Then
                 hoopType += 1
                 ' Index 0 is the leftmost web and index hoopsCount the rightmost. Indices
@@ -193,8 +193,8 @@ Public Class GuideLine
     ''' </summary>
     Private Sub AddZBAR0(List As Entity.List)
         If sysDatas.GetSystemValue(524) = False Then Exit Sub
-        If zBars.AllBarZBar Is Nothing Then Exit Sub
-        With zBars.AllBarZBar
+        If zBars.TopDeck Is Nothing Then Exit Sub
+        With zBars.TopDeck
             If .ZBar0 Is Nothing Then Exit Sub
             If .ZBar0.DetailLine Is Nothing Then Exit Sub
             Dim DetailLine As Entity.Pline
@@ -213,7 +213,7 @@ Public Class GuideLine
             Dim PtX As Double
             Dim topMidLine = InLine.BoxTopMidLine(0)
             Dim InLeft = topMidLine.Pt2(0) - (topMidLine.Pt2(0) - topMidLine.Pt1(0)) / 4
-            Dim Guidespace = xBars.AllSpace.InBoxSpace(0).DrawingCenter
+            Dim Guidespace = xBars.TopDeckTopSpace.InBoxSpace(0).DrawingCenter
             PtX = Bar.GetSpread.GetMidPointX(Guidespace, InLeft)
             ' GuideX is a near-zero offset; across the routines only its sign varies.
             GuideX = 0.000001
@@ -236,7 +236,7 @@ Public Class GuideLine
     ''' </summary>
     Private Sub AddZbarTopRight(List As Entity.List)
         If sysDatas.GetSystemValue(524) = False Then Exit Sub
-        With zBars.AllBarZBar
+        With zBars.TopDeck
             If .LeftArmTopZBar IsNot Nothing Then
                 If .LeftArmTopZBar.DetailLine IsNot Nothing Then
                     Dim DetailLine As Entity.Pline
@@ -252,10 +252,10 @@ Public Class GuideLine
                     ' For example, LeftL = 3 and LeftArmLength = 2 give PtX = -3 + 1 = -2.
                     PtX = -OutLine.OutSec.LeftL + OutLine.OutSec.LeftArmLength / 2
                     Dim Guidespace As System.Collections.Generic.List(Of Entity.Point)
-                    If xBars.AllSpace.LeftArmSpace Is Nothing Then
-                        Guidespace = xBars.AllSpace.InWebSpace(0).DrawingCenter
+                    If xBars.TopDeckTopSpace.LeftArmSpace Is Nothing Then
+                        Guidespace = xBars.TopDeckTopSpace.InWebSpace(0).DrawingCenter
                     Else
-                        Guidespace = xBars.AllSpace.LeftArmSpace(0).DrawingCenter
+                        Guidespace = xBars.TopDeckTopSpace.LeftArmSpace(0).DrawingCenter
                     End If
                     PtX = Bar.GetSpread.GetMidPointX(Guidespace, PtX)
                     GuideX = 0.000001
@@ -275,7 +275,7 @@ Public Class GuideLine
     ''' </summary>
     Private Sub AddZbarTopLeft(List As Entity.List)
         If sysDatas.GetSystemValue(524) = False Then Exit Sub
-        With zBars.AllBarZBar
+        With zBars.TopDeck
             If .RightArmTopZBar IsNot Nothing Then
                 If .RightArmTopZBar.DetailLine IsNot Nothing Then
                     Dim DetailLine As Entity.Pline
@@ -291,10 +291,10 @@ Public Class GuideLine
                     Dim GuideY As Double
                     PtX = OutLine.OutSec.RightL - OutLine.OutSec.RightArmLength / 2
                     Dim Guidespace As System.Collections.Generic.List(Of Entity.Point)
-                    If xBars.AllSpace.RightArmSpace Is Nothing Then
-                        Guidespace = xBars.AllSpace.InBoxSpace(0).DrawingCenter
+                    If xBars.TopDeckTopSpace.RightArmSpace Is Nothing Then
+                        Guidespace = xBars.TopDeckTopSpace.InBoxSpace(0).DrawingCenter
                     Else
-                        Guidespace = xBars.AllSpace.RightArmSpace(0).DrawingCenter
+                        Guidespace = xBars.TopDeckTopSpace.RightArmSpace(0).DrawingCenter
                     End If
                     PtX = Bar.GetSpread.GetMidPointX(Guidespace, PtX)
                     GuideX = -0.000001
@@ -314,7 +314,7 @@ Public Class GuideLine
     ''' </summary>
     Private Sub AddLeftArmFBar(List As Entity.List)
         If sysDatas.GetSystemValue(532) = False Then Exit Sub
-        With zBars.AllBarZBar
+        With zBars.TopDeck
             If .LeftArmLowZBar Is Nothing Then Exit Sub
             If .LeftArmLowZBar.DetailLine Is Nothing Then Exit Sub
             Dim DetailLine As Entity.Pline
@@ -337,7 +337,7 @@ Public Class GuideLine
                 PtX = -OutLine.OutSec.LeftL + OutLine.OutSec.LeftArmLength / 2
             End If
 
-            Dim Guidespace = xBars.ArmSpace.LeftArmSpace(0).DrawingCenter
+            Dim Guidespace = xBars.TopDeckLowSpace.LeftArmSpace(0).DrawingCenter
             PtX = Bar.GetSpread.GetMidPointX(Guidespace, PtX)
             GuideX = -0.000001
             ' For example, ScaleK = 100 and Spread = 0.04 give -0.07 - 0.04 = -0.11. The _That
@@ -357,7 +357,7 @@ Public Class GuideLine
     ''' </summary>
     Private Sub AddLeftLowChrmferedArm(List As Entity.List)
         If sysDatas.GetSystemValue(540) = False Then Exit Sub
-        With zBars.AllBarZBar
+        With zBars.TopDeck
             If .LeftLowCharmferArmBar Is Nothing Then Exit Sub
             If .LeftLowCharmferArmBar.DetailLine Is Nothing Then Exit Sub
             Dim DetailLine As Entity.Pline
@@ -375,7 +375,7 @@ Public Class GuideLine
             ' For example, LeftL = 3, D1 = 2 and D2 = 1 give -1.5.
             PtX = -OutLine.OutSec.LeftL + OutLine.OutSec.LeftD1 - (OutLine.OutSec.LeftD1 - OutLine.OutSec.LeftD2) / 2
 
-            Dim Guidespace = xBars.ArmSpace.LeftArmSpace(0).DrawingCenter
+            Dim Guidespace = xBars.TopDeckLowSpace.LeftArmSpace(0).DrawingCenter
             PtX = Bar.GetSpread.GetMidPointX(Guidespace, PtX)
             GuideX = -0.000001
             GuideY = -7 / sysDatas.ScaleK - Spread
@@ -399,7 +399,7 @@ Public Class GuideLine
         Dim Data As Bar.Data, DetailLine As Entity.Pline
 
 
-        Data = zBars.AllBarZBar.LeftArmLowZBar.Data.Copy
+        Data = zBars.TopDeck.LeftArmLowZBar.Data.Copy
         Dim pt0() As Double
         Dim Sections() As Double
         Dim PtAtLine As Entity.Line
@@ -417,7 +417,7 @@ Public Class GuideLine
         Dim hoopY As Double = LeftWebHoopGuideLineY
         ptA = Nothing
         ptB = Nothing
-        With xBars.WebSpace
+        With xBars.WebDonuts
             ' Takes the first adjacent pair of left web-side dots whose Y values both lie below
             ' the hoop leader height; their midpoint anchors the deck leader.
             For x = 1 To .LeftWebSideDonut.Count - 1
@@ -461,7 +461,7 @@ Public Class GuideLine
         If Data.BarSet.IndexStyle = SystemData.BarIndexStyle._This Then
             PtAtLine2.Pt2 = Maths.Geometry.PointAtLine(Spread_2 + 7.5 / sysDatas.ScaleK, PtAtLine2.Pt1, Sections)
         End If
-        DetailLine = zBars.AllBarZBar.LeftArmpitArcBar.DetailLine
+        DetailLine = zBars.TopDeck.LeftArmpitArcBar.DetailLine
         ' PtAtLine is extended by 5 at both ends before the intersection, so the line still
         ' reaches the arc bar when the arc lies beyond the segment between the anchor and the arc
         ' centre.
@@ -504,7 +504,7 @@ Public Class GuideLine
         Dim Data As Bar.Data, DetailLine As Entity.Pline
 
 
-        Data = zBars.AllBarZBar.RightArmLowZBar.Data.Copy
+        Data = zBars.TopDeck.RightArmLowZBar.Data.Copy
         Dim pt0() As Double
         Dim Sections() As Double
         Dim PtAtLine As Entity.Line
@@ -520,7 +520,7 @@ Public Class GuideLine
         Dim hoopY As Double = RightWebHoopGuideLineY
         ptA = Nothing
         ptB = Nothing
-        With xBars.WebSpace
+        With xBars.WebDonuts
             For x = 1 To .RightWebSideDonut.Count - 1
                 y0 = .RightWebSideDonut(x - 1).Pt(1)
                 y1 = .RightWebSideDonut(x).Pt(1)
@@ -558,7 +558,7 @@ Public Class GuideLine
         If Data.BarSet.IndexStyle = SystemData.BarIndexStyle._This Then
             PtAtLine2.Pt2 = Maths.Geometry.PointAtLine(Spread_2 + 7.5 / sysDatas.ScaleK, PtAtLine2.Pt1, Sections)
         End If
-        DetailLine = zBars.AllBarZBar.RightArmpitArcBar.DetailLine
+        DetailLine = zBars.TopDeck.RightArmpitArcBar.DetailLine
         ' Extended by 5 at both ends so the intersection with the arc bar is found even beyond the
         ' anchor-to-centre segment.
         pt0 = Entity.Cross.GetIntersection(PtAtLine.Extend(5, 5), DetailLine)
@@ -590,7 +590,7 @@ Public Class GuideLine
     ''' </summary>
     Private Sub AddRightArmFBar(List As Entity.List)
         If sysDatas.GetSystemValue(588) = False Then Exit Sub
-        With zBars.AllBarZBar
+        With zBars.TopDeck
             If .RightArmLowZBar Is Nothing Then Exit Sub
             If .RightArmLowZBar.DetailLine Is Nothing Then Exit Sub
             Dim DetailLine As Entity.Pline
@@ -609,7 +609,7 @@ Public Class GuideLine
                 PtX = OutLine.OutSec.RightL - OutLine.OutSec.RightArmLength / 2
             End If
 
-            Dim Guidespace = xBars.ArmSpace.RightArmSpace(0).DrawingCenter
+            Dim Guidespace = xBars.TopDeckLowSpace.RightArmSpace(0).DrawingCenter
             PtX = Bar.GetSpread.GetMidPointX(Guidespace, PtX)
             GuideX = 0.000001
             GuideY = -7 / sysDatas.ScaleK - Spread
@@ -625,7 +625,7 @@ Public Class GuideLine
     ''' </summary>
     Private Sub AddRightLowChrmferedArm(List As Entity.List)
         If sysDatas.GetSystemValue(544) = True Then Exit Sub
-        With zBars.AllBarZBar
+        With zBars.TopDeck
             If .RightLowCharmferArmBar Is Nothing Then Exit Sub
             If .RightLowCharmferArmBar.DetailLine Is Nothing Then Exit Sub
             Dim DetailLine As Entity.Pline
@@ -643,7 +643,7 @@ Public Class GuideLine
             ' 1.5.
             PtX = OutLine.OutSec.RightL - OutLine.OutSec.RightD1 + (OutLine.OutSec.RightD1 - OutLine.OutSec.RightD2) / 2
 
-            Dim Guidespace = xBars.ArmSpace.RightArmSpace(0).DrawingCenter
+            Dim Guidespace = xBars.TopDeckLowSpace.RightArmSpace(0).DrawingCenter
             PtX = Bar.GetSpread.GetMidPointX(Guidespace, PtX)
             GuideX = +0.000001
             GuideY = -7 / sysDatas.ScaleK - Spread
@@ -662,7 +662,7 @@ Public Class GuideLine
     ''' </summary>
     Private Sub AddZBARBottomLeft(List As Entity.List)
         If sysDatas.GetSystemValue(548) = True Then Exit Sub
-        With zBars.AllBarZBar
+        With zBars.TopDeck
             Dim DetailLine As Entity.Pline
             Dim Data As Bar.Data
 
@@ -675,7 +675,7 @@ Public Class GuideLine
             Dim PtX As Double
             Dim topMidLine = InLine.BoxTopMidLine(0)
             PtX = (topMidLine.Pt1(0) + topMidLine.Pt2(0)) / 2 - 3 / sysDatas.ScaleK
-            Dim Guidespace = xBars.ArmSpace.InBoxDonut(0)
+            Dim Guidespace = xBars.TopDeckLowSpace.InBoxDonut(0)
             PtX = Bar.GetSpread.GetMidPointX(Guidespace, PtX)
             Dim Deck As DataIO.DeckSecData = beamDatas.TopDeck.GetMidDeck(midHoopLevel)
             GuideX = -0.000001
@@ -691,7 +691,7 @@ Public Class GuideLine
     ''' </summary>
     Private Sub AddZBARBottomRight(List As Entity.List)
         If sysDatas.GetSystemValue(552) = True Then Exit Sub
-        With zBars.LowBarZBar
+        With zBars.LowDeck
             If .ZBar1 Is Nothing Then Exit Sub
             If .ZBar1.DetailLine Is Nothing Then Exit Sub
             If .ZBar1.DetailLine.Pts.Count = 0 Then Exit Sub
@@ -708,9 +708,9 @@ Public Class GuideLine
             Dim lowMidLine = InLine.BoxLowMidLine(UBound(InLine.BoxLowMidLine))
             ' Starts two low-bar spread spacings left of the WebLeftMaxPt2 point at index BoxNum,
             ' then snaps among the last box's chamfer-space dots.
-            PtX = xBars.DeckSpaces.BasePt.WebLeftMaxPt2(InLine.BoxNum).Pt(0) - barsDOUT.XBar.LowLowXBar(0).SpreadSpace * 2
+            PtX = xBars.LowDeckLowSpace.BasePt.WebLeftMaxPt2(InLine.BoxNum).Pt(0) - barsDOUT.XBar.LowLowXBar(0).SpreadSpace * 2
 
-            Dim Guidespace = xBars.CharmferSpace.InBoxDonut(UBound(xBars.CharmferSpace.InBoxDonut))
+            Dim Guidespace = xBars.LowDeckTopSpace.InBoxDonut(UBound(xBars.LowDeckTopSpace.InBoxDonut))
             PtX = Bar.GetSpread.GetMidPointX(Guidespace, PtX)
             GuideX = -0.000001
             Dim Deck As DataIO.DeckSecData = beamDatas.LowDeck.GetMidDeck(midHoopLevel)
@@ -733,7 +733,7 @@ Public Class GuideLine
     ''' </summary>
     Private Sub AddZBARBottomMidLine(List As Entity.List)
         If sysDatas.GetSystemValue(556) = False Then Exit Sub
-        With zBars.LowBarZBar
+        With zBars.LowDeck
             Dim DetailLine As Entity.Pline
             Dim Data As Bar.Data
 
@@ -744,8 +744,8 @@ Public Class GuideLine
             Dim GuideX As Double
             Dim GuideY As Double
             Dim PtX As Double
-            PtX = xBars.DeckSpaces.BasePt.WebRightMaxPt2(0).Pt(0) + barsDOUT.XBar.LowLowXBar(0).SpreadSpace * 2
-            Dim Guidespace = xBars.DeckSpaces.DeckSpace(0).DrawingCenter
+            PtX = xBars.LowDeckLowSpace.BasePt.WebRightMaxPt2(0).Pt(0) + barsDOUT.XBar.LowLowXBar(0).SpreadSpace * 2
+            Dim Guidespace = xBars.LowDeckLowSpace.DeckSpace(0).DrawingCenter
             PtX = Bar.GetSpread.GetMidPointX(Guidespace, PtX)
             GuideX = 0.000001
             If Data.BarSet.IndexStyle = SystemData.BarIndexStyle._This Then
@@ -766,9 +766,9 @@ Public Class GuideLine
     Private Sub AddLeftCharmferBar(i As Integer, List As Entity.List)
         If sysDatas.GetSystemValue(596) = True Then Exit Sub
         On Error Resume Next
-        With zBars.AllBarZBar
+        With zBars.TopDeck
             If .LeftChrmferBar(i) Is Nothing OrElse .LeftChrmferBar(i).DetailLine Is Nothing Then Exit Sub
-            Dim Guidespace = xBars.ArmSpace.InBox_CharmferDonut(i)
+            Dim Guidespace = xBars.TopDeckLowSpace.InBox_CharmferDonut(i)
             Dim Data As Bar.Data
             Dim DetailLine As Entity.Pline
 
@@ -859,16 +859,16 @@ Public Class GuideLine
     Private Sub AddRightCharmferBar(i As Integer, List As Entity.List)
         If sysDatas.GetSystemValue(616) = True Then Exit Sub
         On Error Resume Next
-        With zBars.LowBarZBar
+        With zBars.LowDeck
             If .LeftChrmferBar(i) Is Nothing Then Exit Sub
-            Dim textspace = xBars.DeckSpaces.InBoxSpace(0).DrawingCenter
+            Dim textspace = xBars.LowDeckLowSpace.InBoxSpace(0).DrawingCenter
             Dim pLen As Double = sysDatas.ScaleK
             Dim pt As New Entity.Point
-            pt.Pt = xBars.CharmferSpace.BasePt.LeftCharmferPt1(i).Pt.Clone
+            pt.Pt = xBars.LowDeckTopSpace.BasePt.LeftCharmferPt1(i).Pt.Clone
             ' Appends to the list returned by DrawingCenter, in the order end point 1, chamfer
             ' dots, end point 0.
             textspace.Add(pt)
-            Dim xDonut = xBars.CharmferSpace.LeftCharmferDonut(i)
+            Dim xDonut = xBars.LowDeckTopSpace.LeftCharmferDonut(i)
             Dim m As Integer
             If xDonut IsNot Nothing Then
                 For m = 0 To xDonut.Count - 1
@@ -878,7 +878,7 @@ Public Class GuideLine
                 Next
             End If
             pt = New Entity.Point
-            pt.Pt = xBars.CharmferSpace.BasePt.LeftCharmferPt0(i).Pt.Clone
+            pt.Pt = xBars.LowDeckTopSpace.BasePt.LeftCharmferPt0(i).Pt.Clone
             textspace.Add(pt)
             Dim GuidePt() As Double = New Double(2) {}
             Dim MidPt() As Double = New Double(2) {}
@@ -931,9 +931,9 @@ Public Class GuideLine
             ' 0, dots, end point 1.
             textspace = New System.Collections.Generic.List(Of Entity.Point)
             pt = New Entity.Point
-            pt.Pt = xBars.CharmferSpace.BasePt.RightCharmferPt0(i).Pt.Clone
+            pt.Pt = xBars.LowDeckTopSpace.BasePt.RightCharmferPt0(i).Pt.Clone
             textspace.Add(pt)
-            Dim UDonut = xBars.CharmferSpace.RightCharmferDonut(i)
+            Dim UDonut = xBars.LowDeckTopSpace.RightCharmferDonut(i)
             If UDonut IsNot Nothing Then
                 For m = 0 To UDonut.Count - 1
                     If UDonut(m) IsNot Nothing Then
@@ -942,7 +942,7 @@ Public Class GuideLine
                 Next
             End If
             pt = New Entity.Point
-            pt.Pt = xBars.CharmferSpace.BasePt.RightCharmferPt1(i).Pt.Clone
+            pt.Pt = xBars.LowDeckTopSpace.BasePt.RightCharmferPt1(i).Pt.Clone
             textspace.Add(pt)
             Data = .RightChrmferBar(i).Data
             midLine = InLine.RightLowCharmferLine(i).Copy
@@ -998,7 +998,7 @@ Public Class GuideLine
             side = InLine.LowSec.MidDY
         End If
 
-        Dim space = xBars.WebSpace.WebLeftDonut(0)
+        Dim space = xBars.WebDonuts.WebLeftDonut(0)
         Dim webTopLeft = OutLine.LeftTopCorner
         Dim webLowLeft = OutLine.LeftLowCorner
         Dim hoopY As Double
@@ -1074,7 +1074,7 @@ Public Class GuideLine
             side = InLine.LowSec.MidDY
         End If
 
-        Dim space = xBars.WebSpace.WebRightDonut(UBound(xBars.WebSpace.WebRightDonut))
+        Dim space = xBars.WebDonuts.WebRightDonut(UBound(xBars.WebDonuts.WebRightDonut))
         Dim webTopLeft = OutLine.LeftTopCorner
         Dim webLowLeft = OutLine.LeftLowCorner
         Dim hoopY As Double
@@ -1132,7 +1132,7 @@ Public Class GuideLine
         If sysDatas.GetSystemValue(632) = True Then Exit Sub
         Dim msTextAt As Double
 
-        Dim space = xBars.WebSpace.WebRightDonut(boxIndex)
+        Dim space = xBars.WebDonuts.WebRightDonut(boxIndex)
         Dim webTopLeft() As Double = InLine.BoxTopLeftCorner(boxIndex).Pt.Clone
         Dim webLowLeft() As Double = InLine.BoxLowLeftCorner(boxIndex).Pt.Clone
         Dim hoopY As Double

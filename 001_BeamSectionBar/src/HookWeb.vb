@@ -42,6 +42,21 @@ Public Class HookWeb
     Private Data As BeamData.Datas
 
     ''' <summary>
+    ''' Takes the section (bars, outlines, station, webs) from the web donuts, whose GetWebPt has run.
+    ''' </summary>
+    Public Sub New(ByVal DonutWeb As DonutWeb, ByVal SetData As SystemData.Datas)
+        Me.DonutWeb = DonutWeb
+        Me.SetData = SetData
+        Me.Bars = DonutWeb.Bars
+        Me.OutLine = DonutWeb.OutLine
+        Me.InLine = DonutWeb.InLine
+        Me.X0 = DonutWeb.X0
+        Me.BoxNum = DonutWeb.InLine.BoxNum
+        Me.Data = DonutWeb.Datas
+        Me.BarData = Bar.Data.GetSectionBarI(Data, Bars.HooKBar.WebHookBar, X0)
+    End Sub
+
+    ''' <summary>
     ''' One bar group per web, filled by GetHook. A slot is Nothing when its web got no heights.
     ''' </summary>
     Public WebHook() As BarGroup

@@ -179,17 +179,17 @@ Public Class MainBar
         ZLine.GetZbar()
         ZLine.AddToDXF(List, DrawingLeft, DrawingRight)
         '吊筋底勾
-        Dim HookLow As New HookLowDeck(OneDonut.LowDeck, OneDonut.LowDeck.DimXi)
+        Dim HookLow As New HookLowDeck(OneDonut.LowDeckLowSpace, OneDonut.LowDeckLowSpace.DimXi)
         HookLow.GetHook(MySys.ScaleK)
         HookLow.AddDXF(DrawingLeft, DrawingRight, List)
         '吊筋頂接
-        Dim HookTop As New HookTopDeck(OneDonut.TopDeck, OneDonut.TopDeck.DimXi)
+        Dim HookTop As New HookTopDeck(OneDonut.TopDeckTopSpace, OneDonut.TopDeckTopSpace.DimXi)
         HookTop.GetHook(MySys.ScaleK)
         HookTop.AddDXF(DrawingLeft, DrawingRight, List)
         '吊筋腰接
-        Dim HookWeb As New HookWeb(OneDonut.WebDeck, Edge.Datas.MySys)
+        Dim HookWeb As New HookWeb(OneDonut.WebDonuts, Edge.Datas.MySys)
         HookWeb.GetHook()
-        HookWeb.AddDXF(OneDonut.TopDeck, DrawingLeft, DrawingRight, List)
+        HookWeb.AddDXF(OneDonut.TopDeckTopSpace, DrawingLeft, DrawingRight, List)
         '吊筋圓形標註
         Dim DonutDim As New BarDonutDim(OneDonut)
         DonutDim.MsgSTR = MsgStr

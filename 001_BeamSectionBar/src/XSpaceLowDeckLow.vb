@@ -156,6 +156,7 @@ Public Class XSpaceLowDeckLow
         Dim MyXbars As Data() = DeckInWebXBar0
         ' Holds at most 101 gaps until it is trimmed at the end.
         GetInWebSpace = New BarSpace(100) {}
+        Dim Spaces() As BarSpace = GetInWebSpace
         With MyBasePt
             ' For each web index, the gap measured runs from the X of its left maximum point to
             ' the X of its right maximum point. Both points must exist.
@@ -170,15 +171,15 @@ Public Class XSpaceLowDeckLow
                     ' A gap gets bars only if it is wider than one spread spacing. For example, a
                     ' width of 0.6 against a spacing of 0.15 qualifies, and 0.1 does not.
                     If L > MyXbars(0).SpreadSpace Then
-                        GetInWebSpace(n) = New BarSpace(MyXbars)
+                        Spaces(n) = New BarSpace(MyXbars)
                         ' Ends are rounded to three decimals, and both ends are included, so bars
                         ' sit on the web faces.
-                        GetInWebSpace(n).Zi = FormatNumber(Ls0, 3)
-                        GetInWebSpace(n).Zj = FormatNumber(Ls, 3)
-                        GetInWebSpace(n).IncludeZi = True
-                        GetInWebSpace(n).IncludeZj = True
-                        GetInWebSpace(n).AlignMode = Alignment.AutoAlign
-                        GetInWebSpace(n).ConstantSpreadSpaceNum = GetSpread.GetAverageSpaceNum(L, MyXbars(0).SpreadSpace)
+                        Spaces(n).Zi = FormatNumber(Ls0, 3)
+                        Spaces(n).Zj = FormatNumber(Ls, 3)
+                        Spaces(n).IncludeZi = True
+                        Spaces(n).IncludeZj = True
+                        Spaces(n).AlignMode = Alignment.AutoAlign
+                        Spaces(n).ConstantSpreadSpaceNum = GetSpread.GetAverageSpaceNum(L, MyXbars(0).SpreadSpace)
                         n += 1
                     End If
                 End If
@@ -199,6 +200,7 @@ Public Class XSpaceLowDeckLow
     Friend Function GetInBoxSpace(ByVal MyBasePt As BasePt) As BarSpace()
         Dim MyXBars As Data() = DeckXBar0
         GetInBoxSpace = New BarSpace(100) {}
+        Dim Spaces() As BarSpace = GetInBoxSpace
         Dim A As Double, B As Double
         MyBasePt.Edge.Datas.GetInSectionRange(MyBasePt.X0, MyBasePt.Edge.Datas.Webs(0), A, B)
         Dim L0 As Double = BeamData.OutSec.GetLeftWidth(MyBasePt.Edge, A, MyBasePt.Edge.Datas.OutSec)
@@ -228,53 +230,53 @@ Public Class XSpaceLowDeckLow
                         ' excludes it, so a bar on the midpoint is placed only once.
                         If .Edge.BeamSite.BeamSideFromRouteSide Then
                             Dim P As Double = FormatNumber((P0 + P1) / 2, 3)
-                            GetInBoxSpace(M) = New BarSpace(MyXBars)
-                            GetInBoxSpace(M).Zi = FormatNumber(P0, 3)
-                            GetInBoxSpace(M).Zj = P
-                            GetInBoxSpace(M).AlignMode = Alignment.FromRightToLeft
-                            GetInBoxSpace(M).IncludeZi = False
-                            GetInBoxSpace(M).IncludeZj = True
-                            GetInBoxSpace(M).MinSpace = 0
+                            Spaces(M) = New BarSpace(MyXBars)
+                            Spaces(M).Zi = FormatNumber(P0, 3)
+                            Spaces(M).Zj = P
+                            Spaces(M).AlignMode = Alignment.FromRightToLeft
+                            Spaces(M).IncludeZi = False
+                            Spaces(M).IncludeZj = True
+                            Spaces(M).MinSpace = 0
 
                             M += 1
-                            GetInBoxSpace(M) = New BarSpace(MyXBars)
-                            GetInBoxSpace(M).Zi = P
-                            GetInBoxSpace(M).Zj = FormatNumber(P1, 3)
-                            GetInBoxSpace(M).AlignMode = Alignment.FromLeftToRight
-                            GetInBoxSpace(M).IncludeZi = False
-                            GetInBoxSpace(M).IncludeZj = False
-                            GetInBoxSpace(M).MinSpace = 0
+                            Spaces(M) = New BarSpace(MyXBars)
+                            Spaces(M).Zi = P
+                            Spaces(M).Zj = FormatNumber(P1, 3)
+                            Spaces(M).AlignMode = Alignment.FromLeftToRight
+                            Spaces(M).IncludeZi = False
+                            Spaces(M).IncludeZj = False
+                            Spaces(M).MinSpace = 0
 
                             M += 1
                         Else
                             ' Otherwise the whole box is one space with both faces excluded. It is
                             ' marked OppsiteSpace only when both face coordinates are positive.
-                            GetInBoxSpace(M) = New BarSpace(MyXBars)
-                            GetInBoxSpace(M).Zi = FormatNumber(P0, 3)
-                            GetInBoxSpace(M).Zj = FormatNumber(P1, 3)
-                            GetInBoxSpace(M).AlignMode = Alignment.SpreadAndStrandSpace
-                            GetInBoxSpace(M).IncludeZi = False
-                            GetInBoxSpace(M).IncludeZj = False
-                            If P0 > 0 And P1 > 0 Then GetInBoxSpace(M).OppsiteSpace = True
+                            Spaces(M) = New BarSpace(MyXBars)
+                            Spaces(M).Zi = FormatNumber(P0, 3)
+                            Spaces(M).Zj = FormatNumber(P1, 3)
+                            Spaces(M).AlignMode = Alignment.SpreadAndStrandSpace
+                            Spaces(M).IncludeZi = False
+                            Spaces(M).IncludeZj = False
+                            If P0 > 0 And P1 > 0 Then Spaces(M).OppsiteSpace = True
                             M += 1
                         End If
                     Else
                         ' Alternative split in which neither half includes the midpoint, each
                         ' aligned from its outer web face.
-                        GetInBoxSpace(M) = New BarSpace(MyXBars)
-                        GetInBoxSpace(M).Zi = FormatNumber(P0, 3)
-                        GetInBoxSpace(M).Zj = FormatNumber((P0 + P1) / 2, 3)
-                        GetInBoxSpace(M).AlignMode = Alignment.FromLeftToRight
-                        GetInBoxSpace(M).IncludeZi = False
-                        GetInBoxSpace(M).IncludeZj = False
+                        Spaces(M) = New BarSpace(MyXBars)
+                        Spaces(M).Zi = FormatNumber(P0, 3)
+                        Spaces(M).Zj = FormatNumber((P0 + P1) / 2, 3)
+                        Spaces(M).AlignMode = Alignment.FromLeftToRight
+                        Spaces(M).IncludeZi = False
+                        Spaces(M).IncludeZj = False
                         M += 1
 
-                        GetInBoxSpace(M) = New BarSpace(MyXBars)
-                        GetInBoxSpace(M).Zi = FormatNumber((P0 + P1) / 2, 3)
-                        GetInBoxSpace(M).Zj = FormatNumber(P1, 3)
-                        GetInBoxSpace(M).IncludeZi = False
-                        GetInBoxSpace(M).IncludeZj = False
-                        GetInBoxSpace(M).AlignMode = Alignment.FromRightToLeft
+                        Spaces(M) = New BarSpace(MyXBars)
+                        Spaces(M).Zi = FormatNumber((P0 + P1) / 2, 3)
+                        Spaces(M).Zj = FormatNumber(P1, 3)
+                        Spaces(M).IncludeZi = False
+                        Spaces(M).IncludeZj = False
+                        Spaces(M).AlignMode = Alignment.FromRightToLeft
                         M += 1
                     End If
                 End If

@@ -149,7 +149,7 @@ Public Class XSpaceLowDeckTop
                 ' FormatNumber rounds to three decimals, so LeftX = -2.34567 gives -2.346.
                 Space.Zi = FormatNumber(LeftX, 3)
                 Space.Zj = FormatNumber(RightX, 3)
-                Space.AlignMode = Bar.Alignment.CenterAlign
+                Space.AlignMode = Entity.Alignment.CenterAlign
                 Space.IncludeZi = True
                 Space.IncludeZj = True
                 ' A span is flagged as opposite only when both of its ends lie at positive X.
@@ -164,14 +164,14 @@ Public Class XSpaceLowDeckTop
                 Space.Zj = FormatNumber((LeftX + RightX) / 2, 3)
                 Space.IncludeZi = True
                 Space.IncludeZj = True
-                Space.AlignMode = Bar.Alignment.LeftAlign
+                Space.AlignMode = Entity.Alignment.LeftAlign
                 InBoxSpace(m).Add(Space)
                 Space = New Bar.SpreadData(MidLowBar)
                 Space.Zi = FormatNumber((LeftX + RightX) / 2, 3)
                 Space.Zj = FormatNumber(RightX, 3)
                 Space.IncludeZi = False
                 Space.IncludeZj = True
-                Space.AlignMode = Bar.Alignment.RightAlign
+                Space.AlignMode = Entity.Alignment.RightAlign
                 InBoxSpace(m).Add(Space)
             End If
             For n = 0 To InBoxSpace(m).Count - 1

@@ -62,12 +62,12 @@ Partial Public Class XSpaceTopDeckLow
         ' then given drawing centres on the donut line at ScaleK. The right side repeats these
         ' steps with its own donut line.
         LeftArmSpace(0).GetSpreadZi(LeftArmSpace(0).MinSpace, True)
-        LeftArmSpace(0).SpreadZi = GetSpread.GetAlignSpreadXi(LeftArmSpace(0).Bar.SpreadSpace, LeftArmSpace(0).SpreadZi, SpreadX0)
+        LeftArmSpace(0).SpreadZi = Bar.GetSpread.GetAlignSpreadXi(LeftArmSpace(0).Bar.SpreadSpace, LeftArmSpace(0).SpreadZi, SpreadX0)
         LeftArmSpace(0).GetDrawingCenter(ArmDonutLine, 0.0001, MySys.ScaleK)
         '右弯筋上下筋的间隙----订正0802
         ArmDonutLine = DonutLine.GetRightArmLowDonutLine(Bars, BasePt.OutLine)
         RightArmSpace(0).GetSpreadZi(RightArmSpace(0).MinSpace, True)
-        RightArmSpace(0).SpreadZi = GetSpread.GetAlignSpreadXi(RightArmSpace(0).Bar.SpreadSpace, RightArmSpace(0).SpreadZi, SpreadX0)
+        RightArmSpace(0).SpreadZi = Bar.GetSpread.GetAlignSpreadXi(RightArmSpace(0).Bar.SpreadSpace, RightArmSpace(0).SpreadZi, SpreadX0)
         RightArmSpace(0).GetDrawingCenter(ArmDonutLine, 0.0001, MySys.ScaleK)
     End Sub
     Public Overrides Function GetBoxMidDonutLine(ByVal BoxId As Integer, ByVal Bars As Bar.Bars, ByVal InLine As BeamData.InLine) As Entity.Line

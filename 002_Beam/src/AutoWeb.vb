@@ -23,7 +23,7 @@ Public Class AutoWeb
         If MyWebData.Datas Is Nothing OrElse MyWebData.Datas.Count = 0 Then CatchError = ResourceLookup.ApplyData.GetMsg(34284) : Exit Sub
         Dim ms As Integer = MyWebData.MidWebNum
         If ms = 0 Then CatchError = ResourceLookup.ApplyData.GetMsg(34312) : Exit Sub
-        Dim Classify As Datas = New Datas(m_MySize)
+        Dim Classify As BeamData.Datas = New BeamData.Datas(m_MySize)
         Dim CplStr As PlaneSide = New PlaneSide(Classify, Nothing)
         If CplStr.FatalError Then CatchError = ResourceLookup.ApplyData.GetMsg(34342) : Exit Sub
         ' MinW is the smallest SideWebH, capped at 100. It is taken before zero values are

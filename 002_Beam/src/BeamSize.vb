@@ -1,6 +1,6 @@
 Imports ForceForm
 
-Public Class BeamSize
+Public Class BeamSizePage
     'TabPage1：梁模型数据
     Private _UserID, _BeamDir, _BeamID As String
     Public RailWay As Boolean

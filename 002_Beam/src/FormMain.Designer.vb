@@ -25,7 +25,7 @@ Partial Class FormMain
         Me.TableLayoutPanel0 = New System.Windows.Forms.TableLayoutPanel()
         Me.MainSplit = New System.Windows.Forms.SplitContainer()
         Me.SettingsTabs = New System.Windows.Forms.TabControl()
-        Me.TabPage1 = New System.Windows.Forms.TabPage()
+        Me.FirstTab = New System.Windows.Forms.TabPage()
         Me.SecondTab = New System.Windows.Forms.TabPage()
         Me.ThirdTab = New System.Windows.Forms.TabPage()
         Me.FourthTab2 = New System.Windows.Forms.TabPage()
@@ -95,7 +95,7 @@ Partial Class FormMain
         '
         'SettingsTabs
         '
-        Me.SettingsTabs.Controls.Add(Me.TabPage1)
+        Me.SettingsTabs.Controls.Add(Me.FirstTab)
         Me.SettingsTabs.Controls.Add(Me.SecondTab)
         Me.SettingsTabs.Controls.Add(Me.ThirdTab)
         Me.SettingsTabs.Controls.Add(Me.FourthTab2)
@@ -107,15 +107,15 @@ Partial Class FormMain
         Me.SettingsTabs.Size = New System.Drawing.Size(365, 165)
         Me.SettingsTabs.TabIndex = 0
         '
-        'TabPage1
+        'FirstTab
         '
-        Me.TabPage1.BackColor = System.Drawing.Color.Transparent
-        Me.TabPage1.Location = New System.Drawing.Point(4, 22)
-        Me.TabPage1.Name = "TabPage1"
-        Me.TabPage1.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage1.Size = New System.Drawing.Size(357, 139)
-        Me.TabPage1.TabIndex = 0
-        Me.TabPage1.Text = "1. 지지조건"
+        Me.FirstTab.BackColor = System.Drawing.Color.Transparent
+        Me.FirstTab.Location = New System.Drawing.Point(4, 22)
+        Me.FirstTab.Name = "FirstTab"
+        Me.FirstTab.Padding = New System.Windows.Forms.Padding(3)
+        Me.FirstTab.Size = New System.Drawing.Size(357, 139)
+        Me.FirstTab.TabIndex = 0
+        Me.FirstTab.Text = "1. 지지조건"
         '
         'SecondTab
         '
@@ -399,7 +399,7 @@ Partial Class FormMain
     Friend WithEvents TableLayoutPanel0 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents MainSplit As System.Windows.Forms.SplitContainer
     Friend WithEvents SettingsTabs As System.Windows.Forms.TabControl
-    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents FirstTab As System.Windows.Forms.TabPage
     Friend WithEvents SecondTab As System.Windows.Forms.TabPage
     Friend WithEvents ThirdTab As System.Windows.Forms.TabPage
     Friend WithEvents OptionsPanel As System.Windows.Forms.TableLayoutPanel
@@ -420,5 +420,6 @@ Partial Class FormMain
     Friend WithEvents InfoCombo As System.Windows.Forms.ComboBox
     Friend WithEvents InfoHeaderRow As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents InfoLabel As System.Windows.Forms.Label
+
 
 End Class

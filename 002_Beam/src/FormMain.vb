@@ -44,10 +44,10 @@ Public Class FormMain
     Private Sub RadioButtonH_CheckedChanged(sender As Object, e As EventArgs) Handles SecondModeRadio.CheckedChanged
         ' Runs on both checking and unchecking; passes False where the other mode's handler passes
         ' True.
-        GetFileDir(UserID, False, True, FolderCombo)
+        BeamMain.GetFileDir(UserID, False, True, FolderCombo)
     End Sub
 
     Private Sub RadioButtonR_CheckedChanged(sender As Object, e As EventArgs) Handles FirstModeRadio2.CheckedChanged
-        GetFileDir(UserID, True, True, FolderCombo)
+        BeamMain.GetFileDir(UserID, True, True, FolderCombo)
     End Sub
 End Class

@@ -44,7 +44,7 @@ Public Class Main
         mLoadCount = LoadCount
         mOnlineHours = OnlineHours
 
-        mBeamSizePage = New BeamSize(mUserKey, RailWay, mFormMain.FirstTab, mDrawPanel, mMsgPanel)
+        mBeamSizePage = New BeamSizePage(mUserKey, RailWay, mFormMain.FirstTab, mDrawPanel, mMsgPanel)
         mReinforcePage = New Reinfroce(mUserKey, RailWay, mFormMain.SecondTab, mButtonPanel, mDrawPanel, mMsgPanel, mMsgPanel)
         mPrestressPage = New FormPrestress(mUserKey, RailWay, mFormMain.ThirdTab, mButtonPanel, mDrawPanel, mMsgPanel, mMsgPanel)
         mForceMain = New ForceForm.MainFrom(mFormMain.FourthTab2, mButtonPanel, mDrawPanel, mMsgPanel)
@@ -215,7 +215,7 @@ Public Class Main
     End Sub
 
 
-    Private mBeamSizePage As BeamSize
+    Private mBeamSizePage As BeamSizePage
     Private Sub ShowPage3()
 
         SetPage3Buttons()

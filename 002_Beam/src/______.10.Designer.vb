@@ -564,4 +564,5 @@ Partial Class 绘预应力图
     Friend WithEvents ComboBoxR3 As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBoxR4 As System.Windows.Forms.ComboBox
 
+
 End Class

@@ -18,7 +18,7 @@ Partial Public Class 等高度梁模板
 
         ModeName = CurrentBeamSize.UserID
         _FileID = _FileID
-        Dim mDatas As New Datas(CurrentBeamSize)
+        Dim mDatas As New BeamData.Datas(CurrentBeamSize)
         ' The auto-layout handler reuses this plane side, so it holds the web data from the moment
         ' the form loads.
         CurrentPlaneSide = New BeamData.PlaneSide(mDatas, mPlaneSide)
@@ -54,22 +54,22 @@ Partial Public Class 等高度梁模板
         Get
             ' Takes the combo's text rather than its selected item, so a name typed by hand is
             ' what save and delete act on.
-            Return _comboBoxId.Text
+            Return FileCombo.Text
         End Get
     End Property
     '加载模型预应力文件
     Private Sub LoadModelFiles(Optional ByVal AllowNew As Boolean = True)
         ' The list is cleared before refilling so that entries never pile up across reloads. When
         ' no file matches, the text is blanked as well, which leaves FileID empty.
-        _comboBoxId.Items.Clear()
+        FileCombo.Items.Clear()
         Dim m_Path As String = BeamMain.GetModelPath(ModeName, CurrentBeamSize.RailWay)
         Dim mFileType As String = "*" & suffix
         ' Saving passes False here, while loading and deleting use the default True.
-        DataIO.Method.GetFiles(m_Path, mFileType, _comboBoxId, AllowNew)
-        If _comboBoxId.Items.Count = 0 Then _comboBoxId.Text = ""
+        DataIO.Method.GetFiles(m_Path, mFileType, FileCombo, AllowNew)
+        If FileCombo.Items.Count = 0 Then FileCombo.Text = ""
     End Sub
 
-    Private Sub OnFileComboChanged(sender As System.Object, e As System.EventArgs) Handles _comboBoxId.SelectedIndexChanged
+    Private Sub OnFileComboChanged(sender As System.Object, e As System.EventArgs) Handles FileCombo.SelectedIndexChanged
         ShowPreview()
     End Sub
 
@@ -116,8 +116,8 @@ Partial Public Class 等高度梁模板
         PublicClass.GetAnchor(ModeName, GetMaterialCombo.Text, GetSupportTypeCombo, GetUnitCombo)
     End Sub
 
-    Private Sub OnTypeComboChanged(sender As System.Object, e As System.EventArgs) Handles _comboBoxMatB.SelectedIndexChanged
-        PublicClass.GetAnchor(ModeName, _comboBoxMatB.Text, _comboBoxLeftAnchorB, GetProfileCombo)
+    Private Sub OnTypeComboChanged(sender As System.Object, e As System.EventArgs) Handles TypeCombo.SelectedIndexChanged
+        PublicClass.GetAnchor(ModeName, TypeCombo.Text, SectionCombo, GetProfileCombo)
     End Sub
     ''' <summary>
     ''' s counts webs. A value of 0 returns with visibility unchanged. The values 1, 2 and 3 set
@@ -155,11 +155,11 @@ Partial Public Class 等高度梁模板
     Private Sub ShowPreview()
         GetPreDataA.ShowPreWebSameHData(Me)
     End Sub
-    Private Sub OnPreviewClick(sender As System.Object, e As System.EventArgs) Handles _buttonAuto.Click
+    Private Sub OnPreviewClick(sender As System.Object, e As System.EventArgs) Handles PreviewButton.Click
         GetPreDataA.AutoPreWebSameHData(Me, CurrentPlaneSide)
     End Sub
 
-    Private Sub OnWriteClick(sender As System.Object, e As System.EventArgs) Handles _buttonSave.Click
+    Private Sub OnWriteClick(sender As System.Object, e As System.EventArgs) Handles WriteButton.Click
         ' The whole form is read into one PreModelA, written out, and the file list is refreshed
         ' so a new name appears.
         Dim aPreModel As PreModelA = GetPreDataA.GetFormData(Me)
@@ -167,7 +167,7 @@ Partial Public Class 等高度梁模板
         LoadModelFiles(False)
     End Sub
 
-    Private Sub OnDeleteClick(sender As System.Object, e As System.EventArgs) Handles _buttonDel.Click
+    Private Sub OnDeleteClick(sender As System.Object, e As System.EventArgs) Handles DeleteButton.Click
         Dim mPath As String = BeamMain.GetModelPath(ModeName, CurrentBeamSize.RailWay)
         ' The path is rebuilt from ModeName and RailWay, the same way LoadModelFiles builds it, so
         ' the file deleted is one the list could show.

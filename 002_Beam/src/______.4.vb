@@ -11,7 +11,7 @@ Partial Public Class 等高度梁模板
     ''' CurrentPlaneSide.Datas.
     ''' </summary>
     Private CurrentBeamSize As BeamSize
-    Private frmMsg As ShowMsg
+    Private frmMsg As FormSet.ShowMsg
     Friend ModeName As String
     Friend CurrentPlaneSide As PlaneSide
 

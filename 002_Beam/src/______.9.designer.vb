@@ -564,4 +564,5 @@ Partial Class 绘箱梁构造图
     Friend WithEvents 相对坐标 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents ButtonDwg As System.Windows.Forms.Button
 
+
 End Class

@@ -217,7 +217,7 @@ Partial Public Class 变高度梁模板
     Friend IsLoaded As Boolean
 
     Private _beamSize As BeamSize
-    Private _showMsg As ShowMsg
+    Private _showMsg As FormSet.ShowMsg
     Friend WithEvents tableLayoutPanel18 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents textBoxAa As System.Windows.Forms.TextBox
     Friend WithEvents label72 As System.Windows.Forms.Label

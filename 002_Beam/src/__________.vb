@@ -190,7 +190,7 @@ Partial Public Class 等高度梁模板
     ''' <summary>
     ''' In a class body, Dim declares a Private field, so msg has the same reach as CurrentBeamSize.
     ''' </summary>
-    Dim msg As ShowMsg
+    Dim msg As FormSet.ShowMsg
     ''' <summary>
     ''' A Boolean field defaults to False, so any code path that never sets FromSave behaves as
     ''' False.

@@ -185,7 +185,7 @@ Partial Public Class ActionsPaneA
             CheckBoxStageSupport.Checked = .OutSuportR
             CheckBoxF.Checked = .DwgForce
             CheckBoxS.Checked = .DwgStress
-            CheckBoxD.Checked = .DrawDisplacement
+            CheckBoxD.Checked = .DwgDis
         End With
     End Sub
 
@@ -322,7 +322,7 @@ Partial Public Class ActionsPaneA
             .OutSuportR = CheckBoxStageSupport.Checked
             .DwgForce = CheckBoxF.Checked
             .DwgStress = CheckBoxS.Checked
-            .DrawDisplacement = CheckBoxD.Checked
+            .DwgDis = CheckBoxD.Checked
         End With
         ' Saves the construction stage tab: stage text, result strings and the drawing check
         ' boxes.

@@ -29,7 +29,7 @@ Public Class Part2
     Public OutSuportR As Boolean              '支承反力是否输出
     Public DwgForce As Boolean                '是否插入弯矩图
     Public DwgStress As Boolean               '是否插入应力图
-    Public DrawDisplacement As Boolean        '是否插入变位图
+    Public DwgDis As Boolean        '是否插入变位图
 
     ''' <summary>
     ''' Each ID array is Nothing when its text yields no number within its bound.
@@ -38,7 +38,7 @@ Public Class Part2
     Public ForceID() As Integer               '内力编号
     Public StressID() As Integer              '应力分享编号
     Public SupportID() As Integer              '支反力编号
-    Public DisplacementIds() As Integer       '变位编号
+    Public DisID() As Integer       '变位编号
 
     Public Size As BeamSize
     Public Sub New(ByVal Size As BeamSize)
@@ -68,7 +68,7 @@ Public Class Part2
         StageID = Part1.GetStringID(Me.StageSTR, mData.StageCount)
         ForceID = Part1.GetStringID(Me.ForceSTR, EleData.EleNum)
         StressID = Part1.GetStringID(Me.StressSTR, EleData.EleNum)
-        DisplacementIds = Part1.GetStringID(Me.DisSTR, EleData.Nodes.NodePt.Count)
+        DisID = Part1.GetStringID(Me.DisSTR, EleData.Nodes.NodePt.Count)
         ' The fixed text "1" passes the leading-digit gate, so SupportID does not depend on any
         ' saved string.
         SupportID = Part1.GetStringID("1", EleData.Nodes.NodePt.Count)
@@ -98,7 +98,7 @@ Public Class Part2
                     I = I + 1
                     j = j + 1
                 End If
-                If Me.DisplacementIds Is Nothing = False OrElse Me.DrawDisplacement = True Then
+                If Me.DisID Is Nothing = False OrElse Me.DwgDis = True Then
                     Title(I) = String.Format("表 5. {0}.{1}.{2}  変位の図", StageID(n - 1), j, "1")
                     I = I + 1
                     j = j + 1
@@ -143,7 +143,7 @@ Public Class Part2
             FileGetObject(2, OutSuportR)
             FileGetObject(2, DwgForce)
             FileGetObject(2, DwgStress)
-            FileGetObject(2, DrawDisplacement)
+            FileGetObject(2, DwgDis)
             FileGetObject(2, StageText)
             FileClose(2)
         End If
@@ -161,7 +161,7 @@ Public Class Part2
         FilePutObject(3, OutSuportR)
         FilePutObject(3, DwgForce)
         FilePutObject(3, DwgStress)
-        FilePutObject(3, DrawDisplacement)
+        FilePutObject(3, DwgDis)
         FilePutObject(3, StageText)
         FileClose(3)
     End Sub

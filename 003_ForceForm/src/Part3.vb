@@ -80,6 +80,13 @@ Public Class Part3
     Sub New(ByVal Size As BeamSize)
         Me.Size = Size
     End Sub
+    ''' <summary>
+    ''' The trial account (Http.HttpTool.testuser), signed in or owning the beam, may not load,
+    ''' save or build these report options.
+    ''' </summary>
+    Private Function IsTrial() As Boolean
+        Return Http.HttpTool.keyname = Http.HttpTool.testuser OrElse Size.UserID = Http.HttpTool.testuser
+    End Function
     ReadOnly Property FileName() As String
         Get
             ' The fixed file name is appended directly to the folder that GetForceBookPath

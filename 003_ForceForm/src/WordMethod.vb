@@ -171,6 +171,31 @@ Public Class WordMethod
             Doc.Content.InsertAfter(vbCrLf) '新段落
         End With
     End Sub
+    ''' <summary>
+    ''' Writes Title as a centred caption, then the header row and the rows of Arr that GetOutPutArr
+    ''' keeps for OutID, one paragraph per row with the cells separated by tabs. Nothing is written
+    ''' when no row is kept.
+    ''' </summary>
+    Public Shared Sub InserTable(ByVal Doc As Microsoft.Office.Interop.Word.Document, _
+                                 ByVal Msg As FormSet.ShowMsg, _
+                                 ByVal Arr As List(Of String)(), _
+                                 ByVal OutID As Integer(), _
+                                 ByVal Title As String, _
+                                 ByVal ColWidth As Integer(), _
+                                 ByVal TitleRow As String(), _
+                                 ByVal Style As Microsoft.Office.Interop.Word.Style, _
+                                 ByVal PageTextFont As String, _
+                                 ByVal PageTextSize As Integer, _
+                                 ByVal GetBindID As Boolean)
+        Dim Rows As List(Of String)() = GetOutPutArr(Arr, OutID, GetBindID)
+        If Rows Is Nothing OrElse Rows.Length = 0 Then Exit Sub
+        Msg.AddMsg("输出表格" + Title, False)
+        InsertTitle(Doc, Title, PageTextFont, PageTextSize, True)
+        InsertText(Doc, String.Join(vbTab, TitleRow), PageTextFont, PageTextSize, False, True)
+        For Each Row As List(Of String) In Rows
+            InsertText(Doc, String.Join(vbTab, Row), PageTextFont, PageTextSize, False)
+        Next
+    End Sub
     '***********************************************************************************************
     '函数名称: GetBindIndex
     '功能说明：获取BindIndex

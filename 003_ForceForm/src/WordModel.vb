@@ -132,7 +132,7 @@ Public Class WordModel
         O.DisSTR = DisSTR3 : O.StrengthSTR = StrengthSTR3
         ' Crack text and the crack drawing are kept only when the structure type is None. For
         ' every other type they are forced to an empty text and False.
-        If Size.Type = StructureType.None Then
+        If Size.Type = StructureType.钢筋砼结构 Then
             O.CrackSTR = CrackSTR3
             O.DwgCrack = DwgCrack3
         Else
@@ -182,7 +182,7 @@ Public Class WordModel
                 e.SizeData.MaxBeamH & "m之间"
         End If
         TextLeft = ""
-        If e.SizeData.Type <> StructureType.None Then TextLeft = "左右对称"
+        If e.SizeData.Type <> StructureType.钢筋砼结构 Then TextLeft = "左右对称"
 
         c = "        该结构由" + SpanW + TextBeamType + _
             "组成，请计算" + "均按矩形截面考虑，计算跨径为" & _

@@ -337,25 +337,25 @@ Public Class LayoutWidth
 #End Region
 #Region "图形的Rectangles"
     '前护片钢筋矩形
-    Public ReadOnly Property FrontSectionRectangle() As Drawing.Rectangle
+    Public ReadOnly Property FrontSectionRectangle() As System.Drawing.Rectangle
         Get
-            Dim rec As Drawing.Rectangle = FrontSectionRectangleF()
+            Dim rec As System.Drawing.Rectangle = FrontSectionRectangleF()
             Return rec
         End Get
     End Property
     '螺旋筋矩形
-    Public ReadOnly Property ScrewDetailRectangle() As Drawing.Rectangle
+    Public ReadOnly Property ScrewDetailRectangle() As System.Drawing.Rectangle
         Get
-            Dim rec As Drawing.Rectangle = ScrewBarDetailRectangleF()
+            Dim rec As System.Drawing.Rectangle = ScrewBarDetailRectangleF()
             Return rec
         End Get
     End Property
-    Public ReadOnly Property Section1Rectangle() As Drawing.Rectangle
+    Public ReadOnly Property Section1Rectangle() As System.Drawing.Rectangle
         Get
             Return Section1RectangleF()
         End Get
     End Property
-    Public ReadOnly Property Section2Rectangle() As Drawing.Rectangle
+    Public ReadOnly Property Section2Rectangle() As System.Drawing.Rectangle
         Get
             ' With no second bars the getter has no Return, so it yields a default all-zero
             ' Rectangle.
@@ -364,12 +364,12 @@ Public Class LayoutWidth
             End If
         End Get
     End Property
-    Public ReadOnly Property MainBarDetailRectangle() As Drawing.Rectangle
+    Public ReadOnly Property MainBarDetailRectangle() As System.Drawing.Rectangle
         Get
             Return MainBarDetailRectangleF()
         End Get
     End Property
-    Public ReadOnly Property AltMainBarDetailRectangle() As Drawing.Rectangle
+    Public ReadOnly Property AltMainBarDetailRectangle() As System.Drawing.Rectangle
         Get
             ' Like Section2Rectangle, this gives a zero Rectangle when there are no second bars.
             If mPile.SecondBarCount > 0 Then
@@ -387,23 +387,23 @@ Public Class LayoutWidth
             End If
         End Get
     End Property
-    Public ReadOnly Property HoopDetailRectangle() As Drawing.Rectangle
+    Public ReadOnly Property HoopDetailRectangle() As System.Drawing.Rectangle
         Get
             Return HoopDetailRectangleF()
         End Get
     End Property
-    Public ReadOnly Property CoverSetBarRectangle() As Drawing.Rectangle
+    Public ReadOnly Property CoverSetBarRectangle() As System.Drawing.Rectangle
         Get
             Return CoverSetBarRectangleF()
         End Get
     End Property
-    Public ReadOnly Property TableRectangle() As Drawing.Rectangle
+    Public ReadOnly Property TableRectangle() As System.Drawing.Rectangle
         Get
-            Dim rec As Drawing.Rectangle = TableRectangleF()
+            Dim rec As System.Drawing.Rectangle = TableRectangleF()
             Return rec
         End Get
     End Property
-    Public ReadOnly Property TextRectangle() As Drawing.Rectangle
+    Public ReadOnly Property TextRectangle() As System.Drawing.Rectangle
         Get
             Return TextRectangleF()
         End Get
@@ -411,8 +411,8 @@ Public Class LayoutWidth
 #End Region
 
 #Region "所有边框的矩形"
-    Private Function FrontSectionRectangleF() As Drawing.Rectangle
-        Dim rec As New Drawing.Rectangle()
+    Private Function FrontSectionRectangleF() As System.Drawing.Rectangle
+        Dim rec As New System.Drawing.Rectangle()
         rec.Width = FrontSectionWidth
         ' Double values assigned to the Integer Rectangle fields are rounded to whole units.
         rec.Height = mBorder.OutHeight - 30 - 20
@@ -420,9 +420,9 @@ Public Class LayoutWidth
         rec.Y = mBorder.TopSide + 20
         Return rec
     End Function
-    Private Function ScrewBarDetailRectangleF() As Drawing.Rectangle
-        Dim rec As Drawing.Rectangle
-        rec = New Drawing.Rectangle
+    Private Function ScrewBarDetailRectangleF() As System.Drawing.Rectangle
+        Dim rec As System.Drawing.Rectangle
+        rec = New System.Drawing.Rectangle
         ' Repeats the ScrewBarDetailWidth formula, so the two must be changed together.
         rec.Width = 20 + 2 * (mPile.Diameter / 2 - mSys.SetBar.PileNetCover + mPile.MainBarToPileTop * Math.Tan(mHeadAngle)) * mScale
         rec.Height = 100
@@ -433,8 +433,8 @@ Public Class LayoutWidth
         Return rec
     End Function
     '第一剖面
-    Private Function Section1RectangleF() As Drawing.Rectangle
-        Dim rec As New Drawing.Rectangle
+    Private Function Section1RectangleF() As System.Drawing.Rectangle
+        Dim rec As New System.Drawing.Rectangle
         ' The rectangle has a 5 margin each side, not the 10 used in Section1Width.
         rec.Width = mPile.Diameter * mScale + 10
         rec.Height = mPile.Diameter * mScale + 10
@@ -448,16 +448,16 @@ Public Class LayoutWidth
         Return rec
     End Function
     '第二剖面
-    Private Function Section2RectangleF() As Drawing.Rectangle
-        Dim rec As New Drawing.Rectangle
+    Private Function Section2RectangleF() As System.Drawing.Rectangle
+        Dim rec As New System.Drawing.Rectangle
         rec.Width = mPile.Diameter * mScale + 10
         rec.Height = mPile.Diameter * mScale + 10
         rec.X = ScrewBarDetailCenterX - (mPile.Diameter * mScale + 10) / 2
         rec.Y = HoopDetailRectangleF.Y + HoopDetailRectangleF.Height
         Return rec
     End Function
-    Private Function MainBarDetailRectangleF() As Drawing.Rectangle
-        Dim rec As New Drawing.Rectangle
+    Private Function MainBarDetailRectangleF() As System.Drawing.Rectangle
+        Dim rec As New System.Drawing.Rectangle
         rec.Width = MainBarDetailWidth
         ' The height is ScrewBarDetailTopH plus the drawing length while Y is BaseBottomY minus
         ' that length. The far edge therefore always lands at BaseBottomY + ScrewBarDetailTopH =
@@ -467,8 +467,8 @@ Public Class LayoutWidth
         rec.Y = BaseBottomY - MainBarDrawingLenght
         Return rec
     End Function
-    Private Function AltMainBarDetailRectangleF() As Drawing.Rectangle
-        Dim rec As New Drawing.Rectangle
+    Private Function AltMainBarDetailRectangleF() As System.Drawing.Rectangle
+        Dim rec As New System.Drawing.Rectangle
         rec.Width = MainBarDetailWidth
         rec.Height = ScrewBarDetailTopH + AltMainBarDrawingLenght
         rec.X = AltMainBarDetailCenterX - MainBarDetailWidth / 2
@@ -477,8 +477,8 @@ Public Class LayoutWidth
     End Function
     '箍筋大样
 
-    Private Function HoopDetailRectangleF() As Drawing.Rectangle
-        Dim rec As New Drawing.Rectangle
+    Private Function HoopDetailRectangleF() As System.Drawing.Rectangle
+        Dim rec As New System.Drawing.Rectangle
         rec.Width = mPile.Diameter * mScale + 10
         rec.Height = mPile.Diameter * mScale + 10
         rec.X = ScrewBarDetailCenterX - (mPile.Diameter * mScale + 10) / 2
@@ -487,8 +487,8 @@ Public Class LayoutWidth
         Return rec
     End Function
     '套筒的标注点
-    Private Function CoverSetBarRectangleF() As Drawing.Rectangle
-        Dim rec As New Drawing.Rectangle
+    Private Function CoverSetBarRectangleF() As System.Drawing.Rectangle
+        Dim rec As New System.Drawing.Rectangle
         rec.Width = 20
         rec.Height = 30
         If mPile.SecondBarCount > 0 Then
@@ -506,8 +506,8 @@ Public Class LayoutWidth
         Return rec
     End Function
     '数据表的矩形
-    Private Function TableRectangleF() As Drawing.Rectangle
-        Dim rec As New Drawing.Rectangle
+    Private Function TableRectangleF() As System.Drawing.Rectangle
+        Dim rec As New System.Drawing.Rectangle
         rec.Width = TableWidth
         rec.Height = TableHeight
         If mPile.SecondBarCount > 0 Then
@@ -520,8 +520,8 @@ Public Class LayoutWidth
         rec.Y = mBorder.OutHeight - mBorder.TopSide - 20 - mPile.Diameter * mScale - 40
         Return rec
     End Function
-    Private Function TextRectangleF() As Drawing.Rectangle
-        Dim rec As New Drawing.Rectangle
+    Private Function TextRectangleF() As System.Drawing.Rectangle
+        Dim rec As New System.Drawing.Rectangle
         ' Uses the same clamped width as the table.
         rec.Width = TableWidthF()
         rec.Height = 30

@@ -40,7 +40,7 @@ Public Class ScrewBarLine
     ''' Only keeps the pile data and settings; nothing is drawn until DrawingScrewBarbar or
     ''' DimScrewSpace is called.
     ''' </summary>
-    Public Sub New(ByVal pData As DataPile, ByVal MySys As Datas)
+    Public Sub New(ByVal pData As DataPile, ByVal MySys As SystemData.Datas)
         MyBase.New()
 
         Me.PileData = pData
@@ -356,7 +356,7 @@ Public Class ScrewBarLine
     ''' <param name="SysData"></param>
     ''' <remarks></remarks>
     Friend Sub DrawScrewBarStringAtDense(ByVal PLines() As Pline, ByVal CenterX As Double, ByVal DimX As Double, _
-                                         ByVal TextY As Double, ByVal List As Entity.List, ByVal SysData As Datas)
+                                         ByVal TextY As Double, ByVal List As Entity.List, ByVal SysData As SystemData.Datas)
         Dim i As Integer, MidY As Double, Count As Integer
         Dim DimLine As Entity.Line, SelPLines() As Pline
         Dim GuideLine As Block.GuideLines, TextLine As Entity.Line

@@ -7,4 +7,13 @@ Public Enum Alignment
     Right
     TwoSide
     Average
+    ' Names used by the section-bar drawing (001).
+    LeftAlign = Left
+    CenterAlign = Middle
+    RightAlign = Right
+    AutoAlign = 5
+    Higher
+    FromLeftToRight
+    FromRightToLeft
+    SpreadAndStrandSpace
 End Enum

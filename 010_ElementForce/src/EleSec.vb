@@ -348,7 +348,7 @@ r:          Width2 = SecV.WebWidth(i + 1)
             ' start x is left out.
             If SecX0 > xI And SecX0 <= xJ Then
                 cls = Binds(i).Bind.Pipe.PipePLine
-                Dim r = (4 * Binds(i).Bind.Mat.Area / 3.14159) ^ 0.5
+                Dim r = (4 * Binds(i).Bind.Material.Area / 3.14159) ^ 0.5
                 ' Each centre from GetSecPrestressCenter for the given side gets its own copy of
                 ' the duct polyline, moved with the all-zero vector and that centre. The tendon's
                 ' Enabled flag is copied to each copy.

@@ -1,4 +1,4 @@
-Imports DataIO.Datas
+﻿Imports DataIO.Datas
 Imports BeamData
 Imports BeamData.GetData
 Imports Maths
@@ -102,6 +102,26 @@ Partial Public Class PreBind
     Private LoopBind As Boolean
     Public Sub New()
 
+    End Sub
+    ''' <summary>
+    ''' One tendon group bound on Edge: its lines, material, duct, anchors and identity come from the
+    ''' group; LoopBind is the railway flag that picks the railway loss rules.
+    ''' </summary>
+    Public Sub New(ByVal Edge As PlaneSide, ByVal Bind As Group, ByVal Eles As List(Of Element2D))
+        m_PlaneType = Edge
+        Me.Bind = Bind
+        Me.Eles = Eles
+        PLine3D = Bind.PLine3D
+        Pline2D = Bind.PLine2D
+        vPline = Bind.vLine
+        Mat = Bind.Material
+        Pipe = Bind.Pipe
+        Count = Bind.pCount
+        ID = Bind.ID
+        ShapeID = Bind.BindID
+        LoopBind = Edge.Datas.SizeData.RailWay
+        LeftAnchor = Bind.LeftAnchorSide
+        RightAnchor = Bind.RightAnchorSide
     End Sub
     Public Function Copy() As PreBind
         Dim nPreBind As PreBind
@@ -239,9 +259,9 @@ Partial Public Class PreBind
         If PLine3D Is Nothing Then Exit Sub
         ' LoopBind chooses between GetLoss6 and GetLoss6_Loops. Both receive the same arguments.
         If Not LoopBind Then
-            Loss6.GetLoss6(SecXi, Mat, Eles, Binds, EleInForce, T, T0, ts, StageID)
+            Loss6.RoadwayLoss6(SecXi, Mat, Eles, Binds, EleInForce, T, T0, ts, StageID)
         Else
-            Loss6.GetLoss6_Loops(SecXi, Mat, Eles, Binds, EleInForce, T, T0, ts, StageID)
+            Loss6.RailWayLoss6(SecXi, Mat, Eles, Binds, EleInForce, T, T0, ts, StageID)
         End If
     End Sub
     ''' <summary>

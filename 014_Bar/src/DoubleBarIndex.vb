@@ -6,4 +6,5 @@ Public Enum DoubleBarIndex
     无 = 0
     水平并列 = 1
     上下叠置 = 2
+    TheSecond = 3
 End Enum

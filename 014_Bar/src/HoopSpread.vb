@@ -101,8 +101,8 @@ Public Class HoopSpread
         For J As Integer = 0 To UBound(WebCenterline)
             xx = Entity.Cross.GetIntersection(PlaneP0, WebCenterline(J).Extend(100, 100))
             yy = Entity.Cross.GetIntersection(PlaneP1, WebCenterline(J).Extend(100, 100))
-            Zi = BeamDatas.PlaneCenter.CenterCurve.GetMileageFormPoint(xx) - BeamDatas.BeamStartSideX
-            Zj = BeamDatas.PlaneCenter.CenterCurve.GetMileageFormPoint(yy) - BeamDatas.BeamStartSideX
+            Zi = Edge.PlaneCenter.CenterCurve.GetMileageFormPoint(xx) - BeamDatas.BeamStartSideX
+            Zj = Edge.PlaneCenter.CenterCurve.GetMileageFormPoint(yy) - BeamDatas.BeamStartSideX
             Space = GetSpace(J, BeamDatas.Grids, i, Zi, Zj)
             If Space IsNot Nothing Then
                 HoopSpaces(J) = New List(Of SpreadData)
@@ -110,7 +110,7 @@ Public Class HoopSpread
                     ' Zones with Dz of 0.01 or less, or whose GetSpreadZi yields no positions, are
                     ' dropped. A web can therefore end up with an empty list rather than Nothing.
                     If Space(K).Dz > 0.01 Then
-                        Space(K).GetSpreadZi()
+                        Space(K).GetSpreadZi(Space(K).MinSpace)
                         If Space(K).SpreadZi IsNot Nothing Then HoopSpaces(J).Add(Space(K))
                     End If
                 Next
@@ -175,8 +175,8 @@ Public Class HoopSpread
             ' side line and turned back into mileages. The gap therefore holds on that web's face.
             Yii = Entity.Cross.GetIntersection(PlaneP0, SideLine)
             Yjj = Entity.Cross.GetIntersection(PlaneP1, SideLine)
-            Xi = BeamDatas.PlaneCenter.CenterCurve.GetMileageFormPoint(Yii) - BeamDatas.BeamStartSideX
-            Xj = BeamDatas.PlaneCenter.CenterCurve.GetMileageFormPoint(Yjj) - BeamDatas.BeamStartSideX
+            Xi = Edge.PlaneCenter.CenterCurve.GetMileageFormPoint(Yii) - BeamDatas.BeamStartSideX
+            Xj = Edge.PlaneCenter.CenterCurve.GetMileageFormPoint(Yjj) - BeamDatas.BeamStartSideX
 
             ' Gaps wholly outside the range, or no longer than mm, add nothing. If every gap is
             ' skipped, Space stays Nothing.
@@ -224,7 +224,7 @@ Public Class HoopSpread
             End If
             Xi = Maths.Array.AddArray(Xi, XI2)
         Next
-        Xi = Maths.Array.RejectSame(Xi)
+        Xi = Maths.Array.RejectSame(Xi, 0.001)
         Maths.Array.MintoMax(Xi)
         Return Xi
     End Function
@@ -246,7 +246,7 @@ Public Class HoopSpread
             End If
             Xi = Maths.Array.AddArray(Xi, XI2)
         Next
-        Xi = Maths.Array.RejectSame(Xi)
+        Xi = Maths.Array.RejectSame(Xi, 0.001)
         Maths.Array.MintoMax(Xi)
         Return Xi
     End Function

@@ -188,7 +188,7 @@ Public Class SpreadWeb
     ''' along the corner arc when its radius exceeds 0.001; otherwise it uses the straight face
     ''' line.
     ''' </summary>
-    Public Sub GetDonut(ByVal Alignment As Entity.Alignment)
+    Public Sub GetDonut(Optional ByVal Alignment As Entity.Alignment = Entity.Alignment.Left)
         Dim i As Int32
         Dim BarData As Data = Data.GetSectionBarI(Me.BeamInfo,
                                                   Me.BarGroup.XBar.InWebSideXbars,

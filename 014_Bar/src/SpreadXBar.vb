@@ -128,7 +128,7 @@ Public Class SpreadXBar
     ''' index.
     ''' </summary>
     Public Function GetPLines(ByVal LeftBasePts As List(Of Entity.Point), ByVal RightBasePts As List(Of Entity.Point), ByVal LeftTrimPts As List(Of Entity.Point), ByVal RightTrimPts As List(Of Entity.Point)) As List(Of Entity.Pline)
-        If Dwg Then Drawing = New Entity.Drawing(DrawLayer.Debug, , True, True)
+        If Dwg Then Drawing = New Entity.Drawing(DrawLayer.Debug, Nothing, True, True)
         '内部全部使用局部坐标,进行原点转换
         LeftBasePoints = ClonePoints(LeftBasePts)
         RightBasePoints = ClonePoints(RightBasePts)

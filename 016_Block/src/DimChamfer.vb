@@ -30,6 +30,8 @@ Public Class DimChamfer
         LeftAlignVertical
         RightAlignHorizontal
         RightAlignVertical
+        Horizontal_UP
+        Vertical_Right
     End Enum
     ''' <summary>
     ''' Point1 and Point2 start as three-element arrays of zeros until a caller sets them.

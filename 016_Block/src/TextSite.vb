@@ -16,6 +16,21 @@ Public Enum TextSite
     BottomHalfRight
     BottomLeftOut
     BottomRightOut
+    ' Sites named by the section-bar and pile drawings (001, 005).
+    Top
+    Bottom
+    Left
+    Right
+    Up
+    Down
+    MidSite
+    Center
+    LeftSide
+    RightSide
+    LeftSite
+    RightSite
+    TopSpace
+    TopSpaceRight
 End Enum
 
 
@@ -33,6 +48,7 @@ Public Enum ArrowStyle
     斜线
     实心箭头
     空心箭头
+    Arrow
 End Enum
 
 Public Enum TitleTextType

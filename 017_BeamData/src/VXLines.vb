@@ -40,6 +40,22 @@ Public Class VXLines
     ''' </summary>
     Private MsgFrm As ShowMsg
     ''' <summary>
+    ''' Takes the deck and web point lists from the beam data (web 0 is the reference web) and
+    ''' builds the deck lines at once; Msg may be Nothing.
+    ''' </summary>
+    Public Sub New(ByVal BdData As Datas, ByVal Msg As ShowMsg)
+        FrmBdData = BdData
+        FrmBeam = BdData.vSection
+        FrmBoxData = BdData.SizeData
+        MsgFrm = Msg
+        TpDeckFirst = BdData.TopDeck
+        LowDeckFirst = BdData.LowDeck
+        TopDeckPnts = BdData.TopDeck.Datas
+        LowDeckPnts = BdData.LowDeck.Datas
+        OriWebPnts = BdData.Webs(0)
+        GetLines()
+    End Sub
+    ''' <summary>
     ''' Progress messages are posted before each deck call, so a failure inside GetTopLine or
     ''' GetLowLine follows the top-plate message.
     ''' </summary>

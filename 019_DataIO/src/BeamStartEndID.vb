@@ -5,5 +5,9 @@ Public Enum BeamStartEndID
     正交
     直线斜交
     梁端折线
+    ' Names the beam-siting form (002 箱梁定位) uses for the same three modes.
+    Center = 正交
+    SameK = 直线斜交
+    DeferentK = 梁端折线
 
 End Enum

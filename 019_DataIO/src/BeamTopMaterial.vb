@@ -4,5 +4,6 @@
 Public Enum BeamTopMaterial
     沥青铺装层
     混凝土铺装层
+    预应力砼
 
 End Enum

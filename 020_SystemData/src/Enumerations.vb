@@ -186,6 +186,8 @@ Public Enum SpreadAlignment
     Middle = 1
     Side = 2
     ConstantCount = 3
+    CenterAlign = Middle
+    Design = 4
 End Enum
 
 ''' <summary>
@@ -239,6 +241,7 @@ Public Enum InWebBarDivideStyle
 
     '绘制通长，分段搭接
     分段搭接
+    JStyle
 End Enum
 
 ' <summary>位置标识: 板</summary>
@@ -271,6 +274,9 @@ Public Enum ArmBarCornerType
     向下折弯
     ''' <summary>圆端折弯</summary>
     圆端折弯
+    NoneCorner
+    NoneArmBar
+    SamllArmBar
 End Enum
 
 ''' <summary>
@@ -329,6 +335,13 @@ End Enum
 Public Enum BarIndexStyle
     N字头 = 0
     园圈
+    ' Styles named by the section-bar drawing (001).
+    Style1
+    TopFirstMark
+    NormalBar
+    VerticalBar
+    _This
+    _That
 End Enum
 
 Public Enum BarGuideStyle

@@ -20,7 +20,7 @@ Public Class DrawingPlane
     ''' the drawing helper returns.
     ''' </summary>
     Private pBar As Reinforce
-    Private pSys As Datas   '设置
+    Private pSys As SystemData.Datas   '设置
     ''' <summary>
     ''' Taken from MySys.ScaleK and handed to every drawing helper, because the rectangle and bar
     ''' data are in millimetres and not yet scaled.
@@ -28,7 +28,7 @@ Public Class DrawingPlane
     Private pScale As Double    '比例
     Private pDimSpace As Double    '留白间隔，用于标注
     '传入的是长度(mm)单位，并非是比例放大后的值
-    Sub New(ByVal REC As Shape.Rectangle, ByRef Bars As Reinforce, ByVal MySys As Datas)
+    Sub New(ByVal REC As Shape.Rectangle, ByRef Bars As Reinforce, ByVal MySys As SystemData.Datas)
         Me.pREC = REC
         Me.pData = Bars.Data
         Me.pBar = Bars

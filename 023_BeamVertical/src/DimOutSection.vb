@@ -200,9 +200,9 @@ Public Class DimOutSection
                 HVdim.TextMoveDir = TextMoveDirection.Up
                 List.HVdims.Add(HVdim)
             End If
-            ' A RangeK drawing gets a single top dimension over the range ends instead of one
+            ' A 分段绘 drawing gets a single top dimension over the range ends instead of one
             ' dimension per span.
-            If Range IsNot Nothing AndAlso Range.DwgVRange = DrawingVerticalRange.RangeK Then
+            If Range IsNot Nothing AndAlso Range.DwgVRange = DrawingVerticalRange.分段绘 Then
                 StartX = Range.StartX
                 EndX = Range.EndX
                 Y1 = -CDbl(TopOutDimHeight)
@@ -218,7 +218,7 @@ Public Class DimOutSection
                         '求标号一样的木梁尺寸 !!!包括重置尺寸信息
                         HVdim = Entity.DimHV.GetDimH(mySys, StartX, EndX, Y0, Y1, False)
                         List.HVdims.Add(HVdim)
-                    ElseIf Range IsNot Nothing AndAlso (Range.DwgVRange = DrawingVerticalRange.RangeJK And StartX < Range.EndX And EndX > Range.EndX) Then
+                    ElseIf Range IsNot Nothing AndAlso (Range.DwgVRange = DrawingVerticalRange.绘纵向一半 And StartX < Range.EndX And EndX > Range.EndX) Then
                         EndX = Range.EndX
                         HVdim = Entity.DimHV.GetDimH(mySys, StartX, EndX, Y0, Y1, False)
                         HVdim.TextReplace = mySys.DimTextReplace(2 * (EndX - StartX)) & DSS.Chr(110)
@@ -282,7 +282,7 @@ Public Class DimOutSection
         ' The dimension origin sits 2/ScaleK below the deepest beam height within the range.
         Dim Y0 As Double = -rvSection.GetMaxBeamHeight(vi, vj) - 2 / rMySys.ScaleK
         '特殊范围的梁尺寸
-        If Me.rDrawingRangeXY.DwgVRange = DrawingVerticalRange.RangeK Then
+        If Me.rDrawingRangeXY.DwgVRange = DrawingVerticalRange.分段绘 Then
             fx1 = rDrawingRangeXY.StartX
             fx2 = rDrawingRangeXY.EndX
             DimY = CDbl(LowOutDimHeight)

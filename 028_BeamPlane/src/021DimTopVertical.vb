@@ -29,11 +29,11 @@ Public Class DimTopVertical
     End Sub
 
     ''' <summary>
-    ''' The left side is dimensioned for every range part except DrawingPlanePart.End.
+    ''' The left side is dimensioned for every range part except DrawingPlanePart.绘右侧一半.
     ''' </summary>
     Public Overridable ReadOnly Property DimLeft() As Boolean
         Get
-            If Me.Range.DwgPRange = DrawingPlanePart.End Then
+            If Me.Range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
                 DimLeft = False
                 Exit Property
             End If
@@ -46,12 +46,12 @@ Public Class DimTopVertical
             ' The second test adds Start on a straight beam whose start or end slope is not
             ' vertical. All other cases stay False.
             DimRight = False
-            If Me.Range.DwgPRange = DrawingPlanePart.Start And Me.Edge.CurveBeam Or
-                    Me.Range.DwgPRange = DrawingPlanePart.End Then
+            If Me.Range.DwgPRange = DrawingPlanePart.全绘 And Me.Edge.CurveBeam Or
+                    Me.Range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
                 DimRight = True
             End If
-            If Me.Range.DwgPRange = DrawingPlanePart.Start And Me.Edge.CurveBeam = False And
-                    (Me.Edge.StartSideSlope <> DataIO.BeamStartEndID.Vertical Or Me.Edge.EndSideSlope <> DataIO.BeamStartEndID.Vertical) Then
+            If Me.Range.DwgPRange = DrawingPlanePart.全绘 And Me.Edge.CurveBeam = False And
+                    (Me.Edge.StartSideSlope <> DataIO.BeamStartEndID.正交 Or Me.Edge.EndSideSlope <> DataIO.BeamStartEndID.正交) Then
                 DimRight = True
             End If
         End Get
@@ -139,7 +139,7 @@ Public Class DimTopVertical
         EndSpace = 0
         ' A curved start or end side forces the inner line to align with the grid, whatever
         ' the caller passed.
-        If Me.Edge.BeamSite.StartSideID = DataIO.BeamStartEndID.Curve Or Me.Edge.BeamSite.EndSideID = DataIO.BeamStartEndID.Curve Then
+        If Me.Edge.BeamSite.StartSideID = DataIO.BeamStartEndID.梁端折线 Or Me.Edge.BeamSite.EndSideID = DataIO.BeamStartEndID.梁端折线 Then
             AlignGrid = True
         End If
         ' Curved beams go through DimCurveGroup, and the outer line there is always

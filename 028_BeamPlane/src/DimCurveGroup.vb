@@ -70,7 +70,7 @@ Public Class DimCurveGroup : Inherits Entity.DimAlignedGroup
         ' trimmed.
         Dim tmpLine0 As Entity.Pline = Entity.OffSet.Offset(Me.BaseLine, Math.Abs(TextDistance) * Math.Sign(TextDistance))
         tmpLine0 = tmpLine0.Extend(100, 100)
-        Dim tmpLine As Entity.Pline = CenterCurve.GetPLine(Nothing, Nothing)
+        Dim tmpLine As Entity.Pline = CenterCurve.GetPLine(CType(Nothing, List(Of DataIO.OffsetData)), Nothing)
 
         tline1 = Entity.OffSet.Offset(BaseLine, halfW * Math.Sign(TextDistance) / Me.ScaleK) '';矩形文字远近辅助线
         tline2 = Entity.OffSet.Offset(tmpLine0, halfW * Math.Sign(TextDistance) / Me.ScaleK) '';矩形文字远近辅助线

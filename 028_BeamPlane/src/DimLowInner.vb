@@ -17,7 +17,7 @@ Public Class DimLowInner : Inherits DimTopInner
     Public Overrides ReadOnly Property DimLeft() As Boolean
         Get
             ' The left side is dimensioned only for the right part or the whole drawing.
-            If _range.DwgPRange = DrawingPlanePart.right Or _range.DwgPRange = DrawingPlanePart.all Then
+            If _range.DwgPRange = DrawingPlanePart.绘右侧一半 Or _range.DwgPRange = DrawingPlanePart.全绘 Then
                 Return True
             Else
                 Return False
@@ -28,7 +28,7 @@ Public Class DimLowInner : Inherits DimTopInner
     Public Overrides ReadOnly Property DimRight() As Boolean
         Get
             ' The right side is dimensioned for every range except the right part.
-            If _range.DwgPRange <> DrawingPlanePart.right Then
+            If _range.DwgPRange <> DrawingPlanePart.绘右侧一半 Then
                 Return True
             Else
                 Return False

@@ -31,7 +31,7 @@ Public Class DimLowSide : Inherits DimTopSide
 
     Public Overrides ReadOnly Property DimLeft() As Boolean
         Get
-            If Range.DwgPRange = DrawingPlanePart.right Or Range.DwgPRange = DrawingPlanePart.all Then
+            If Range.DwgPRange = DrawingPlanePart.绘右侧一半 Or Range.DwgPRange = DrawingPlanePart.全绘 Then
                 Return True
             Else
                 Return False
@@ -43,10 +43,10 @@ Public Class DimLowSide : Inherits DimTopSide
         Get
             Dim Result As Boolean = False
             ' The right side is dimensioned for every range except the right part.
-            If Range.DwgPRange <> DrawingPlanePart.right Then
+            If Range.DwgPRange <> DrawingPlanePart.绘右侧一半 Then
                 Result = True
             End If
-            If Range.DwgPRange = DrawingPlanePart.all And Not Edge.CurveBeam And (Not (Edge.StartSideSlope = BeamStartEndID.StartNone) Or Not (Edge.EndSideSlope = BeamStartEndID.StartNone)) Then
+            If Range.DwgPRange = DrawingPlanePart.全绘 And Not Edge.CurveBeam And (Not (Edge.StartSideSlope = BeamStartEndID.正交) Or Not (Edge.EndSideSlope = BeamStartEndID.正交)) Then
                 Result = True
             End If
             Return Result

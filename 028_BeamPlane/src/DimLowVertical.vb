@@ -18,7 +18,7 @@ Public Class DimLowTopVertical
     Public Overrides Function GetLeftDimBaseLine() As Entity.Pline
 
         ' No left base line is produced for the RightEdge part; the caller receives Nothing.
-        If Range.DwgPRange = DrawingPlanePart.RightEdge Then Return Nothing
+        If Range.DwgPRange = DrawingPlanePart.绘左侧一半 Then Return Nothing
         Dim LeftBaseLine As Entity.Pline
         Dim H1, H2 As Double
         Dim DX1, DX2 As Double
@@ -77,7 +77,7 @@ Public Class DimLowTopVertical
     Public Overrides Function GetRightDimBaseLine() As Entity.Pline
 
         ' No right base line is produced for the LeftEdge part.
-        If Range.DwgPRange = DrawingPlanePart.LeftEdge Then Return Nothing
+        If Range.DwgPRange = DrawingPlanePart.绘右侧一半 Then Return Nothing
         Dim RightBaseLine As Entity.Pline
         Dim H1, H2 As Double
         Dim DX1, DX2 As Double
@@ -139,7 +139,7 @@ Public Class DimLowVertical
         Get
             ' Nothing in this Boolean property yields False, so the left side is dimensioned
             ' only on the LeftEdge part or part 0.
-            If Range.DwgPRange = DrawingPlanePart.LeftEdge Or Range.DwgPRange = 0 Then Return True Else Return Nothing
+            If Range.DwgPRange = DrawingPlanePart.绘右侧一半 Or Range.DwgPRange = 0 Then Return True Else Return Nothing
         End Get
     End Property
 
@@ -149,8 +149,8 @@ Public Class DimLowVertical
             ' set to True for part 0 on a beam that is not curved when either end slope
             ' differs from QiDian.
             Dim Light As Boolean = Nothing
-            If Range.DwgPRange <> DrawingPlanePart.LeftEdge Then Light = True
-            If Range.DwgPRange = 0 And Not Edge.CurveBeam And (Edge.StartSideSlope <> BeamStartEndID.QiDian Or Edge.EndSideSlope <> BeamStartEndID.QiDian) Then Light = True
+            If Range.DwgPRange <> DrawingPlanePart.绘右侧一半 Then Light = True
+            If Range.DwgPRange = 0 And Not Edge.CurveBeam And (Edge.StartSideSlope <> BeamStartEndID.正交 Or Edge.EndSideSlope <> BeamStartEndID.正交) Then Light = True
             Return Light
         End Get
     End Property

@@ -41,7 +41,7 @@ Public Class DimTopInner
     ''' </summary>
     Overridable ReadOnly Property DimLeft As Boolean
         Get
-            If _range.DwgPRange = DrawingPlanePart.RightEdge Then
+            If _range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
                 Return Nothing
             Else
                 Return True
@@ -54,7 +54,7 @@ Public Class DimTopInner
     ''' </summary>
     Overridable ReadOnly Property DimRight As Boolean
         Get
-            If _range.DwgPRange = 0 Or _range.DwgPRange = DrawingPlanePart.RightEdge Then
+            If _range.DwgPRange = 0 Or _range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
                 Return True
             Else
                 Return Nothing

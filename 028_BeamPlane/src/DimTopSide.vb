@@ -37,7 +37,7 @@ Public Class DimTopSide
     ''' </summary>
     Public Overridable ReadOnly Property DimLeft As Boolean
         Get
-            If Range.DwgPRange = BeamData.DrawingPlanePart.Left Then
+            If Range.DwgPRange = BeamData.DrawingPlanePart.绘左侧一半 Then
                 Return False
             Else
                 Return True
@@ -50,7 +50,7 @@ Public Class DimTopSide
     ''' </summary>
     Public Overridable ReadOnly Property DimRight As Boolean
         Get
-            If Range.DwgPRange = BeamData.DrawingPlanePart.Right Or Range.DwgPRange = BeamData.DrawingPlanePart.Left Then
+            If Range.DwgPRange = BeamData.DrawingPlanePart.绘右侧一半 Or Range.DwgPRange = BeamData.DrawingPlanePart.绘左侧一半 Then
                 Return True
             Else
                 Return False

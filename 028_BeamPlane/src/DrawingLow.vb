@@ -21,7 +21,7 @@ Public Class DrawingLow
 	Overrides ReadOnly Property hTrimLeft() As Boolean
 		Get
 			' Left trimming applies only to the EndSide and EndBottomHalfSide parts.
-			If Me.Range.DwgPRange = DrawingPlanePart.EndSide Or Me.Range.DwgPRange = DrawingPlanePart.EndBottomHalfSide Then
+			If Me.Range.DwgPRange = DrawingPlanePart.绘右侧一半 Or Me.Range.DwgPRange = DrawingPlanePart.顶底板各绘一半 Then
 				Return True
 			Else
 				Return False
@@ -135,13 +135,13 @@ Public Class DrawingLow
 	Overrides Sub GetPierCenterTrimLine(ByRef LeftTrim As Pline, ByRef RightTrim As Pline)
 		Dim LeftPL As Pline = Me.Edge.LeftSide.BeamBottomWebSide0
 		Dim RightPL As Pline = CType(Me.Edge.RightSide, SideLeftLine).BeamBottomWebSide0
-		If Me.Range.DwgPRange = DrawingPlanePart.StartSide Then
+		If Me.Range.DwgPRange = DrawingPlanePart.绘左侧一半 Then
 			LeftTrim = LeftPL.Extend(100, 100)
 			RightTrim = Me.Range.HTrim.Extend(100, 100)
-		ElseIf Me.Range.DwgPRange = DrawingPlanePart.EndSide Then
+		ElseIf Me.Range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
 			LeftTrim = Me.Range.HTrim.Extend(100, 100)
 			RightTrim = RightPL.Extend(100, 100)
-		ElseIf Me.Range.DwgPRange = DrawingPlanePart.EndBottomHalfSide Then
+		ElseIf Me.Range.DwgPRange = DrawingPlanePart.顶底板各绘一半 Then
 			LeftTrim = LeftPL.Extend(100, 100)
 			RightTrim = CType(Me.Edge.RightSide, SideLeftLine).LowTopWebSide.Extend(100, 100)
 		Else
@@ -236,14 +236,14 @@ Public Class DrawingLow
 	End Function
 	Friend Overrides Sub DrawSectionTitle()
 		Dim DimP() As Double
-		If Me.Range.DwgPRange = DrawingPlanePart.EndBottomHalfSide Then
+		If Me.Range.DwgPRange = DrawingPlanePart.顶底板各绘一半 Then
 			DimP = Cross.GetIntersection(Me.Edge.GetCrossLine(52 + (CType(Me.Range, BeamData.DrawingRangeV).StartX + CType(Me.Range, BeamData.DrawingRangeV).EndX) / 2, False), Me.RightEdge)
 			' The point is mapped through the range's coordinate exchange first, then scaled and
 			' moved to BasePt, so the vertical shift is in drawing units.
 			DimP = Me.Range.Exchange.CoodinatesExchange(DimP)
 			DimP = Point.ChangeCoordinates(DimP, Me.SystemSettings.ScaleK, Me.SystemSettings.BasePt)
 			DimP(1) = DimP(1) - 24
-		ElseIf Me.Range.DwgPRange = DrawingPlanePart.StartBottomHalfSide Then
+		ElseIf Me.Range.DwgPRange = DrawingPlanePart.绘左侧一半 Then
 			DimP = Cross.GetIntersection(Me.Edge.GetCrossLine(52 + (CType(Me.Range, BeamData.DrawingRangeV).StartX + CType(Me.Range, BeamData.DrawingRangeV).EndX) / 2, False), Me.LeftEdge)
 			DimP = Me.Range.Exchange.CoodinatesExchange(DimP)
 			DimP = Point.ChangeCoordinates(DimP, Me.SystemSettings.ScaleK, Me.SystemSettings.BasePt)
@@ -257,7 +257,7 @@ Public Class DrawingLow
 		Dim SingleH As Double = Me.SystemSettings.SetDWG.TitleHeight
 		Dim DT As New SectionTitle(DimP, PlaneLayer, SingleH, Me.SystemSettings.SetDWG.DimTextH, 1000 / Me.SystemSettings.ScaleK, 0.6)
 		' The title text is drawn below its dimension line and added to Output.
-		DT.TextType = TitleTextType.BelowDimLine
+		DT.TextType = TitleTextType.全中文
 		DT.AddList(Me.Output)
 	End Sub
 End Class

@@ -15,7 +15,7 @@ Public Class DrawingLowTop
     ''' </summary>
     Public Overrides ReadOnly Property hTrimLeft() As Boolean
         Get
-            If Range.DwgPRange = BeamData.DrawingPlanePart.R2 Or Range.DwgPRange = BeamData.DrawingPlanePart.R3 Then
+            If Range.DwgPRange = BeamData.DrawingPlanePart.绘右侧一半 Or Range.DwgPRange = BeamData.DrawingPlanePart.顶底板各绘一半 Then
                 Return True
             Else
                 Return False
@@ -153,13 +153,13 @@ Public Class DrawingLowTop
         ' R1 is trimmed between the left web and HTrim, R2 between HTrim and the right web, R3
         ' between the left web and the right LowTopWebSide, and any other part between both webs;
         ' each line is extended 100 at both ends.
-        If Range.DwgPRange = BeamData.DrawingPlanePart.R1 Then
+        If Range.DwgPRange = BeamData.DrawingPlanePart.绘左侧一半 Then
             LeftTrim = LowPLine0.Extend(100, 100)
             RightTrim = Range.HTrim.Extend(100, 100)
-        ElseIf Range.DwgPRange = BeamData.DrawingPlanePart.R2 Then
+        ElseIf Range.DwgPRange = BeamData.DrawingPlanePart.绘右侧一半 Then
             LeftTrim = Range.HTrim.Extend(100, 100)
             RightTrim = LowPLine1.Extend(100, 100)
-        ElseIf Range.DwgPRange = BeamData.DrawingPlanePart.R3 Then
+        ElseIf Range.DwgPRange = BeamData.DrawingPlanePart.顶底板各绘一半 Then
             LeftTrim = LowPLine0.Extend(100, 100)
             RightTrim = CType(Edge.RightSide, BeamData.SideLeftLine).LowTopWebSide.Extend(100, 100)
         Else
@@ -176,12 +176,12 @@ Public Class DrawingLowTop
         ' R3 anchors on the right edge and moves down 24, R2 on the centre line and moves up 5,
         ' and every other part on the left edge and moves up 24; the shifts are applied after
         ' scaling, so they are in drawing units.
-        If Range.DwgPRange = BeamData.DrawingPlanePart.R3 Then
+        If Range.DwgPRange = BeamData.DrawingPlanePart.顶底板各绘一半 Then
             IntPt = Entity.Cross.GetIntersection(CrossLine, RightEdge)
             IntPt = Range.Exchange.CoodinatesExchange(IntPt)
             IntPt = Entity.Point.ChangeCoordinates(IntPt, Me.SystemSettings.ScaleK, Me.SystemSettings.BasePt)
             IntPt(1) -= 24
-        ElseIf Range.DwgPRange = BeamData.DrawingPlanePart.R2 Then
+        ElseIf Range.DwgPRange = BeamData.DrawingPlanePart.绘右侧一半 Then
             IntPt = Entity.Cross.GetIntersection(CrossLine, Edge.CenterLine)
             IntPt = Range.Exchange.CoodinatesExchange(IntPt)
             IntPt = Entity.Point.ChangeCoordinates(IntPt, Me.SystemSettings.ScaleK, Me.SystemSettings.BasePt)
@@ -194,7 +194,7 @@ Public Class DrawingLowTop
         End If
         Dim TitleHight As Double = SystemSettings.SetDWG.TitleHeight
         Dim ST As New Block.SectionTitle(IntPt, PlaneLayer, TitleHight, SystemSettings.SetDWG.DimTextH, 1000 / Me.SystemSettings.ScaleK, 0.6)
-        ST.TextType = Block.TitleTextType.NoNumHighBracket
+        ST.TextType = Block.TitleTextType.全中文
         ST.AddList(Output)
     End Sub
 End Class

@@ -50,7 +50,7 @@ Public Class DrawingTop
     ''' </summary>
     Overridable ReadOnly Property hTrimLeft() As Boolean
         Get
-            If Range.DwgPRange = DrawingPlanePart.LeftSide Or Range.DwgPRange = DrawingPlanePart.MidRight Then
+            If Range.DwgPRange = DrawingPlanePart.绘左侧一半 Or Range.DwgPRange = DrawingPlanePart.顶底板各绘一半 Then
                 Return False
             Else
                 Return True
@@ -217,7 +217,7 @@ Public Class DrawingTop
         ' A RightSide range takes its title point from the centre line and every other part from
         ' the left edge. The upward shift, 5 or 24, is added after scaling, so it is in drawing
         ' units.
-        If Range.DwgPRange = DrawingPlanePart.RightSide Then
+        If Range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
             TitlePt = Cross.GetIntersection(CrossLine, Edge.CenterLine)
             TitlePt = Range.Exchange.CoodinatesExchange(TitlePt)
             TitlePt = Point.ChangeCoordinates(TitlePt, SystemSettings.ScaleK, SystemSettings.BasePt)
@@ -230,7 +230,7 @@ Public Class DrawingTop
         End If
         ' The title is left aligned at the computed point, on PlaneLayer.
         Dim MTitle As New SectionTitle(TitlePt, PlaneLayer, SystemSettings.SetDWG.TitleHeight, SystemSettings.SetDWG.DimTextH, 1000 / SystemSettings.ScaleK, 0.6)
-        MTitle.TextType = TitleTextType.Left
+        MTitle.TextType = TitleTextType.全中文
         MTitle.AddList(Me.Output)
     End Sub
     '-------------------------------
@@ -348,7 +348,7 @@ Public Class DrawingTop
         ' 0.42. A RightSide range uses the shorter value 8 / 50 = 0.16.
         Dim Ms As Double = 8 / SystemSettings.ScaleK
         Dim Me1 As Double = (8 + 2 * (SystemSettings.SetDWG.DimTextH + 3)) / SystemSettings.ScaleK
-        If Me.Range.DwgPRange = DrawingPlanePart.RightSide Then
+        If Me.Range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
             Me1 = 8 / SystemSettings.ScaleK
         End If
 
@@ -421,13 +421,13 @@ Public Class DrawingTop
         ' A LeftSide range is bounded on the right by HTrim, and a RightSide range on the left by
         ' HTrim. A MidRight range stops at the right LowTopWebSide. Any other part uses both outer
         ' edges.
-        If Me.Range.DwgPRange = DrawingPlanePart.LeftSide Then
+        If Me.Range.DwgPRange = DrawingPlanePart.绘左侧一半 Then
             LeftTrim = lt.Extend(100, 100)
             RightTrim = Range.HTrim.Extend(100, 100)
-        ElseIf Me.Range.DwgPRange = DrawingPlanePart.RightSide Then
+        ElseIf Me.Range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
             LeftTrim = Range.HTrim.Extend(100, 100)
             RightTrim = Rt.Extend(100, 100)
-        ElseIf Range.DwgPRange = DrawingPlanePart.MidRight Then
+        ElseIf Range.DwgPRange = DrawingPlanePart.顶底板各绘一半 Then
             LeftTrim = lt.Extend(100, 100)
             RightTrim = DirectCast(Me.Edge.RightSide, SideLeftLine).LowTopWebSide.Extend(100, 100)
         Else
@@ -438,16 +438,16 @@ Public Class DrawingTop
     '绘制中心线
     Private Sub DrawingXLine(ByVal DrawingLeft As Double, ByVal DrawingRight As Double)
         ' A MidRight range on either of the two named plane layers draws no pier axes.
-        If Me.Range.DwgPRange = DrawingPlanePart.MidRight And (Me.PlaneLayer = "顶板" Or Me.PlaneLayer = "隔舱") Then
+        If Me.Range.DwgPRange = DrawingPlanePart.顶底板各绘一半 And (Me.PlaneLayer = "顶板" Or Me.PlaneLayer = "隔舱") Then
             Exit Sub
         End If
         ' The extension past the dimension rows is TopOutDimHeight + 6 on both ends. It shrinks to
         ' 3 on the left end for a LeftSide range and on the right end for a RightSide range. It is
         ' applied after ChangeCoordinates, so these are drawing units.
         Dim Ms As Double = TopOutDimHeight + 6
-        If Range.DwgPRange = DrawingPlanePart.LeftSide Then Ms = 3
+        If Range.DwgPRange = DrawingPlanePart.绘左侧一半 Then Ms = 3
         Dim Me1 As Double = TopOutDimHeight + 6
-        If Me.Range.DwgPRange = DrawingPlanePart.RightSide Then
+        If Me.Range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
             Me1 = 3
         End If
         Dim TextRadius As Double = 2
@@ -485,7 +485,7 @@ Public Class DrawingTop
                     ' The label circle sits at the line's start for a RightSide range and at its
                     ' end otherwise. The line is then shortened by TextRadius at that end, so it
                     ' stops at the circle's edge.
-                    If Me.Range.DwgPRange = DrawingPlanePart.RightSide Then
+                    If Me.Range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
                         SPt = pt(I).Pt1.Clone
                         pt(I) = pt(I).Extend(-TextRadius, 0)
                         Angle = pt(I).StartAngle

@@ -15,7 +15,7 @@ Public Class PlaneTop
     Public WebGroup() As WebGroup
     Public WebLine As TopWebLine
     Public GridSide() As GridLines
-    Public Beam As Datas
+    Public Beam As BeamData.Datas
     ''' <summary>
     ''' Offset of the beam start; absolute mileages minus this value give the beam-local
     ''' mileages used throughout.

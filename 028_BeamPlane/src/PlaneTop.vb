@@ -27,7 +27,7 @@ Public Class DrawingWebTop
     ''' </summary>
     Public Overrides ReadOnly Property hTrimLeft() As Boolean
         Get
-            If Range.DwgPRange = DrawingPlanePart.Left Or Range.DwgPRange = DrawingPlanePart.LeftAssist Then
+            If Range.DwgPRange = DrawingPlanePart.绘左侧一半 Or Range.DwgPRange = DrawingPlanePart.顶底板各绘一半 Then
                 Return False
             End If
             Return True
@@ -61,13 +61,13 @@ Public Class DrawingWebTop
         ' Left part runs from the left web edge to the range's horizontal trim. Right part
         ' runs from that trim to the right web edge. A single or other part uses both web
         ' edges.
-        If Range.DwgPRange = DrawingPlanePart.Left Then
+        If Range.DwgPRange = DrawingPlanePart.绘左侧一半 Then
             LeftTrim = LeftEdge.Extend(100, 100)
             RightTrim = Range.HTrim.Extend(100, 100)
-        ElseIf Range.DwgPRange = DrawingPlanePart.Right Then
+        ElseIf Range.DwgPRange = DrawingPlanePart.绘右侧一半 Then
             LeftTrim = Range.HTrim.Extend(100, 100)
             RightTrim = RightEdge.Extend(100, 100)
-        ElseIf Range.DwgPRange = DrawingPlanePart.LeftAssist Then
+        ElseIf Range.DwgPRange = DrawingPlanePart.顶底板各绘一半 Then
             LeftTrim = LeftEdge.Extend(100, 100)
             ' The assist part is bounded on the right by the lower top-web side line, not by
             ' the right web edge.
@@ -194,7 +194,7 @@ Public Class WaterHole
     ''' </summary>
     Public ReadOnly Property DwgLeft As Boolean
         Get
-            If Me.Range.DwgPRange = DrawingPlanePart.Left Or Me.Range.DwgPRange = DrawingPlanePart.Sigle Then
+            If Me.Range.DwgPRange = DrawingPlanePart.绘左侧一半 Or Me.Range.DwgPRange = DrawingPlanePart.全绘 Then
                 Return True
             End If
             Return False
@@ -202,7 +202,7 @@ Public Class WaterHole
     End Property
     Public ReadOnly Property DwgRight As Boolean
         Get
-            If Me.Range.DwgPRange <> DrawingPlanePart.Left Then
+            If Me.Range.DwgPRange <> DrawingPlanePart.绘左侧一半 Then
                 Return True
             End If
             Return False
