@@ -53,7 +53,7 @@ Public Class BarLineWeb
         ' gets a stirrup width of 0.5 - 0.08 = 0.42.
         CoverToEdge = Bars.BarSet.BeamNetCover + HoopBar.OutDiameter / 2000
 
-        ReDim LeftBottomHoops(Boxnum)
+        ReDim OutWebHoop(Boxnum)
 
         Dim i As Integer
         Dim HoopWidth As Double
@@ -61,7 +61,7 @@ Public Class BarLineWeb
         For i = 0 To Boxnum
 
             HoopWidth = InLine.WebSec(i).WebH - 2 * CoverToEdge
-            LeftBottomHoops(i) = GetHoopDetail(i, HoopBar, HoopWidth, HoopAlign)
+            OutWebHoop(i) = GetHoopDetail(i, HoopBar, HoopWidth, HoopAlign)
 
         Next
 
@@ -70,19 +70,19 @@ Public Class BarLineWeb
         If Bars.BarSet.DoubleHoopStyle = 1 And HoopBar.TheDouble <> 0 Then
             Dim MidHoopBar As Bar.DataHoop = Bars.GetMidHoopBar(ChamferID)
             MidHoopBar.Index = MidHoopBar.Index & ""
-            ReDim RightBottomHoops(Boxnum)
+            ReDim InWebHoop(Boxnum)
 
             For i = 0 To Boxnum
                 HoopWidth = InD14(i) - 2 * CoverToEdge
-                RightBottomHoops(i) = GetHoopDetail(i, MidHoopBar, HoopWidth, HoopAlign)
+                InWebHoop(i) = GetHoopDetail(i, MidHoopBar, HoopWidth, HoopAlign)
 
             Next
         End If
 
     End Sub
 
-    Friend LeftBottomHoops() As Hoop
-    Friend RightBottomHoops() As Hoop
+    Friend OutWebHoop() As Hoop
+    Friend InWebHoop() As Hoop
 
     ''' <summary>
     ''' WebId 0 and InLine.BoxNum are shifted by half their web thickness, to the right for the

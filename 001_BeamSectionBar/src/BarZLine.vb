@@ -109,10 +109,10 @@ Public Class BarZLine
         End With
 
         ' Stirrups go through AddLine, which tolerates Nothing arrays and empty slots.
-        ' RightBottomHoops holds a second stirrup set only when GetHoopBar made one.
+        ' InWebHoop holds a second stirrup set only when GetHoopBar made one.
         With Web
-            AddLine(DrawingLeft, DrawingRight, .LeftBottomHoops, List)
-            AddLine(DrawingLeft, DrawingRight, .RightBottomHoops, List)
+            AddLine(DrawingLeft, DrawingRight, .OutWebHoop, List)
+            AddLine(DrawingLeft, DrawingRight, .InWebHoop, List)
         End With
     End Sub
 

@@ -54,6 +54,7 @@ Public Class Drawing
                    ByVal MySys As SystemData.Datas)
         Me.OutSec = OutSec
         Me.TopSec = TopSec
+        Me.LowSec = LowDeck
         Me.Webs = Web
         Me.BeamH = BeamH
         Me.GridLine = GridLine
@@ -69,6 +70,28 @@ Public Class Drawing
         ' Fills InPLines and the per-box corner, chamfer and fillet arrays. The fillet, chamfer
         ' and height methods index these by box number from 0 to BoxNum - 1.
         InLine.GetInPLines()
+    End Sub
+
+    ''' <summary>
+    ''' The section of Edge at station Xk: its outline, and the deck and web sections of its inner
+    ''' outline. Entities go to List.
+    ''' </summary>
+    Public Sub New(ByVal Edge As BeamData.PlaneSide, ByVal Xk As Double, ByVal List As Entity.List)
+        Me._PlaneSide = Edge
+        Me.SectionX = Xk
+        Me.List = List
+        Me.mDatas = Edge.Datas
+        Me.MySys = Edge.Datas.MySys
+        Me.BeamH = mDatas.vSection.GetBeamHeight(Xk)
+        Me.OutSec = BeamData.OutSec.GetMidOutSecData(Xk, Edge)
+        MySys.DimStyle = DORVODEX.KMDIMS.CABright2000
+        OutLine = New BeamData.OutLine(OutSec, BeamH)
+        OutLine.GetOutPLine()
+        InLine = New BeamData.InLine(OutLine, Edge, Xk)
+        InLine.GetInPLines()
+        Me.TopSec = InLine.TopSec
+        Me.LowSec = InLine.LowSec
+        Me.Webs = InLine.WebSec
     End Sub
 
     ''' <summary>

@@ -895,7 +895,7 @@ Public Class GuideLine
             midLine = Entity.OffSet.OffsetAtRight(midLine, Spread)
             ' The perpendicular through the snapped midpoint meets the offset chamfer at the arrow
             ' point; the 0.000001 guards against a zero slope.
-            Dim k As Double = Convert.ToDouble(midLine.K)
+            Dim k As Double = Convert.ToDouble(midLine.Slope)
             Dim GuiderPoint As Double() = Entity.Cross.GetIntersection(midLine.Pt1, k, MidPt, -1 / (k + 0.000001))
             ' Clamping |k| to at least 1 keeps the horizontal shift no larger than the vertical
             ' rise. With DimTextH = 3, ScaleK = 100 and the _That style the rise is 0.06. Here k =
@@ -951,8 +951,8 @@ Public Class GuideLine
             ' Mirrored on the opposite offset side. Spread is still the left bar's value, and the
             ' text point moves up and to the left.
             midLine = Entity.OffSet.OffsetAtLeft(midLine, Spread)
-            k = Convert.ToDouble(midLine.K)
-            GuiderPoint = Entity.Cross.GetIntersection(midLine.Pt1, Convert.ToDouble(midLine.K), MidPt, -1 / (Convert.ToDouble(midLine.K) + 0.000001))
+            k = Convert.ToDouble(midLine.Slope)
+            GuiderPoint = Entity.Cross.GetIntersection(midLine.Pt1, Convert.ToDouble(midLine.Slope), MidPt, -1 / (Convert.ToDouble(midLine.Slope) + 0.000001))
             k = Max(Abs(k), 1)
             If sysDatas.SetBar.IndexStyle = SystemData.BarIndexStyle._That Then
                 GuidePt(0) = GuiderPoint(0) - 2 * sysDatas.SetDWG.DimTextH / sysDatas.ScaleK / Math.Abs(k)

@@ -217,7 +217,7 @@ Public Class HookWeb
             SectionLine.Pt2(1) = LineY
             ' Trims the guide line against a horizontal line at LineY, so its start lands on the
             ' text line.
-            L1 = L1.TrimLeft(SectionLine)
+            L1 = TrimLeft(L1, SectionLine)
             Dim TextLength As Double
             Dim StartX As Double
             If Index = 0 Then
@@ -255,7 +255,7 @@ Public Class HookWeb
                 End If
             Else
 
-                Dim Web As WebSec = BeamData.Web.GetMidWeb(DonutWeb.FX0, X0, Data.Webs(Index))
+                Dim Web As WebSec = BeamData.Web.GetMidWeb(DonutWeb.PlaneSide, X0, Data.Webs(Index))
                 Dim td1, td2 As Double
                 BeamData.Web.GetWebThicknessRange(Data.Webs(Index), td1, td2)
                 ' Offset cancels out, so StartX = ToBeamCenterD + td2/2 + half the first

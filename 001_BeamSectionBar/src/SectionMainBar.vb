@@ -39,6 +39,18 @@ Partial Public Class Main
     ''' SectionIndex labels them in the same order and needs an entry for every YkValue entry.
     ''' </summary>
     Friend YkValue() As Double, SectionIndex() As String
+    ''' <summary>
+    ''' The sections of Edge at stations SecX, labelled SecIndex; DwgRange picks the halves drawn.
+    ''' </summary>
+    Public Sub New(ByVal Edge As BeamData.PlaneSide, ByVal SecX() As Double, ByVal SecIndex() As String, ByVal DwgRange As BeamData.DrawingSecPart)
+        Me.Edge = Edge
+        Me.Beam = Edge.Datas
+        Me.MySys = Edge.Datas.MySys
+        Me.YkValue = SecX
+        Me.SectionIndex = SecIndex
+        BoolLeft = DwgRange <> BeamData.DrawingSecPart.绘右侧一半
+        BoolRight = DwgRange <> BeamData.DrawingSecPart.绘左侧一半
+    End Sub
     '剖面位置屬性
     Public Property OutLineLayer As String
     Public Property InLineLayerA As String

@@ -24,7 +24,7 @@ Partial Public Class XSpaceTopDeckLow
     ''' </summary>
     Public Overrides Sub GetSpaces()
         '左右支间
-        GetArmSpaces()
+        GetMidSpace()
         '获取跨中的空隔
         GetCenterSpaces()
     End Sub
@@ -34,7 +34,7 @@ Partial Public Class XSpaceTopDeckLow
     ''' </summary>
     Public Overrides Sub GetDonut(ByVal SpreadX0() As Double)
         '支间1
-        GetLArmX0Donut(SpreadX0)
+        GetMiddle(SpreadX0)
         '支座的空隔
         GetLeftArmDonut(SpreadX0)
     End Sub
@@ -100,10 +100,10 @@ Partial Public Class XSpaceTopDeckLow
         OutSysToInSysX1 = BasePt.LeftArmSidePt(0)
         OutSysToInSysX2 = BasePt.WebLeftPt1(0).Pt(0)
         '上下倒角点#1001
-        If OutSec.OutSec.LeftR1 > 0.01 Then
+        If T0.OutSec.LeftR1 > 0.01 Then
             ' When LeftR1 is above 0.01, the end moves to the x of Pt2 of the left arm low donut
             ' line. The web point is kept only if that line is Nothing.
-            Dim DonutSpace As New OutDonutLine(OutSec, Bars)
+            Dim DonutSpace As New OutDonutLine(T0, Bars)
             Dim DonutLine = DonutSpace.GetLeftArmLowDonutLine
             If Not DonutLine Is Nothing Then
                 OutSysToInSysX2 = DonutLine.Pt2(0)
@@ -124,8 +124,8 @@ Partial Public Class XSpaceTopDeckLow
         '*****************右跨中的空隔
         OutSysToInSysX1 = BasePt.WebRightPt1(UBound(BasePt.WebRightPt1)).Pt(0)
         OutSysToInSysX2 = BasePt.RightArmSidePt(0)
-        If OutSec.OutSec.RightR1 > 0.01 Then
-            Dim DonutSpace As New OutDonutLine(OutSec, Bars)
+        If T0.OutSec.RightR1 > 0.01 Then
+            Dim DonutSpace As New OutDonutLine(T0, Bars)
             Dim DonutLine = DonutSpace.GetRightArmLowDonutLine
             If Not DonutLine Is Nothing Then
                 OutSysToInSysX1 = DonutLine.Pt2(0)
@@ -176,9 +176,9 @@ Partial Public Class XSpaceTopDeckLow
     End Property
     Public Overrides ReadOnly Property RightCharmferDX(ByVal BoxId As Integer) As Double
         Get
-            ' On the right, the side chamfer size goes to the box whose id equals BallCount, and
+            ' On the right, the side chamfer size goes to the box whose id equals BoxNum, and
             ' all others get the middle size.
-            If BoxId = BallCount Then
+            If BoxId = BoxNum Then
                 Return BasePt.InLine.TopSec.SideDX
             Else
                 Return BasePt.InLine.TopSec.MidDX
@@ -187,7 +187,7 @@ Partial Public Class XSpaceTopDeckLow
     End Property
     Public Overrides ReadOnly Property RightCharmferDY(ByVal BoxId As Integer) As Double
         Get
-            If BoxId = BallCount Then
+            If BoxId = BoxNum Then
                 Return BasePt.InLine.TopSec.SideDY
             Else
                 Return BasePt.InLine.TopSec.MidDY
@@ -200,18 +200,18 @@ Partial Public Class XSpaceTopDeckLow
             ' The side or middle maximum is looked up in the top deck data, using the same box
             ' rule as the chamfer sizes.
             If BoxId = 0 Then
-                Return DataIO.DataTopDeck.GetSideChamferMaxDX(MyData, DirectionI, BasePt.Edge.Datas.TopDeck.Datas)
+                Return DataIO.DataTopDeck.GetSideChamferMaxDX(lX0, rX0, BasePt.Edge.Datas.TopDeck.Datas)
             Else
-                Return DataIO.DataTopDeck.GetMidChamferMaxDX(MyData, DirectionI, BasePt.Edge.Datas.TopDeck.Datas)
+                Return DataIO.DataTopDeck.GetMidChamferMaxDX(lX0, rX0, BasePt.Edge.Datas.TopDeck.Datas)
             End If
         End Get
     End Property
     Public Overrides ReadOnly Property MaxRightCharmferDX(ByVal BoxId As Integer) As Double
         Get
-            If BoxId = BallCount Then
-                Return DataIO.DataTopDeck.GetSideChamferMaxDX(MyData, DirectionI, BasePt.Edge.Datas.TopDeck.Datas)
+            If BoxId = BoxNum Then
+                Return DataIO.DataTopDeck.GetSideChamferMaxDX(lX0, rX0, BasePt.Edge.Datas.TopDeck.Datas)
             Else
-                Return DataIO.DataTopDeck.GetMidChamferMaxDX(MyData, DirectionI, BasePt.Edge.Datas.TopDeck.Datas)
+                Return DataIO.DataTopDeck.GetMidChamferMaxDX(lX0, rX0, BasePt.Edge.Datas.TopDeck.Datas)
             End If
         End Get
     End Property

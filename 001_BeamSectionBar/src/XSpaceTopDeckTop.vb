@@ -25,7 +25,7 @@ Partial Public Class XSpaceTopDeckTop
         '获取面筋的空隔(X1,X2,X3,X4,XArm1,XArm2)左支间、右支间
         '    inbox_webspace(X1-X2)
         '    DeckSpace(X1-x4-XArm1,xArm2)
-        Call GetWebTopX1X3Space()
+        Call GetSpreadData()
         '抗扭、面筋的上部中间筋(x2)上空隔
         '左右支座
         Call GetTopLowZbars()
@@ -41,13 +41,13 @@ Partial Public Class XSpaceTopDeckTop
         ' diameter of that layer's first X bar, with diameters divided by 1000. The offset is
         ' passed negated, and only the X bar term differs between the four calls.
         Dim s As Double = MySys.SetBar.BeamNetCover + BasePt.Bars.Zbar.TopTopZbarOutDiameter() / 1000 + CType(BasePt.Bars.XBar.TopTopInWebXBar(0), Bar.Data).OutDiameter / 2000
-        Call SetDonut(InWebSpace0, BaseLine, -s)
+        Call GetDrawingCenters(InWebSpace0, BaseLine, -s)
         s = MySys.SetBar.BeamNetCover + BasePt.Bars.Zbar.TopTopZbarOutDiameter() / 1000 + CType(BasePt.Bars.XBar.TopTopXBar(0), Bar.Data).OutDiameter / 2000
-        Call SetDonut(InBoxSpace0, BaseLine, -s)
+        Call GetDrawingCenters(InBoxSpace0, BaseLine, -s)
         s = MySys.SetBar.BeamNetCover + BasePt.Bars.Zbar.TopTopZbarOutDiameter() / 1000 + CType(BasePt.Bars.XBar.LArmTopXBar(0), Bar.Data).OutDiameter / 2000
-        Call SetDonut(LeftArmSpace0, BaseLine, -s)
+        Call GetDrawingCenters(LeftArmSpace0, BaseLine, -s)
         s = MySys.SetBar.BeamNetCover + BasePt.Bars.Zbar.TopTopZbarOutDiameter() / 1000 + CType(BasePt.Bars.XBar.RArmTopXBar(0), Bar.Data).OutDiameter / 2000
-        Call SetDonut(RightArmSpace0, BaseLine, -s)
+        Call GetDrawingCenters(RightArmSpace0, BaseLine, -s)
 
 
         ' The raw lists are merged one by one. DeckSpace then merges all four groups, while

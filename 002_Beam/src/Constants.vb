@@ -31,4 +31,13 @@ Public Module BeamConstants
     Public Const RightEndTail As String = "RightEndTail"
     Public Const ID_TopPreLeftDeck_L As String = "ID_TopPreLeftDeck_L"
     Public Const ID_TopPreRightDeck_R As String = "ID_TopPreRightDeck_R"
+    ''' <summary>
+    ''' Path prefix of the beam handlers (Main posts "Beam/Handler/GetMsg.ashx" directly).
+    ''' </summary>
+    Public Const WebServer As String = "Beam/Handler/"
+    ' Body prefix and reply markers of BeamBarCommand/SysLogs (绘箱梁钢筋图): the user field as the
+    ' sibling requests send it, the "err" failure prefix Main checks, and a placeholder.
+    Public Const usridURL As String = "keyname="
+    Public Const errUstr As String = "err"
+    Public Const rightUstr As String = "rightUstr"
 End Module

@@ -8,6 +8,22 @@ Public Class Main
     Dim mFormMain As FormMain
     Dim mButtonPanel As Global.FormSet.SetButtonPanel
 
+    ''' <summary>
+    ''' Builds the module screen: FormMain (combos, mode radios, five tabs) fills FormPanel, the page
+    ''' buttons go into its command row, the area under the tabs takes the page forms and hints
+    ''' (mDrawPanel) and RightPanel the large views (mMsgPanel). LoadForm must follow.
+    ''' </summary>
+    Public Sub New(ByVal UserPath As String, ByVal FormPanel As Panel, ByVal RightPanel As Panel)
+        mUserKey = UserPath
+        Global.FormSet.FormMethod.ClearPanel(FormPanel)
+        Global.FormSet.FormMethod.ClearPanel(RightPanel)
+        mFormMain = New FormMain(UserPath, FormPanel)
+        mButtonPanel = New Global.FormSet.SetButtonPanel(mFormMain.CommandPanel)
+        mButtonPanel.SetControl()
+        mDrawPanel = mFormMain.MainSplit.Panel2
+        mMsgPanel = RightPanel
+    End Sub
+
     Public myBeamDir As String
 
     Public myBeamID As String

@@ -424,4 +424,197 @@ Partial Public Class 箱梁定位
 
 #End Region
 
+
+    ''' <summary>
+    ''' Embeds the siting form in FormPanel; drawings go to MainPanel (as 绘箱梁构造图 does). Show
+    ''' raises Load, which reads _beamSettings.
+    ''' </summary>
+    Public Sub New(ByVal BeamSize As DataIO.BeamSize, ByVal FormPanel As Panel, ByVal MainPanel As Panel)
+        InitializeComponent()
+        _beamSettings = BeamSize
+        _contentPanel = MainPanel
+        Me.FormPanel = FormPanel
+        Me.TopLevel = False
+        Me.TopMost = False
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        FormPanel.Controls.Add(Me)
+        Me.Dock = DockStyle.Fill
+        AddHandler Me.Load, AddressOf OnFormLoad
+        AddHandler ButtonClose.Click, AddressOf OnExitClick
+        AddHandler ComboBoxBeam.SelectedIndexChanged, AddressOf OnBeamTypeChanged
+        AddHandler CheckBoxCenterOffset.CheckedChanged, AddressOf OnAutoPositionCheckChanged
+        AddHandler ButtonPickStartLeft.Click, AddressOf OnLeftPairChanged
+        AddHandler ButtonPickStartRight.Click, AddressOf OnRightPairChanged
+        AddHandler ButtonPickEndLeft.Click, AddressOf OnStartPairChanged
+        AddHandler ButtonPickEndRight.Click, AddressOf OnEndPairChanged
+        AddHandler ButtonSV.Click, AddressOf OnRefreshClick
+        AddHandler RadioButtonA.CheckedChanged, AddressOf OnRouteNameChanged
+        AddHandler RadioButtonB.CheckedChanged, AddressOf OnRouteIdChanged
+        AddHandler RadioButtonLA.CheckedChanged, AddressOf OnDisplayModeAChecked
+        AddHandler RadioButtonLB.CheckedChanged, AddressOf OnDisplayModeBChecked
+        AddHandler RadioButtonLC.CheckedChanged, AddressOf OnDisplayModeCChecked
+        AddHandler RadioButtonRA.CheckedChanged, AddressOf OnModeAVisibilityChanged
+        AddHandler RadioButtonRB.CheckedChanged, AddressOf OnModeBVisibilityChanged
+        AddHandler RadioButtonRC.CheckedChanged, AddressOf OnModeCVisibilityChanged
+        AddHandler ButtonPickSideL.Click, AddressOf OnLeftSideExportClick
+        AddHandler ButtonPickSideR.Click, AddressOf OnRightSideExportClick
+        AddHandler ComboBoxItemDir.SelectedIndexChanged, AddressOf LoadFileIds
+        AddHandler ButtonDWG.Click, AddressOf DrawBeamOutline
+        AddHandler ButtonDwgSide.Click, AddressOf DrawSideLines
+        AddHandler ButtonSide.Click, AddressOf OpenDrawing
+        AddHandler TEndLeftK.Enter, AddressOf FillEndMile
+        AddHandler TEndRightK.Enter, AddressOf FillStartMile
+        AddHandler TStartLeftK.Enter, AddressOf FillDefaultStart
+        AddHandler TStartRightK.Enter, AddressOf FillDefaultRightStart
+        Me.Show()
+    End Sub
+
+    ' The controls the siting code reaches through accessors.
+    Private Function GetComboBoxOne() As ComboBox
+        Return ComboBoxBeam
+    End Function
+    Private Function GetShearRadio() As RadioButton
+        Return RadioButtonB
+    End Function
+    Private Function GetStraightRadio() As RadioButton
+        Return RadioButtonA
+    End Function
+    Private Function GetRadioButtonOne() As RadioButton
+        Return RadioButtonRC
+    End Function
+    Private Function GetRadioButtonTwo() As RadioButton
+        Return RadioButtonRA
+    End Function
+    Private Function GetRadioButtonThree() As RadioButton
+        Return RadioButtonRB
+    End Function
+    Private Function GetRadioButtonFour() As RadioButton
+        Return RadioButtonArmA
+    End Function
+    Private Function GetCurvedRadio() As RadioButton
+        Return RadioButtonArmB
+    End Function
+    Private Function GetAutoPositionCheck() As CheckBox
+        Return CheckBoxCenterOffset
+    End Function
+    Private Function GetLengthTextBox() As TextBox
+        Return TextBoxOffset
+    End Function
+    Private Function GetSpanCombo() As ComboBox
+        Return ComboBoxItemDir
+    End Function
+    Private Function GetBeamTypeCombo() As ComboBox
+        Return ComboBoxRouteID
+    End Function
+    Private Function GetPathTextBox() As TextBox
+        Return TStartPierID
+    End Function
+    Private Function GetStartPierCenterKBox() As TextBox
+        Return TStartPierK
+    End Function
+    Private Function GetMilepostBox() As TextBox
+        Return TStartPierK
+    End Function
+    Private Function GetOffsetsGrid() As DataGridView
+        Return DataGridC
+    End Function
+    Private Function GetTextBoxOne() As TextBox
+        Return TEndLeftK
+    End Function
+    Private Function GetTextBoxTwo() As TextBox
+        Return TEndLeftAngle
+    End Function
+    Private Function GetTextBoxThree() As TextBox
+        Return TEndRightK
+    End Function
+    Private Function GetTextBoxFour() As TextBox
+        Return TEndRightAngle
+    End Function
+    Private Function GetTextBoxFive() As TextBox
+        Return TStartLeftK
+    End Function
+    Private Function GetStartLeftAngle() As TextBox
+        Return TStartLeftAngle
+    End Function
+    Private Function GetStartRightK() As TextBox
+        Return TStartRightK
+    End Function
+    Private Function GetStartRightAngle() As TextBox
+        Return TStartRightAngle
+    End Function
+    Private Function GetTableLayoutPanelSix() As TableLayoutPanel
+        Return TableLayoutLeftSide
+    End Function
+    Private Function GetLabelEight() As Label
+        Return aLabelCenterL
+    End Function
+    Private Function GetLabelSix() As Label
+        Return Label5
+    End Function
+    Private Function GetTableLayoutPanelTwo() As TableLayoutPanel
+        Return TableLayoutRightSide
+    End Function
+    Private Function GetTableLayoutPanelThree() As TableLayoutPanel
+        Return TableLayoutRightPick
+    End Function
+    Private Function GetLabelFour() As Label
+        Return bLabelCenterL
+    End Function
+    Private Function GetLabelThree() As Label
+        Return bLabelAngleL
+    End Function
+    Private Function GetButtonOne() As Button
+        Return ButtonSide
+    End Function
+    Private Function GetButtonTwo() As Button
+        Return ButtonPickEndLeft
+    End Function
+    Private Function GetButtonThree() As Button
+        Return ButtonPickEndRight
+    End Function
+    Private Function GetDimensionsGroup() As GroupBox
+        Return GroupBoxCenterLine
+    End Function
+    Private Function GetLoadGroup() As GroupBox
+        Return GroupBoxSideLine
+    End Function
+    Private Function GetOptionsGroup() As GroupBox
+        Return GroupBoxArmSet
+    End Function
+    Private Function GetResetButton() As Button
+        Return ButtonPickSideL
+    End Function
+    Private Function GetApplyButton() As Button
+        Return ButtonPickSideR
+    End Function
+    Private Sub SetStartLeftAngle(ByVal Value As TextBox)
+        TStartLeftAngle = Value
+    End Sub
+    Private Sub SetStartLeftK(ByVal Value As TextBox)
+        TStartLeftK = Value
+    End Sub
+    Private Sub SetStartRightAngle(ByVal Value As TextBox)
+        TStartRightAngle = Value
+    End Sub
+    Private Sub SetStartRightK(ByVal Value As TextBox)
+        TStartRightK = Value
+    End Sub
+    Private Sub SetTextBoxOne(ByVal Value As TextBox)
+        TEndLeftK = Value
+    End Sub
+    Private Sub SetTextBoxTwo(ByVal Value As TextBox)
+        TEndLeftAngle = Value
+    End Sub
+    Private Sub SetTextBoxThree(ByVal Value As TextBox)
+        TEndRightK = Value
+    End Sub
+    Private Sub SetTextBoxFour(ByVal Value As TextBox)
+        TEndRightAngle = Value
+    End Sub
+    Private Sub SetSpanCombo(ByVal Value As ComboBox)
+        ComboBoxItemDir = Value
+    End Sub
+    Private Sub SetBeamTypeCombo(ByVal Value As ComboBox)
+        ComboBoxRouteID = Value
+    End Sub
 End Class

@@ -125,23 +125,23 @@ Partial Public Class 变高度梁模板
     ''' one passes the chosen file and its target combo boxes to PublicClass.GetAnchor, with Nothing
     ''' where there is only one target.
     ''' </summary>
-    Private Sub GetAnchor1(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub GetAnchor1(ByVal e As Object, ByVal o As EventArgs) Handles HeightSelector.SelectedIndexChanged
         PublicClass.GetAnchor(UserID, HeightSelector.Text, UnitSelector, Nothing)
     End Sub
 
-    Private Sub OnBorAnchorClick(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub OnBorAnchorClick(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox01.SelectedIndexChanged
         PublicClass.GetAnchor(UserID, ComboBox01.Text, ComboBox02, Nothing)
     End Sub
 
-    Private Sub OnPwtAnchorClick(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub OnPwtAnchorClick(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox1.SelectedIndexChanged
         PublicClass.GetAnchor(UserID, ComboBox1.Text, ComboBox2, ComboBox3)
     End Sub
 
-    Private Sub OnJwlAnchorClick(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub OnJwlAnchorClick(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox4.SelectedIndexChanged
         PublicClass.GetAnchor(UserID, ComboBox4.Text, ComboBox6, ComboBox5)
     End Sub
 
-    Private Sub GetAnchor5(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub GetAnchor5(ByVal e As Object, ByVal o As EventArgs) Handles SectionSelector.SelectedIndexChanged
         PublicClass.GetAnchor(UserID, SectionSelector.Text, TypeSelector, Nothing)
     End Sub
 #End Region
@@ -194,7 +194,7 @@ Partial Public Class 变高度梁模板
     ''' Recomputes the three labels from the typed count. Text that CInt cannot convert becomes 0
     ''' and leaves the labels unchanged. For example, "12" shows 11.
     ''' </summary>
-    Private Sub OnAutoLengthChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub OnAutoLengthChanged(ByVal e As Object, ByVal o As EventArgs) Handles ValueTextBox.TextChanged
         If ResourceLookup.Table.IsSet(60) Then
             Exit Sub
         End If
@@ -214,7 +214,7 @@ Partial Public Class 变高度梁模板
     ''' Same pattern as OnAutoLengthChanged, for seven labels driven by TextBox04; a value of 0 or
     ''' less changes nothing.
     ''' </summary>
-    Private Sub OnSectionTextChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub OnSectionTextChanged(ByVal e As Object, ByVal o As EventArgs) Handles TextBox04.TextChanged
         If ResourceLookup.Table.IsSet(64) Then
             Exit Sub
         End If
@@ -377,4 +377,204 @@ Partial Public Class 变高度梁模板
     End Sub
 #End Region
 
+
+    ' Controls the template models (PreModelB1..B5) reach through accessors.
+    Friend Function GetBeamGrid() As DataGridView
+        Return DataGridView1
+    End Function
+    Friend Function GetComboBox01() As ComboBox
+        Return ComboBox01
+    End Function
+    Friend Function GetComboBox02() As ComboBox
+        Return ComboBox02
+    End Function
+    Friend Function GetComboBox1() As ComboBox
+        Return ComboBox1
+    End Function
+    Friend Function GetComboBox2() As ComboBox
+        Return ComboBox2
+    End Function
+    Friend Function GetComboBox3() As ComboBox
+        Return ComboBox3
+    End Function
+    Friend Function GetComboBox4() As ComboBox
+        Return ComboBox4
+    End Function
+    Friend Function GetComboBox5() As ComboBox
+        Return ComboBox5
+    End Function
+    Friend Function GetComboBox6() As ComboBox
+        Return ComboBox6
+    End Function
+    Friend Function GetDataGridView1() As DataGridView
+        Return DataGridView2
+    End Function
+    Friend Function GetEndCoefficientTextBox() As TextBox
+        Return EndCoefficientTextBox
+    End Function
+    Friend Function GetExtent3YTextBox() As TextBox
+        Return Extent3YTextBox
+    End Function
+    Friend Function GetHeightSelector() As ComboBox
+        Return HeightSelector
+    End Function
+    Friend Function GetHeightTextBox() As TextBox
+        Return HeightTextBox
+    End Function
+    Friend Function GetHeightTextBox2() As TextBox
+        Return HeightTextBox2
+    End Function
+    Friend Function GetInputTextBox() As TextBox
+        Return InputTextBox
+    End Function
+    Friend Function GetLengthTextBox() As TextBox
+        Return LengthTextBox
+    End Function
+    Friend Function GetLoadTextBox() As TextBox
+        Return LoadTextBox
+    End Function
+    Friend Function GetMidPreCountTextBox() As TextBox
+        Return MidPreCountTextBox
+    End Function
+    Friend Function GetMomentTextBox() As TextBox
+        Return MomentTextBox
+    End Function
+    Friend Function GetNotesTextBox() As TextBox
+        Return NotesTextBox
+    End Function
+    Friend Function GetSectionSelector() As ComboBox
+        Return SectionSelector
+    End Function
+    Friend Function GetShearTextBox() As TextBox
+        Return ShearTextBox
+    End Function
+    Friend Function GetSpanTextBox() As TextBox
+        Return SpanTextBox
+    End Function
+    Friend Function GetSupportTextBox() As TextBox
+        Return SupportTextBox
+    End Function
+    Friend Function GetTextBox01() As TextBox
+        Return TextBox01
+    End Function
+    Friend Function GetTextBox012() As TextBox
+        Return TextBox012
+    End Function
+    Friend Function GetTextBox02() As TextBox
+        Return TextBox02
+    End Function
+    Friend Function GetTextBox03() As TextBox
+        Return TextBox03
+    End Function
+    Friend Function GetTextBox032() As TextBox
+        Return TextBox032
+    End Function
+    Friend Function GetTextBox04() As TextBox
+        Return TextBox04
+    End Function
+    Friend Function GetTextBox042() As TextBox
+        Return TextBox042
+    End Function
+    Friend Function GetTextBox05() As TextBox
+        Return TextBox05
+    End Function
+    Friend Function GetTextBox052() As TextBox
+        Return TextBox052
+    End Function
+    Friend Function GetTextBox06() As TextBox
+        Return TextBox06
+    End Function
+    Friend Function GetTextBox062() As TextBox
+        Return TextBox062
+    End Function
+    Friend Function GetTextBox07() As TextBox
+        Return TextBox07
+    End Function
+    Friend Function GetTextBox072() As TextBox
+        Return TextBox072
+    End Function
+    Friend Function GetTextBox08() As TextBox
+        Return TextBox08
+    End Function
+    Friend Function GetTextBox082() As TextBox
+        Return TextBox082
+    End Function
+    Friend Function GetTextBox09() As TextBox
+        Return TextBox09
+    End Function
+    Friend Function GetTextBox092() As TextBox
+        Return TextBox092
+    End Function
+    Friend Function GetTextBox1() As TextBox
+        Return TextBox1
+    End Function
+    Friend Function GetTextBox10() As TextBox
+        Return TextBox10
+    End Function
+    Friend Function GetTextBox102() As TextBox
+        Return TextBox102
+    End Function
+    Friend Function GetTextBox103() As TextBox
+        Return TextBox103
+    End Function
+    Friend Function GetTextBox11() As TextBox
+        Return TextBox11
+    End Function
+    Friend Function GetTextBox112() As TextBox
+        Return TextBox112
+    End Function
+    Friend Function GetTextBox12() As TextBox
+        Return TextBox12
+    End Function
+    Friend Function GetTextBox122() As TextBox
+        Return TextBox122
+    End Function
+    Friend Function GetTextBox13() As TextBox
+        Return TextBox13
+    End Function
+    Friend Function GetTextBox14() As TextBox
+        Return TextBox14
+    End Function
+    Friend Function GetTextBox2() As TextBox
+        Return TextBox2
+    End Function
+    Friend Function GetTextBox3() As TextBox
+        Return TextBox3
+    End Function
+    Friend Function GetTextBox4() As TextBox
+        Return TextBox4
+    End Function
+    Friend Function GetTextBox5() As TextBox
+        Return TextBox5
+    End Function
+    Friend Function GetTextBox6() As TextBox
+        Return TextBox6
+    End Function
+    Friend Function GetTextBox7() As TextBox
+        Return TextBox7
+    End Function
+    Friend Function GetTextBox8() As TextBox
+        Return TextBox8
+    End Function
+    Friend Function GetTextBox9() As TextBox
+        Return TextBox9
+    End Function
+    Friend Function GetThicknessStepTextBox() As TextBox
+        Return ThicknessStepTextBox
+    End Function
+    Friend Function GetTypeSelector() As ComboBox
+        Return TypeSelector
+    End Function
+    Friend Function GetUnitSelector() As ComboBox
+        Return UnitSelector
+    End Function
+    Friend Function GetValueTextBox() As TextBox
+        Return ValueTextBox
+    End Function
+    Friend Function GetWidthTextBox() As TextBox
+        Return WidthTextBox
+    End Function
+    Friend Function GetWidthTextBox2() As TextBox
+        Return WidthTextBox2
+    End Function
 End Class

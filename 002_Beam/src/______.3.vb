@@ -21,7 +21,7 @@ Partial Public Class 等高度梁模板
         Dim mDatas As New BeamData.Datas(CurrentBeamSize)
         ' The auto-layout handler reuses this plane side, so it holds the web data from the moment
         ' the form loads.
-        CurrentPlaneSide = New BeamData.PlaneSide(mDatas, mPlaneSide)
+        CurrentPlaneSide = New BeamData.PlaneSide(mDatas, frmMsg)
 
         LoadMaterialFiles()
         LoadModelFiles(True)
@@ -88,7 +88,7 @@ Partial Public Class 等高度梁模板
     End Sub
 
     '计算锚具数量
-    Private Sub OnAddAnchorClick(sender As System.Object, e As System.EventArgs)
+    Private Sub OnAddAnchorClick(sender As System.Object, e As System.EventArgs) Handles ComboBoxThird.SelectedIndexChanged
         ' Reads prestress data for this user ID and material, then hands its Count to an anchor of
         ' the type chosen in ComboBoxThird before GetData runs.
         Dim m_tensile As New Prestress(CurrentBeamSize.UserID, Me.ComboBoxMain.Text)
@@ -98,7 +98,7 @@ Partial Public Class 等高度梁模板
         m_Anchor.Count = m_tensile.Count
         m_Anchor.GetData()
     End Sub
-    Private Sub OnEditAnchorClick(sender As System.Object, e As System.EventArgs)
+    Private Sub OnEditAnchorClick(sender As System.Object, e As System.EventArgs) Handles ComboBoxSecond.SelectedIndexChanged
         Dim m_tensile As New Prestress(CurrentBeamSize.UserID, Me.ComboBoxMain.Text)
         m_tensile.Input()
         Dim m_Anchor As New Anchor
@@ -107,12 +107,12 @@ Partial Public Class 等高度梁模板
         m_Anchor.GetData()
     End Sub
     '加载锚具信息
-    Private Sub OnGetAnchorClick(sender As System.Object, e As System.EventArgs)
+    Private Sub OnGetAnchorClick(sender As System.Object, e As System.EventArgs) Handles ComboBoxMain.SelectedIndexChanged
         ' Each of these handlers pairs one material combo with the two combos that receive its
         ' anchor choices.
         PublicClass.GetAnchor(ModeName, ComboBoxMain.Text, ComboBoxSecond, ComboBoxThird)
     End Sub
-    Private Sub OnGetNameAnchorClick(sender As System.Object, e As System.EventArgs)
+    Private Sub OnGetNameAnchorClick(sender As System.Object, e As System.EventArgs) Handles MaterialCombo.SelectedIndexChanged
         PublicClass.GetAnchor(ModeName, GetMaterialCombo.Text, GetSupportTypeCombo, GetUnitCombo)
     End Sub
 

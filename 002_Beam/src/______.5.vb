@@ -471,4 +471,27 @@ Public Class 绘箱梁构造图
     End Function
 #End Region
 
+
+    ' Controls the rebar-drawing subclass (绘箱梁钢筋图) reaches through accessors.
+    Friend Function GetDwgButton() As Button
+        Return ButtonDwg
+    End Function
+    Friend Function GetMainGroupBox() As GroupBox
+        Return GroupBox1
+    End Function
+    Friend Function GetSaveButton() As Button
+        Return ButtonSave
+    End Function
+    Friend Function GetBlockTextBox() As TextBox
+        Return TextBoxBlock
+    End Function
+    Friend Function GetVerticalScaleBox() As TextBox
+        Return ScaleV
+    End Function
+    Friend Function GetPlaneScaleBox() As TextBox
+        Return ScaleP
+    End Function
+    Friend Function GetSectionScaleBox() As TextBox
+        Return ScaleS
+    End Function
 End Class

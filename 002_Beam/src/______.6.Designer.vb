@@ -92,7 +92,7 @@ Partial Class 等高度梁模板
         Me.MaterialBox = New System.Windows.Forms.TextBox()
         Me.NoteBox = New System.Windows.Forms.TextBox()
         Me.MaterialCombo = New System.Windows.Forms.ComboBox()
-        Me.CommentBox = New System.Windows.Forms.TextBox()
+        Me.Ft0 = New System.Windows.Forms.TextBox()
         Me.UnitCombo = New System.Windows.Forms.ComboBox()
         Me.ResultBox = New System.Windows.Forms.TextBox()
         Me.SupportTypeCombo = New System.Windows.Forms.ComboBox()
@@ -134,7 +134,7 @@ Partial Class 等高度梁模板
         Me.DepthTextBox = New System.Windows.Forms.TextBox()
         Me.NoteLabel = New System.Windows.Forms.Label()
         Me.RemarkLabel = New System.Windows.Forms.Label()
-        Me.ValueTextBox = New System.Windows.Forms.TextBox()
+        Me.R01 = New System.Windows.Forms.TextBox()
         Me.PreviewPicture = New System.Windows.Forms.PictureBox()
         Me.ButtonLayoutPanel = New System.Windows.Forms.TableLayoutPanel()
         Me.CountLabel = New System.Windows.Forms.Label()
@@ -962,7 +962,7 @@ Partial Class 等高度梁模板
         Me.LayoutPanel2.Controls.Add(Me.MaterialBox, 5, 1)
         Me.LayoutPanel2.Controls.Add(Me.NoteBox, 5, 2)
         Me.LayoutPanel2.Controls.Add(Me.MaterialCombo, 1, 0)
-        Me.LayoutPanel2.Controls.Add(Me.CommentBox, 3, 0)
+        Me.LayoutPanel2.Controls.Add(Me.Ft0, 3, 0)
         Me.LayoutPanel2.Controls.Add(Me.UnitCombo, 1, 2)
         Me.LayoutPanel2.Controls.Add(Me.ResultBox, 3, 1)
         Me.LayoutPanel2.Controls.Add(Me.SupportTypeCombo, 1, 1)
@@ -1354,16 +1354,16 @@ Partial Class 等高度梁模板
         Me.MaterialCombo.Size = New System.Drawing.Size(64, 20)
         Me.MaterialCombo.TabIndex = 293
         '
-        'CommentBox
+        'Ft0
         '
-        Me.CommentBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.CommentBox.BackColor = System.Drawing.Color.Honeydew
-        Me.CommentBox.Location = New System.Drawing.Point(206, 1)
-        Me.CommentBox.Margin = New System.Windows.Forms.Padding(0)
-        Me.CommentBox.Name = "TextBox24"
-        Me.CommentBox.Size = New System.Drawing.Size(26, 21)
-        Me.CommentBox.TabIndex = 249
-        Me.CommentBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.Ft0.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Ft0.BackColor = System.Drawing.Color.Honeydew
+        Me.Ft0.Location = New System.Drawing.Point(206, 1)
+        Me.Ft0.Margin = New System.Windows.Forms.Padding(0)
+        Me.Ft0.Name = "TextBox24"
+        Me.Ft0.Size = New System.Drawing.Size(26, 21)
+        Me.Ft0.TabIndex = 249
+        Me.Ft0.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'UnitCombo
         '
@@ -1770,7 +1770,7 @@ Partial Class 等高度梁模板
         Me.MainLayoutPanel.Controls.Add(Me.DepthTextBox, 7, 0)
         Me.MainLayoutPanel.Controls.Add(Me.NoteLabel, 6, 0)
         Me.MainLayoutPanel.Controls.Add(Me.RemarkLabel, 4, 0)
-        Me.MainLayoutPanel.Controls.Add(Me.ValueTextBox, 5, 0)
+        Me.MainLayoutPanel.Controls.Add(Me.R01, 5, 0)
         Me.MainLayoutPanel.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainLayoutPanel.Location = New System.Drawing.Point(3, 3)
         Me.MainLayoutPanel.Name = "TableLayoutPanel8"
@@ -1912,16 +1912,16 @@ Partial Class 等高度梁模板
         Me.RemarkLabel.TabIndex = 310
         Me.RemarkLabel.Text = "q(kN/m)"
         '
-        'ValueTextBox
+        'R01
         '
-        Me.ValueTextBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.ValueTextBox.BackColor = System.Drawing.Color.Honeydew
-        Me.ValueTextBox.Location = New System.Drawing.Point(342, 0)
-        Me.ValueTextBox.Margin = New System.Windows.Forms.Padding(0)
-        Me.ValueTextBox.Name = "TextBox18"
-        Me.ValueTextBox.Size = New System.Drawing.Size(47, 21)
-        Me.ValueTextBox.TabIndex = 243
-        Me.ValueTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.R01.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.R01.BackColor = System.Drawing.Color.Honeydew
+        Me.R01.Location = New System.Drawing.Point(342, 0)
+        Me.R01.Margin = New System.Windows.Forms.Padding(0)
+        Me.R01.Name = "TextBox18"
+        Me.R01.Size = New System.Drawing.Size(47, 21)
+        Me.R01.TabIndex = 243
+        Me.R01.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'PreviewPicture
         '
@@ -2116,46 +2116,6 @@ Partial Class 等高度梁模板
     Friend WithEvents LabelSixteenth As System.Windows.Forms.Label
     Friend WithEvents TextBoxThirteenth As System.Windows.Forms.TextBox
     Friend WithEvents LabelSeventeenth As System.Windows.Forms.Label
-    Friend WithEvents textBoxZbMa As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxZaLa As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxBeamHeight As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxZaMa As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxFidA As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxD1La As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxD2La As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxA2a As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxY2a As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxNote As System.Windows.Forms.TextBox
-    Friend WithEvents comboBoxMaterial As System.Windows.Forms.ComboBox
-    Friend WithEvents textBoxA1a As System.Windows.Forms.TextBox
-    Friend WithEvents comboBoxRightAnchorA As System.Windows.Forms.ComboBox
-    Friend WithEvents textBoxY1a As System.Windows.Forms.TextBox
-    Friend WithEvents comboBoxLeftAnchorA As System.Windows.Forms.ComboBox
-    Friend WithEvents textBoxR1a As System.Windows.Forms.TextBox
-    Friend WithEvents pictureBoxB As System.Windows.Forms.PictureBox
-    Friend WithEvents tabPage3 As System.Windows.Forms.TabPage
-    Friend WithEvents tableLayoutC As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents tableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents tableLayoutC1 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents textBoxZaMb As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxZbMb As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxY2b As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxZaRb As System.Windows.Forms.TextBox
-    Friend WithEvents textBoxZbRb As System.Windows.Forms.TextBox
-    Friend WithEvents comboBoxProfile As System.Windows.Forms.ComboBox
-    Friend WithEvents label48 As System.Windows.Forms.Label
-    Friend WithEvents textBoxY1b As System.Windows.Forms.TextBox
-    Friend WithEvents label50 As System.Windows.Forms.Label
-    Friend WithEvents textBoxA2b As System.Windows.Forms.TextBox
-    Friend WithEvents label51 As System.Windows.Forms.Label
-    Friend WithEvents label52 As System.Windows.Forms.Label
-    Friend WithEvents label53 As System.Windows.Forms.Label
-    Friend WithEvents textBoxA1b As System.Windows.Forms.TextBox
-    Friend WithEvents label56 As System.Windows.Forms.Label
-    Friend WithEvents label57 As System.Windows.Forms.Label
-    Friend WithEvents label58 As System.Windows.Forms.Label
-    Friend WithEvents label59 As System.Windows.Forms.Label
-    Friend WithEvents label54 As System.Windows.Forms.Label
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
@@ -2182,7 +2142,7 @@ Partial Class 等高度梁模板
     Friend WithEvents MaterialBox As System.Windows.Forms.TextBox
     Friend WithEvents NoteBox As System.Windows.Forms.TextBox
     Friend WithEvents MaterialCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents CommentBox As System.Windows.Forms.TextBox
+    Friend WithEvents Ft0 As System.Windows.Forms.TextBox
     Friend WithEvents UnitCombo As System.Windows.Forms.ComboBox
     Friend WithEvents ResultBox As System.Windows.Forms.TextBox
     Friend WithEvents SupportTypeCombo As System.Windows.Forms.ComboBox
@@ -2224,7 +2184,7 @@ Partial Class 等高度梁模板
     Friend WithEvents DepthTextBox As System.Windows.Forms.TextBox
     Friend WithEvents NoteLabel As System.Windows.Forms.Label
     Friend WithEvents RemarkLabel As System.Windows.Forms.Label
-    Friend WithEvents ValueTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents R01 As System.Windows.Forms.TextBox
     Friend WithEvents PreviewPicture As System.Windows.Forms.PictureBox
     Friend WithEvents ButtonLayoutPanel As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents CountLabel As System.Windows.Forms.Label

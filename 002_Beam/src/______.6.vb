@@ -202,7 +202,7 @@ Public Class 绘箱梁钢筋图
             System.IO.File.Copy(DwgLocalFile, DiwgfileName1)
             System.IO.File.Delete(DwgLocalFile)
             ' Opens the renamed file through Apps so it appears in CAD.
-            Dim drw As New Entity.Drawing(Apps, Nothing, False, False)
+            Dim drw As New Entity.Drawing(PanelForm, Nothing, False, False)
             drw.OpenDxfFile(DiwgfileName1)
         End If
     End Sub

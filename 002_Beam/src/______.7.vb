@@ -43,7 +43,23 @@ Public Class 绘预应力图
     Private WithEvents CheckedListBox3 As CheckedListBox
     Private WithEvents CheckedListBox4 As CheckedListBox
 
-    Private Sub 绘预应力图_Load(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>
+    ''' Embeds the form in FormPanel; messages and the opened drawing use MainPanel (as 绘箱梁构造图).
+    ''' Show raises Load.
+    ''' </summary>
+    Public Sub New(ByVal BeamSize As DataIO.BeamSize, ByVal FormPanel As Panel, ByVal MainPanel As Panel)
+        InitializeComponent()
+        mBeam = BeamSize
+        mShowPanel = MainPanel
+        Me.TopLevel = False
+        Me.TopMost = False
+        Me.FormBorderStyle = FormBorderStyle.None
+        FormPanel.Controls.Add(Me)
+        Me.Dock = DockStyle.Fill
+        Me.Show()
+    End Sub
+
+    Private Sub 绘预应力图_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' Column 1 takes the group box width less 90, never below 0; at the designed width of 434
         ' that gives 344.
         DataGridView1.Columns(1).Width = Math.Max(0, GroupBoxA.Width - 90)
@@ -87,7 +103,7 @@ Public Class 绘预应力图
         ' is placed under.
         box.Parent = GroupBoxA
         box.Items.AddRange(items)
-        box.Location = New Point(151, 112)
+        box.Location = New System.Drawing.Point(151, 112)
         box.Name = name
         box.Size = New Size(120, 68)
         box.CheckOnClick = True

@@ -26,6 +26,22 @@ Partial Public Class ActionsPaneA
     ''' </summary>
     Dim PanelMsg As Panel '信息输出类
 
+    ''' <summary>
+    ''' Shows the pane inside DrawPanel for the beam Size of the item ItemDir; messages go to
+    ''' MsgPanel.
+    ''' </summary>
+    Public Sub New(ByVal ItemDir As String, ByVal Size As DataIO.BeamSize, ByVal DrawPanel As Panel, ByVal MsgPanel As Panel)
+        InitializeComponent()
+        SheetNames = ItemDir
+        BeamSize = Size
+        PanelMsg = MsgPanel
+        Me.TopLevel = False
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        Me.Dock = DockStyle.Fill
+        DrawPanel.Controls.Add(Me)
+        Me.Show()
+    End Sub
+
     '窗体加载事件
     Private Sub ActionsPaneA_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         '创建自动选择

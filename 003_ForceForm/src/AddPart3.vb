@@ -645,12 +645,12 @@ Public Class AddPart3
         Dim outDt() As List(Of String)
         Dim TitleRow() As String
         Dim ColWidth() As Integer
-        Dim iForceForm As ForceIO.HwBeamIO
+        Dim iForceForm As ForceIO.HW_mIO
         Dim iRailForm As ForceIO.RwBeamIO
         ' Railway beams read through RwBeamIO and other beams through HwBeamIO; both expose
         ' InputArray0.
         If Not SizeA.RailWay Then
-            iForceForm = New ForceIO.HwBeamIO(SizeA, GroupID)
+            iForceForm = New ForceIO.HW_mIO(SizeA, GroupID)
             outDt = iForceForm.InputArray0
             iForceForm = Nothing
         Else

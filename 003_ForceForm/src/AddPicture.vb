@@ -490,7 +490,7 @@ Public Class AddPicture
         ' RailWay chooses the reader family, Rw when True and Hw when False. Both return the
         ' same List(Of Force), so the drawing after it is shared.
         If Not Size.RailWay Then
-            Dim HwM As New ForceIO.HwBeamIO(Size, GroupID)
+            Dim HwM As New ForceIO.HW_mIO(Size, GroupID)
             SumForce = HwM.GetEleSumForce(EleData)
             HwM = Nothing
         Else

@@ -337,6 +337,30 @@ Public Class OpenWord
         Me.msgShow = Msg
     End Sub
 
+    ''' <summary>
+    ''' Loads the data and the three report parts, then writes the cover, the contents and parts 1
+    ''' to 3 into a new Word document and shows it.
+    ''' </summary>
+    Public Sub AddWord(ByVal MsgPanel As Panel)
+        GetData()
+        Dim App As Microsoft.Office.Interop.Word.Application = CreateObject("Word.Application")
+        Dim Doc As Document = App.Documents.Add()
+        Dim StyleA As Style = Nothing
+        Dim Cv As New Cover(ItemDir, Size)
+        Cv.Input()
+        Dim Ac As New AddCover(Cv, msgShow)
+        Ac.Add(Doc, pt1, pt2, pt3)
+        Dim A1 As New AddPart1(Doc, pt1, msgShow)
+        A1.AddWord(StyleA)
+        Dim A2 As New AddPart2(Doc, pt2, msgShow)
+        A2.AddWord(StyleA)
+        Dim A3 As New AddPart3(Doc, pt3, msgShow)
+        A3.AddWord1(StyleA)
+        A3.AddWord2(StyleA)
+        Ac.MapTitlesToPages()
+        App.Visible = True
+    End Sub
+
     '数据相关
     Private Sub GetData()
         ' The order of steps matters here. db and de must be read before pt2 and pt3 receive them.

@@ -28,6 +28,16 @@ Public Class 自动生成数据
     Private BeamS As BeamSize
 
     ''' <summary>
+    ''' Edits the force-model settings of Size; Msg shows the server's progress.
+    ''' </summary>
+    Public Sub New(ByVal Size As BeamSize, ByVal Msg As ShowMsg)
+        InitializeComponent()
+        BeamS = Size
+        vrShowMsg = Msg
+        AddHandler Me.FormClosed, AddressOf ShowResult
+    End Sub
+
+    ''' <summary>
     ''' Input runs before WriteAutoData, so the fields this form edits overwrite what Input loaded,
     ''' and every other DataMain value is written back as loaded.
     ''' </summary>

@@ -61,7 +61,7 @@ Public Class BarTable
         ReDim MyTable.ColumnWidth(MyTable.ColumnCount - 1)
         ReDim MyTable.ColumnAlignment(MyTable.ColumnCount - 1)
         For i = 0 To MyTable.ColumnCount - 1
-            MyTable.ColumnAlignment(i) = acCenter
+            MyTable.ColumnAlignment(i) = acAlignmentCenter
         Next
         MyTable.ColumnWidth(0) = 15
         MyTable.ColumnWidth(1) = 15
@@ -150,7 +150,7 @@ Public Class BarTable
 
         ' Only bar rows feed the grade totals; the pipe row's weight is shown in its own cell and
         ' is not added to them.
-        If MyPile.UltrasonicPipeType <> DataIO.PipeTypeID.无超声测管 Then
+        If MyPile.UltrasonicPipeType <> DataIO.PipeTypeID.无 Then
             MyTable.Rows(i) = GetUltrasonicPipeBarCellList()
             i += 1
         End If
@@ -180,7 +180,7 @@ Public Class BarTable
         MyUnionCell.TopRowID = i
         MyUnionCell.LowRowID = i
         MyUnionCell.TextString = MyTableTextString
-        MyUnionCell.Alignment = acLeft
+        MyUnionCell.Alignment = acAlignmentLeft
         MyUnionCell.Enable = True
         MyTable.Union = New List(Of Table.UnionCell)
         MyTable.Union.Add(MyUnionCell)
@@ -216,9 +216,9 @@ Public Class BarTable
         TextString = MyBarSample.SumLength
         ' Only the single-length cell follows the drawing unit. For example, 12.3456 rounds to
         ' 12.346 and is shown as 12346 for Meter, 1234.6 for Centimeter, and 12.346 otherwise.
-        If MySys.Unit = SystemData.DrawingUnit.Meter Then
+        If MySys.Unit = SystemData.DrawingUnit.mm Then
             TextString = FormatNumber(MyBarSample.SumLength * 1000, 0)
-        ElseIf MySys.Unit = SystemData.DrawingUnit.Centimeter Then
+        ElseIf MySys.Unit = SystemData.DrawingUnit.cm Then
             TextString = FormatNumber(MyBarSample.SumLength * 100, 1)
         End If
         GetBarCellList.Add(TextString)
@@ -246,10 +246,10 @@ Public Class BarTable
         Dim SingleBarLength As Double
         Dim TextString As String
 
-        If MyPile.UltrasonicPipeType = DataIO.PipeTypeID.无超声测管 Then Return Nothing
+        If MyPile.UltrasonicPipeType = DataIO.PipeTypeID.无 Then Return Nothing
         GetUltrasonicPipeBarCellList = New List(Of String)
 
-        If MyPile.UltrasonicPipeType = DataIO.PipeTypeID.黑铁管 Then
+        If MyPile.UltrasonicPipeType = DataIO.PipeTypeID.钢管 Then
             TextString = LayoutStr(232)
         Else
             TextString = LayoutStr(246)
@@ -265,9 +265,9 @@ Public Class BarTable
         SingleBarLength = FormatNumber(MyPile.MaxPileL + MyPile.MainBarToPileTop + 0.5, 1)
 
         TextString = SingleBarLength
-        If MySys.Unit = SystemData.DrawingUnit.Meter Then
+        If MySys.Unit = SystemData.DrawingUnit.mm Then
             TextString = FormatNumber(SingleBarLength * 1000, 0)
-        ElseIf MySys.Unit = SystemData.DrawingUnit.Centimeter Then
+        ElseIf MySys.Unit = SystemData.DrawingUnit.cm Then
             TextString = FormatNumber(SingleBarLength * 100, 1)
         End If
         GetUltrasonicPipeBarCellList.Add(TextString)
@@ -277,7 +277,7 @@ Public Class BarTable
         GetUltrasonicPipeBarCellList.Add(SingleBarLength * 3)
 
         Dim PerWeight As Double
-        If MyPile.UltrasonicPipeType = DataIO.PipeTypeID.黑铁管 Then
+        If MyPile.UltrasonicPipeType = DataIO.PipeTypeID.钢管 Then
             ' Unit weight is π × (diameter − thickness) × thickness, each divided by 1000, times
             ' 7.85 × 1000. For example, 57 and 3.5 give 3.1416 × 0.0535 × 0.0035 × 7850 ≈ 4.618,
             ' and 4.618 × 63.9 ≈ 295.1.
@@ -496,7 +496,7 @@ Public Class BarTable
 
         GetCoverBar = Nothing
 
-        If Left(MyPile.NetCoverSet, 1) = LayoutStr(286) Then
+        If Strings.Left(MyPile.NetCoverSet, 1) = LayoutStr(286) Then
             Dim MyBarData As New Bar.Data(MySys.SetBar)
             MyBarData.Diameter = MyPile.NetCoverBarDiameter
             MyBarData.Index = MyPile.CoverBarIndex

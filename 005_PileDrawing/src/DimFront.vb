@@ -204,7 +204,7 @@ Public Class DimFront
 
         ' The stirrup chain runs from VariableSectionY up to HoopBarBaseY. The LayoutH values are
         ' used unscaled.
-        Dim VariableSectionY As Double = LayoutH.GetVariableSectionY()
+        Dim VariableSectionY As Double = LayoutH.GetScrewHoopLastY()
         ' Num is the hoop count minus one, which is the number of spaces. Example: 11 hoops at 0.2
         ' give Num 10 and LastSpace 2, and the text joins 10, 0.2 and 2 with HstApp(378) and
         ' HstApp(384).

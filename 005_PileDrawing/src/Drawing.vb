@@ -154,7 +154,7 @@ Public Class Drawing
         End Sub
         Private Sub DrawingFront(ByVal n As Entity.List)
             ' The outline is added to the list before the front view's reinforcement.
-            Call OutLinedrawing(LayoutW.FrontSectionCenterX, LayoutW.FrontSectionWidth, LayoutH, Bdata, n)
+            Call FrontOutLine.OutLinedrawing(LayoutW.FrontSectionCenterX, LayoutW.FrontSectionWidth, LayoutH, Bdata, n)
 
             Dim A0 As New DrawingFront(PileData, n, LayoutW, LayoutH, Bdata)
 
@@ -163,7 +163,7 @@ Public Class Drawing
         Public Sub DrawingScrewBarDetaile(ByVal List As Entity.List)
             ' A title for the spiral detail is added only in the IndexWriteToCircle index style,
             ' 20 units above the main bar top level.
-            If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.IndexWriteToCircle Then
+            If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 Dim dy As Double = LayoutH.PileTopY + PileData.MainBarToPileTop * Bdata.ScaleK + 20.0#
                 Dim tt As New Block.SectionTitle({LayoutW.ScrewBarDetailCenterX, dy, 0.0#}, Chr(440), Bdata.SetDWG.TitleHeight, Bdata.SetDWG.DimTextH, ScaleK, 0.6)
                 tt.TextType = Block.TitleTextType.DrawingTitle
@@ -192,7 +192,7 @@ Public Class Drawing
             Dim txt As Block.IndexAtLine
             ' The in-circle style uses a tail three text heights long. Other styles use a 4-unit
             ' tail that stretches to fit the text.
-            If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.IndexInCircle Then
+            If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 p2(0) = p1(0) + 3 * Bdata.SetDWG.DimTextH
                 txt = New Block.IndexInCircle(p0, p1, p2)
             Else
@@ -271,7 +271,7 @@ Public Class Drawing
             ' column.
             p(1) = LayoutH.MainBarBottomY - 20.0#
 
-            If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.IndexWriteToCircle Then
+            If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 Dim aa As New Block.SectionTitle(p, PileData.HoopBarIndex, Bdata.SetDWG.TitleHeight, Bdata.SetDWG.DimTextH, ScaleK, 0.6)
                 aa.AddList(n)
             End If
@@ -279,14 +279,14 @@ Public Class Drawing
             ' The detail's center is lowered by half the scaled pile diameter plus 10 units below
             ' the title point.
             p(1) = p(1) - PileData.Diameter * Bdata.ScaleK / 2.0# - 10.0#
-            Call DrawingHoopDetail(PileData, p, n, Bdata)
+            Call HoopBar.DrawingHoopDetail(PileData, p, n, Bdata)
 
         End Sub
 
         Private Sub MainBarDetail(ByVal n As Entity.List)
             '主筋详图
             Dim p(2) As Double
-            If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.IndexWriteToCircle Then
+            If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 ' The title is centered above the detail rectangle, 15 units over its top edge.
                 p(0) = LayoutW.MainBarDetailRectangle.X + LayoutW.MainBarDetailRectangle.Width / 2.0#
                 p(1) = LayoutW.MainBarDetailRectangle.Y + LayoutW.MainBarDetailRectangle.Height + 15
@@ -305,7 +305,7 @@ Public Class Drawing
             botBar.MainBarDetail(LayoutW.MainBarDetailRectangle.Height, p, n)
 
             If PileData.SecondBarCount > 0 Then
-                If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.IndexWriteToCircle Then
+                If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                     p(0) = LayoutW.AltMainBarDetailRectangle.X + LayoutW.AltMainBarDetailRectangle.Width / 2.0#
                     ' The secondary title takes its height from the main detail rectangle, so both
                     ' titles line up even though X comes from the alternate rectangle.
@@ -328,7 +328,7 @@ Public Class Drawing
             If PileData.NetCoverSet = "無" Then Return
 
             Dim p(2) As Double
-            If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.IndexWriteToCircle Then
+            If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 p(0) = LayoutW.CoverSetBarRectangle.X + LayoutW.CoverSetBarRectangle.Width / 2.0#
                 p(1) = LayoutW.CoverSetBarRectangle.Y + 15
                 ' This title is built with a fixed scale of 20 rather than ScaleK.

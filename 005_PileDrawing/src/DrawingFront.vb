@@ -39,6 +39,31 @@ Public Class DrawingFront
     Private SetData As SystemData.Datas
 
     Private FrontScale As Double
+    Private Const MainBarLayer As String = BeamDataBase.MainBar
+    Private Const HoopBarLayer As String = "HoopBar"
+    Private Const LineLayer As String = "Line"
+    Private Const TextLayer As String = "Text"
+    Private Const TextStyle1 As String = "Standard"
+
+    ''' <summary>
+    ''' The levels come from LayoutH, as Drawing passes them for the spiral detail: the spiral
+    ''' starts at the pile top, the front view is measured from the cap bottom, and its hoops and
+    ''' dimensions stop at the main bar bottom and the pile bottom.
+    ''' </summary>
+    Public Sub New(ByVal pData As DataIO.DataPile, ByVal List As Entity.List, ByVal LayoutW As LayoutWidth, _
+                   ByVal LayoutH As LayoutHeight, ByVal MySys As SystemData.Datas)
+        SD = pData
+        ptList = List
+        Layout = LayoutW
+        frontSection = LayoutH
+        SetData = MySys
+        FrontSectionCenterX = LayoutW.FrontSectionCenterX
+        BaseSectionScale = MySys.ScaleK
+        LineToCoverY = LayoutH.PileTopY
+        PileTopY = LayoutH.BaseBottomY
+        PilebottomY = LayoutH.PileBottomY
+        DimToFrontSectionY = LayoutH.MainBarBottomY
+    End Sub
 
     ''' <summary>
     ''' 画桩身立面图
@@ -100,7 +125,7 @@ Public Class DrawingFront
     ''' <remarks></remarks>
     Private Sub GetUltrasonicPipe()
         ' With no pipe type selected, no pipe lines are added at all.
-        If SD.UltrasonicPipeType = DataIO.PipeTypeID.Non Then Exit Sub
+        If SD.UltrasonicPipeType = DataIO.PipeTypeID.无 Then Exit Sub
         '先算出超声波管的位置.
         Dim PipeTopY As Double = PileTopY + (SD.HeadIn + SD.MainBarToPileTop + 0.1) * BaseSectionScale
         Dim PipeBottomY As Double = PilebottomY + (0.1) * BaseSectionScale
@@ -230,7 +255,7 @@ Public Class DrawingFront
         TextPt(0) = LinePt2(0) - (5 + SetData.SetBar.PileNetCover * BaseSectionScale)
         TextPt(1) = LinePt2(1)
 
-        If SetData.Unit = SystemData.DrawingUnit.Meter Then
+        If SetData.Unit = SystemData.DrawingUnit.mm Then
             TextPt(0) -= 2
         End If
 
@@ -395,7 +420,7 @@ Public Class DrawingFront
         Dim pti As Double = 4
         Dim TextPt(2) As Double
 
-        If SetData.SetBar.IndexStyle = SystemData.BarIndexStyle.Circle Then pti = 5
+        If SetData.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then pti = 5
 
         ' For this NetCoverSet value the detail becomes a hatched rectangle between pt and
         ' pt+Bx, spanning ±By, instead of the bracket with a cover bar label.
@@ -501,7 +526,7 @@ Public Class DrawingFront
             Data.Diameter = SD.CoverBarDiameter
             Data.Index = SD.CoverBarIndex
 
-            If SetData.SetBar.IndexStyle = SystemData.BarIndexStyle.Circle Then
+            If SetData.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 BIndex = New Block.IndexInCircle(ptt, ptt2, ptt3)
             Else
                 BIndex = New Block.IndexAtLine(ptt, ptt2, ptt3)
@@ -540,7 +565,7 @@ Public Class DrawingFront
             LinePt3(0) = FrontSectionCenterX - SD.Diameter / 2 * BaseSectionScale - 3 * SetData.SetDWG.DimTextH
             LinePt3(1) = LinePt2(1)
             '输入起始点，指向点，编号点及直径不为零时的直径数据.
-            If SetData.SetBar.IndexStyle = SystemData.BarIndexStyle.Circle Then
+            If SetData.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 LinePt3(0) = LinePt3(0) - 1
                 BIndex = New IndexInCircle(LinePt1, LinePt2, LinePt3)
             Else
@@ -571,7 +596,7 @@ Public Class DrawingFront
             ' in the circle style.
             TextPt(1) = LinePt3(1) - tText.Height - 0.5
 
-            If SetData.SetBar.IndexStyle = SystemData.BarIndexStyle.Circle Then
+            If SetData.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 TextPt(1) = LinePt3(1) + 0.5
             End If
 

@@ -312,7 +312,7 @@ Public Class DrawingSec
             ' the same three points: the start on the ring, the bend, and the shoulder end.
             ' AddList writes the block's entities into MyList.
             Dim Aligner As Block.IndexAtLine
-            If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.circleRight Then
+            If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 L0(0) = Pt0(0) + 3 * MySys.SetDWG.DimTextH
                 Aligner = New Block.IndexInCircle(Pt1, Pt0, L0)
             Else
@@ -348,7 +348,7 @@ Public Class DrawingSec
             X.Diameter = PileData.HoopDiameter
             X.Index = PileData.HoopBarIndex
 
-            If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.circleRight Then
+            If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 L0(0) = Pt0(0) + 3 * MySys.SetDWG.DimTextH
                 Aligner = New Block.IndexInCircle(Pt1, Pt0, L0)
             Else
@@ -380,7 +380,7 @@ Public Class DrawingSec
             X.Diameter = PileData.MainBarDiameter
             X.Index = PileData.MainBarIndex
 
-            If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.circleRight Then
+            If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 L0(0) = Pt0(0) - 3 * MySys.SetDWG.DimTextH
                 Aligner = New Block.IndexInCircle(Pt1, Pt0, L0)
             Else
@@ -416,7 +416,7 @@ Public Class DrawingSec
                 X.Diameter = PileData.SecondBarDiameter
                 X.Index = PileData.SecondBarIndex
 
-                If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.circleRight Then
+                If MySys.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                     L0(0) = Pt0(0) - 3 * MySys.SetDWG.DimTextH
                     Aligner = New Block.IndexInCircle(Pt1, Pt0, L0)
                 Else

@@ -439,7 +439,7 @@ Public Class MainBar
         ' Second main-bar label, placed 3.25 spiral spacings above the height returned by
         ' LayoutH.V2ghqJaFyR.
         If LayoutH.SectionY1 > 0 Then
-            Hp = LayoutH.V2ghqJaFyR()
+            Hp = LayoutH.GetScrewHoopLastY()
             H2 = Hp + 3.25 * pData.ScrewBarSpace * Me.mDrawingScale
             L1.Pt1(0) = L3 : L1.Pt1(1) = H2
             L1.Pt2(0) = L3 - 1000 : L1.Pt2(1) = H2
@@ -628,7 +628,7 @@ Public Class MainBar
     ''' <param name="H">副筋底部高度</param>
     ''' <param name="BasePoint">基点(X[0],Y[1])</param>
     ''' <param name="List">图元集合</param>
-    Friend Sub SecondBarDetail(ByVal H As Double, ByVal BasePoint() As Double, ByVal List As Entity.List)
+    Friend Sub AltMainBarDetail(ByVal H As Double, ByVal BasePoint() As Double, ByVal List As Entity.List)
         Dim Lb As Double
         Dim Bar As Bar.Data
         Dim Dim1 As Entity.DimAligned

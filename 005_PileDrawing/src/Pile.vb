@@ -279,7 +279,7 @@ Public Class HoopBar
         ' With the in-circle style, the horizontal run is widened to three text heights and an
         ' IndexInCircle is stored in the IndexAtLine variable. AutoTextLength is set only for the
         ' plain style.
-        If MySys.SetBar.IndexStyle = BarIndexStyle.InCircle Then
+        If MySys.SetBar.IndexStyle = BarIndexStyle.园圈 Then
             DivideP2(0) = DivideP1(0) + 3 * MySys.SetDWG.DimTextH
             IndexTxt = New Block.IndexInCircle(CircleP1, DivideP1, DivideP2)
         Else

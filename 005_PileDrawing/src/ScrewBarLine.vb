@@ -147,7 +147,7 @@ Public Class ScrewBarLine
         K = 0
         ' Each point yields at most two lines, so 2·Num + 1 slots are enough; the array is cut
         ' to the filled count at the end.
-        ReDim GetTopScrewBarLines(2 * Num + 1)
+        Dim TopLines(2 * Num + 1) As Line
         For n = 0 To Num - 1
             '俯图上的圆弧J形筋，直的部分,角度180度
             LinePt2(0) = 2 * CenterPt(0) - (PtXs(n) + PtXs(n + 1)) / 2
@@ -158,10 +158,10 @@ Public Class ScrewBarLine
             ' the pile.
             LinePt4(0) = PtXs(n)
             LinePt4(1) = PtYs(n)
-            GetTopScrewBarLines(K) = New Line()
-            GetTopScrewBarLines(K).Pt1 = CType(LinePt2.Clone, System.Double())
-            GetTopScrewBarLines(K).Pt2 = CType(LinePt4.Clone, System.Double())
-            GetTopScrewBarLines(K).Layer = ConstStr.CEL.PileBarDraw
+            TopLines(K) = New Line()
+            TopLines(K).Pt1 = CType(LinePt2.Clone, System.Double())
+            TopLines(K).Pt2 = CType(LinePt4.Clone, System.Double())
+            TopLines(K).Layer = ConstStr.CEL.PileBarDraw
             K += 1
             ' Every point but the last also gets a back stroke on the copy layer, with line
             ' type scale K/100 so its pattern grows with the scale. With Num = 4 that is 4
@@ -169,15 +169,16 @@ Public Class ScrewBarLine
             If n < Num - 1 Then
                 LinePt1(0) = PtXs(n)
                 LinePt1(1) = PtYs(n + 1)
-                GetTopScrewBarLines(K) = New Line()
-                GetTopScrewBarLines(K).Pt1 = CType(LinePt1.Clone, System.Double())
-                GetTopScrewBarLines(K).Pt2 = CType(LinePt2.Clone, System.Double())
-                GetTopScrewBarLines(K).Layer = ConstStr.CEL.CopyLine
-                GetTopScrewBarLines(K).LineTypeScale = 0.5 * Me.K / 50
+                TopLines(K) = New Line()
+                TopLines(K).Pt1 = CType(LinePt1.Clone, System.Double())
+                TopLines(K).Pt2 = CType(LinePt2.Clone, System.Double())
+                TopLines(K).Layer = ConstStr.CEL.CopyLine
+                TopLines(K).LineTypeScale = 0.5 * Me.K / 50
                 K += 1
             End If
         Next
-        ReDim Preserve GetTopScrewBarLines(K - 1)
+        ReDim Preserve TopLines(K - 1)
+        Return TopLines
 
     End Function
     ''' <summary>
@@ -233,7 +234,7 @@ Public Class ScrewBarLine
 
         plScale = 0.5 * K / 50
         BarCount = 0
-        ReDim GetMidScrewBarLines(1000)
+        Dim MidLines(1000) As Pline
         ' Each pair of adjacent points is one turn: a front stroke on the bar layer from the
         ' right point to the mirrored far-side midpoint, then a back stroke on the copy layer
         ' to the next right point. The five points in the example give four turns, eight
@@ -248,15 +249,15 @@ Public Class ScrewBarLine
             TmpLine = New Entity.Line
             TmpLine.Pt1 = CType(PLine1.Clone, System.Double())
             TmpLine.Pt2 = CType(PLine2.Clone, System.Double())
-            GetMidScrewBarLines(BarCount) = TmpLine.ToPline
-            GetMidScrewBarLines(BarCount).Layer = ConstStr.CEL.PileBarDraw
+            MidLines(BarCount) = TmpLine.ToPline
+            MidLines(BarCount).Layer = ConstStr.CEL.PileBarDraw
             BarCount += 1
             TmpLine = New Entity.Line
             TmpLine.Pt1 = CType(PLine2.Clone, System.Double())
             TmpLine.Pt2 = CType(PLine3.Clone, System.Double())
-            GetMidScrewBarLines(BarCount) = TmpLine.ToPline
-            GetMidScrewBarLines(BarCount).Layer = ConstStr.CEL.CopyLine
-            GetMidScrewBarLines(BarCount).LineTypeScale = 0.5 * K / 50
+            MidLines(BarCount) = TmpLine.ToPline
+            MidLines(BarCount).Layer = ConstStr.CEL.CopyLine
+            MidLines(BarCount).LineTypeScale = 0.5 * K / 50
             BarCount += 1
             ' Only the last turn of a zone that ends at the bottom gets a closing horizontal
             ' line at BottomY. It also gets a link from the last right point down to that
@@ -270,21 +271,22 @@ Public Class ScrewBarLine
                 TmpLine = New Entity.Line
                 TmpLine.Pt1 = CType(TempPLine1.Clone, System.Double())
                 TmpLine.Pt2 = CType(TempPLine2.Clone, System.Double())
-                GetMidScrewBarLines(BarCount) = TmpLine.ToPline
-                GetMidScrewBarLines(BarCount).Layer = ConstStr.CEL.CopyLine
+                MidLines(BarCount) = TmpLine.ToPline
+                MidLines(BarCount).Layer = ConstStr.CEL.CopyLine
                 BarCount += 1
                 If PLine3(1) - TempPLine1(1) > 0.01 * K Then
                     TmpLine = New Entity.Line
                     TmpLine.Pt1 = CType(PLine3.Clone, System.Double())
                     TmpLine.Pt2 = CType(TempPLine2.Clone, System.Double())
-                    GetMidScrewBarLines(BarCount) = TmpLine.ToPline
-                    GetMidScrewBarLines(BarCount).Layer = ConstStr.CEL.CopyLine
+                    MidLines(BarCount) = TmpLine.ToPline
+                    MidLines(BarCount).Layer = ConstStr.CEL.CopyLine
                     BarCount += 1
                 End If
             End If
         Next
         ' Up to 1001 plines fit; the array is cut to the filled count.
-        ReDim Preserve GetMidScrewBarLines(BarCount - 1)
+        ReDim Preserve MidLines(BarCount - 1)
+        Return MidLines
 
     End Function
     ''' <summary>

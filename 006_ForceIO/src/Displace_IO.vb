@@ -58,12 +58,12 @@ Public Class Displace_IO
 
     Function InputDisFile(ByVal LoadType As String) As String
         DataID = LoadType
-        InputDisFile = GetString(FileName)
+        InputDisFile = StageIO.GetString(FileName)
     End Function
 
     Function InputDisGroup(ByVal LoadType As String) As List(Of String)()
         DataID = LoadType
-        InputDisGroup = GetArray(FileName)
+        InputDisGroup = StageIO.GetArray(FileName)
     End Function
 
     Function GetDis(ByVal ItemID As String) As List(Of NodeDis)()

@@ -418,7 +418,7 @@ Public Class DwgInfluence
     ''' Plots one influence curve, scaled so its largest absolute ordinate is ForceScaleK long. The
     ''' loop indexes Yi by Xi's bounds, so both arrays must have the same length.
     ''' </summary>
-    Private Sub GetGraph(ByVal List As List, ByVal fx As ForceCurve, ByVal X0 As Double, ByVal Y0 As Double)
+    Private Sub GetGraph(ByVal List As List, ByVal fx As Maths.Fx, ByVal X0 As Double, ByVal Y0 As Double)
         If Not GetCAD("INF") Then Exit Sub
         DrawingElement(0.5, False, False, X0, Y0)
         Dim I As Integer
@@ -478,7 +478,7 @@ Public Class DwgPreStress
     ''' is drawn 2.6 high. The X offset -Xi(0) shifts the plot to start at x = 0. For Xi from 5 to
     ''' 45 the plot spans 0 to 40, and the title is centred at 20, MaxY above BaseY0.
     ''' </summary>
-    Public Sub DrawingPre(ByVal Bind As ForceCurve, ByVal BaseY0 As Double, Optional ByVal MyScale As Double = 2.6)
+    Public Sub DrawingPre(ByVal Bind As Maths.Fx, ByVal BaseY0 As Double, Optional ByVal MyScale As Double = 2.6)
         If Not GetCAD("Force") Then Exit Sub
         Dim CenterPt(2) As Double
         Dim Title As String = Bind.Index
@@ -497,7 +497,7 @@ Public Class DwgPreStress
     ''' ordinate tips. Unlike DwgInfluence, zero ordinates are still drawn, and the polyline is
     ''' added even with a single point.
     ''' </summary>
-    Private Sub DrawPre(ByVal X0 As Double, ByVal Y0 As Double, ByVal fx As ForceCurve, ByVal MyScale As Double)
+    Private Sub DrawPre(ByVal X0 As Double, ByVal Y0 As Double, ByVal fx As Maths.Fx, ByVal MyScale As Double)
         If Not GetCAD("Force") Then Exit Sub
         Dim I As Integer
         Dim Line As Line

@@ -5,6 +5,9 @@ Imports Maths.Geometry
 ''' labels into a shared drawing entity list.
 ''' </summary>
 Public Class Drawing
+    ''' <summary>Layers of the upper and lower limit lines of the stress graphs.</summary>
+    Friend Const Layer_Max As String = "上限值"
+    Friend Const Layer_Min As String = "下限值"
     Friend _nodeData As ElementForce.DataNodes
     Friend _elements As List(Of ElementForce.Element2D)
     Dim UserID As String

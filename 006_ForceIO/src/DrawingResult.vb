@@ -8,7 +8,7 @@ Imports System.Math
 ''' direction, each placed at an X/Y offset from the model coordinates; each panel scales its own
 ''' largest value to ForceScaleK.
 ''' </summary>
-Public Class DisplacementDrawing : Inherits Drawing
+Public Class DisplacementDrawer : Inherits Drawing
 
     Public Sub New(ByVal EleData As ElementForce.DataElement, ByVal Eles As List(Of ElementForce.Element2D), ByVal List As Entity.List)
         MyBase.New(EleData, Eles, List)

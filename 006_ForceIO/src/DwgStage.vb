@@ -217,7 +217,7 @@ Public Class DwgStage
         ' Sentinel starting values; the first DamCot element's end x values replace them.
         XiE = 1000000 : XjE = -100000
         For i = 0 To Eles.Count - 1
-            If Eles(i).Type = ElementType.DamCot Then
+            If Eles(i).Type = ElementType.桥面单元 Then
                 XiE = Math.Min(XiE, Eles(i).PtI(0))
                 XiE = Math.Min(XiE, Eles(i).PtJ(0))
                 XjE = Math.Max(XjE, Eles(i).PtI(0))
@@ -404,11 +404,11 @@ Public Class DwgStage
             ' Loads with |F| of 0.01 or less are skipped. Dir picks the symbol: Moment draws a
             ' horizontal arrow at the centre line, Dung a vertical arrow, Ngang a diagonal leader
             ' with an arrow.
-            If Math.Abs(Forces(i).F) > 0.01 And Forces(i).Dir = DirectionForce.Moment Then
+            If Math.Abs(Forces(i).F) > 0.01 And Forces(i).Dir = EquivalentForce.ForceDir.MZ方向 Then
                 DrawingMoment(PtElementC, Forces(i).F)
-            ElseIf Math.Abs(Forces(i).F) > 0.01 And Forces(i).Dir = DirectionForce.Dung Then
+            ElseIf Math.Abs(Forces(i).F) > 0.01 And Forces(i).Dir = EquivalentForce.ForceDir.Y方向 Then
                 DrawingForceP(PtElement, ArrowLineLengthP, Forces(i).F, True)
-            ElseIf Math.Abs(Forces(i).F) > 0.01 And Forces(i).Dir = DirectionForce.Ngang Then
+            ElseIf Math.Abs(Forces(i).F) > 0.01 And Forces(i).Dir = EquivalentForce.ForceDir.X方向 Then
                 DrawingForceX(PtElement, Forces(i).F)
             End If
         Next
@@ -429,7 +429,7 @@ Public Class DwgStage
         Dim PtI(2) As Double, PtIC(2) As Double
         For i = 0 To Forces.Count - 1
             For j = 0 To Eles.Count - 1
-                If Eles(j).Type = ElementType.DamCot Then
+                If Eles(j).Type = ElementType.桥面单元 Then
                     If Forces(i).NodeID = Eles(j).NI Then
                         ' Cloning matters: the drawing helpers add the origin into the array they
                         ' receive, so without the copy the element's own coordinates would shift.
@@ -446,9 +446,9 @@ Public Class DwgStage
 
             ' Unlike element loads there is no magnitude threshold here, and any Dir other than
             ' Moment or Dung draws a horizontal force.
-            If Forces(i).Dir = DirectionForce.Moment Then
+            If Forces(i).Dir = EquivalentForce.ForceDir.MZ方向 Then
                 DrawingMoment(PtIC, Forces(i).F)
-            ElseIf Forces(i).Dir = DirectionForce.Dung Then
+            ElseIf Forces(i).Dir = EquivalentForce.ForceDir.Y方向 Then
                 DrawingForceP(PtI, ArrowLineLengthP, Forces(i).F, True)
             Else
                 DrawingForceX(PtI, Forces(i).F)
@@ -658,7 +658,7 @@ Public Class DwgStage
         Dim i As Integer, j As Integer
         For i = 0 To Supports.Count - 1
             For j = 0 To Eles.Count - 1
-                If Eles(j).Type = ElementType.DamCot Then
+                If Eles(j).Type = ElementType.桥面单元 Then
                     If Supports(i).NodeID = Eles(j).NI Then
                         Supports(i).Pt(0) = Eles(j).PtI(0)
                         ' Example: a node at the NI end of an element with PtI = (12, 0) and
@@ -908,7 +908,7 @@ Public Class DwgStage
             ' A DamCot element becomes a closed four-sided outline hanging down from PtI-PtJ by
             ' each end's section height. Example: PtI = (0, 0), PtJ = (6, 0), BH = 1.2, BHj = 0.8
             ' gives (0, 0), (6, 0), (6, -0.8), (0, -1.2), (0, 0).
-            If Eles(i).Type = ElementType.DamCot Then
+            If Eles(i).Type = ElementType.桥面单元 Then
                 Dim Pt0 As Entity.Point
                 Pt0 = New Entity.Point : Pt0.Pt = PtI.Clone : Pline.Pts.Add(Pt0)
                 Pt0 = New Entity.Point : Pt0.Pt = PtJ.Clone : Pline.Pts.Add(Pt0)
@@ -971,7 +971,7 @@ Public Class DwgStage
             ' An interior node moves toward the longer side when the span on the other side is
             ' under 1.5 and at least 0.3 shorter.
             AddLajo = 0 : Kc = 0 : NodeTag = 0
-            If ET = ElementType.DamCot Then
+            If ET = ElementType.桥面单元 Then
                 If j > 0 Then
                     Kc = NodePt(j).Pt(0) - NodePt(j - 1).Pt(0)
                 Else
@@ -1015,7 +1015,7 @@ Public Class DwgStage
                 ' DamCot labels are centred below the outline (section height plus 0.5 down), or
                 ' 0.5 above the node when HighNode is False. Other elements get left-aligned
                 ' labels to the right of the band.
-                If ET = ElementType.DamCot Then
+                If ET = ElementType.桥面单元 Then
                     NodePtI(0) += AddLajo
                     If HighNode Then
                         NodePtI(1) -= (BHi + 0.5)

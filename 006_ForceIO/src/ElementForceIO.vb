@@ -1,7 +1,7 @@
 Imports DataIO
 Imports ElementForce
 
-Public Class ElementForceIO
+Public Class HW_mIO
   Inherits ForceResultFile
 
   Public Sub New(Size As DataIO.BeamSize, GroupID As String)

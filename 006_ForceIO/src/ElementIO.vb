@@ -31,7 +31,7 @@ Public Class ElementIO
         ' runs, so this method does not raise errors from these steps.
         On Error Resume Next
         If Directory.Exists(FilePath) = False Then MkDir(FilePath)
-        If Directory.Exists(FilePath) = True Then DeleteDir(FilePath)
+        If Directory.Exists(FilePath) = True Then Files.DeleteDir(FilePath)
         MkDir(FilePath)
 
     End Sub

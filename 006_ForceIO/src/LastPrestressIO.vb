@@ -17,7 +17,7 @@ Public Class LastPrestressIO
   ''' FileName is read. Each point becomes one line: X to 3 decimals, Y to 2 decimals, then the
   ''' curve's K repeated on every line.
   ''' </summary>
-  Public Sub WriteLastPreStresss(Binds As List(Of ForceCurve))
+  Public Sub WriteLastPreStresss(Binds As List(Of Maths.Fx))
     If Binds Is Nothing Then Exit Sub
     For I As Integer = 0 To Binds.Count - 1
       Dim SStr As String = ""
@@ -52,10 +52,10 @@ Public Class LastPrestressIO
   ''' Rebuilds the curve saved by WriteLastPreStresss for BindIndex. Rows whose first field is empty
   ''' are skipped. K is overwritten on each row, so the last row read sets it.
   ''' </summary>
-  Public Function GetPreStress(BindIndex As String) As ForceCurve
+  Public Function GetPreStress(BindIndex As String) As Maths.Fx
     Dim InP As List(Of String)() = InputLastPreStress(BindIndex)
     If InP Is Nothing Then Return Nothing
-    Dim Fxs As New ForceCurve
+    Dim Fxs As New Maths.Fx
     ' The arrays are sized for every row, then trimmed below to the K rows actually kept.
     ReDim Fxs.Xi(UBound(InP)), Fxs.Yi(UBound(InP))
     Dim K As Integer = 0

@@ -110,17 +110,17 @@ Public Class StagePreStressIO
     '获得预应力
     '输入：数据ID
     '输出：肋高度，各5个阶段的力
-    Public Function GetPreStress(ByVal DataID As String) As ForceCurve()
+    Public Function GetPreStress(ByVal DataID As String) As Maths.Fx()
         ' Under GV_STANDALONG the function returns Nothing.
         If VERSION = GV_STANDALONG Then Exit Function
-        Dim Str As List(Of String)(), Res() As ForceCurve
+        Dim Str As List(Of String)(), Res() As Maths.Fx
         Str = Me.InputPreStress(DataID)
         If Str Is Nothing Then Return Nothing
 
         ReDim Res(6)
         Dim i As Integer
         For i = 0 To 6
-            Res(i) = New ForceCurve
+            Res(i) = New Maths.Fx
             ' The arrays start at the full row count and are trimmed once blank rows are known.
             ReDim Res(i).Xi(UBound(Str)), Res(i).Yi(UBound(Str))
         Next

@@ -4,6 +4,10 @@ Imports ElementForce
 ''' Input Output Influence Line Data 
 ''' </summary>
 Public Class UsageInf_IO : Inherits StageIO
+    ''' <summary>Influence lines belong to the usage stage, 999.</summary>
+    Public Sub New(ByVal Size As DataIO.BeamSize)
+        MyBase.New(Size, "999")
+    End Sub
 
     ''' <summary>
     ''' Write Influence Line Data for Element Force
@@ -248,8 +252,8 @@ Public Class UsageInf_IO : Inherits StageIO
         On Error Resume Next
         Dim mxI As Integer
         For mxI = 0 To 2
-            InfF_.INFi(mxI) = New ForceCurve()
-            InfF_.INFj(mxI) = New ForceCurve()
+            InfF_.INFi(mxI) = New Maths.Fx()
+            InfF_.INFj(mxI) = New Maths.Fx()
             ' The buffers hold 10001 points (indexes 0 to 10000) and are trimmed once the real
             ' count is known.
             ReDim InfF_.INFi(mxI).Xi(10000)
@@ -334,7 +338,7 @@ Public Class UsageInf_IO : Inherits StageIO
         On Error Resume Next
         Dim mxJ As Integer
         For mxJ = 0 To 2
-            NDis.INF(mxJ) = New ForceCurve()
+            NDis.INF(mxJ) = New Maths.Fx()
             ReDim NDis.INF(mxJ).Xi(10000)
             ReDim NDis.INF(mxJ).Yi(10000)
         Next
@@ -379,7 +383,7 @@ Public Class UsageInf_IO : Inherits StageIO
         ReDim NDis.INF(0)
 
         On Error Resume Next
-        NDis.INF(0) = New ForceCurve()
+        NDis.INF(0) = New Maths.Fx()
         ReDim NDis.INF(0).Xi(10000)
         ReDim NDis.INF(0).Yi(10000)
 

@@ -2,6 +2,10 @@ Imports ElementForce
 
 Public Class UsageLiveIO
     Inherits StageIO
+    ''' <summary>Live-load results belong to the usage stage, 999.</summary>
+    Public Sub New(ByVal Size As DataIO.BeamSize)
+        MyBase.New(Size, "999")
+    End Sub
     Public Sub WriteLiveLoadForce(ByVal ForceL As List(Of LiveEleForce), ByVal LoadType As String)
         Dim i As Integer
         Dim n As Integer

@@ -74,6 +74,12 @@ Public Class DimAlignedGroup
 
         TextDistance = MyTextDistance
     End Sub
+    ''' <summary>
+    ''' Chain from coordinates along the base line without replacement texts (the general drawings, 027).
+    ''' </summary>
+    Sub New(ByVal MySys As SystemData.Datas, ByVal myDimXi() As Double)
+        Me.New(MySys, Nothing, myDimXi, 0)
+    End Sub
     Public ReadOnly Property DimTextH() As Double
         Get
             Return _system.SetDWG.DimTextH

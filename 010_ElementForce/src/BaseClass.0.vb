@@ -1,4 +1,4 @@
-﻿'梁上单元数据组
+'梁上单元数据组
 Public Class LoadGroup
     '组号
     Public GroupNum As Integer

@@ -1,4 +1,4 @@
-﻿Imports DataIO
+Imports DataIO
 Imports Maths
 
 ''' <summary>

@@ -1,4 +1,4 @@
-﻿Public Class 单元特性
+Public Class 单元特性
     Private strTag As String
     ''' <summary>
     ''' Beam side data passed with the loaded elements to PreBind.GetPreBinds to build EleSecData.

@@ -1,4 +1,4 @@
-﻿Imports Entity
+Imports Entity
 Imports DataIO
 Imports Sysdata
 Imports Maths

@@ -1,4 +1,4 @@
-﻿Imports BeamData
+Imports BeamData
 Imports DataIO
 Imports Maths.Array
 ''' <summary>数据模块</summary>

@@ -1,4 +1,4 @@
-﻿Imports BeamData
+Imports BeamData
 Imports Entity
 Imports ModelData
 Imports SystemData

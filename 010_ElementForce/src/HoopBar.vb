@@ -1,4 +1,4 @@
-﻿Imports DataIO
+Imports DataIO
 Imports BeamData
 Imports System.IO
 Imports Entity
@@ -171,7 +171,7 @@ Public Class HoopBar
         Dim VXList As New VXLines(Edge.Datas, Nothing)
         VXList.GetDivideBarXi()
         Dim StruBars As New Bars(Edge.Datas, VXList)
-        Dim ZSpread As New HoopSpread(StruBars, Edge, WebCenterLine, StruBars.XBar.OutWebXBar.Item(0).OutDiameter, 0, Edge.Datas.SizeData.SumL)
+        Dim ZSpread As New HoopSpread(StruBars, Edge, WebCenterLine, StruBars.XBar.OutWebXBar(0).OutDiameter, 0, Edge.Datas.SizeData.SumL)
         ZSpread.GetHoopSpread()
         ' Only the first spacing list is used; Spread merges adjoining segments with the same
         ' bar before they are cut by web.
@@ -218,7 +218,7 @@ Public Class HoopBar
                     Hoop.X_Space = Space(i).SpreadSpace
                     ' Legs are twice Count, doubled again for any bar type other than single.
                     Hoop.Z_Count = Count * 2
-                    If Space(i).Bar.TheDouble <> DoubleBarIndex.单筋 Then Hoop.Z_Count *= 2
+                    If Space(i).Bar.TheDouble <> DoubleBarIndex.无 Then Hoop.Z_Count *= 2
                     Hoops.Add(Hoop)
                 End If
             Next
@@ -236,7 +236,7 @@ Public Class HoopBar
                         Hoop.Xidj = Math.Min(EndX, Space(i).Zj)
                         Hoop.X_Space = Space(i).SpreadSpace
                         Hoop.Z_Count = Count * 2
-                        If Space(i).Bar.TheDouble <> DoubleBarIndex.单筋 Then Hoop.Z_Count *= 2
+                        If Space(i).Bar.TheDouble <> DoubleBarIndex.无 Then Hoop.Z_Count *= 2
                         Hoops.Add(Hoop)
                     End If
                 Next

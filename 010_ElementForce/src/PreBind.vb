@@ -1,4 +1,4 @@
-﻿Imports DataIO.Datas
+Imports DataIO.Datas
 Imports BeamData
 Imports BeamData.GetData
 Imports Maths

@@ -1,4 +1,4 @@
-﻿Imports System.Math
+Imports System.Math
 Imports Entity.Element2D
 Imports SystemData.Reinforce
 Imports SystemData.Prestress

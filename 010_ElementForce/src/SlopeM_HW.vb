@@ -1,4 +1,4 @@
-﻿Partial Public Class SlopeM_HW
+Partial Public Class SlopeM_HW
     ''' <summary>
     ''' Computes the ultimate bending resistance of an inclined section and the shear resistance
     ''' along a section line for one beam section. GetSlopeM stores the section in mSec and picks a

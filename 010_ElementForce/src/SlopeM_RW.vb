@@ -1,4 +1,4 @@
-﻿Imports BeamData
+Imports BeamData
 Imports Entity
 
 Partial Public Class SlopeM_RW

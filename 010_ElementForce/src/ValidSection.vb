@@ -1,4 +1,4 @@
-﻿'过滤部分无用部位
+'过滤部分无用部位
 Public Class ValidSection
     ''' <summary>
     ''' Number of inner openings. The section splits into m_Count + 1 segments, so every per-segment

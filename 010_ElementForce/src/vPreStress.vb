@@ -1,4 +1,4 @@
-﻿Public Class vPreStress
+Public Class vPreStress
     Inherits DataMain
     ''' <summary>材料编号、组数、材料、竖向预应力组</summary>
     Public MatID As String

@@ -1,4 +1,4 @@
-﻿Imports DataIO
+Imports DataIO
 Imports BeamData
 Imports BeamSectionBar
 Imports Entity

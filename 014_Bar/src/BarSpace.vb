@@ -46,7 +46,7 @@ Public Class BarSpace
         End Set
     End Property
 
-    Public Property StartLevel() As Double
+    Public Property Zi() As Double
         Get
             Return Me._startLevel
         End Get
@@ -55,7 +55,7 @@ Public Class BarSpace
         End Set
     End Property
 
-    Public Property EndLevel() As Double
+    Public Property Zj() As Double
         Get
             Return Me._endLevel
         End Get
@@ -65,11 +65,11 @@ Public Class BarSpace
     End Property
 
     ''' <summary>
-    ''' EndLevel minus StartLevel, negative when the end level lies below the start level.
+    ''' Zj minus Zi, negative when the end level lies below the start level.
     ''' </summary>
     Public ReadOnly Property Span() As Double
         Get
-            Return Me.EndLevel - Me.StartLevel
+            Return Me.Zj - Me.Zi
         End Get
     End Property
 
@@ -166,8 +166,8 @@ Public Class BarSpace
     Private Function CreateSpreadData(ByVal TheBar As Data, ByVal BaseSpreadZi() As Double, ByVal ScaleK As Double, ByVal MinSpace As Double) As SpreadData
         Dim spreadData As SpreadData = New SpreadData(TheBar)
         spreadData.OppsiteSpace = Me.OppsiteSpace
-        spreadData.Zi = Me.StartLevel
-        spreadData.Zj = Me.EndLevel
+        spreadData.Zi = Me.Zi
+        spreadData.Zj = Me.Zj
         spreadData.IncludeZi = Me.IncludeZi
         spreadData.IncludeZj = Me.IncludeZj
         spreadData.AlignMode = Me.AlignMode

@@ -10,6 +10,30 @@ Public Class Bars
     Public BarSet As SystemData.SetBar
 
     Public Property NoBar As Boolean
+    ''' <summary>
+    ''' Reads the bar settings and the beam's bar tables, builds the longitudinal, Z, web and hook
+    ''' groups, sets their line positions and divides them at the VXLine stations.
+    ''' </summary>
+    Public Sub New(ByVal Beam As BeamData.Datas, ByVal VXLine As BeamData.VXLines)
+        BarSet = New SystemData.SetBar(Beam.UserID)
+        BarSet.Input()
+        Dim BarData As New DataIO.DataBar(Beam.UserID, Beam.BeamDir, Beam.BeamID, Beam.RailWay)
+        BarData.InputData()
+        Dim L As Double = Beam.SizeData.SumL
+        Dim Concrete As String = Beam.SizeData.Concrete.ToString
+        XBar = New BarX(BarSet, Beam.SizeData)
+        XBar.GetXBar(BarData, L, Concrete)
+        Zbar = New BarZ(BarSet, Beam.SizeData)
+        Zbar.GetZBar(BarData, L, Concrete, BarSet.LeftArmCornerType = BarSet.RightArmCornerType)
+        WebBar = New BarHoop(BarSet, Beam.SizeData)
+        WebBar.GetWebBar(BarData, L, Concrete)
+        HooKBar = New BarHook(BarSet)
+        HooKBar.GetBar(BarData, L, Concrete)
+        XBar.GetOutDiameter(Zbar, WebBar)
+        FilterSpaceLine()
+        Dim Divide As New BarDivide(Beam, VXLine, BarSet)
+        Divide.GetDivideXBar(XBar, WebBar, HooKBar)
+    End Sub
     Private Sub FilterSpaceLine()
         Dim i As Integer
         Dim StartY As Double

@@ -6,4 +6,6 @@ Public Enum HookEnum
     不绘弯钩 = 0
     真实弯钩 = 1
     示意弯钩 = 2
+    ' Named by the pile drawing (005).
+    直线 = 3
 End Enum

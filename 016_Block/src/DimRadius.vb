@@ -25,6 +25,20 @@ Public Class DimRadius
         ' All entities are built here, so AddLList only adds what this call produced.
         DimRadius(RadiusTxt)
     End Sub
+    ''' <summary>
+    ''' The fillet of Radius at Corner between the lines to LeftPt and RightPt, sampled as 17 arc
+    ''' points (the section drawing of 001 calls this form). The second flag has no counterpart here.
+    ''' </summary>
+    Public Sub New(ByVal MySys As Datas, ByVal LeftPt() As Double, ByVal Corner() As Double, ByVal RightPt() As Double, ByVal Radius As Double, ByVal TextAtInner As Boolean, ByVal Flag As Boolean, ByVal RadiusTxt As String)
+        Me.New(MySys, Entity.Point.DivideArcPoint(LeftPt, Corner, RightPt, Radius, 16), Corner, Radius, TextAtInner, RadiusTxt)
+    End Sub
+    ''' <summary>
+    ''' The radius of a circle from Center to ArcPt on it, with the given text (the pile drawing of
+    ''' 005 calls this form): all 17 arc points stand at ArcPt, so the outline is the radius line.
+    ''' </summary>
+    Public Sub New(ByVal MySys As Datas, ByVal Center() As Double, ByVal ArcPt() As Double, ByVal RadiusTxt As String, ByVal TextAtInner As Boolean)
+        Me.New(MySys, Enumerable.Range(0, 17).Select(Function(i) New Entity.Point With {.Pt = CType(ArcPt.Clone, Double())}).ToArray, Center, Distance(Center, ArcPt), TextAtInner, RadiusTxt)
+    End Sub
     Private Sub DimRadius(ByVal RadiusTxt As String)
         If StringTable.GetFlag(44) Then Exit Sub
         If MyArcCenter Is Nothing Then Exit Sub

@@ -41,6 +41,13 @@ Public Enum ArrowDir
     Middle
     Left
     Right
+    ' The plan of the general drawings (027) names the left arrow so.
+    LeftUp = Left
+    ' The pile and pile-cap drawings (005, 021) name the sides so: above a horizontal cut, right
+    ' of a vertical one.
+    UpperLeft = Left
+    UP = Left
+    LORIGHT = Right
 End Enum
 
 Public Enum ArrowStyle
@@ -55,4 +62,10 @@ Public Enum TitleTextType
     全西文
     混合
     全中文
+    NoGraph
+    GiaiPhong
+    ' Title kinds named by the pile drawing (005).
+    DrawingTitle
+    SectionTitle
+    Up
 End Enum

@@ -31,6 +31,11 @@ Public Class Datas
     Public BeamID As String
     Public RailWay As Boolean
     ''' <summary>
+    ''' Whether the elevation dimensions the outer section (BeamVertical.DimOutSection); off until a
+    ''' caller sets it.
+    ''' </summary>
+    Public DimOutSection As Boolean
+    ''' <summary>
     ''' A single reader reused for every input. Each read needs SetData on the target object
     ''' first and then Input, so the order of these two calls matters.
     ''' </summary>

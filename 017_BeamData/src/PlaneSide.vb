@@ -60,6 +60,20 @@ Public Class PlaneSide
     Private MsgShowA As FormSet.ShowMsg
     Private RouteMain As DataIO.RouteMain
 
+    ''' <summary>
+    ''' Builds the plan outline at once through GetBeamSite; Msg, when given, receives its progress
+    ''' lines. After a successful build the middle webs are collected and SlopeBeam is judged.
+    ''' </summary>
+    Public Sub New(ByVal Datas As Datas, ByVal Msg As FormSet.ShowMsg)
+        Me.Datas = Datas
+        Me.MsgShowA = Msg
+        Me.UserID = Datas.UserID
+        GetBeamSite()
+        If Me.FatalError Then Exit Sub
+        GetMidWebs()
+        SlopeBeam = SlopeBeamJudge()
+    End Sub
+
     Private Sub GetBeamSite()
         '获取梁场的位置数据
 

@@ -40,19 +40,19 @@ Public Class VXLines
     ''' </summary>
     Private MsgFrm As ShowMsg
     ''' <summary>
-    ''' Takes the deck and web point lists from the beam data (web 0 is the reference web) and
-    ''' builds the deck lines at once; Msg may be Nothing.
+    ''' Takes the deck lists, the reference web, the section and the sizes from the beam data and
+    ''' builds the deck lines at once. Msg may be Nothing.
     ''' </summary>
-    Public Sub New(ByVal BdData As Datas, ByVal Msg As ShowMsg)
-        FrmBdData = BdData
-        FrmBeam = BdData.vSection
-        FrmBoxData = BdData.SizeData
+    Public Sub New(ByVal Datas As Datas, ByVal Msg As ShowMsg)
+        FrmBdData = Datas
         MsgFrm = Msg
-        TpDeckFirst = BdData.TopDeck
-        LowDeckFirst = BdData.LowDeck
-        TopDeckPnts = BdData.TopDeck.Datas
-        LowDeckPnts = BdData.LowDeck.Datas
-        OriWebPnts = BdData.Webs(0)
+        FrmBeam = Datas.vSection
+        FrmBoxData = Datas.SizeData
+        TpDeckFirst = Datas.TopDeck
+        LowDeckFirst = Datas.LowDeck
+        TopDeckPnts = Datas.TopDeck.Datas
+        LowDeckPnts = Datas.LowDeck.Datas
+        OriWebPnts = Datas.Webs(0)
         GetLines()
     End Sub
     ''' <summary>

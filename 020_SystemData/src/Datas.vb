@@ -253,6 +253,15 @@ Public Class Datas
         End Get
     End Property
 
+    ''' <summary>
+    ''' Unit suffix of dimension text: the name of the drawing unit (mm, cm or m).
+    ''' </summary>
+    Public ReadOnly Property StrDimTextUnitS As String
+        Get
+            Return Unit.ToString()
+        End Get
+    End Property
+
     '尺寸转换
     Public Function DimTextReplace(ByVal d As Double) As String
         Dim Idx As Double

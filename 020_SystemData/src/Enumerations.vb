@@ -57,6 +57,12 @@ Public Enum DrawingTypeID
     结构图 = 1
     钢筋图 = 2
     大样图 = 3
+    ' Names the general drawings (027) set: the bridge-type drawing and the pier structure drawing.
+    TYd = 桥型图
+    PierSize = 结构图
+    ' The pile and pile-cap reinforcement drawings (005, 021).
+    Pile = 钢筋图
+    Base = 钢筋图
 End Enum
 
 ''' <summary>
@@ -342,6 +348,8 @@ Public Enum BarIndexStyle
     VerticalBar
     _This
     _That
+    ' Style named by the pile-cap drawing (021).
+    JN
 End Enum
 
 Public Enum BarGuideStyle

@@ -11,7 +11,7 @@ Imports SystemData
 Public Class BasePlaneAbutment
     Inherits BasePlanePier
 
-    Public Sub New(ByVal MySys As Datas, ByVal PierHeight As Double, ByVal Site As PierAltitude, ByVal List As Entity.List)
+    Public Sub New(ByVal MySys As SystemData.Datas, ByVal PierHeight As Double, ByVal Site As PierAltitude, ByVal List As Entity.List)
         MyBase.New(MySys, PierHeight, Site, List)
     End Sub
 

@@ -186,7 +186,7 @@ Public Class BeamOutLine
         ' Cast-in-place and precast girders are drawn as a rigid shape. It is cut, centred on
         ' JPts, then turned by the chord angle Dx so it lies straight between the two end
         ' elevations.
-        If Spandata.ConMethod = DataIO.ConstructionMethod.Cast_in_Place Or Spandata.ConMethod = DataIO.ConstructionMethod.Precast_Girder Then
+        If Spandata.ConMethod = DataIO.ConstructionMethod.支架现浇 Or Spandata.ConMethod = DataIO.ConstructionMethod.预制整体架设 Then
             Dx = Maths.Geometry.Angle(I2 - I1, D2 - D1)
             PLine = Outlines.OutLine.Copy(False)
             Call Cut_F_Rsh(PLine, L, DW)

@@ -193,7 +193,7 @@ Public Class DrawVertical
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub DrawingVerticalSection(ByVal vSec As DataIO.RouteVatical, ByVal List As Entity.List)
-        Dim PLine As Entity.Pline = vSec.GetPLine(0.5)
+        Dim PLine As Entity.Pline = vSec.GetPLine(0.5, 1, 1)
         ' The design line is cut at both boundaries in one Trim call; a Nothing result adds
         ' nothing, as with the ground line.
         PLine = Entity.GetTrim.Trim(PLine, Me.LeftLine, Me.RightLine)

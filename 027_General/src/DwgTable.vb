@@ -10,7 +10,7 @@ Imports SystemData
 ''' only public entry point; the other members feed it.
 ''' </summary>
 Public Class DwgTable
-    Private mySyscs As Datas
+    Private mySyscs As SystemData.Datas
     Public Table As Table.Table
     ''' <summary>
     ''' Holds one entry per pier, and entry i fills column i + 1. RowSet reads myAltis(0) directly,
@@ -18,7 +18,7 @@ Public Class DwgTable
     ''' </summary>
     Private myAltis() As PierAltitude
 
-    Public Sub New(ByVal MySys As Datas, ByVal Altis() As PierAltitude)
+    Public Sub New(ByVal MySys As SystemData.Datas, ByVal Altis() As PierAltitude)
         mySyscs = MySys
         myAltis = Altis
     End Sub

@@ -8,7 +8,7 @@ Public Class FrontPier
     ''' Shared drawing configuration; its ScaleK sets the hatch pattern scale, and it is handed to
     ''' every dimension and dimension group built here.
     ''' </summary>
-    Private M_Config As Datas
+    Private M_Config As SystemData.Datas
     Private _layerName As String
     Friend _leftPads As List(Of DataIO.PadData)
     Friend _rightPads As List(Of DataIO.PadData)
@@ -33,6 +33,22 @@ Public Class FrontPier
     ''' produces.
     ''' </summary>
     Private WXYList As Entity.List
+    ''' <summary>
+    ''' Takes references to the solids, pad lists and side blocks from Site once, as PlanePier does;
+    ''' no geometry is computed until Drawing runs.
+    ''' </summary>
+    Public Sub New(ByVal MySys As SystemData.Datas, ByVal Site As PierAltitude, ByVal List As Entity.List)
+        M_Config = MySys
+        _site = Site
+        WXYList = List
+        _topBeam = Site.TopBeamSolid
+        _pierSolid = Site.PierSolid
+        _leftPads = Site.Pad.PadDataA
+        _rightPads = Site.Pad.PadDataB
+        _dimPads = Site.Pad.Pads
+        _topSideBlock = Site.LeftTopSide
+        _bottomSideBlock = Site.RightTopSide
+    End Sub
 #Region "屬性"
 
     ''' <summary>
@@ -418,7 +434,7 @@ Public Class FrontPier
         ' lines per support; empty lists when the pad list is Nothing.
         PLs = New List(Of Pline)
         Lis = New List(Of Line)
-        Dim tPad As PlanePier = Site.Pad
+        Dim tPad As DataIO.Pad = Site.Pad
 
         Dim tI As Integer
         Dim tLI As Line

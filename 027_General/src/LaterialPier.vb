@@ -29,6 +29,7 @@ Public Class LaterialPier
     Friend TopBeam As DataIO.TopBeamSolid
     Friend Pier As DataIO.PierSolid
     Friend Base As DataIO.BaseSolid
+    Friend AbutmentSolid As DataIO.AbutmentSolid
     Friend LeftSide As DataIO.DataSideBlock
     Friend RightSide As DataIO.DataSideBlock
     Friend MinYOffset As Double
@@ -72,6 +73,7 @@ Public Class LaterialPier
         TopBeam = Site.TopBeamSolid
         Pier = Site.PierSolid
         Base = Site.BaseSolid
+        AbutmentSolid = Site.AbutmentSolid
         Pads = Site.Pad.Pads
         LeftSide = Site.LeftTopSide
         RightSide = Site.RightTopSide

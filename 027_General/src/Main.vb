@@ -220,7 +220,7 @@ Public Class Main
         Dim FileName As String
         Dxf = New AddDxf(MySys, MinPt, MaxPt)
         Dxf.AddList(sList)
-        FileName = GetDxfFileName(MySys.UserID)
+        FileName = DataIO.Method.GetDxfFileName(MySys.UserID)
         Dxf.WriteFile(FileName)
         Return FileName
     End Function

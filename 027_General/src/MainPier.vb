@@ -22,7 +22,7 @@ Public Class MainPier
     Private myUserID As String
 
     Private myPierNumID As String()
-    Private mySys As Datas
+    Private mySys As SystemData.Datas
     Private myRoute As RouteMain
     Private myScaleK As Double
 
@@ -46,7 +46,7 @@ Public Class MainPier
         myPierNumID = PierNumID
 
 
-        mySys = New Datas(RouteMain.UserID)
+        mySys = New SystemData.Datas(RouteMain.UserID)
         mySys.GetData()
 
         Call GetInfomations()

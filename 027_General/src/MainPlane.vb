@@ -114,7 +114,7 @@ Public Class MainPlane
             PierSites0 = PierSites(J0)
             Zvector(0) = 0
             Zvector(1) = 0
-            PierY = PierSites0.Site.Ez
+            PierY = PierSites0.Site.CenterZ
             P0 = Nothing
             ' Fills P0 with the pier's plan position and PileAngle with its orientation, which
             ' the drawing, dimensioning and pile numbering steps below all depend on.
@@ -168,7 +168,7 @@ Public Class MainPlane
         Dim PierNumIDCir As TextInCircle
         Dim Pt1 As Double()
         With PierSites
-            PierY = .Site.Ez
+            PierY = .Site.CenterZ
             ' Ez picks the placement: zero puts the pier on the centerline, positive offsets
             ' it to the right of the route and negative to the left by |Ez|.
             If PierY = 0.0# Then
@@ -218,12 +218,12 @@ Public Class MainPlane
             ' One open polyline joins the leader, the cross line and the closing leader point
             ' into a single guide on the dimension layer.
             Pline0 = New Pline()
-            Pline0.Points = New List(Of Double())
-            Pline0.Points.Add(PiernumIDLine.Pt1)
-            Pline0.Points.Add(KLine.Pt1)
-            Pline0.Points.Add(KLine.Pt2)
-            Pline0.Points.Add(PiernumIDLine.Pt2)
-            Pline0.ClosedLine = DrawingPolylineType.NoClose
+            Pline0.Pts = New List(Of Entity.Point)
+            Pline0.Pts.Add(New Entity.Point With {.Pt = PiernumIDLine.Pt1})
+            Pline0.Pts.Add(New Entity.Point With {.Pt = KLine.Pt1})
+            Pline0.Pts.Add(New Entity.Point With {.Pt = KLine.Pt2})
+            Pline0.Pts.Add(New Entity.Point With {.Pt = PiernumIDLine.Pt2})
+            Pline0.Closed = False
             Pline0.Layer = GetSysSet.LineDim
             Pline0.LineTypeScale = 0.05
             List.Plines.Add(Pline0)
@@ -306,7 +306,7 @@ Public Class MainPlane
         Angle = KLine.Angle + 2 * Math.Atan(1)
         ' Unlike the label position, the pile group's lateral offset includes the base offset
         ' BaseEz.
-        PierY = PierSite.Site.Ez + PierSite.BaseEz
+        PierY = PierSite.Site.CenterZ + PierSite.BaseEz
         CenterPt = Nothing
         Pt = New Double(2) {}
 

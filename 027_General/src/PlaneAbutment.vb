@@ -8,7 +8,7 @@ Public Class PlaneAbutment
     ''' <summary>
     ''' Hands everything to the PlanePier constructor; no abutment-specific state is set up here.
     ''' </summary>
-    Public Sub New(ByVal MySys As Datas, ByVal Site As PierAltitude, ByVal List As List)
+    Public Sub New(ByVal MySys As SystemData.Datas, ByVal Site As PierAltitude, ByVal List As List)
         MyBase.New(MySys, Site, List)
     End Sub
 

@@ -66,7 +66,7 @@ Public Class SupportPlane
             With Sites(J)
                 ' The pier's elevation becomes the model base point (0, KB), and the pier is
                 ' drawn relative to it.
-                KB = .Site.Ez
+                KB = .Site.CenterZ
                 ' Abutments get a PlaneAbutment, which is held in the PlanePier variable.
                 ' Every other support type gets a plain PlanePier.
                 If .PierSupportType <> DataIO.PierSupportIndex.Abutment Then

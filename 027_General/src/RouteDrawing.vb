@@ -12,13 +12,13 @@ Public Class RouteDrawing
     ''' Created and filled once in the constructor, and then read by every drawing method. It
     ''' supplies the segment array, the segment count and the mileage-to-point lookups.
     ''' </summary>
-    Private MyDatas As Datas
+    Private MyDatas As DataIO.Datas
     Private RouteMain As RouteMain
     Private UserID As String
     Public Sub New(ByVal RouteMain As RouteMain)
         Me.RouteMain = RouteMain
         Me.UserID = RouteMain.UserID
-        MyDatas = New Datas(RouteMain)
+        MyDatas = New DataIO.Datas(RouteMain)
         ' GetDatas runs before any drawing call, because GetCurveLines reads SegNum and SEG,
         ' and AddMileMark reads point positions from the same loaded data.
         MyDatas.GetDatas()
@@ -267,7 +267,7 @@ Public Class RouteDrawing
     ''' Asks the data for mileages spaced Width apart and converts them all to chainage text in
     ''' one call. A Nothing result means no ticks are drawn.
     ''' </summary>
-    Private Sub GetDividedMarks(ByVal Datas As Datas, ByVal Width As Double, ByVal List As List)
+    Private Sub GetDividedMarks(ByVal Datas As DataIO.Datas, ByVal Width As Double, ByVal List As List)
         Dim Mile() As Double
         Mile = Datas.GetDividedMileage(Width)
         If Mile Is Nothing Then Exit Sub
@@ -285,7 +285,7 @@ Public Class RouteDrawing
     ''' 10 characters gives 6) and the line has zero width. Otherwise the width is TextHeight/5
     ''' clamped to 0.3–0.6. For example, TextHeight 2.5 gives 0.5, 1 gives 0.3 and 5 gives 0.6.
     ''' </summary>
-    Private Sub AddMileMark(ByVal Datas As Datas, ByVal Mile As Double, ByVal MileK As String, ByVal TextDirect As TextDirection, ByVal List As List, Optional ByVal AverageWidth As Double = 0)
+    Private Sub AddMileMark(ByVal Datas As DataIO.Datas, ByVal Mile As Double, ByVal MileK As String, ByVal TextDirect As TextDirection, ByVal List As List, Optional ByVal AverageWidth As Double = 0)
 
         Dim Text As Entity.Text
         Dim PlineWidth As Double

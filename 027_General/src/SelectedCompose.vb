@@ -175,7 +175,7 @@ Public Class SelectedCompose
         If Not SiteB.Datas Is Nothing AndAlso SiteB.Datas.Length > 0 Then
             ' There is one PierAltitude per span in SiteB.Datas, and each is built for that span's
             ' LeftPierID.
-            ReDim GetPierAltitude(UBound(SiteB.Datas))
+            Dim Alts(UBound(SiteB.Datas)) As PierAltitude : GetPierAltitude = Alts
             For i As Integer = 0 To UBound(SiteB.Datas)
                 Dim SiteP As New PiersSite(RouteMain, SiteB.Datas(i).LeftPierID)
                 SiteP.ComposeDir_ID = ""
@@ -204,13 +204,13 @@ Public Class SelectedCompose
                         SiteP.Input() : SiteP.CenterK = SiteB.Datas(i).MileK : SiteP.ComposeDir_ID = ComposeDirID : SiteP.GetProperty(DataC)
                 End Select
 
-                GetPierAltitude(i) = New PierAltitude(SiteP)
+                Alts(i) = New PierAltitude(SiteP)
                 ' The steps run in order: the solid, then the top elevations from the vertical
                 ' curve, ground and cross data, then each pier height and track-top elevation,
                 ' with AutoPierHeight passed through.
-                GetPierAltitude(i).GetSolid()
-                GetPierAltitude(i).GetTopAltitude(RouV, DataG, DataC, SiteB.Datas(i)) '桥台的基本数据
-                GetPierAltitude(i).GetPierAltitude(RouV, DataC, SiteB.Datas(i), AutoPierHeight)   '设置各个墩的墩高和铁路顶的标高
+                Alts(i).GetSolid()
+                Alts(i).GetTopAltitude(RouV, DataG, DataC, SiteB.Datas(i)) '桥台的基本数据
+                Alts(i).GetPierAltitude(RouV, DataC, SiteB.Datas(i), AutoPierHeight)   '设置各个墩的墩高和铁路顶的标高
             Next
         End If
     End Function

@@ -1,6 +1,6 @@
 Imports System.Math
 Imports BeamData
-Imports BeamVerticle
+Imports BeamVertical
 Imports DataIO
 Imports Maths
 

@@ -1,5 +1,5 @@
 Imports BeamData
-Imports BeamVerticle
+Imports BeamVertical
 Imports DataIO
 Imports Maths
 Imports Entity

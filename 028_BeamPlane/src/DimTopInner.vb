@@ -104,7 +104,7 @@ Public Class DimTopInner
                         ' StartX..EndX, widened by 0.001. It uses factor 1, so no slope
                         ' scaling is applied.
                         If Xis(i) > Top.MidWebLines(i2).StartX - 0.001 And Xis(i) < Top.MidWebLines(i2).EndX + 0.001 Then
-                            CreateWebDim(Xis(i), Top.MidWebLines(i2).Webs, _
+                            CreateWebDim(Xis(i), Top.MidWebLines(i2).WebSections, _
                                                  Top.MidWebLines(i2).RightPLine0, _
                                                  Top.MidWebLines(i2).LeftPLine0, 1)
                         End If
@@ -202,7 +202,7 @@ Public Class DimTopInner
                                 ' GetHTrim cuts the segment to the range, and a result of
                                 ' Nothing skips the dimension.
                                 gLine = _range.GetHTrim(gLine)
-                                If gLine IsNot Nothing Then CreateGridDimc(gLine.Pt1, gLine.Pt2, WDx, Tdx, Block.DimChamfer.TextDirection.R)
+                                If gLine IsNot Nothing Then CreateGridDimc(gLine.Pt1, gLine.Pt2, WDx, Tdx, Block.DimChamfer.TextDirection.RightHorizontal)
                             End If
                         End If
                     Next
@@ -216,7 +216,7 @@ Public Class DimTopInner
                                 gLine.Pt1 = bottom(i).RightLine0(c).Pts(3).Pt.Clone
                                 gLine.Pt2 = bottom(i).RightLine0(c).Pts(2).Pt.Clone
                                 gLine = _range.GetHTrim(gLine)
-                                If gLine IsNot Nothing Then CreateGridDimc(gLine.Pt1, gLine.Pt2, WDx, Tdx, Block.DimChamfer.TextDirection.L)
+                                If gLine IsNot Nothing Then CreateGridDimc(gLine.Pt1, gLine.Pt2, WDx, Tdx, Block.DimChamfer.TextDirection.LeftHorizontal)
                             End If
                         End If
                     Next

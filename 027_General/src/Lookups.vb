@@ -1,0 +1,32 @@
+Namespace ResourceStrings
+    ''' <summary>
+    ''' Hidden-string table of this part (GUIDE 1): its data is gone, so a string key gives a
+    ''' placeholder made from the key alone and every flag key gives False. GetString and
+    ''' IuJDkKVwYA share one key space.
+    ''' </summary>
+    Friend Class ResourceLookup
+        Friend Shared Function GetString(ByVal Key As Integer) As String
+            Return "S" & Key
+        End Function
+
+        Friend Shared Function IuJDkKVwYA(ByVal Key As Integer) As String
+            Return GetString(Key)
+        End Function
+
+        Friend Shared Function i85DKlC6fl(ByVal Key As Integer) As Boolean
+            Return False
+        End Function
+    End Class
+End Namespace
+
+Namespace InteropHelpers
+    ''' <summary>
+    ''' Type-handle lookup by a metadata token of the original build (hidden-lookups.md, row 027):
+    ''' it decodes nothing and gives the same placeholder type for every key.
+    ''' </summary>
+    Friend Class TypeHandles
+        Friend Shared Function UeghHsV2F3oNR(ByVal Key As Integer) As RuntimeTypeHandle
+            Return GetType(Object).TypeHandle
+        End Function
+    End Class
+End Namespace
