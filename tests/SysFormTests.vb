@@ -29,4 +29,104 @@ Public Class SysFormTests
         Assert.Equal(2.5, Back.ArrowSize, 9)
     End Sub
 
+    ''' <summary>The right panel of a shown host form, which MainForm hands to each page it opens.</summary>
+    Shared Function Pane(Host As Form) As Panel
+        Host.Show()
+        Return New Panel With {.Parent = Host}
+    End Function
+
+    ''' <summary>J12: the default-values page writes DivideParams.txt through SetDivide.</summary>
+    <Fact>
+    Public Sub DefaultsPageSavesPierDivide()
+        Dim UP As String = NewUserPath()
+        Using Host As New Form
+            Dim Page As New SysForm.系统默认值(UP, False, Pane(Host))
+            Find(Of TextBox)(Page, "TextBoxPier").Text = "0.25"
+            Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Dim Back As New SystemData.SetDivide(UP)
+        Back.Input()
+        Assert.Equal(0.25, Back.PierHDivide, 9)
+    End Sub
+
+    ''' <summary>J13: the rebar drawing page writes its settings through SetBar.</summary>
+    <Fact>
+    Public Sub RebarDrawingPageSavesSampleLength()
+        Dim UP As String = NewUserPath()
+        Using Host As New Form
+            Dim Page As New SysForm.钢筋图设置(UP, False, Pane(Host))
+            Find(Of TextBox)(Page, "TextBoxD1").Text = "66"
+            Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Dim Back As New SystemData.SetBar(UP)
+        Back.Input()
+        Assert.Equal(66.0, Back.SampleMaxLength, 9)
+    End Sub
+
+    ''' <summary>J14: the rebar schedule page writes its layout through SetBarTable.</summary>
+    <Fact>
+    Public Sub RebarTablePageSavesRowHeight()
+        Dim UP As String = NewUserPath()
+        Using Host As New Form
+            Dim Page As New SysForm.钢筋表设置(UP, False, Pane(Host))
+            Find(Of TextBox)(Page, "TextBoxT12").Text = "8.5"
+            Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Dim Back As New SystemData.SetBarTable(UP)
+        Back.Input()
+        Assert.Equal(8.5, Back.RowHeight, 9)
+    End Sub
+
+    ''' <summary>J15: the prestress drawing page writes PrestressParams.txt through SetPrestress.</summary>
+    <Fact>
+    Public Sub PrestressDrawingPageSavesTensionEnd()
+        Dim UP As String = NewUserPath()
+        Using Host As New Form
+            Dim Page As New SysForm.预应力图设置(UP, False, Pane(Host))
+            Find(Of TextBox)(Page, "TextBoxTL").Text = "0.7"
+            Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Dim Back As New SystemData.SetPrestress(UP)
+        Back.Input()
+        Assert.Equal(0.7, Back.TenssionEndLength, 9)
+    End Sub
+
+    ''' <summary>J16: the highway branch (the default) lists every action of LoadIDHeightWay.</summary>
+    <Fact>
+    Public Sub HighwayLoadPageListsActions()
+        Dim Hw As New SystemData.LoadIDHeightWay()
+        Hw.GetData()
+        Using Host As New Form
+            Dim Page As New SysForm.公路荷载效应(NewUserPath(), False, Pane(Host))
+            Dim Grid = Page.Controls.OfType(Of DataGridView)().First()
+            Assert.Equal(Hw.LoadType.Length, Grid.RowCount)
+            Assert.Equal(Hw.LoadType(0).ToString(), Grid.Rows(0).Cells(2).Value)
+        End Using
+    End Sub
+
+    ''' <summary>J18: picking the tracked-vehicle load shows its axle load for the span typed.</summary>
+    <Fact>
+    Public Sub VehiclePageShowsTrackedLoadForSpan()
+        Using Host As New Form
+            Dim Page As New SysForm.车辆荷载(NewUserPath(), False, Pane(Host))
+            Find(Of ComboBox)(Page, "ComboBoxID").SelectedIndex = 2
+            Find(Of TextBox)(Page, "TextBoxSL").Text = "27.5"
+            Assert.Equal(-202.5, CDbl(Find(Of DataGridView)(Page, "DataGridView1").Rows(0).Cells(2).Value), 9)
+        End Using
+    End Sub
+
+    ''' <summary>J19: the prestress material page saves the record through SystemData.Prestress.</summary>
+    <Fact>
+    Public Sub PrestressMaterialPageSavesFpk()
+        Dim UP As String = NewUserPath()
+        Using Host As New Form
+            Dim Page As New SysForm.预应力材料(UP, False, Pane(Host))
+            Find(Of TextBox)(Page, "TextBoxFpk").Text = "1770"
+            Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Dim Back As New SystemData.Prestress(UP, "5-7-12.7")
+        Back.Input()
+        Assert.Equal(1770.0, Back.fpk, 9)
+    End Sub
+
 End Class

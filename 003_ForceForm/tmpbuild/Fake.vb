@@ -1,41 +1,3 @@
-Namespace Global.ElementForce
-Public Class AutoStage
-Public Sub New(ParamArray a() As Object)
-End Sub
-End Class
-Public Class Crowd
-Public Sub New(ParamArray a() As Object)
-End Sub
-End Class
-Public Class DataElement
-Public Sub New(ParamArray a() As Object)
-End Sub
-End Class
-Public Class DataMain
-Public Sub New(ParamArray a() As Object)
-End Sub
-End Class
-Public Class DataStage
-Public Sub New(ParamArray a() As Object)
-End Sub
-End Class
-Public Class Element2D
-Public Sub New(ParamArray a() As Object)
-End Sub
-End Class
-Public Class Force
-Public Sub New(ParamArray a() As Object)
-End Sub
-End Class
-Public Class LoadGroup
-Public Sub New(ParamArray a() As Object)
-End Sub
-End Class
-Public Class NodeDis
-Public Sub New(ParamArray a() As Object)
-End Sub
-End Class
-End Namespace
 Namespace Global.ForceIO
 Public Class Displace_IO
 Public Sub New(ParamArray a() As Object)
@@ -86,6 +48,30 @@ Public Sub New(ParamArray a() As Object)
 End Sub
 End Class
 Public Class UsageStressIO
+Public Sub New(ParamArray a() As Object)
+End Sub
+End Class
+Public Class HW_mIO
+Public Sub New(ParamArray a() As Object)
+End Sub
+End Class
+Public Class RwBeamIO
+Public Sub New(ParamArray a() As Object)
+End Sub
+End Class
+Public Class HwQueryIO
+Public Sub New(ParamArray a() As Object)
+End Sub
+End Class
+Public Class RwQueryIO
+Public Sub New(ParamArray a() As Object)
+End Sub
+End Class
+Public Class UsageDeadIO
+Public Sub New(ParamArray a() As Object)
+End Sub
+End Class
+Public Class DisplacementDrawer
 Public Sub New(ParamArray a() As Object)
 End Sub
 End Class

@@ -41,6 +41,9 @@ Partial Public Class DataMain
     ''' <summary>安全等级</summary>
     Public SafeDegree As SafeGradeIndex
 
+    ''' <summary>车道计算模式(0 普通车道, 1 中带); not stored in the data file</summary>
+    Public CalModel As Integer
+
     ''' <summary>最大单元长度</summary>
     Public MaxElementLength As Double
 

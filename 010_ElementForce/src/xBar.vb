@@ -616,13 +616,13 @@ Public Class xBar
 
         ' Base points, inner hoop points and arm side points are filled in that order before the
         ' spaces are built from BasePt.
-        Dim XOutPt1 As New BasePtTopDeckTop(X, XBars, Edge, VOutLine, VInLine)
+        Dim XOutPt1 As New Bar.BasePtTopDeckTop(X, XBars, Edge, VOutLine, VInLine)
         XOutPt1.GetBasePt()
         XOutPt1.GetInHoopPt()
         XOutPt1.GetArmSidePt()
 
         '得到钢筋切割面
-        Dim XSpace As New XSpaceTopDeckTop(XOutPt1.BasePt, Edge.Datas.MySys)
+        Dim XSpace As New XSpaceTopDeckTop(XOutPt1, Edge.Datas.MySys)
         ' GetSpaces and then GetDonut fill the spread lists that GetXbars_Web filters by bar
         ' index.
         XSpace.GetSpaces()
@@ -653,12 +653,12 @@ Public Class xBar
         Dim DInline As New BeamData.InLine(DOutLine, Edge, X)
         DInline.GetInPLines()
 
-        Dim XOutPt1 As New BasePtLowDeckLow(X, XBars, Edge, DOutLine, DInline)
+        Dim XOutPt1 As New Bar.BasePtLowDeckLow(X, XBars, Edge, DOutLine, DInline)
         XOutPt1.GetBasePt()
         XOutPt1.GetInHoopPt()
 
         '得到钢筋切割面
-        Dim XSpace As New XSpaceLowDeckLow(XOutPt1.BasePt, Edge.Datas.MySys)
+        Dim XSpace As New XSpaceLowDeckLow(XOutPt1, Edge.Datas.MySys)
         ' Fills InWebSpace and InBoxSpace, which are read for the two bottom groups.
         XSpace.GetSpaces()
         Call XSpace.GetDonut()

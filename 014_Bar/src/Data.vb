@@ -20,6 +20,8 @@ Public Class Data
         Right
         TwoSide
         Average
+        ' The pile-cap drawing (021) names the middle so.
+        Center = Middle
     End Enum
     Public Enum WebSiteIndex
         LeftWeb
@@ -31,6 +33,10 @@ Public Class Data
         SideHoopBar
         MidHoopBar
         SingleHoopBar
+        ' The two kinds of pile-cap support bar (021): its width shows in the front view for Hook
+        ' and in the side view for Straight.
+        Hook = WholeHoopBar
+        Straight = SideHoopBar
     End Enum
     Public Child As List(Of Data)
     Public Parent As Data

@@ -7,4 +7,8 @@ Public Enum DoubleBarIndex
     水平并列 = 1
     上下叠置 = 2
     TheSecond = 3
+    ' The pile-cap drawing (021) names them so.
+    [Single] = 无
+    [Double] = 水平并列
+    Lap = 上下叠置
 End Enum

@@ -95,11 +95,11 @@ Public Class DrawingBase
         ' a front centre X of 300 and a plan top of 180 put it at (250, 200).
         TablePT(0) = MyLayout.FrontRec.Center(0) - 50.0#
         TablePT(1) = MyLayout.PlaneREC.Center(1) + MyLayout.PlaneREC.Height / 2 + 20.0#
-        Dim MyBarTable As New BarTable(MySample.Samples, pSettings)
+        Dim MyBarTable As New BarAmout(pSettings)
         MyBarTable.StructureID = "桥墩"
         MyBarTable.ConcreteID = pBasedata.BaseConcrete.ToString
         MyBarTable.MainValume = pBasedata.GetValume()
-        MyBarTable.DrawingTable(TablePT, MyList)
+        MyBarTable.AddList(MyList, TablePT, MySample.Samples)
 
         '写入文件
         Dim myDxf As New AddDxf(pSettings, Nothing, Nothing)

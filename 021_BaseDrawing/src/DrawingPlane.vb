@@ -41,7 +41,7 @@ Public Class DrawingPlane
     ''' 除图框之外的主要图形都由此产生
     ''' </summary>
     ''' <remarks></remarks>
-    Friend Sub Draw(ByVal pList As List)
+    Friend Sub GetDrawing(ByVal pList As List)
         ' One BasePlane is built from the foundation data and shared by both bar methods. The
         ' outline is added first and the dimension line last, so the dimensions go into pList
         ' after every bar entity.
@@ -67,7 +67,7 @@ Public Class DrawingPlane
             Dim TopBar = Plan.GetPileOutLine()
             ' Places the pile outline circles about the rectangle centre with a rotation of
             ' Math.Atan(1) * 2, which is π/2 (90°), and adds them straight to pList.
-            Call ChangeCoord.GetCircles(TopBar, Nothing, Me.pREC.Center, Math.Atan(1) * 2, Me.pScale, , , pList)
+            Call ChangeCoord.GetCircles(TopBar, Nothing, Me.pREC.Center, Math.Atan(1) * 2, Me.pScale, "", Nothing, pList, False)
             '绘制箍筋
             Dim DY = 3 + Me.pDimSpace '总长方向
             Dim DX = 3 + Me.pDimSpace '宽方向

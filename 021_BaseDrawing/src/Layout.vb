@@ -25,7 +25,7 @@ Public Class Layout
         pBorder = Border
         pScale = ScaleK
     End Sub
-    Friend Sub Plane()
+    Friend Sub GetLayout()
         ' RecLateral must run first, because RecFront and RecPlane both place their rectangles
         ' relative to LateralREC.Center.
         Call RecLateral()

@@ -113,7 +113,7 @@ Public Class Reinforce
     ''' TheDouble code. Column 2 is used for both max and min spacing, and column 3 for both hook
     ''' heads. Column 4 is the net cover, and column 5 is used for both DY values.
     ''' </summary>
-    Friend Sub SetData()
+    Friend Sub GetBaseBar()
         BarSet = New SystemData.SetBar(UserID)
         BarSet.Input()
         BaseTopXBar = New Bar.Data(BarSet)

@@ -20,16 +20,16 @@ Partial Class 承台尺寸
         Me.TextBox11 = New System.Windows.Forms.TextBox()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.TableLayoutPanel4 = New System.Windows.Forms.TableLayoutPanel()
-        Me.MainLayout = New System.Windows.Forms.TableLayoutPanel()
-        Me.AutoCheck = New System.Windows.Forms.CheckBox()
+        Me.GetMainLayout = New System.Windows.Forms.TableLayoutPanel()
+        Me.GetAutoCheck = New System.Windows.Forms.CheckBox()
         Me.SummaryLabel = New System.Windows.Forms.Label()
         Me.TotalLabel = New System.Windows.Forms.Label()
         Me.FooterLabel = New System.Windows.Forms.Label()
         Me.CommentLabel = New System.Windows.Forms.Label()
-        Me.WidthBox = New System.Windows.Forms.TextBox()
-        Me.HeightBox = New System.Windows.Forms.TextBox()
-        Me.DepthBox = New System.Windows.Forms.TextBox()
-        Me.NameBox = New System.Windows.Forms.TextBox()
+        Me.txtNumPierDist_Y = New System.Windows.Forms.TextBox()
+        Me.GetHeightBox = New System.Windows.Forms.TextBox()
+        Me.GetDepthBox = New System.Windows.Forms.TextBox()
+        Me.GetNameBox = New System.Windows.Forms.TextBox()
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
         Me.NameColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ValueColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -73,9 +73,9 @@ Partial Class 承台尺寸
         Me.Button2 = New System.Windows.Forms.Button()
         Me.Button3 = New System.Windows.Forms.Button()
         Me.TableLayoutPanel3 = New System.Windows.Forms.TableLayoutPanel()
-        Me.OffsetBox = New System.Windows.Forms.TextBox()
+        Me.GetOffsetBox = New System.Windows.Forms.TextBox()
         Me.LevelLabel = New System.Windows.Forms.Label()
-        Me.GradeCombo = New System.Windows.Forms.ComboBox()
+        Me.GetGradeCombo = New System.Windows.Forms.ComboBox()
         Me.StatusLabel = New System.Windows.Forms.Label()
         Me.HeightLabel = New System.Windows.Forms.Label()
         Me.Label10 = New System.Windows.Forms.Label()
@@ -87,7 +87,7 @@ Partial Class 承台尺寸
         Me.TypeCombo = New System.Windows.Forms.ComboBox()
         Me.GroupBox1.SuspendLayout()
         Me.TableLayoutPanel4.SuspendLayout()
-        Me.MainLayout.SuspendLayout()
+        Me.GetMainLayout.SuspendLayout()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.ContentLayout.SuspendLayout()
@@ -257,7 +257,7 @@ Partial Class 承台尺寸
         '
         Me.TableLayoutPanel4.ColumnCount = 1
         Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel4.Controls.Add(Me.MainLayout, 0, 0)
+        Me.TableLayoutPanel4.Controls.Add(Me.GetMainLayout, 0, 0)
         Me.TableLayoutPanel4.Controls.Add(Me.DataGridView1, 0, 1)
         Me.TableLayoutPanel4.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel4.Location = New System.Drawing.Point(3, 17)
@@ -268,49 +268,49 @@ Partial Class 承台尺寸
         Me.TableLayoutPanel4.Size = New System.Drawing.Size(571, 238)
         Me.TableLayoutPanel4.TabIndex = 0
         '
-        'MainLayout
+        'GetMainLayout
         '
-        Me.MainLayout.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.MainLayout.ColumnCount = 9
-        Me.MainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 36.0!))
-        Me.MainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 76.0!))
-        Me.MainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 16.0!))
-        Me.MainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 76.0!))
-        Me.MainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 16.0!))
-        Me.MainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 76.0!))
-        Me.MainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 16.0!))
-        Me.MainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 76.0!))
-        Me.MainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 16.0!))
-        Me.MainLayout.Controls.Add(Me.AutoCheck, 0, 0)
-        Me.MainLayout.Controls.Add(Me.SummaryLabel, 7, 0)
-        Me.MainLayout.Controls.Add(Me.TotalLabel, 5, 0)
-        Me.MainLayout.Controls.Add(Me.FooterLabel, 3, 0)
-        Me.MainLayout.Controls.Add(Me.CommentLabel, 1, 0)
-        Me.MainLayout.Controls.Add(Me.WidthBox, 8, 0)
-        Me.MainLayout.Controls.Add(Me.HeightBox, 6, 0)
-        Me.MainLayout.Controls.Add(Me.DepthBox, 4, 0)
-        Me.MainLayout.Controls.Add(Me.NameBox, 2, 0)
-        Me.MainLayout.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.MainLayout.Location = New System.Drawing.Point(3, 3)
-        Me.MainLayout.Name = "TableLayoutPanel4"
-        Me.MainLayout.RowCount = 1
-        Me.MainLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.MainLayout.Size = New System.Drawing.Size(565, 28)
-        Me.MainLayout.TabIndex = 1
+        Me.GetMainLayout.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.GetMainLayout.ColumnCount = 9
+        Me.GetMainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 36.0!))
+        Me.GetMainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 76.0!))
+        Me.GetMainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 16.0!))
+        Me.GetMainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 76.0!))
+        Me.GetMainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 16.0!))
+        Me.GetMainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 76.0!))
+        Me.GetMainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 16.0!))
+        Me.GetMainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 76.0!))
+        Me.GetMainLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 16.0!))
+        Me.GetMainLayout.Controls.Add(Me.GetAutoCheck, 0, 0)
+        Me.GetMainLayout.Controls.Add(Me.SummaryLabel, 7, 0)
+        Me.GetMainLayout.Controls.Add(Me.TotalLabel, 5, 0)
+        Me.GetMainLayout.Controls.Add(Me.FooterLabel, 3, 0)
+        Me.GetMainLayout.Controls.Add(Me.CommentLabel, 1, 0)
+        Me.GetMainLayout.Controls.Add(Me.txtNumPierDist_Y, 8, 0)
+        Me.GetMainLayout.Controls.Add(Me.GetHeightBox, 6, 0)
+        Me.GetMainLayout.Controls.Add(Me.GetDepthBox, 4, 0)
+        Me.GetMainLayout.Controls.Add(Me.GetNameBox, 2, 0)
+        Me.GetMainLayout.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GetMainLayout.Location = New System.Drawing.Point(3, 3)
+        Me.GetMainLayout.Name = "TableLayoutPanel4"
+        Me.GetMainLayout.RowCount = 1
+        Me.GetMainLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.GetMainLayout.Size = New System.Drawing.Size(565, 28)
+        Me.GetMainLayout.TabIndex = 1
         '
-        'AutoCheck
+        'GetAutoCheck
         '
-        Me.AutoCheck.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
-        Me.AutoCheck.AutoSize = True
-        Me.AutoCheck.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
-        Me.AutoCheck.Font = New System.Drawing.Font("宋体", 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.AutoCheck.ForeColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.AutoCheck.Location = New System.Drawing.Point(4, 3)
-        Me.AutoCheck.Name = "chkHys"
-        Me.AutoCheck.Size = New System.Drawing.Size(84, 22)
-        Me.AutoCheck.TabIndex = 306
-        Me.AutoCheck.Text = "荷载方向"
-        Me.AutoCheck.UseVisualStyleBackColor = False
+        Me.GetAutoCheck.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
+        Me.GetAutoCheck.AutoSize = True
+        Me.GetAutoCheck.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.GetAutoCheck.Font = New System.Drawing.Font("宋体", 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.GetAutoCheck.ForeColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.GetAutoCheck.Location = New System.Drawing.Point(4, 3)
+        Me.GetAutoCheck.Name = "chkHys"
+        Me.GetAutoCheck.Size = New System.Drawing.Size(84, 22)
+        Me.GetAutoCheck.TabIndex = 306
+        Me.GetAutoCheck.Text = "荷载方向"
+        Me.GetAutoCheck.UseVisualStyleBackColor = False
         '
         'SummaryLabel
         '
@@ -364,45 +364,45 @@ Partial Class 承台尺寸
         Me.CommentLabel.TabIndex = 306
         Me.CommentLabel.Text = "0"
         '
-        'WidthBox
+        'txtNumPierDist_Y
         '
-        Me.WidthBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.WidthBox.BackColor = System.Drawing.SystemColors.ButtonHighlight
-        Me.WidthBox.Location = New System.Drawing.Point(520, 3)
-        Me.WidthBox.Margin = New System.Windows.Forms.Padding(0)
-        Me.WidthBox.Name = "txtWxl"
-        Me.WidthBox.Size = New System.Drawing.Size(45, 21)
-        Me.WidthBox.TabIndex = 302
+        Me.txtNumPierDist_Y.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtNumPierDist_Y.BackColor = System.Drawing.SystemColors.ButtonHighlight
+        Me.txtNumPierDist_Y.Location = New System.Drawing.Point(520, 3)
+        Me.txtNumPierDist_Y.Margin = New System.Windows.Forms.Padding(0)
+        Me.txtNumPierDist_Y.Name = "txtWxl"
+        Me.txtNumPierDist_Y.Size = New System.Drawing.Size(45, 21)
+        Me.txtNumPierDist_Y.TabIndex = 302
         '
-        'HeightBox
+        'GetHeightBox
         '
-        Me.HeightBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.HeightBox.BackColor = System.Drawing.SystemColors.ButtonHighlight
-        Me.HeightBox.Location = New System.Drawing.Point(403, 3)
-        Me.HeightBox.Margin = New System.Windows.Forms.Padding(0)
-        Me.HeightBox.Name = "txtZyl"
-        Me.HeightBox.Size = New System.Drawing.Size(41, 21)
-        Me.HeightBox.TabIndex = 298
+        Me.GetHeightBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GetHeightBox.BackColor = System.Drawing.SystemColors.ButtonHighlight
+        Me.GetHeightBox.Location = New System.Drawing.Point(403, 3)
+        Me.GetHeightBox.Margin = New System.Windows.Forms.Padding(0)
+        Me.GetHeightBox.Name = "txtZyl"
+        Me.GetHeightBox.Size = New System.Drawing.Size(41, 21)
+        Me.GetHeightBox.TabIndex = 298
         '
-        'DepthBox
+        'GetDepthBox
         '
-        Me.DepthBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.DepthBox.BackColor = System.Drawing.SystemColors.ButtonHighlight
-        Me.DepthBox.Location = New System.Drawing.Point(286, 3)
-        Me.DepthBox.Margin = New System.Windows.Forms.Padding(0)
-        Me.DepthBox.Name = "txtWYl"
-        Me.DepthBox.Size = New System.Drawing.Size(41, 21)
-        Me.DepthBox.TabIndex = 300
+        Me.GetDepthBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GetDepthBox.BackColor = System.Drawing.SystemColors.ButtonHighlight
+        Me.GetDepthBox.Location = New System.Drawing.Point(286, 3)
+        Me.GetDepthBox.Margin = New System.Windows.Forms.Padding(0)
+        Me.GetDepthBox.Name = "txtWYl"
+        Me.GetDepthBox.Size = New System.Drawing.Size(41, 21)
+        Me.GetDepthBox.TabIndex = 300
         '
-        'NameBox
+        'GetNameBox
         '
-        Me.NameBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.NameBox.BackColor = System.Drawing.SystemColors.ButtonHighlight
-        Me.NameBox.Location = New System.Drawing.Point(169, 3)
-        Me.NameBox.Margin = New System.Windows.Forms.Padding(0)
-        Me.NameBox.Name = "txtL2"
-        Me.NameBox.Size = New System.Drawing.Size(41, 21)
-        Me.NameBox.TabIndex = 296
+        Me.GetNameBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GetNameBox.BackColor = System.Drawing.SystemColors.ButtonHighlight
+        Me.GetNameBox.Location = New System.Drawing.Point(169, 3)
+        Me.GetNameBox.Margin = New System.Windows.Forms.Padding(0)
+        Me.GetNameBox.Name = "txtL2"
+        Me.GetNameBox.Size = New System.Drawing.Size(41, 21)
+        Me.GetNameBox.TabIndex = 296
         '
         'DataGridView1
         '
@@ -975,9 +975,9 @@ Partial Class 承台尺寸
         Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.3!))
         Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
         Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        Me.TableLayoutPanel3.Controls.Add(Me.OffsetBox, 5, 2)
+        Me.TableLayoutPanel3.Controls.Add(Me.GetOffsetBox, 5, 2)
         Me.TableLayoutPanel3.Controls.Add(Me.LevelLabel, 4, 2)
-        Me.TableLayoutPanel3.Controls.Add(Me.GradeCombo, 3, 0)
+        Me.TableLayoutPanel3.Controls.Add(Me.GetGradeCombo, 3, 0)
         Me.TableLayoutPanel3.Controls.Add(Me.ComboBox2, 1, 0)
         Me.TableLayoutPanel3.Controls.Add(Me.StatusLabel, 2, 0)
         Me.TableLayoutPanel3.Controls.Add(Me.WidthLabel, 0, 0)
@@ -1003,15 +1003,15 @@ Partial Class 承台尺寸
         Me.TableLayoutPanel3.Size = New System.Drawing.Size(577, 74)
         Me.TableLayoutPanel3.TabIndex = 1
         '
-        'OffsetBox
+        'GetOffsetBox
         '
-        Me.OffsetBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.OffsetBox.BackColor = System.Drawing.Color.LightCyan
-        Me.OffsetBox.Location = New System.Drawing.Point(474, 50)
-        Me.OffsetBox.Margin = New System.Windows.Forms.Padding(0)
-        Me.OffsetBox.Name = "txtSDLJZ"
-        Me.OffsetBox.Size = New System.Drawing.Size(103, 21)
-        Me.OffsetBox.TabIndex = 199
+        Me.GetOffsetBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GetOffsetBox.BackColor = System.Drawing.Color.LightCyan
+        Me.GetOffsetBox.Location = New System.Drawing.Point(474, 50)
+        Me.GetOffsetBox.Margin = New System.Windows.Forms.Padding(0)
+        Me.GetOffsetBox.Name = "txtSDLJZ"
+        Me.GetOffsetBox.Size = New System.Drawing.Size(103, 21)
+        Me.GetOffsetBox.TabIndex = 199
         '
         'LevelLabel
         '
@@ -1026,16 +1026,16 @@ Partial Class 承台尺寸
         Me.LevelLabel.TabIndex = 290
         Me.LevelLabel.Text = "锁定状态"
         '
-        'GradeCombo
+        'GetGradeCombo
         '
-        Me.GradeCombo.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.GradeCombo.BackColor = System.Drawing.Color.LightCyan
-        Me.GradeCombo.FormattingEnabled = True
-        Me.GradeCombo.Location = New System.Drawing.Point(282, 2)
-        Me.GradeCombo.Margin = New System.Windows.Forms.Padding(0)
-        Me.GradeCombo.Name = "cboSDLJL"
-        Me.GradeCombo.Size = New System.Drawing.Size(102, 20)
-        Me.GradeCombo.TabIndex = 290
+        Me.GetGradeCombo.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GetGradeCombo.BackColor = System.Drawing.Color.LightCyan
+        Me.GetGradeCombo.FormattingEnabled = True
+        Me.GetGradeCombo.Location = New System.Drawing.Point(282, 2)
+        Me.GetGradeCombo.Margin = New System.Windows.Forms.Padding(0)
+        Me.GetGradeCombo.Name = "cboSDLJL"
+        Me.GetGradeCombo.Size = New System.Drawing.Size(102, 20)
+        Me.GetGradeCombo.TabIndex = 290
         '
         'StatusLabel
         '
@@ -1161,8 +1161,8 @@ Partial Class 承台尺寸
         Me.Text = "承台尺寸"
         Me.GroupBox1.ResumeLayout(False)
         Me.TableLayoutPanel4.ResumeLayout(False)
-        Me.MainLayout.ResumeLayout(False)
-        Me.MainLayout.PerformLayout()
+        Me.GetMainLayout.ResumeLayout(False)
+        Me.GetMainLayout.PerformLayout()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TableLayoutPanel1.ResumeLayout(False)
         Me.ContentLayout.ResumeLayout(False)
@@ -1176,4 +1176,85 @@ Partial Class 承台尺寸
 
     End Sub
 
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
+    Friend WithEvents ComboBox3 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents GetMainLayout As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents GetAutoCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents SummaryLabel As System.Windows.Forms.Label
+    Friend WithEvents TotalLabel As System.Windows.Forms.Label
+    Friend WithEvents FooterLabel As System.Windows.Forms.Label
+    Friend WithEvents CommentLabel As System.Windows.Forms.Label
+    Friend WithEvents txtNumPierDist_Y As System.Windows.Forms.TextBox
+    Friend WithEvents GetHeightBox As System.Windows.Forms.TextBox
+    Friend WithEvents GetDepthBox As System.Windows.Forms.TextBox
+    Friend WithEvents GetNameBox As System.Windows.Forms.TextBox
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents NameColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ValueColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents UnitColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents QuantityColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RemarkColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox15 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox16 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox17 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox18 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox19 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox20 As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents ContentLayout As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents RemarkLabel As System.Windows.Forms.Label
+    Friend WithEvents BaseLabel As System.Windows.Forms.Label
+    Friend WithEvents BottomLabel As System.Windows.Forms.Label
+    Friend WithEvents CaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents LeftLabel As System.Windows.Forms.Label
+    Friend WithEvents TopLabel As System.Windows.Forms.Label
+    Friend WithEvents RightLabel As System.Windows.Forms.Label
+    Friend WithEvents UnitLabel As System.Windows.Forms.Label
+    Friend WithEvents NoteLabel As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents SpanLabel As System.Windows.Forms.Label
+    Friend WithEvents CountBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox4 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents GetOffsetBox As System.Windows.Forms.TextBox
+    Friend WithEvents LevelLabel As System.Windows.Forms.Label
+    Friend WithEvents GetGradeCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents StatusLabel As System.Windows.Forms.Label
+    Friend WithEvents HeightLabel As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents WidthLabel As System.Windows.Forms.Label
+    Friend WithEvents SizeLabel As System.Windows.Forms.Label
+    Friend WithEvents DepthLabel As System.Windows.Forms.Label
+    Friend WithEvents TitleLabel As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents TypeCombo As System.Windows.Forms.ComboBox
 End Class

@@ -6,7 +6,7 @@ Partial Public Class 承台尺寸
     Inherits System.Windows.Forms.Form
 
     '初始化控件参数
-    Private Sub PopulateComboBoxes(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PopulateComboBoxes(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' When FeatureGate.EncryInt(92) is true the form is left with empty lists and no data is
         ' loaded, because everything below, including the load, is skipped.
         If (AppResources.FeatureGate.EncryInt(92)) Then
@@ -167,7 +167,7 @@ Partial Public Class 承台尺寸
         End With
     End Sub
     '保存
-    Private Sub OnSaveClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnSaveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim MyData As DataBase
         ' Save fills every field it writes from the form, so no Input call is made on this new
         ' object before saving.
@@ -255,18 +255,18 @@ Partial Public Class 承台尺寸
 
     End Sub
     '阵列桩的数量和间距发生改变
-    Private Sub OnGridParamChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnGridParamChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetNameBox.TextChanged
         ' All four grid inputs feed the same regeneration, and each regeneration replaces every
         ' row in the pile table, including hand-entered rows.
         GenerateGridFromInputs()
     End Sub
-    Private Sub OnGridCountChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnGridCountChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetDepthBox.TextChanged
         GenerateGridFromInputs()
     End Sub
-    Private Sub OnGridSpacingChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnGridSpacingChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetHeightBox.TextChanged
         GenerateGridFromInputs()
     End Sub
-    Private Sub OnGridOriginChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnGridOriginChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNumPierDist_Y.TextChanged
         GenerateGridFromInputs()
     End Sub
     '根据桩的数量和间距计算桩节点坐标
@@ -332,7 +332,7 @@ Partial Public Class 承台尺寸
 
     End Sub
     '形状改变
-    Private Sub OnShapeIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnShapeIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         ' Index 0 hides layout row 2 and shows row 3 at height 80; every other shape shows row 2
         ' at 60 and hides row 3, so only one of the two input groups is visible at a time.
         If (ComboBox2.SelectedIndex = 0) Then
@@ -343,7 +343,7 @@ Partial Public Class 承台尺寸
             TableLayoutPanel1.RowStyles(3).Height = 0
         End If
     End Sub
-    Private Sub OnCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetAutoCheck.CheckedChanged
         ApplyColumnLayout()
     End Sub
     '通过和不通过时，对填写框设置

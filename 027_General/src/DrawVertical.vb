@@ -67,6 +67,35 @@ Public Class DrawVertical
     Private Ground As DataIO.DataGround
 
     ''' <summary>
+    ''' Sets the fields Drawing reads. The mileage range and heights follow Main.DrawingVertical:
+    ''' from the later of the setting's start minus 10 and the first pier minus 30 to the earlier of
+    ''' the setting's end minus 10 and the last pier plus 30, from the lowest pile bottom to the
+    ''' highest design level. The boundary lines run upwards at StartX and EndX.
+    ''' </summary>
+    Public Sub New(ByVal Piers() As PierAltitude, ByVal CadData As SystemData.Datas, ByVal SetDwg As SetDwg)
+        Me.Piers = Piers
+        Me.CadData = CadData
+        Me.SetDwg = SetDwg
+        Me.RouteMain = SetDwg._routeSource
+        Me.TextH = CadData.SetDWG.DimTextH
+        Me.ColW = CadData.SetDWG.TextWidth
+        StartX = System.Math.Max(CDbl(SetDwg.StartMileK) - 10, Piers(0).CenterX - 30)
+        EndX = System.Math.Min(CDbl(SetDwg.EndMileK) - 10, Piers(UBound(Piers)).CenterX + 30)
+        MinY = 1000000
+        MaxY = -1000000
+        For Each Pier As PierAltitude In Piers
+            MaxY = System.Math.Max(MaxY, Pier.CenterDesignY)
+            MinY = System.Math.Min(MinY, Pier.PileBottomY)
+        Next
+        LeftLine = New Entity.Line
+        LeftLine.Pt1(0) = StartX : LeftLine.Pt1(1) = MinY - 1000
+        LeftLine.Pt2(0) = StartX : LeftLine.Pt2(1) = MaxY + 1000
+        RightLine = New Entity.Line
+        RightLine.Pt1(0) = EndX : RightLine.Pt1(1) = MinY - 1000
+        RightLine.Pt2(0) = EndX : RightLine.Pt2(1) = MaxY + 1000
+    End Sub
+
+    ''' <summary>
     ''' The order matters: DrawingTable needs the Sheet and Ground that DrawingBeam creates, and
     ''' DrawingName needs Piers to hold at least one entry.
     ''' </summary>
