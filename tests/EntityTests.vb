@@ -1,6 +1,3 @@
-Imports Xunit
-Imports Autodesk.AutoCAD.Interop
-
 ''' <summary>Entity draws into AutoCAD (here its stand-in) and reads a drawing back.</summary>
 Public Class EntityTests
 

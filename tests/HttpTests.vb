@@ -1,5 +1,3 @@
-Imports Xunit
-
 ''' <summary>The client's file transfer (Http.HttpTool) against the server stand-in.</summary>
 Public Class HttpTests
     Implements IClassFixture(Of ServerFixture)

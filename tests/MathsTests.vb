@@ -1,6 +1,3 @@
-Imports Xunit
-Imports Maths
-
 Public Class MathsTests
 
     ''' <summary>Fx interpolates straight between knots and counts zero outside its ends.</summary>

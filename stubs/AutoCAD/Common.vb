@@ -1,7 +1,5 @@
 ' AutoCAD STAND-IN (see Interop.vb): drawing tables, entities, solids and enums of
 ' Autodesk.AutoCAD.Interop.Common, only as far as the BRM parts use them.
-Imports System.Globalization
-Imports Autodesk.AutoCAD.Interop
 
 Namespace Autodesk.AutoCAD.Interop.Common
 

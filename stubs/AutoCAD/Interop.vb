@@ -5,8 +5,6 @@
 ' (coordinates, text, insertion points, bounding boxes, solid volumes) and appends one text line
 ' per entity drawn to the file named by the environment variable BRM_ACAD_DUMP (default:
 ' acad-drawing.txt in the working folder). No rendering, no DXF/DWG reading or writing.
-Imports System.Runtime.InteropServices
-Imports Autodesk.AutoCAD.Interop.Common
 
 Namespace Autodesk.AutoCAD.Interop
 

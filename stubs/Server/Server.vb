@@ -5,9 +5,6 @@
 ' _profiles, _system\270|310|320 (the start-up packages), and one tree per account as the client sends it.
 ' config\server.xml (FilePutObject string "http://127.0.0.1:9001/") and config\AutoCad.xml beside this file are
 ' sample client files: copy them into the client's working folder so that Http.Url.GetServerUrl points here.
-Imports System.Text.RegularExpressions
-Imports System.Web
-Imports System.Web.Script.Serialization
 
 Module Program
     Dim Root, Base As String
