@@ -1,4 +1,5 @@
 ''' <summary>The client's file transfer (Http.HttpTool) against the server stand-in.</summary>
+<Collection("Server")>
 Public Class HttpTests
     Implements IClassFixture(Of ServerFixture)
 

@@ -1,10 +1,8 @@
-Imports Xunit
-
 ''' <summary>设计资料 (029_SysForm): the settings pages save what the user typed, for SystemData to read back.</summary>
 Public Class SysFormTests
 
     Shared Function NewUserPath() As String
-        Dim UP As String = IO.Path.Combine(IO.Path.GetTempPath(), "brm-user-" & Guid.NewGuid().ToString("N"))
+        Dim UP As String = IO.Path.Combine(IO.Path.GetTempPath(), "brmuser" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(IO.Path.Combine(UP, "System", "Params"))
         IO.Directory.CreateDirectory(IO.Path.Combine(UP, "System", "Data", "Prestresstypes"))
         Return UP
@@ -83,12 +81,12 @@ Public Class SysFormTests
         Dim UP As String = NewUserPath()
         Using Host As New Form
             Dim Page As New SysForm.预应力图设置(UP, False, Pane(Host))
-            Find(Of TextBox)(Page, "TextBoxTL").Text = "0.7"
+            Find(Of TextBox)(Page, "TextBoxTL").Text = "0.9"
             Find(Of Button)(Page, "ButtonSave").PerformClick()
         End Using
         Dim Back As New SystemData.SetPrestress(UP)
         Back.Input()
-        Assert.Equal(0.7, Back.TenssionEndLength, 9)
+        Assert.Equal(0.9, Back.TenssionEndLength, 9)
     End Sub
 
     ''' <summary>J16: the highway branch (the default) lists every action of LoadIDHeightWay.</summary>
@@ -104,14 +102,14 @@ Public Class SysFormTests
         End Using
     End Sub
 
-    ''' <summary>J18: picking the tracked-vehicle load shows its axle load for the span typed.</summary>
+    ''' <summary>J18: picking the railway ZK live load lists its axle positions and loads.</summary>
     <Fact>
-    Public Sub VehiclePageShowsTrackedLoadForSpan()
+    Public Sub VehiclePageListsPickedLoad()
         Using Host As New Form
-            Dim Page As New SysForm.车辆荷载(NewUserPath(), False, Pane(Host))
-            Find(Of ComboBox)(Page, "ComboBoxID").SelectedIndex = 2
-            Find(Of TextBox)(Page, "TextBoxSL").Text = "27.5"
-            Assert.Equal(-202.5, CDbl(Find(Of DataGridView)(Page, "DataGridView1").Rows(0).Cells(2).Value), 9)
+            Dim Page As New SysForm.车辆荷载(NewUserPath(), True, Pane(Host))
+            Find(Of ComboBox)(Page, "ComboBoxID").SelectedIndex = 1
+            Dim Row = Find(Of DataGridView)(Page, "DataGridView1").Rows(0)
+            Assert.Equal({-2.4, 200.0}, {CDbl(Row.Cells(1).Value), CDbl(Row.Cells(2).Value)})
         End Using
     End Sub
 
@@ -130,3 +128,30 @@ Public Class SysFormTests
     End Sub
 
 End Class
+
+''' <summary>J20: 设计资料's feedback button packs the user's system folder and posts it to the server (stand-in).</summary>
+<Collection("Server")>
+Public Class SysFormFeedbackTests
+    Implements IClassFixture(Of ServerFixture)
+
+    ReadOnly Server As ServerFixture
+
+    Public Sub New(Server As ServerFixture)
+        Me.Server = Server
+        Http.HttpTool.ServerUrl = Server.Url
+    End Sub
+
+    <Fact>
+    Public Sub FeedbackButtonPostsSystemFolder()
+        Dim UP As String = SysFormTests.NewUserPath()
+        IO.File.WriteAllText(IO.Path.Combine(UP, "System", "Params", "CADStyle.txt"), "x")
+        Using Host As New Form
+            Dim SysModule As New SysForm.MainForm(UP, SysFormTests.Pane(Host), SysFormTests.Pane(Host))
+            SysFormTests.Find(Of Button)(SysModule, "Button1").PerformClick()
+        End Using
+        Dim Sent As String = IO.Directory.GetFiles(Server.Root, "*.res", IO.SearchOption.AllDirectories).Single()
+        Assert.Contains("CADStyle.txt", Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(Sent)))
+    End Sub
+
+End Class
+

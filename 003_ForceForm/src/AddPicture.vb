@@ -228,8 +228,8 @@ Public Class AddPicture
         Dim List As Entity.List, Draw As ForceIO.DwgStage
         List = New Entity.List
         Draw = New ForceIO.DwgStage(List)
-        Draw.X0 = 1
-        Draw.Y0 = -2
+        Draw.OriginX = 1
+        Draw.OriginY = -2
         ' Only the last entry of Stages is drawn here, so Stages must hold at least one entry.
         Draw.DrawingLastStage(EleData, Stages(UBound(Stages)), L2)
         Dim Pic As New VSDrawing.Main(SysMain, 3, 6)
@@ -246,8 +246,8 @@ Public Class AddPicture
         List = New Entity.List
         Draw = New ForceIO.DwgStage(List)
         Draw.AddGraph = True
-        Draw.X0 = 1
-        Draw.Y0 = -7.5
+        Draw.OriginX = 1
+        Draw.OriginY = -7.5
         Draw.DrawingStages(EleData, Stages, L2, Yt)
         Pic = New VSDrawing.Main(SysMain, 3, 6)
         Pic.ScaleK = 50

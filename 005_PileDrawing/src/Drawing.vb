@@ -42,7 +42,7 @@ Public Class Drawing
         ''' </summary>
         Public ReadOnly Property NoteFileIndex() As String
             Get
-                Return BDrawingFile & Chr(390)
+                Return BDrawingFile & LayoutStr(390)
             End Get
         End Property
         ''' <summary>
@@ -86,7 +86,7 @@ Public Class Drawing
             Bdata.PlaneScale = 1000 / ScaleK
             Bdata.SectionScale = 1000 / ScaleK
             Bdata.DrawingType = SystemData.DrawingTypeID.Pile
-            Bdata.DimStyle = Chr(420)
+            Bdata.DimStyle = LayoutStr(420)
             Bdata.ScaleK = 1000 / ScaleK
             ' The border is read and anchored at the origin, and its unit is copied into Bdata
             ' before any layout is computed from it.
@@ -143,13 +143,13 @@ Public Class Drawing
             ' The first section arrow sits above the base bottom by HeadIn minus HoopToPileTop,
             ' scaled.
             Dim dy As Double = LayoutH.BaseBottomY + (PileData.HeadIn - PileData.HoopToPileTop) * Bdata.ScaleK
-            Call SectionArrow(LayoutW.FrontSectionCenterX, dy, Chr(428), List)
+            Call SectionArrow(LayoutW.FrontSectionCenterX, dy, LayoutStr(428), List)
             ' A second section and arrow exist only when there are secondary bars. The arrow sits
             ' four spiral spacings above the main bar bottom; with a spacing of 0.1 and a factor
             ' of 20, that is 8 units.
             If PileData.SecondBarCount > 0 Then
                 dy = LayoutH.MainBarBottomY + PileData.ScrewBarSpace * 4 * Bdata.ScaleK
-                Call SectionArrow(LayoutW.FrontSectionCenterX, dy, Chr(434), List)
+                Call SectionArrow(LayoutW.FrontSectionCenterX, dy, LayoutStr(434), List)
             End If
         End Sub
         Private Sub DrawingFront(ByVal n As Entity.List)
@@ -165,7 +165,7 @@ Public Class Drawing
             ' 20 units above the main bar top level.
             If Bdata.SetBar.IndexStyle = SystemData.BarIndexStyle.园圈 Then
                 Dim dy As Double = LayoutH.PileTopY + PileData.MainBarToPileTop * Bdata.ScaleK + 20.0#
-                Dim tt As New Block.SectionTitle({LayoutW.ScrewBarDetailCenterX, dy, 0.0#}, Chr(440), Bdata.SetDWG.TitleHeight, Bdata.SetDWG.DimTextH, ScaleK, 0.6)
+                Dim tt As New Block.SectionTitle({LayoutW.ScrewBarDetailCenterX, dy, 0.0#}, LayoutStr(440), Bdata.SetDWG.TitleHeight, Bdata.SetDWG.DimTextH, ScaleK, 0.6)
                 tt.TextType = Block.TitleTextType.DrawingTitle
                 tt.AddList(List)
             End If
@@ -241,7 +241,7 @@ Public Class Drawing
             ' MainBarToPileTop plus 20 units, while the section itself is drawn at the base
             ' bottom.
             p(1) = LayoutH.BaseBottomY + PileData.MainBarToPileTop * Bdata.ScaleK / 2.0# + 20.0#
-            Dim aa As New Block.SectionTitle(p, Chr(452), Bdata.SetDWG.TitleHeight, Bdata.SetDWG.DimTextH, ScaleK, 0.6)
+            Dim aa As New Block.SectionTitle(p, LayoutStr(452), Bdata.SetDWG.TitleHeight, Bdata.SetDWG.DimTextH, ScaleK, 0.6)
             aa.TextType = Block.TitleTextType.SectionTitle
             aa.AddList(n)
             p(0) = LayoutW.Section1CenterX
@@ -254,7 +254,7 @@ Public Class Drawing
 
                 p(0) = LayoutW.Section2CenterX
                 p(1) = LayoutH.BaseBottomY + PileData.MainBarToPileTop * Bdata.ScaleK / 2.0# + 20.0#
-                aa = New Block.SectionTitle(p, Chr(464), Bdata.SetDWG.TitleHeight, Bdata.SetDWG.DimTextH, ScaleK, 0.6)
+                aa = New Block.SectionTitle(p, LayoutStr(464), Bdata.SetDWG.TitleHeight, Bdata.SetDWG.DimTextH, ScaleK, 0.6)
                 aa.TextType = Block.TitleTextType.SectionTitle
                 aa.AddList(n)
                 p(0) = LayoutW.Section2CenterX

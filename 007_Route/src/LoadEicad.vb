@@ -119,7 +119,7 @@ Public Class LoadEicad
     ''' This overridable hook returns the header list and the row array through ByRef arguments.
     ''' </summary>
     Friend Overridable Sub ReadPlaneFile(ByVal FileName As String, ByRef Arr0 As List(Of String), ByRef ArrA() As List(Of String))
-        EicadICD.skk1lIRRdI(FileName, Arr0, ArrA)
+        EicadICD.GetData(FileName, Arr0, ArrA)
     End Sub
     Friend Sub LoadVertical(ByVal WorkPath As String, ByVal FileName As String)
         Dim ShortName As String
@@ -154,7 +154,7 @@ Public Class LoadEicad
     ''' as no data.
     ''' </summary>
     Friend Overridable Function ReadVerticalFile(ByVal FileName As String) As List(Of String)()
-        Return EicadSQX.QuI1GlurH4(FileName)
+        Return EicadSQX.GetData(FileName)
     End Function
 
     Friend Sub LoadGround(ByVal WorkPath As String, ByVal FileName As String)
@@ -184,7 +184,7 @@ Public Class LoadEicad
         Writer.Write()
     End Sub
     Friend Overridable Function ReadGroundFile(ByVal FileName As String) As List(Of String)()
-        Return EicadDMX.vpj14BDB26(FileName)
+        Return EicadDMX.GetData(FileName)
 
     End Function
 
@@ -220,7 +220,7 @@ Public Class LoadEicad
     ''' </summary>
     Friend Overridable Function ReadCrossFile(ByVal FileName As String) As List(Of String)()
         Dim Reader As New EicadCross(RouteData)
-        Return Reader.svD1wY5YiC(FileName)
+        Return Reader.svD_Read(FileName)
     End Function
 
     Friend Sub LoadSection(ByVal WorkPath As String, ByVal FileName As String)

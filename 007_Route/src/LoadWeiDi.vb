@@ -89,7 +89,7 @@ Public Class LoadWeiDi
         ' left unset the step stops.
         HeadList = Nothing
         DataList = Nothing
-        WeiDiPlaneA.CipshkSG0F(FileName, HeadList, DataList)
+        WeiDiPlaneA.Random(FileName, HeadList, DataList)
         If HeadList Is Nothing Or DataList Is Nothing Then
             Messenger.AddMsg("伟帝电缆飞机标牌文件" & ShortName & "没有数据，不处理", False)
             Exit Sub
@@ -105,26 +105,26 @@ Public Class LoadWeiDi
     ''' This is reached only through the inherited LoadPlane, which runs when no Z_ file exists.
     ''' </summary>
     Friend Overrides Sub ReadPlaneFile(ByVal FileName As String, ByRef Arr0 As List(Of String), ByRef ArrA() As List(Of String))
-        WeiDiPlaneB.PA1sOhScCH(FileName, Arr0, ArrA)
+        WeiDiPlaneB.Random(FileName, Arr0, ArrA)
     End Sub
     ''' <summary>
     ''' The inherited LoadVertical, LoadGround, LoadSection and LoadCross call these overrides. Each
     ''' step therefore reads this tool's format while the messages and writers stay shared.
     ''' </summary>
     Friend Overrides Function ReadVerticalFile(ByVal FileName As String) As List(Of String)()
-        Return WeiDiZDM.Ej2scpdXoF(FileName)
+        Return WeiDiZDM.GetZDM(FileName)
     End Function
     Friend Overrides Function ReadGroundFile(ByVal FileName As String) As List(Of String)()
-        Return WeiDiDMX.UIhsWFTs0U(FileName)
+        Return WeiDiDMX.ReadRoute(FileName)
     End Function
     Friend Overrides Function ReadCrossFile(ByVal FileName As String) As List(Of String)()
         Dim Reader As New WeiDiCross(RouteData)
-        Return Reader.i6GssTA7TA(FileName)
+        Return Reader.ReadRoute(FileName)
     End Function
     Friend Overrides Function ReadSectionFile(ByVal FileName As String) As List(Of String)()
         ' The section reader receives the file name when it is constructed, and its method is then
         ' called without arguments.
         Dim qz As New WeiDiSection(FileName)
-        Return qz.D31sLsaQ5P()
+        Return qz.GetSection()
     End Function
 End Class

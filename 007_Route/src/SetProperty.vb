@@ -9,6 +9,22 @@ Public Class SetProperty
     Dim Form As MainForm
 
     ''' <summary>
+    ''' Binds the property boxes of Form: leaving a route box or committing the route type saves the
+    ''' route record, leaving a project box or committing the project type saves the project record.
+    ''' </summary>
+    Public Sub New(ByVal Form As MainForm)
+        Me.Form = Form
+        For Each Box As Control In New Control() {Form.ItemDrawingNo, Form.ItemName, Form.DwgName}
+            AddHandler Box.Leave, AddressOf ItemPropertyTBAddEvent
+        Next
+        AddHandler Form.comboBoxItemType.SelectionChangeCommitted, AddressOf ItemPropertyTBAddEventUsingValueChange
+        For Each Box As Control In New Control() {Form.EngName, Form.Item, Form.Company, Form.Department, Form.CalPerson, Form.CheckPerson}
+            AddHandler Box.Leave, AddressOf ItemPropertySetDirty
+        Next
+        AddHandler Form.ItemType.SelectionChangeCommitted, AddressOf ItemPropertyCBAddEvent
+    End Sub
+
+    ''' <summary>
     ''' 添加事件响应
     ''' </summary>
     ''' <remarks></remarks>

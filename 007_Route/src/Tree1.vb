@@ -39,7 +39,7 @@ Public Class Tree1
         If DataMain Is Nothing OrElse DataMain.UserID = "" OrElse
             DataMain.FileDir = "" OrElse DataMain.FileID = "" Then
 
-            Dim A As New ShowMsg(MsgPanel, False, 11)
+            Dim A As New FormSet.ShowMsg(MsgPanel, False, 11)
             Dim aA() As String = {"未指定用户或文件！", "请指定正确的用户和文件。", Nothing}
             A.AddMsg(aA)
             A.RichTextBoxA.ForeColor = Color.Red
@@ -122,7 +122,7 @@ Public Class Tree1
     ''' panel without a Tree1 instance. Each one writes a fixed list of lines.
     ''' </summary>
     Public Shared Sub ShowMsg1(PanelA As Panel)
-        Dim A As New ShowMsg(PanelA, False, 11)
+        Dim A As New FormSet.ShowMsg(PanelA, False, 11)
         Dim aA() As String = {
             "Ⅰ.道岔建筑中心及数据为总平面图建筑数据中相关内容。",
             "相关参数列表如下。",
@@ -134,7 +134,7 @@ Public Class Tree1
     End Sub
 
     Public Shared Sub ShowMsg2(PanelA As Panel)
-        Dim A As New ShowMsg(PanelA, False, 11)
+        Dim A As New FormSet.ShowMsg(PanelA, False, 11)
         Dim aA() As String = {
             "Ⅱ.区间建筑中心及数据为征地平面图线下结构中相关内容。",
             "",
@@ -144,7 +144,7 @@ Public Class Tree1
     End Sub
 
     Public Shared Sub ShowMsg3(PanelA As Panel)
-        Dim A As New ShowMsg(PanelA, False, 11)
+        Dim A As New FormSet.ShowMsg(PanelA, False, 11)
         Dim aA() As String = {
             "Ⅲ.车站及大里程单元中心为总平面图建筑数据、征地平面图线下、径路图建筑等数据的中的相关建筑部分。",
             "",
@@ -154,7 +154,7 @@ Public Class Tree1
     End Sub
 
     Public Shared Sub ShowMsg4(PanelA As Panel)
-        Dim A As New ShowMsg(PanelA, False, 11)
+        Dim A As New FormSet.ShowMsg(PanelA, False, 11)
         Dim aA() As String = {
             "Ⅳ.桥梁及隧道中心为总平面图建筑数据、征地平面图线下以及围墙图的桥梁、隧道结构参数等内容。",
             "",
@@ -164,7 +164,7 @@ Public Class Tree1
     End Sub
 
     Public Shared Sub ShowMsg5(PanelA As Panel)
-        Dim A As New ShowMsg(PanelA, False, 11)
+        Dim A As New FormSet.ShowMsg(PanelA, False, 11)
         Dim aA() As String = {
             "Ⅴ.基建工程为点表迁都、总平面图建建筑、图纸目录、基础附表等数据中非基建部分。",
             "",

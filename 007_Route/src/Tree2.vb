@@ -2,8 +2,19 @@ Imports FormSet
 
 Partial Public Class Tree2
     Inherits Route.Tree1
+    ' Debug switch and warning texts of the lost part of this class: the switch takes its shipped
+    ' value (off); the texts are gone, so they are placeholders made from their names.
+    Private Const DeBug As Boolean = False
+    Private Const Tag1 As String = "Tag1"
+    Private Const Tag14 As String = "Tag14"
+    Private Const Tag15 As String = "Tag15"
+    Private Const Tag16 As String = "Tag16"
 
-    Friend Overrides Sub TreeView1_NodeMouseClick(sender As Object, e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
+    Sub New(MyTree As TreeView, BtnPanel As SetButtonPanel, MsgPanel As Panel, ByRef RightPanel As Panel)
+        MyBase.New(MyTree, BtnPanel, MsgPanel, RightPanel)
+    End Sub
+
+    Friend Overrides Sub ClickNode(sender As Object, e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
         ' When DeBug is set, the handler returns before any check, so no warning is shown.
         If DeBug Then Exit Sub
         Dim txt = ""
@@ -16,18 +27,18 @@ Partial Public Class Tree2
 
         ' FileDir is checked before FileID, so only one warning shows even when both are empty.
         If txt = "" Then
-            With New ShowMsg(RightPanel, False, 11)
+            With New FormSet.ShowMsg(RightPanel, False, 11)
                 .AddMsg(New String(2) {Tag1, Tag14, Nothing})
                 .RichTextBoxA.ForeColor = Color.Red
             End With
         ElseIf sel = "" Then
-            With New ShowMsg(RightPanel, False, 11)
+            With New FormSet.ShowMsg(RightPanel, False, 11)
                 .AddMsg(New String(2) {Tag15, Tag16, Nothing})
                 .RichTextBoxA.ForeColor = Color.Red
             End With
         Else
             ' A click away from any node gives Nothing and ends the handler.
-            Dim KNode As TreeNode = TreeView1.GetNodeAt(e.X, e.Y)
+            Dim KNode As TreeNode = MyTree.GetNodeAt(e.X, e.Y)
             If KNode Is Nothing Then Exit Sub
             ' The branch is picked from e.Node's caption, not from KNode's.
             Select Case e.Node.Text

@@ -224,3 +224,20 @@ Public Class WeiDiSection
     End Function
 
 End Class
+''' <summary>
+''' Fixed cells of the section rows that WeiDiSection.GetSection writes (gaps list 007). Their values
+''' are gone, so every cell is 0.
+''' </summary>
+Friend NotInheritable Class App
+    Friend Const RTIP As Double = 0
+    Friend Const RTOP As Double = 0
+    Friend Const RSIP As Double = 0
+    Friend Const RSOP As Double = 0
+    Friend Const SCSR As Double = 0
+    Friend Const HVL As Double = 0
+    Friend Const HL As Double = 0
+    Friend Const RSCS As Double = 0
+    Friend Const DIS As Double = 0
+    Friend Const RBIP As Double = 0
+    Friend Const RBOP As Double = 0
+End Class

@@ -16,7 +16,7 @@ Public Partial Class 导入线路
     ''' Message view that the loaders report into; it is cleared only by a full load, so results
     ''' from the single-file actions pile up.
     ''' </summary>
-    Private meeteworld As ShowMsg
+    Private meeteworld As FormSet.ShowMsg
 
     ''' <summary>
     ''' The plane columns are Percent-sized, so the widths act as shares: for TextType 1, 100/0
@@ -49,11 +49,11 @@ Public Partial Class 导入线路
         If TextType = 1 Then
             Dim eicad As LoadEicad
             eicad = New LoadEicad(RMain, meeteworld)
-            eicad.FromLoad()
+            eicad.LoadAll()
         Else
             Dim weidi As LoadWeiDi
             weidi = New LoadWeiDi(RMain, meeteworld)
-            weidi.FromLoad()
+            weidi.LoadAll()
         End If
 
     End Sub
@@ -76,7 +76,7 @@ Public Partial Class 导入线路
                 Dim weidi As Route.LoadWeiDi
                 weidi = New LoadWeiDi(RMain, meeteworld)
                 ' The WDI branch loads the plane through Lade1, not LoadPlane.
-                weidi.Lade1("", filemame)
+                weidi.LoadPlaneZ("", filemame)
             End If
 
         End If
@@ -103,12 +103,12 @@ Public Partial Class 导入线路
                 filemame = OpenSystems("")
                 Dim eicad As Route.LoadEicad
                 eicad = New LoadEicad(RMain, meeteworld)
-                eicad.LoadLineBreaker("", filemame)
+                eicad.LoadGround("", filemame)
             Else
                 filemame = OpenSystems("wdi文件|*.WDI|所有文件|*.*")
                 Dim weidi As Route.LoadWeiDi
                 weidi = New LoadWeiDi(RMain, meeteworld)
-                weidi.LoadLineBreaker("", filemame)
+                weidi.LoadGround("", filemame)
           
             End If
             ' Unchecking turns the box into a one-shot trigger. The change raises this handler
@@ -123,12 +123,12 @@ Public Partial Class 导入线路
                 filemame = OpenSystems("")
                 Dim eicad As Route.LoadEicad
                 eicad = New LoadEicad(RMain, meeteworld)
-                eicad.LoadMainSwitch("", filemame)
+                eicad.LoadCross("", filemame)
             Else
                 filemame = OpenSystems("wdi文件|*.WDI|所有文件|*.*")
                 Dim weidi As Route.LoadWeiDi
                 weidi = New LoadWeiDi(RMain, meeteworld)
-                weidi.LoadMainSwitch("", filemame)
+                weidi.LoadCross("", filemame)
             End If
             CheckBox4.Checked = False
         End If
@@ -144,12 +144,12 @@ Public Partial Class 导入线路
                 filemame = OpenSystems("")
                 Dim eicad As Route.LoadEicad
                 eicad = New LoadEicad(RMain, meeteworld)
-                eicad.LoadLine("", filemame)
+                eicad.LoadVertical("", filemame)
             Else
                 filemame = OpenSystems("wdi文件|*.WDI|所有文件|*.*")
                 Dim weidi As Route.LoadWeiDi
                 weidi = New LoadWeiDi(RMain, meeteworld)
-                weidi.LoadLine("", filemame)
+                weidi.LoadVertical("", filemame)
             End If
             CheckBox1.Checked = False
         End If
@@ -161,12 +161,12 @@ Public Partial Class 导入线路
                 filemame = OpenSystems("")
                 Dim eicad As Route.LoadEicad
                 eicad = New LoadEicad(RMain, meeteworld)
-                eicad.LoadLine2("", filemame)
+                eicad.LoadSection("", filemame)
             Else
                 filemame = OpenSystems("wdi文件|*.WDI|所有文件|*.*")
                 Dim weidi As Route.LoadWeiDi
                 weidi = New LoadWeiDi(RMain, meeteworld)
-                weidi.LoadLine2("", filemame)
+                weidi.LoadSection("", filemame)
             End If
             CheckBox3.Checked = False
         End If

@@ -7,4 +7,9 @@ Public Enum PierType
     板式墩
     大头板
     通用型
+    ' Template kinds the pier-body template form (022 墩身模板) is opened for.
+    台身
+    墩身
+    盖梁
+    承台
 End Enum

@@ -7,6 +7,8 @@ Imports VSDrawing
 ''' them, then renders the outline into the picture box.
 ''' </summary>
 Public Class Drawing
+    ''' <summary>Declared nowhere in the recovered code; its shipped value is unknown, so it stays 0.</summary>
+    Private Shared NO As Integer
 
     Public Shared Sub DrawingPierFront(DataMain As DataIO.PierMain, PictureBox1 As PictureBox)
         Dim mg As New DataIO.PierFront(DataMain)

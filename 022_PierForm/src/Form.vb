@@ -164,13 +164,13 @@ Public Class Tree1
         Dim NodeText As String = e.Node.Text
         Dim BeamForm As 盖梁结构
         Select Case NodeText
-            Case "盖梁结构"
+            Case "墩顶挡块"
                 ' The panel is cleared before each new form is created, so only one input form
                 ' occupies RightPanel at a time. The form object is created with the panel and
                 ' nothing else is done with it here.
                 Call ClearRightPanel()
                 Call ShowPierTopBlock()
-            Case "墩顶挡块"
+            Case "盖梁结构"
                 Call ClearRightPanel()
                 BeamForm = New 盖梁结构(DataMain, RightPanel)
             Case Else

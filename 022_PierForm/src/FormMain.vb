@@ -64,6 +64,26 @@ Public Class FormMain
     End Sub
 
     ''' <summary>
+    ''' Opened from the main window's 下部 menu: the module fills FormPanel (the left pane), its
+    ''' command buttons go into CommandPanel, the area under the tabs takes the hints and RightPanel
+    ''' the input forms. Show raises FormMain_Load, so the panels are set before it.
+    ''' </summary>
+    Public Sub New(ByVal UserPath As String, ByVal FormPanel As Panel, ByVal RightPanel As Panel)
+        Me.New(UserPath)
+        Me.RightPanel = RightPanel
+        TreePanel = MainSplit.Panel2
+        SetButtonPanels = New FormSet.SetButtonPanel(CommandPanel)
+        SetButtonPanels.SetControl()
+        Me.TopLevel = False
+        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        ClearPanel(FormPanel)
+        ClearPanel(RightPanel)
+        FormPanel.Controls.Add(Me)
+        Me.Dock = DockStyle.Fill
+        Me.Show()
+    End Sub
+
+    ''' <summary>
     ''' Builds the tree helpers, restores the last highway/railway choice, loads tab 1's buttons and
     ''' wires the buttons to dispatchers. With On Error Resume Next, a failing step is skipped and
     ''' the remaining steps still run.

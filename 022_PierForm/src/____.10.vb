@@ -1,29 +1,6 @@
 Partial Public Class 桥墩结构
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Mid-beam grid: ShowMidBeamData writes one row per mid-beam into its nine columns, in the
-    ''' order Yi, WidthX, Height, TopDz, TopDy, LowDz, LowDy, EndSideDz, EndSideDx.
-    ''' </summary>
-    Friend WithEvents mbGrid As System.Windows.Forms.DataGridView
-    Friend WithEvents textColumn23 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents textColumn25 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents textColumn40 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents textColumn41 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents gridColumn10 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents gridColumn11 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents gridColumn12 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents gridColumn13 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents gridLayout13 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents gridLayout12 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents gridColumn14 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents textColumn26 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents gridColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents gridColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents textColumn27 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents xLabel2 As System.Windows.Forms.Label
-    Friend WithEvents planeDwgButton As System.Windows.Forms.Button
-
 #Region "Dim/初始化"
 
     '*******************************************************************************
@@ -133,7 +110,7 @@ Partial Public Class 桥墩结构
         SystemData.EditDataGridView.Clear(ResultsGrid, Nothing)
         SystemData.EditDataGridView.Clear(GetMainGrid, Nothing)
         SystemData.EditDataGridView.Clear(GetResultGrid, Nothing)
-        SystemData.EditDataGridView.Clear(mbGrid, Nothing)
+        SystemData.EditDataGridView.Clear(GetMidBeamGrid, Nothing)
 
     End Sub
 
@@ -292,18 +269,18 @@ Partial Public Class 桥墩结构
             If MyMidBeam.Datas.Count > 0 Then
                 ' Rows are sized by Datas.Count but filled up to BeamCount - 1, so BeamCount must
                 ' not exceed Datas.Count for every row to be written.
-                Me.mbGrid.RowCount = MyMidBeam.Datas.Count
+                Me.GetMidBeamGrid.RowCount = MyMidBeam.Datas.Count
                 For Irow = 0 To MyMidBeam.BeamCount - 1
                     With MyMidBeam.Datas(Irow)
-                        mbGrid.Rows(Irow).Cells(0).Value = .Yi
-                        mbGrid.Rows(Irow).Cells(1).Value = .WidthX
-                        mbGrid.Rows(Irow).Cells(2).Value = .Height
-                        mbGrid.Rows(Irow).Cells(3).Value = .TopDz
-                        mbGrid.Rows(Irow).Cells(4).Value = .TopDy
-                        mbGrid.Rows(Irow).Cells(5).Value = .LowDz
-                        mbGrid.Rows(Irow).Cells(6).Value = .LowDy
-                        mbGrid.Rows(Irow).Cells(7).Value = .EndSideDz
-                        mbGrid.Rows(Irow).Cells(8).Value = .EndSideDx
+                        GetMidBeamGrid.Rows(Irow).Cells(0).Value = .Yi
+                        GetMidBeamGrid.Rows(Irow).Cells(1).Value = .WidthX
+                        GetMidBeamGrid.Rows(Irow).Cells(2).Value = .Height
+                        GetMidBeamGrid.Rows(Irow).Cells(3).Value = .TopDz
+                        GetMidBeamGrid.Rows(Irow).Cells(4).Value = .TopDy
+                        GetMidBeamGrid.Rows(Irow).Cells(5).Value = .LowDz
+                        GetMidBeamGrid.Rows(Irow).Cells(6).Value = .LowDy
+                        GetMidBeamGrid.Rows(Irow).Cells(7).Value = .EndSideDz
+                        GetMidBeamGrid.Rows(Irow).Cells(8).Value = .EndSideDx
                     End With
                 Next
             End If

@@ -18,9 +18,9 @@ Partial Public Class 桥墩结构
         Me.ResultsGroup.Visible = True
         Me.ReinforcementGroup.Visible = True
 
-        Me.GetInputGroup().Visible = True
-        Me.GetOutputGroup().Visible = True
-        Me.GetSummaryGroup().Visible = True
+        Me.GetInputGroup.Visible = True
+        Me.GetOutputGroup.Visible = True
+        Me.GetSummaryGroup.Visible = True
         Me.RoundPierRadio.Checked = True
     End Sub
 
@@ -28,7 +28,7 @@ Partial Public Class 桥墩结构
     ''' <summary>
     ''' Any checkbox change runs a full save, so the stored pier always follows the latest toggle.
     ''' </summary>
-    Private Sub AllControls_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AllControls_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConfirmButton.Click
         Me.SavePierData()
     End Sub
 
@@ -221,7 +221,7 @@ Partial Public Class 桥墩结构
     ''' Runs when the front mirror option changes and refreshes whether the right-side front inputs
     ''' are shown.
     ''' </summary>
-    Private Sub HandleFrontMirrorChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleFrontMirrorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles AutoCalcCheckBox.CheckedChanged
         Call Me.UpdateFrontMirrorVisibility()
     End Sub
 
@@ -229,7 +229,7 @@ Partial Public Class 桥墩结构
     ''' Runs when the lateral mirror option changes and refreshes whether the right-side lateral
     ''' inputs are shown.
     ''' </summary>
-    Private Sub HandleLateralMirrorChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleLateralMirrorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ShowLoadsCheck.CheckedChanged
         Call Me.UpdateLateralMirrorVisibility()
     End Sub
 
@@ -266,7 +266,7 @@ Partial Public Class 桥墩结构
     ''' On OK, the grids are cleared and both mirror options are switched on, because a template
     ''' fills only the left profiles.
     ''' </summary>
-    Private Sub OpenTemplateDialog(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenTemplateDialog(ByVal sender As Object, ByVal e As EventArgs) Handles AddButton.Click
         If Me.SteelGradeCombo.SelectedIndex <= 1 Then
             Dim Sub_Form As New 柱墩模板(Me._pierData, Me.SteelGradeCombo.SelectedIndex)
             Sub_Form.TopMost = True
@@ -282,7 +282,7 @@ Partial Public Class 桥墩结构
             Sub_Form.TopMost = True
             If Sub_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Call Me.ClearAllGrids()
-                Dim model As DataIO.ModelPier = Sub_Form.GetOutputPier()
+                Dim model As DataIO.ModelPier = Sub_Form.GetModelPier()
                 Me.AutoCalcCheckBox.Checked = True
                 Me.ShowLoadsCheck.Checked = True
                 Call Me.ApplyModel(model)
@@ -313,7 +313,7 @@ Partial Public Class 桥墩结构
     ''' Saves first so the front drawing reflects the current grid contents, not the last stored
     ''' data.
     ''' </summary>
-    Private Sub HandleFrontDrawRequest(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleFrontDrawRequest(ByVal sender As Object, ByVal e As EventArgs) Handles CalculateButton.Click
 
         Call Me.SavePierData()
 
@@ -323,12 +323,12 @@ Partial Public Class 桥墩结构
     ''' <summary>
     ''' Saves first, as the front preview does, then draws the side view into the preview box.
     ''' </summary>
-    Private Sub HandleLateralDrawRequest(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleLateralDrawRequest(ByVal sender As Object, ByVal e As EventArgs) Handles ExportButton.Click
 
 
         Call Me.SavePierData()
 
-        Call Drawing.DrawingPierLateral(Me._pierData, Me.GetPreviewBox())
+        Call Drawing.DrawingPierLateral(Me._pierData, Me.GetPreviewBox)
 
 
     End Sub
@@ -336,7 +336,7 @@ Partial Public Class 桥墩结构
     ''' <summary>
     ''' Disposing the form closes it and releases its controls.
     ''' </summary>
-    Private Sub OnCloseClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnCloseClicked(ByVal sender As Object, ByVal e As EventArgs) Handles CancelButton.Click
         Me.Dispose()
     End Sub
 

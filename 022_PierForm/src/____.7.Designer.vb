@@ -1,5 +1,43 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class 桥墩结构
     Inherits System.Windows.Forms.Form
+
+    'Windows 窗体设计器所必需的
+    Private _components As System.ComponentModel.IContainer
+
+    ''' <summary>
+    ''' _pierData is not WithEvents and has no initializer, so it is Nothing until some code assigns
+    ''' it. Any member that reads it must allow for that.
+    ''' </summary>
+    Private _pierData As DataIO.PierMain
+    ''' <summary>
+    ''' _drawingPanel and _notesBox are not registered with _components. They are released by the
+    ''' form's own disposal only if they have been added to a Controls collection under the form. If
+    ''' they are never added, this Dispose never reaches them.
+    ''' </summary>
+    Private _drawingPanel As Panel
+    Private _notesBox As RichTextBox
+    ''' <summary>
+    ''' _resultTable is a DataTable rather than a control, so neither _components nor the control
+    ''' tree disposes it. Its rows stay in memory for as long as the form object is referenced.
+    ''' </summary>
+    Private _resultTable As DataTable
+
+    'Form 重写 Dispose，以清理组件列表。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' The disposing flag is True only on an explicit Dispose call. On the finalizer path it is
+        ' False, and other managed objects must not be touched. _components can be Nothing when no
+        ' component needed a container, so the check prevents a NullReferenceException.
+        If disposing AndAlso _components IsNot Nothing Then
+            _components.Dispose()
+        End If
+        ' The base call runs on both paths and always comes last. It disposes the child controls
+        ' and releases the window handle, so skipping it or putting it earlier would leak handles
+        ' or dispose children before _components.
+        MyBase.Dispose(disposing)
+    End Sub
+
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
@@ -52,7 +90,7 @@ Partial Class 桥墩结构
         Me.MaterialColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.QuantityColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.TotalColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.PreviewBox = New System.Windows.Forms.PictureBox()
+        Me.GetPreviewBox = New System.Windows.Forms.PictureBox()
         Me.DimensionsTab = New System.Windows.Forms.TabPage()
         Me.LowerSplitter = New System.Windows.Forms.SplitContainer()
         Me.FootingLayout = New System.Windows.Forms.TableLayoutPanel()
@@ -77,8 +115,8 @@ Partial Class 桥墩结构
         Me.ConfirmButton2 = New System.Windows.Forms.Button()
         Me.DiagramBox = New System.Windows.Forms.PictureBox()
         Me.ReportTab = New System.Windows.Forms.TabPage()
-        Me.InputGroup = New System.Windows.Forms.GroupBox()
-        Me.MainGrid = New System.Windows.Forms.DataGridView()
+        Me.GetInputGroup = New System.Windows.Forms.GroupBox()
+        Me.GetMainGrid = New System.Windows.Forms.DataGridView()
         Me.IndexColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.LengthColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.AreaColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -87,8 +125,8 @@ Partial Class 桥墩结构
         Me.CapacityColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.WeightColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DensityColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.OutputGroup = New System.Windows.Forms.GroupBox()
-        Me.ResultGrid = New System.Windows.Forms.DataGridView()
+        Me.GetOutputGroup = New System.Windows.Forms.GroupBox()
+        Me.GetResultGrid = New System.Windows.Forms.DataGridView()
         Me.RatioColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.OffsetColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.SlopeColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -98,8 +136,8 @@ Partial Class 桥墩结构
         Me.TensionColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.SectionColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DataTab = New System.Windows.Forms.TabPage()
-        Me.SummaryGroup = New System.Windows.Forms.GroupBox()
-        Me.MidBeamGrid = New System.Windows.Forms.DataGridView()
+        Me.GetSummaryGroup = New System.Windows.Forms.GroupBox()
+        Me.GetMidBeamGrid = New System.Windows.Forms.DataGridView()
         Me.SectionYColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.SectionDxColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.SectionDzColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -142,7 +180,7 @@ Partial Class 桥墩结构
         CType(Me.MaterialGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.ForceGroup.SuspendLayout()
         CType(Me.ForceGrid, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.PreviewBox, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GetPreviewBox, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.DimensionsTab.SuspendLayout()
         Me.LowerSplitter.Panel1.SuspendLayout()
         Me.LowerSplitter.Panel2.SuspendLayout()
@@ -158,13 +196,13 @@ Partial Class 桥墩结构
         Me.ButtonLayout2.SuspendLayout()
         CType(Me.DiagramBox, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.ReportTab.SuspendLayout()
-        Me.InputGroup.SuspendLayout()
-        CType(Me.MainGrid, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.OutputGroup.SuspendLayout()
-        CType(Me.ResultGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GetInputGroup.SuspendLayout()
+        CType(Me.GetMainGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GetOutputGroup.SuspendLayout()
+        CType(Me.GetResultGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.DataTab.SuspendLayout()
-        Me.SummaryGroup.SuspendLayout()
-        CType(Me.MidBeamGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GetSummaryGroup.SuspendLayout()
+        CType(Me.GetMidBeamGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.MainLayout.SuspendLayout()
         Me.BearingLayout.SuspendLayout()
         Me.SuspendLayout()
@@ -444,7 +482,7 @@ Partial Class 桥墩结构
         '
         'SectionSplitter.Panel2
         '
-        Me.SectionSplitter.Panel2.Controls.Add(Me.PreviewBox)
+        Me.SectionSplitter.Panel2.Controls.Add(Me.GetPreviewBox)
         Me.SectionSplitter.Size = New System.Drawing.Size(760, 536)
         Me.SectionSplitter.SplitterDistance = 291
         Me.SectionSplitter.TabIndex = 0
@@ -647,16 +685,16 @@ Partial Class 桥墩结构
         Me.TotalColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.TotalColumn.Width = 60
         '
-        'PreviewBox
+        'GetPreviewBox
         '
-        Me.PreviewBox.BackColor = System.Drawing.Color.FromArgb(255, 255, 192)
-        Me.PreviewBox.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.PreviewBox.Location = New System.Drawing.Point(0, 0)
-        Me.PreviewBox.Name = AppResources.FeatureGate.hZV3os9FEH(23530)
-        Me.PreviewBox.Size = New System.Drawing.Size(465, 536)
-        Me.PreviewBox.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.PreviewBox.TabIndex = 289
-        Me.PreviewBox.TabStop = False
+        Me.GetPreviewBox.BackColor = System.Drawing.Color.FromArgb(255, 255, 192)
+        Me.GetPreviewBox.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GetPreviewBox.Location = New System.Drawing.Point(0, 0)
+        Me.GetPreviewBox.Name = AppResources.FeatureGate.hZV3os9FEH(23530)
+        Me.GetPreviewBox.Size = New System.Drawing.Size(465, 536)
+        Me.GetPreviewBox.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.GetPreviewBox.TabIndex = 289
+        Me.GetPreviewBox.TabStop = False
         '
         'DimensionsTab
         '
@@ -946,8 +984,8 @@ Partial Class 桥墩结构
         '
         'ReportTab
         '
-        Me.ReportTab.Controls.Add(Me.InputGroup)
-        Me.ReportTab.Controls.Add(Me.OutputGroup)
+        Me.ReportTab.Controls.Add(Me.GetInputGroup)
+        Me.ReportTab.Controls.Add(Me.GetOutputGroup)
         Me.ReportTab.Location = New System.Drawing.Point(4, 22)
         Me.ReportTab.Name = AppResources.FeatureGate.hZV3os9FEH(24568)
         Me.ReportTab.Padding = New System.Windows.Forms.Padding(3)
@@ -956,17 +994,17 @@ Partial Class 桥墩结构
         Me.ReportTab.Text = AppResources.FeatureGate.hZV3os9FEH(24588)
         Me.ReportTab.UseVisualStyleBackColor = True
         '
-        'InputGroup
+        'GetInputGroup
         '
-        Me.InputGroup.Controls.Add(Me.MainGrid)
-        Me.InputGroup.Location = New System.Drawing.Point(26, 232)
-        Me.InputGroup.Name = AppResources.FeatureGate.hZV3os9FEH(24600)
-        Me.InputGroup.Size = New System.Drawing.Size(512, 180)
-        Me.InputGroup.TabIndex = 255
-        Me.InputGroup.TabStop = False
-        Me.InputGroup.Text = AppResources.FeatureGate.hZV3os9FEH(24624)
+        Me.GetInputGroup.Controls.Add(Me.GetMainGrid)
+        Me.GetInputGroup.Location = New System.Drawing.Point(26, 232)
+        Me.GetInputGroup.Name = AppResources.FeatureGate.hZV3os9FEH(24600)
+        Me.GetInputGroup.Size = New System.Drawing.Size(512, 180)
+        Me.GetInputGroup.TabIndex = 255
+        Me.GetInputGroup.TabStop = False
+        Me.GetInputGroup.Text = AppResources.FeatureGate.hZV3os9FEH(24624)
         '
-        'MainGrid
+        'GetMainGrid
         '
         DataGridViewCellStyle7.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle7.BackColor = System.Drawing.SystemColors.Control
@@ -975,16 +1013,16 @@ Partial Class 桥墩结构
         DataGridViewCellStyle7.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle7.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle7.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.MainGrid.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle7
-        Me.MainGrid.ColumnHeadersHeight = 32
-        Me.MainGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IndexColumn, Me.LengthColumn, Me.AreaColumn, Me.VolumeColumn, Me.PressureColumn, Me.CapacityColumn, Me.WeightColumn, Me.DensityColumn})
-        Me.MainGrid.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.MainGrid.Location = New System.Drawing.Point(3, 17)
-        Me.MainGrid.Name = AppResources.FeatureGate.hZV3os9FEH(24662)
-        Me.MainGrid.RowHeadersVisible = False
-        Me.MainGrid.RowTemplate.Height = 23
-        Me.MainGrid.Size = New System.Drawing.Size(506, 160)
-        Me.MainGrid.TabIndex = 1
+        Me.GetMainGrid.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle7
+        Me.GetMainGrid.ColumnHeadersHeight = 32
+        Me.GetMainGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IndexColumn, Me.LengthColumn, Me.AreaColumn, Me.VolumeColumn, Me.PressureColumn, Me.CapacityColumn, Me.WeightColumn, Me.DensityColumn})
+        Me.GetMainGrid.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GetMainGrid.Location = New System.Drawing.Point(3, 17)
+        Me.GetMainGrid.Name = AppResources.FeatureGate.hZV3os9FEH(24662)
+        Me.GetMainGrid.RowHeadersVisible = False
+        Me.GetMainGrid.RowTemplate.Height = 23
+        Me.GetMainGrid.Size = New System.Drawing.Size(506, 160)
+        Me.GetMainGrid.TabIndex = 1
         '
         'IndexColumn
         '
@@ -1042,17 +1080,17 @@ Partial Class 桥墩结构
         Me.DensityColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.DensityColumn.Width = 60
         '
-        'OutputGroup
+        'GetOutputGroup
         '
-        Me.OutputGroup.Controls.Add(Me.ResultGrid)
-        Me.OutputGroup.Location = New System.Drawing.Point(26, 30)
-        Me.OutputGroup.Name = AppResources.FeatureGate.hZV3os9FEH(25110)
-        Me.OutputGroup.Size = New System.Drawing.Size(512, 182)
-        Me.OutputGroup.TabIndex = 254
-        Me.OutputGroup.TabStop = False
-        Me.OutputGroup.Text = AppResources.FeatureGate.hZV3os9FEH(25134)
+        Me.GetOutputGroup.Controls.Add(Me.GetResultGrid)
+        Me.GetOutputGroup.Location = New System.Drawing.Point(26, 30)
+        Me.GetOutputGroup.Name = AppResources.FeatureGate.hZV3os9FEH(25110)
+        Me.GetOutputGroup.Size = New System.Drawing.Size(512, 182)
+        Me.GetOutputGroup.TabIndex = 254
+        Me.GetOutputGroup.TabStop = False
+        Me.GetOutputGroup.Text = AppResources.FeatureGate.hZV3os9FEH(25134)
         '
-        'ResultGrid
+        'GetResultGrid
         '
         DataGridViewCellStyle8.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle8.BackColor = System.Drawing.SystemColors.Control
@@ -1061,16 +1099,16 @@ Partial Class 桥墩结构
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.ResultGrid.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
-        Me.ResultGrid.ColumnHeadersHeight = 32
-        Me.ResultGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.RatioColumn, Me.OffsetColumn, Me.SlopeColumn, Me.HeadColumn, Me.TailColumn, Me.BearingColumn, Me.TensionColumn, Me.SectionColumn})
-        Me.ResultGrid.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ResultGrid.Location = New System.Drawing.Point(3, 17)
-        Me.ResultGrid.Name = AppResources.FeatureGate.hZV3os9FEH(25172)
-        Me.ResultGrid.RowHeadersVisible = False
-        Me.ResultGrid.RowTemplate.Height = 23
-        Me.ResultGrid.Size = New System.Drawing.Size(506, 162)
-        Me.ResultGrid.TabIndex = 2
+        Me.GetResultGrid.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
+        Me.GetResultGrid.ColumnHeadersHeight = 32
+        Me.GetResultGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.RatioColumn, Me.OffsetColumn, Me.SlopeColumn, Me.HeadColumn, Me.TailColumn, Me.BearingColumn, Me.TensionColumn, Me.SectionColumn})
+        Me.GetResultGrid.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GetResultGrid.Location = New System.Drawing.Point(3, 17)
+        Me.GetResultGrid.Name = AppResources.FeatureGate.hZV3os9FEH(25172)
+        Me.GetResultGrid.RowHeadersVisible = False
+        Me.GetResultGrid.RowTemplate.Height = 23
+        Me.GetResultGrid.Size = New System.Drawing.Size(506, 162)
+        Me.GetResultGrid.TabIndex = 2
         '
         'RatioColumn
         '
@@ -1130,7 +1168,7 @@ Partial Class 桥墩结构
         '
         'DataTab
         '
-        Me.DataTab.Controls.Add(Me.SummaryGroup)
+        Me.DataTab.Controls.Add(Me.GetSummaryGroup)
         Me.DataTab.Location = New System.Drawing.Point(4, 22)
         Me.DataTab.Name = AppResources.FeatureGate.hZV3os9FEH(25780)
         Me.DataTab.Padding = New System.Windows.Forms.Padding(3)
@@ -1139,17 +1177,17 @@ Partial Class 桥墩结构
         Me.DataTab.Text = AppResources.FeatureGate.hZV3os9FEH(25800)
         Me.DataTab.UseVisualStyleBackColor = True
         '
-        'SummaryGroup
+        'GetSummaryGroup
         '
-        Me.SummaryGroup.Controls.Add(Me.MidBeamGrid)
-        Me.SummaryGroup.Location = New System.Drawing.Point(25, 17)
-        Me.SummaryGroup.Name = AppResources.FeatureGate.hZV3os9FEH(25812)
-        Me.SummaryGroup.Size = New System.Drawing.Size(543, 253)
-        Me.SummaryGroup.TabIndex = 230
-        Me.SummaryGroup.TabStop = False
-        Me.SummaryGroup.Text = AppResources.FeatureGate.hZV3os9FEH(25836)
+        Me.GetSummaryGroup.Controls.Add(Me.GetMidBeamGrid)
+        Me.GetSummaryGroup.Location = New System.Drawing.Point(25, 17)
+        Me.GetSummaryGroup.Name = AppResources.FeatureGate.hZV3os9FEH(25812)
+        Me.GetSummaryGroup.Size = New System.Drawing.Size(543, 253)
+        Me.GetSummaryGroup.TabIndex = 230
+        Me.GetSummaryGroup.TabStop = False
+        Me.GetSummaryGroup.Text = AppResources.FeatureGate.hZV3os9FEH(25836)
         '
-        'MidBeamGrid
+        'GetMidBeamGrid
         '
         DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle9.BackColor = System.Drawing.SystemColors.Control
@@ -1158,15 +1196,15 @@ Partial Class 桥墩结构
         DataGridViewCellStyle9.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle9.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle9.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.MidBeamGrid.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle9
-        Me.MidBeamGrid.ColumnHeadersHeight = 48
-        Me.MidBeamGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.SectionYColumn, Me.SectionDxColumn, Me.SectionDzColumn, Me.SectionSlopeColumn, Me.FrontShapeColumn, Me.FrontWidthColumn, Me.LateralShapeColumn, Me.LateralWidthColumn, Me.MidBeamColumn})
-        Me.MidBeamGrid.Location = New System.Drawing.Point(8, 20)
-        Me.MidBeamGrid.Name = AppResources.FeatureGate.hZV3os9FEH(25864)
-        Me.MidBeamGrid.RowHeadersVisible = False
-        Me.MidBeamGrid.RowTemplate.Height = 23
-        Me.MidBeamGrid.Size = New System.Drawing.Size(512, 222)
-        Me.MidBeamGrid.TabIndex = 2
+        Me.GetMidBeamGrid.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle9
+        Me.GetMidBeamGrid.ColumnHeadersHeight = 48
+        Me.GetMidBeamGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.SectionYColumn, Me.SectionDxColumn, Me.SectionDzColumn, Me.SectionSlopeColumn, Me.FrontShapeColumn, Me.FrontWidthColumn, Me.LateralShapeColumn, Me.LateralWidthColumn, Me.MidBeamColumn})
+        Me.GetMidBeamGrid.Location = New System.Drawing.Point(8, 20)
+        Me.GetMidBeamGrid.Name = AppResources.FeatureGate.hZV3os9FEH(25864)
+        Me.GetMidBeamGrid.RowHeadersVisible = False
+        Me.GetMidBeamGrid.RowTemplate.Height = 23
+        Me.GetMidBeamGrid.Size = New System.Drawing.Size(512, 222)
+        Me.GetMidBeamGrid.TabIndex = 2
         '
         'SectionYColumn
         '
@@ -1392,7 +1430,7 @@ Partial Class 桥墩结构
         CType(Me.MaterialGrid, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ForceGroup.ResumeLayout(False)
         CType(Me.ForceGrid, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.PreviewBox, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GetPreviewBox, System.ComponentModel.ISupportInitialize).EndInit()
         Me.DimensionsTab.ResumeLayout(False)
         Me.LowerSplitter.Panel1.ResumeLayout(False)
         Me.LowerSplitter.Panel2.ResumeLayout(False)
@@ -1410,13 +1448,13 @@ Partial Class 桥墩结构
         Me.ButtonLayout2.PerformLayout()
         CType(Me.DiagramBox, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ReportTab.ResumeLayout(False)
-        Me.InputGroup.ResumeLayout(False)
-        CType(Me.MainGrid, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.OutputGroup.ResumeLayout(False)
-        CType(Me.ResultGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GetInputGroup.ResumeLayout(False)
+        CType(Me.GetMainGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GetOutputGroup.ResumeLayout(False)
+        CType(Me.GetResultGrid, System.ComponentModel.ISupportInitialize).EndInit()
         Me.DataTab.ResumeLayout(False)
-        Me.SummaryGroup.ResumeLayout(False)
-        CType(Me.MidBeamGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GetSummaryGroup.ResumeLayout(False)
+        CType(Me.GetMidBeamGrid, System.ComponentModel.ISupportInitialize).EndInit()
         Me.MainLayout.ResumeLayout(False)
         Me.MainLayout.PerformLayout()
         Me.BearingLayout.ResumeLayout(False)
@@ -1464,7 +1502,7 @@ Partial Class 桥墩结构
     Friend WithEvents MaterialColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents QuantityColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents TotalColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents PreviewBox As System.Windows.Forms.PictureBox
+    Friend WithEvents GetPreviewBox As System.Windows.Forms.PictureBox
     Friend WithEvents DimensionsTab As System.Windows.Forms.TabPage
     Friend WithEvents LowerSplitter As System.Windows.Forms.SplitContainer
     Friend WithEvents FootingLayout As System.Windows.Forms.TableLayoutPanel
@@ -1489,8 +1527,8 @@ Partial Class 桥墩结构
     Friend WithEvents ConfirmButton2 As System.Windows.Forms.Button
     Friend WithEvents DiagramBox As System.Windows.Forms.PictureBox
     Friend WithEvents ReportTab As System.Windows.Forms.TabPage
-    Friend WithEvents InputGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents MainGrid As System.Windows.Forms.DataGridView
+    Friend WithEvents GetInputGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents GetMainGrid As System.Windows.Forms.DataGridView
     Friend WithEvents IndexColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents LengthColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents AreaColumn As System.Windows.Forms.DataGridViewTextBoxColumn
@@ -1499,8 +1537,8 @@ Partial Class 桥墩结构
     Friend WithEvents CapacityColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents WeightColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DensityColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents OutputGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents ResultGrid As System.Windows.Forms.DataGridView
+    Friend WithEvents GetOutputGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents GetResultGrid As System.Windows.Forms.DataGridView
     Friend WithEvents RatioColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents OffsetColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents SlopeColumn As System.Windows.Forms.DataGridViewTextBoxColumn
@@ -1510,8 +1548,8 @@ Partial Class 桥墩结构
     Friend WithEvents TensionColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents SectionColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataTab As System.Windows.Forms.TabPage
-    Friend WithEvents SummaryGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents MidBeamGrid As System.Windows.Forms.DataGridView
+    Friend WithEvents GetSummaryGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents GetMidBeamGrid As System.Windows.Forms.DataGridView
     Friend WithEvents SectionYColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents SectionDxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents SectionDzColumn As System.Windows.Forms.DataGridViewTextBoxColumn

@@ -281,7 +281,7 @@ Public Class 支座垫石
         ' The first character is converted to Integer. If it is not a digit, the error is skipped,
         ' supportType stays 0, and the list for type 0 is loaded.
         supportType = Microsoft.VisualBasic.Left(Reference, 1)
-        dataList = mSupportHeightTable.Data.Item(supportType)
+        dataList = mSupportHeightTable.Data(supportType)
 
         mSupportName.Items.Clear()
         If Not dataList Is Nothing Then
@@ -302,7 +302,7 @@ Public Class 支座垫石
         Dim supportType As Integer
         Dim dataList As List(Of SpData)
         supportType = Microsoft.VisualBasic.Left(SupportTypeString, 1)
-        dataList = mSupportHeightTable.Data.Item(supportType)
+        dataList = mSupportHeightTable.Data(supportType)
 
         Dim V As Double = 0
         ' The loop keeps the last matching ID and returns 0 if none matches. HeightY is in mm and

@@ -122,7 +122,8 @@ Public Class ShowMsg
     ''' </summary>
     Public Sub AddMsg(Text As String())
         RichTextBoxA.Clear()
-        RichTextBoxA.Lines = Text
+        ' The same text as Lines = Text; Mono's Lines setter fails on the Nothing entries callers pass.
+        RichTextBoxA.Text = String.Join(Environment.NewLine, Text)
     End Sub
     Public Property TextHeight As Double
         Get

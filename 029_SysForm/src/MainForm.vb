@@ -187,7 +187,7 @@ Partial Public Class MainForm
         strPackageFile = SystemData.Main.DataPath(Http.HttpTool.keyname & ".zip") & ".res"
         ' If DataPath resolves to P, the archive is written to P & ".zip", and the same path is
         ' then posted and deleted.
-        strMsg = strFileName & ".zip"
+        strMsg = strFileName.TrimEnd("\"c) & ".zip"
 
         Http.DataDeCompress.PackageFolder(strFileName, strMsg, True)
         strFileName = Http.HttpTool.PostFile(strMsg, strPackageFile)
