@@ -31,4 +31,17 @@ Public Class HttpTests
         Assert.False(IO.File.Exists(IO.Path.Combine(Dir, "c.bin")))
     End Sub
 
+    ''' <summary>Packing keeps files that lie in a subfolder with a dash in its name (Http.DataDeCompress).</summary>
+    <Fact>
+    Public Sub PackageKeepsDashedSubfolders()
+        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "src", "P-1"))
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "src", "P-1", "a-b.txt"), "pier")
+
+        Assert.True(Http.DataDeCompress.PackageFolder(IO.Path.Combine(Dir, "src"), IO.Path.Combine(Dir, "p.zip"), True))
+        Http.DataDeCompress.UncompressFile(IO.Path.Combine(Dir, "out"), IO.Path.Combine(Dir, "p.zip"), True)
+
+        Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Dir, "out", "P-1", "a-b.txt")))
+    End Sub
+
 End Class

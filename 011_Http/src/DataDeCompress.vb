@@ -98,8 +98,8 @@ Public Class DataDeCompress
     End Function
 
     ''' <summary>
-    ''' Works on the source in place: the folder and any file with a dash in its name are
-    ''' renamed on disk to the _x002D_ form and are not renamed back. Returns False if the
+    ''' Works on the source in place: the folder and any file with a dash in its name (a subfolder
+    ''' keeps its name) are renamed on disk to the _x002D_ form and are not renamed back. Returns False if the
     ''' folder is missing or the package exists and overrideExisting is False.
     ''' </summary>
     Public Shared Function PackageFolder(ByVal folderName As String, ByVal compressedFileName As String, ByVal overrideExisting As Boolean) As Boolean
@@ -138,8 +138,8 @@ Public Class DataDeCompress
 
                 For Each filePath As String In Directory.EnumerateFiles(folderName, "*.*", SearchOption.AllDirectories)
 
-                    If filePath.Contains("-") Then
-                        newRelName = filePath.Replace("-", "_x002D_")
+                    If Path.GetFileName(filePath).Contains("-") Then
+                        newRelName = Path.Combine(Path.GetDirectoryName(filePath), Path.GetFileName(filePath).Replace("-", "_x002D_"))
                         File.Move(filePath, newRelName)
                     Else
                         newRelName = filePath
