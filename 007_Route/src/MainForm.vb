@@ -80,6 +80,7 @@ Public Class MainForm
     ''' Switching between highway and railway rebuilds the trees from the other data folder.
     ''' </summary>
     Private Sub RadioButtonH_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButtonH.CheckedChanged
+        ComboBoxItem.Text = "" : ComboBoxRoute.Text = ""
         DirTree = New SetDirTree(UserID, RailWay, PanelDir, ComboBoxItem, ComboBoxRoute)
         ShowRoute()
     End Sub
