@@ -365,6 +365,7 @@ Partial Class FormMain
         Me.PierTypeComboBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PierTypeComboBox.BackColor = System.Drawing.SystemColors.ButtonHighlight
         Me.PierTypeComboBox.FormattingEnabled = True
+        Me.PierTypeComboBox.Items.AddRange(New Object() {"桥台", "桥墩"})
         Me.PierTypeComboBox.Location = New System.Drawing.Point(282, 3)
         Me.PierTypeComboBox.Name = AppResources.FeatureGate.hZV3os9FEH(34148)
         Me.PierTypeComboBox.Size = New System.Drawing.Size(88, 20)

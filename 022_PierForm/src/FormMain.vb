@@ -103,7 +103,7 @@ Public Class FormMain
         ''初始化命令按钮
         HighwayRadio.Checked = True
         If Not PierDeault.RailWay Is Nothing Then
-            If PierDeault.RailWay = "公路" Then
+            If PierDeault.RailWay = CStr(False) Then
                 HighwayRadio.Checked = True
             Else
                 RailWayRadio.Checked = True

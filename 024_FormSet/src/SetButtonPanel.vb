@@ -153,7 +153,7 @@ Public Class SetButtonPanel
         ' Image.FromFile throws if the file is missing from the application's startup folder.
         ' Because this runs first, such a failure stops SetControl before any button or table is
         ' created.
-        PictureBox.Image = System.Drawing.Image.FromFile(Application.StartupPath + "\demo.bmp")
+        PictureBox.Image = System.Drawing.Image.FromFile(System.IO.Path.Combine(Application.StartupPath, "demo.bmp"))
         PictureBox.SizeMode = PictureBoxSizeMode.StretchImage
         PictureBox.BorderStyle = BorderStyle.FixedSingle
 
