@@ -15,6 +15,7 @@ Public Class MainForm
     Private DirTree As SetDirTree
     Private DataTree As Tree1
     Private DrawingTree As SetDrawing
+    Private DrawTree As Tree2
     Private PropertySet As SetProperty
 
     ''' <summary>
@@ -72,6 +73,12 @@ Public Class MainForm
         PropertySet = New SetProperty(Me)
         DataTree = New Tree1(TreeData, Nothing, Panel1, Panel2)
         DrawingTree = New SetDrawing(UserID, TabPage4)
+        ' The drawing dialogs hang under the output tree's nodes; Tree2 opens the clicked one.
+        DrawingTree.MyTree.Nodes("断面").Nodes.Add("导入线路", "导入线路")
+        For Each Text As String In New String() {"绘桥型图", "绘支座平面", "绘桩位平面", "绘墩台构造图"}
+            DrawingTree.MyTree.Nodes("总图").Nodes.Add(Text, Text)
+        Next
+        DrawTree = New Tree2(DrawingTree.MyTree, Nothing, Panel1, Panel2)
         RadioButtonH.Checked = True
         ShowMsg.ShowGeneralMsg(Panel1)
     End Sub
@@ -95,6 +102,7 @@ Public Class MainForm
     Private Sub ShowRoute()
         If PropertySet Is Nothing Then Exit Sub
         DataTree.DataMain = New DataIO.RouteMain(UserID, ItemDir, RouteID, RailWay)
+        DrawTree.DataMain = DataTree.DataMain
         DrawingTree.ItemDir = ItemDir
         DrawingTree.RouteID = RouteID
         PropertySet.InputRouteInfo()
@@ -136,10 +144,10 @@ Public Class MainForm
     Private Sub InitializeComponent()
         SplitContainerA = New SplitContainer With {.Dock = DockStyle.Fill, .Orientation = Orientation.Horizontal, .SplitterDistance = 420}
         Dim Top As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 60}
-        RadioButtonH = New RadioButton With {.Text = "公路", .AutoSize = True}
-        RadioButtonR = New RadioButton With {.Text = "铁路", .AutoSize = True}
-        ComboBoxItem = New ComboBox With {.Width = 120}
-        ComboBoxRoute = New ComboBox With {.Width = 120}
+        RadioButtonH = New RadioButton With {.Name = "RadioButtonH", .Text = "公路", .AutoSize = True}
+        RadioButtonR = New RadioButton With {.Name = "RadioButtonR", .Text = "铁路", .AutoSize = True}
+        ComboBoxItem = New ComboBox With {.Name = "ComboBoxItem", .Width = 120}
+        ComboBoxRoute = New ComboBox With {.Name = "ComboBoxRoute", .Width = 120}
         Top.Controls.AddRange(New Control() {RadioButtonH, RadioButtonR, ComboBoxItem, ComboBoxRoute})
         TabControl1 = New TabControl With {.Dock = DockStyle.Fill}
         TabPage1 = New TabPage("工程")
@@ -158,14 +166,15 @@ Public Class MainForm
         ItemType = New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
         Dim Names() As String = {"图号", "路线名称", "中文名称", "路线类别", "工程名称", "项目", "设计单位", "部门", "计算", "复核", "工程类别"}
         Dim Boxes() As Control = {ItemDrawingNo, ItemName, DwgName, comboBoxItemType, EngName, Item, Company, Department, CalPerson, CheckPerson, ItemType}
+        Dim BoxNames() As String = {"ItemDrawingNo", "ItemName", "DwgName", "comboBoxItemType", "EngName", "Item", "Company", "Department", "CalPerson", "CheckPerson", "ItemType"}
         For i As Integer = 0 To UBound(Boxes)
             Table.Controls.Add(New Label With {.Text = Names(i), .AutoSize = True}, 0, i)
-            Boxes(i).Dock = DockStyle.Fill
+            Boxes(i).Dock = DockStyle.Fill : Boxes(i).Name = BoxNames(i)
             Table.Controls.Add(Boxes(i), 1, i)
         Next
         TabPage2.Controls.Add(Table)
 
-        TreeData = New TreeView With {.Dock = DockStyle.Fill}
+        TreeData = New TreeView With {.Name = "TreeData", .Dock = DockStyle.Fill}
         For Each Text As String In New String() {"Ⅰ.道岔建筑中心及数据", "Ⅱ.区间建筑中心及数据", "Ⅲ.车站及大里程单元中心", "Ⅳ.桥梁及隧道中心", "Ⅴ.基建工程"}
             TreeData.Nodes.Add(Text, Text)
         Next

@@ -105,9 +105,8 @@ Public Class SetProperty
     End Sub
 
     Friend Sub InputItemInfo()
-        ' Unlike the route methods, this runs only when FormSet.HideClose is True; otherwise
-        ' the project boxes are left as they are.
-        If FormSet.HideClose = True Then
+        ' Like the route methods, this is skipped when FormSet.HideClose is True.
+        If FormSet.HideClose = False Then
             Form.EngName.Text = ""
             Form.Item.Text = ""
             Form.Department.Text = ""
@@ -138,8 +137,8 @@ Public Class SetProperty
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub WriteItemInfo()
-        ' Same condition as InputItemInfo: saving happens only when FormSet.HideClose is True.
-        If FormSet.HideClose = True Then
+        ' Same condition as InputItemInfo.
+        If FormSet.HideClose = False Then
             Dim DI As New DataIO.DataItem(Form.UserID, Form.ItemDir, Form.RailWay)
             ' Read-modify-write: only non-empty boxes overwrite fields, so a blank CalPerson
             ' box keeps the stored person while a filled Company box replaces the stored

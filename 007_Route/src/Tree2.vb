@@ -42,6 +42,16 @@ Partial Public Class Tree2
             If KNode Is Nothing Then Exit Sub
             ' The branch is picked from e.Node's caption, not from KNode's.
             Select Case e.Node.Text
+                Case "导入线路"
+                    Dim F As New 导入线路(DataMain, 1, New FormSet.ShowMsg(MsgPanel, False, 11)) : F.Show()
+                Case "绘桥型图"
+                    Dim F As New 绘桥型图(DataMain, RightPanel) : F.Show()
+                Case "绘支座平面"
+                    Dim F As New 绘支座平面(DataMain, RightPanel) : F.Show()
+                Case "绘桩位平面"
+                    Dim F As New 绘桩位平面(DataMain, RightPanel) : F.Show()
+                Case "绘墩台构造图"
+                    Dim F As New 绘墩台构造图(DataMain, RightPanel) : F.Show()
             End Select
         End If
     End Sub

@@ -12,6 +12,12 @@ Public Class 绘桥型图
     Private Datas As SystemData.Datas
     Private MyMsg As SystemData.Message
 
+    Public Sub New(ByVal Route As DataIO.RouteMain, ByVal DrawingPanel As Panel)
+        InitializeComponent()
+        Me.Route = Route : Me.DrawingPanel = DrawingPanel
+        Datas = New SystemData.Datas(Route.UserID) : Datas.GetData()
+    End Sub
+
     Public Property Msg() As SystemData.Message
         Get
             Return MyMsg
@@ -48,7 +54,7 @@ Public Class 绘桥型图
     ''' The items must be added before SelectedIndex is set, or index 0 would be out of range; the
     ''' defaults chosen here are then replaced by the stored values in ShowData.
     ''' </summary>
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Temp As Object = Nothing
         ComboBoxP.Items.Clear()
 

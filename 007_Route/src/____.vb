@@ -18,12 +18,17 @@ Public Partial Class 导入线路
     ''' </summary>
     Private meeteworld As FormSet.ShowMsg
 
+    Public Sub New(ByVal RMain As RouteMain, ByVal TextType As Integer, ByVal Msg As FormSet.ShowMsg)
+        InitializeComponent()
+        Me.RMain = RMain : Me.TextType = TextType : meeteworld = Msg
+    End Sub
+
     ''' <summary>
     ''' The plane columns are Percent-sized, so the widths act as shares: for TextType 1, 100/0
     ''' hides RadioButtonB1 and leaves only RadioButtonA1; otherwise both buttons split the row
     ''' 50/50.
     ''' </summary>
-    Private Sub 导入线路_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub 导入线路_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         If TextType = 1 Then
             GroupBoxPlane.Text = ""
             RadioButtonA1.Text = ""

@@ -62,8 +62,8 @@ Public Class Main
                 MsgBox("用户绑定的工作路径已经不存在", MsgBoxStyle.OkOnly, "注意")
                 fm.ShowDialog()
             Else
-                UserPath = fm.WorkDir & "\" & Http.HttpTool.keyname
-                Http.InitUserPath.UserPath = fm.WorkDir & "\" & Http.HttpTool.keyname
+                UserPath = fm.WorkDir & "\BringHtml" & Http.HttpTool.keyname
+                Http.InitUserPath.UserPath = fm.WorkDir & "\BringHtml" & Http.HttpTool.keyname
                 Http.InitUserPath.InitPath()
 
             End If

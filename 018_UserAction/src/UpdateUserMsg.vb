@@ -89,7 +89,7 @@ Public Class UpdateUserMsg
             MsgBox("毕业院校不能为空", MsgBoxStyle.OkOnly, "提示")
             Exit Sub
         End If
-        If TestRegExp("^[^@\s]+@[^@\s]+\.[^@\s]+$", TextBox1.Text) = False Or Len(TextBox1.Text) > 52 Then
+        If TestRegExp("^[^@\s]+@[^@\s]+\.[^@\s]+$", TextBox4.Text) = False Or Len(TextBox4.Text) > 52 Then
             MsgBox("email地址格式不正确", MsgBoxStyle.OkOnly, "提示")
             Exit Sub
         End If
@@ -107,7 +107,7 @@ Public Class UpdateUserMsg
             MsgBox("工作单位不能为空", MsgBoxStyle.OkOnly, "提示")
             Exit Sub
         End If
-        If Label9.Text.StartsWith("验证通过") Then
+        If Label9.Text.StartsWith("验证码有效") Then
             Dim userpwd As String   '密码
             Dim sexText As String   '性别男女
 

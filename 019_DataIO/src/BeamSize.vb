@@ -766,15 +766,16 @@ Public Class BeamSize
     Public Function GetSupportCenterX() As Double()
         ' Returns SpanNum+1 values: LeftSupportToSide, the inner span ends, then SumL minus
         ' RightSupportToSide. For {30, 40} with both distances 0.6, this gives {0.6, 30, 69.4}.
-        ReDim GetSupportCenterX(SpanNum)
+        Dim S(SpanNum) As Double
 
-        GetSupportCenterX(0) = LeftSupportToSide
+        S(0) = LeftSupportToSide
         Dim X As Double = 0
         For n = 0 To SpanNum - 2
             X = X + SpansL(n)
-            GetSupportCenterX(n + 1) = X
+            S(n + 1) = X
         Next
-        GetSupportCenterX(SpanNum) = SumL - RightSupportToSide
+        S(SpanNum) = SumL - RightSupportToSide
+        Return S
     End Function
     '提供DataA中A3的三个顶墩数,例如世宁线的第一棵桩为P1,则本功能提供"P"和1,"P",2,"P",3字串
     Public Function GetPierString(ByVal StartPierIndex As String) As String()

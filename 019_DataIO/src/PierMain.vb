@@ -26,12 +26,11 @@ Public Class PierMain
     End Sub
 
     ''' <summary>
-    ''' The index file's path is the bare data path; the outline files add their own suffixes to
-    ''' the same path.
+    ''' The index file lies inside the ID's data folder (the bare data path is that folder), beside PierPlane.ads.
     ''' </summary>
     Public ReadOnly Property FileIndex() As String
         Get
-            Return GetDataPath(UserID, FileDir, FileID, RailWay) + ""
+            Return GetDataPath(UserID, FileDir, FileID, RailWay) + "\Index.dat"
         End Get
     End Property
 

@@ -1,0 +1,132 @@
+''' <summary>下部 (022_PierForm): the pier module saves what the user typed, for DataIO to read back.</summary>
+Public Class PierTests
+
+    ''' <summary>A user folder with the pier P1\ID1, and the pier record of it.</summary>
+    Shared Function NewPier(ByRef UP As String) As DataIO.PierMain
+        UP = SysFormTests.NewUserPath()
+        IO.Directory.CreateDirectory(UP & "_Pier\P1\ID1")
+        Return New DataIO.PierMain(UP, "P1", "ID1", False)
+    End Function
+
+    ''' <summary>The module opened as Main's 下部 menu does.</summary>
+    Shared Function OpenModule(UP As String, Host As Form) As PierForm.FormMain
+        Return New PierForm.FormMain(UP, SysFormTests.Pane(Host), SysFormTests.Pane(Host))
+    End Function
+
+    Shared Function All(Of T As Control)(Parent As Control) As List(Of T)
+        Dim Found As New List(Of T)(Parent.Controls.OfType(Of T)())
+        For Each C As Control In Parent.Controls
+            Found.AddRange(All(Of T)(C))
+        Next
+        Return Found
+    End Function
+
+    ''' <summary>J37: picking 桥墩 in the type combo is saved in the pier record.</summary>
+    <Fact>
+    Public Sub TypeComboSavesSupportType()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Using Host As New Form
+            Dim PierModule = OpenModule(UP, Host)
+            SysFormTests.Find(Of ComboBox)(PierModule, "S34148").SelectedIndex = DataIO.PierSupportIndex.桥墩
+        End Using
+        Pier.Input()
+        Assert.Equal(DataIO.PierSupportIndex.桥墩, Pier.PierSupportType)
+    End Sub
+
+    ''' <summary>J39: the cap-beam page (tab-1 node 盖梁结构) saves its sections through DataBeam.</summary>
+    <Fact>
+    Public Sub CapBeamPageSavesSection()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Using Host As New Form
+            Dim Page As New PierForm.盖梁结构(Pier, SysFormTests.Pane(Host))
+            All(Of DataGridView)(Page)(0).Rows.Add(1, 0, 0, 2.2, 1.6, 0, 0, 0)
+            All(Of Button)(Page).First(Function(B) B.Text = "保存").PerformClick()
+        End Using
+        Dim Back As New DataIO.DataBeam(Pier)
+        Back.Input()
+        Assert.Equal(2.2, Back.InputSec(0).Width0, 9)
+    End Sub
+
+    ''' <summary>J40: the pier body page saves the front profile, mirrored to the right side.</summary>
+    <Fact>
+    Public Sub PierBodyPageSavesMirroredFront()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Using Host As New Form
+            Dim Page As New PierForm.桥墩结构(Pier, SysFormTests.Pane(Host))
+            Dim Front = SysFormTests.Find(Of DataGridView)(Page, "S22038")
+            Front.Rows.Add(1, -1, 0, 0)
+            Front.Rows.Add(2, -1.5, -10, 0)
+            SysFormTests.Find(Of CheckBox)(Page, "S21850").Checked = True
+            SysFormTests.Find(Of Button)(Page, "S26538").PerformClick()
+        End Using
+        Dim Back As New DataIO.PierFront(Pier)
+        Back.GetGeometry()
+        Assert.Equal(1.5, Back.RightData.Corner(1).Pt(0), 9)
+    End Sub
+
+    ''' <summary>J41: tab 3's 【配置】 button builds the pier solid in AutoCAD (the stand-in).</summary>
+    <Fact>
+    Public Sub SolidButtonBuildsPierSolid()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Pier.PierSupportType = DataIO.PierSupportIndex.桥墩
+        Pier.Write()
+        For Each Side As DataIO.PierFront In {New DataIO.PierFront(Pier), New DataIO.PierLateral(Pier)}
+            Side.LeftData = New Shape.Curve
+            Side.LeftData.Corner.Add(New Shape.CornerPt With {.Pt = {-1.0, 0.0, 0.0}})
+            Side.LeftData.Corner.Add(New Shape.CornerPt With {.Pt = {-1.5, -10.0, 0.0}})
+            Side.RightData = Side.LeftData.Mirror(Entity.Line.GetVLine(0), False)
+            Side.WriteGeometry()
+        Next
+        Dim App As AcadApplication = CreateObject("AutoCAD.Application")
+        App.Documents.Add()
+        Using Host As New Form
+            Dim PierModule = OpenModule(UP, Host)
+            Dim Tabs = All(Of TabControl)(PierModule)(0)
+            Tabs.Focus()
+            Tabs.SelectedIndex = 1
+            ' The closing MsgBox "三维立体模型已生成！" is answered as a user would.
+            Using Answer As New Timer With {.Interval = 200, .Enabled = True}
+                AddHandler Answer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Modal).ToList().ForEach(Sub(F) F.Close())
+                SysFormTests.Find(Of Button)(Host, "Read3d").PerformClick()
+            End Using
+        End Using
+        Dim Picked = App.ActiveDocument.SelectionSets.Add("PierSolid")
+        Picked.SelectOnScreen()
+        Assert.NotEmpty(Picked.OfType(Of Common.Acad3DSolid)())
+    End Sub
+
+    ''' <summary>J42: the footing rebar page (tab-4 node 承台钢筋) saves its bars through DataBase.</summary>
+    <Fact>
+    Public Sub FootingRebarPageSavesBars()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Using Host As New Form
+            Dim Page As New PierForm.承台钢筋(Pier, SysFormTests.Pane(Host))
+            SysFormTests.Find(Of TextBox)(Page, "TextBoxHL").Text = "12.5"
+            SysFormTests.Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Dim Back As New DataIO.DataBase(Pier)
+        Back.InputBar()
+        Assert.Equal("12.5", CStr(Back.Bar(10, 5)))
+    End Sub
+
+    ''' <summary>J44: the pile page (tab-5 node 桩基输入) saves the pile through DataPile.</summary>
+    <Fact>
+    Public Sub PilePageSavesDiameter()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Using Host As New Form
+            Dim Page As New PierForm.桩基输入(Pier, SysFormTests.Pane(Host))
+            SysFormTests.Find(Of TextBox)(Page, "T_Diameter").Text = "1.5"
+            SysFormTests.Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Dim Back As New DataIO.DataPile(Pier)
+        Back.Input()
+        Assert.Equal(1.5, CDbl(Back.Diameter), 9)
+    End Sub
+
+End Class

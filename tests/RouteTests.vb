@@ -1,0 +1,66 @@
+''' <summary>总体 (007_Route): Route.MainForm as the main window opens it, on a project P1 with route R1.</summary>
+Public Class RouteTests
+
+    Shared Function NewUserPath() As String
+        Dim UP As String = IO.Path.Combine(IO.Path.GetTempPath(), "brmroute" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(UP & "\线路\P1\R1")
+        Return UP
+    End Function
+
+    ''' <summary>Shows the host, opens the module in its left pane and picks route R1 of the first project.</summary>
+    Shared Function Open(Host As Form, UP As String) As Route.MainForm
+        Dim S As New SplitContainer With {.Dock = DockStyle.Fill, .Parent = Host}
+        Host.Show()
+        Dim M As New Route.MainForm(UP, S.Panel1, S.Panel2)
+        SysFormTests.Find(Of ComboBox)(M, "ComboBoxRoute").Text = "R1"
+        Return M
+    End Function
+
+    Shared Sub Raise(C As Control, Name As String, e As EventArgs)
+        C.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {e})
+    End Sub
+
+    ''' <summary>Clicks the node of the 出图 tree that carries Text, and returns the dialog it opens.</summary>
+    Shared Function OpenDrawingNode(M As Route.MainForm, Text As String) As Form
+        Dim Tree As TreeView = SysFormTests.Find(Of Panel)(M, "Panel_Tree").Controls(0)
+        Dim Node As TreeNode = Tree.Nodes.Find(Text, True)(0)
+        Node.EnsureVisible()
+        Raise(Tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, Node.Bounds.X + 2, Node.Bounds.Y + 2))
+        Return Application.OpenForms(Text)
+    End Function
+
+    ''' <summary>J48: leaving a filled route box and a filled project box saves RouteMain and DataItem.</summary>
+    <Fact>
+    Public Sub PropertiesSaveRouteAndProject()
+        Dim UP As String = NewUserPath()
+        Using Host As New Form
+            Dim M = Open(Host, UP)
+            For Each Box In {"ItemDrawingNo", "Company"}
+                Dim T = SysFormTests.Find(Of TextBox)(M, Box)
+                T.Text = "X" & Box
+                Raise(T, "OnLeave", EventArgs.Empty)
+            Next
+        End Using
+        Dim RM As New DataIO.RouteMain(UP, "P1", "R1", False)
+        RM.Input()
+        Dim DI As New DataIO.DataItem(UP, "P1", False)
+        DI.Input()
+        Assert.Equal("XItemDrawingNo", RM.Prefix)
+        Assert.Equal("XCompany", DI.Company)
+    End Sub
+
+    ''' <summary>J50: 绘桥型图's 保存 writes the drawing settings through General.SetDwg.</summary>
+    <Fact>
+    Public Sub BridgeDrawingSavesSettings()
+        Dim UP As String = NewUserPath()
+        Using Host As New Form
+            Dim Dialog = OpenDrawingNode(Open(Host, UP), "绘桥型图")
+            SysFormTests.Find(Of TextBox)(Dialog, "TextBoxScale").Text = "250"
+            SysFormTests.Find(Of Button)(Dialog, "ButtonSave").PerformClick()
+            Dialog.Dispose()
+        End Using
+        Dim Back As New General.SetDwg(New DataIO.RouteMain(UP, "P1", "R1", False))
+        Back.Input()
+        Assert.Equal(250.0, CDbl(Back.ScaleK), 9)
+    End Sub
+End Class
