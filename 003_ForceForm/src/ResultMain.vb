@@ -1,5 +1,3 @@
-Imports FormSet
-
 ''' <summary>
 ''' The result page (tab 5) of the beam module: keeps its info panel and list, the button, drawing
 ''' and message panels, and the beam chosen last.
@@ -7,12 +5,12 @@ Imports FormSet
 Public Class ResultMain
     Dim _InfoPanel As Panel
     Dim _InfoCombo As ComboBox
-    Dim _BtnPanel As SetButtonPanel
+    Dim _BtnPanel As FormSet.SetButtonPanel
     Dim _DrawPanel As Panel
     Dim _MsgPanel As Panel
     Dim _MsgPanel2 As Panel
 
-    Public Sub New(ByVal InfoPanel As Panel, ByVal InfoCombo As ComboBox, ByVal BtnPanel As SetButtonPanel,
+    Public Sub New(ByVal InfoPanel As Panel, ByVal InfoCombo As ComboBox, ByVal BtnPanel As FormSet.SetButtonPanel,
                    ByVal DrawPanel As Panel, ByVal MsgPanel As Panel, ByVal MsgPanel2 As Panel)
         _InfoPanel = InfoPanel
         _InfoCombo = InfoCombo

@@ -1,4 +1,3 @@
-Imports FormSet.FormMethod
 ''' <summary>
 ''' The 总体 module, embedded in the main window's left pane like SysForm.MainForm. The 工程 tab holds
 ''' the project and route trees (SetDirTree), whose clicks fill the two combo boxes; the 属性 tab
@@ -30,8 +29,8 @@ Public Class MainForm
         Me.TopLevel = False
         Me.TopMost = False
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
-        ClearPanel(Panel3)
-        ClearPanel(Panel2)
+        FormSet.FormMethod.ClearPanel(Panel3)
+        FormSet.FormMethod.ClearPanel(Panel2)
         Panel3.Controls.Add(Me)
         Me.Dock = DockStyle.Fill
         Me.Show()
