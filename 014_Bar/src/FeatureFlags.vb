@@ -2,7 +2,8 @@ Namespace Global.FeatureFlags
     ''' <summary>
     ''' The part's hidden-string table, whose data is gone. Every accessor shares one string key
     ''' space and one flag key space: a string comes back as a placeholder made from its key alone,
-    ''' and a flag is False for every key. Nothing is decoded.
+    ''' and a flag is False for every key, the side on which each caller does its work. Nothing is
+    ''' decoded.
     ''' </summary>
     Friend Class FeatureFlags
         Friend Shared Function GetString(ByVal k As Integer) As String

@@ -1,8 +1,10 @@
 ''' <summary>
 ''' Hidden-string lookup of this part (GUIDE 1): the table is gone, so a string key gives a
-''' placeholder made from the key alone and a flag key gives False.
+''' placeholder made from the key alone. A flag answers the side on which its caller does its work:
+''' True for the keys in TrueFlags, False for every other key.
 ''' </summary>
 Friend Class InstanceReference
+    Friend Shared ReadOnly TrueFlags As Integer() = {272}
     Friend Shared ReadOnly Instance As New InstanceReference
 
     Friend Function GetString(ByVal Key As Integer) As String
@@ -10,7 +12,7 @@ Friend Class InstanceReference
     End Function
 
     Friend Function Check(ByVal Key As Integer) As Boolean
-        Return False
+        Return Array.IndexOf(TrueFlags, Key) >= 0
     End Function
 End Class
 

@@ -1,0 +1,20 @@
+''' <summary>J28: 上部, page 3, 力筋定位图 (箱梁定位): the beam's siting as the user saves and reopens it.</summary>
+Public Class BeamSiteTests
+
+    ''' <summary>保存 writes the siting file (DataIO.BeamSite); reopening the page reads the start pier and road side back.</summary>
+    <Fact>
+    Public Sub SiteSavedAndReadBackOnReopening()
+        Using Host As New Form
+            BeamTests.OpenModule(Host, BeamTests.NewUserPath())
+            BeamTests.ShowTab(Host, "TabPage3")
+            SysFormTests.Find(Of Button)(Host, "力筋定位图").PerformClick()
+            SysFormTests.Find(Of ComboBox)(Host, "ComboBoxBeam").SelectedIndex = 1
+            SysFormTests.Find(Of TextBox)(Host, "TStartPierID").Text = "P3"
+            SysFormTests.Find(Of Button)(Host, "ButtonSV").PerformClick()
+            SysFormTests.Find(Of Button)(Host, "ButtonClose").PerformClick()
+            SysFormTests.Find(Of Button)(Host, "力筋定位图").PerformClick()
+            Assert.Equal({"P3", "线路右侧"}, {SysFormTests.Find(Of TextBox)(Host, "TStartPierID").Text, SysFormTests.Find(Of ComboBox)(Host, "ComboBoxBeam").Text})
+        End Using
+    End Sub
+
+End Class
