@@ -1,9 +1,11 @@
 ''' <summary>
 ''' Hidden-string lookups of this part (GUIDE 1, hidden-lookups.md rows 005): LayoutStr, HstApp, c1
 ''' and QVwt3hMXN4 are one table under four names, and HstApp.Contains and GetVersion are its flags.
-''' The table is gone: a string is a placeholder made from its key alone and every flag reads False.
+''' The table is gone: a string is a placeholder made from its key alone, and a flag answers the
+''' side on which its call site does its work: True for the keys in TrueKeys, False for the others.
 ''' </summary>
 Friend Module StringLookup
+    Private ReadOnly TrueKeys As Integer() = {36, 44, 112, 116}
     Friend ReadOnly HstApp As New HstTable
 
     Friend Function LayoutStr(ByVal Key As Integer) As String
@@ -19,7 +21,7 @@ Friend Module StringLookup
     End Function
 
     Friend Function GetVersion(ByVal Key As Integer) As Boolean
-        Return False
+        Return Array.IndexOf(TrueKeys, Key) >= 0
     End Function
 End Module
 
@@ -31,6 +33,6 @@ Friend NotInheritable Class HstTable
     End Property
 
     Friend Function Contains(ByVal Key As Integer) As Boolean
-        Return False
+        Return GetVersion(Key)
     End Function
 End Class

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The g lookup of Blocks, keyed by a quoted number. Its data is gone: each entry reads as a
-''' placeholder made from its key alone where a string is wanted, and as False where a flag is
-''' tested. Nothing is decoded.
+''' placeholder made from its key alone where a string is wanted, and as the part's flag of that
+''' key where a flag is tested. Nothing is decoded.
 ''' </summary>
 Friend Module GLookup
 
@@ -23,10 +23,10 @@ Friend Class HiddenEntry
     End Operator
 
     Public Shared Operator IsTrue(ByVal e As HiddenEntry) As Boolean
-        Return False
+        Return Resources.StringTable.GetFlag(CInt(e._key))
     End Operator
 
     Public Shared Operator IsFalse(ByVal e As HiddenEntry) As Boolean
-        Return True
+        Return Not Resources.StringTable.GetFlag(CInt(e._key))
     End Operator
 End Class

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The part's hidden string and flag table, whose data is gone. A string is a placeholder made
-''' from its key alone; every flag reads False.
+''' from its key alone; every flag reads False, the side on which each of its call sites works.
 ''' </summary>
 Friend Class StringTable
     Friend Shared Function GetString(ByVal k As Integer) As String

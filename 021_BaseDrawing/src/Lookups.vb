@@ -1,9 +1,12 @@
 ''' <summary>
-''' Hidden flag lookup of this part (GUIDE 1, hidden-lookups.md row 021): the table is gone, so
-''' every key reads False.
+''' Hidden flag lookup of this part (GUIDE 1, hidden-lookups.md row 021): the table is gone; a key
+''' answers the side on which its call site does its work, True for the keys in TrueKeys and
+''' False for the others.
 ''' </summary>
 Friend Module FlagLookup
+    Private ReadOnly TrueKeys As Integer() = {48, 52, 56, 60}
+
     Friend Function TestAreaByCode(ByVal Key As Integer) As Boolean
-        Return False
+        Return Array.IndexOf(TrueKeys, Key) >= 0
     End Function
 End Module

@@ -1,9 +1,11 @@
 ''' <summary>
 ''' Hidden-string lookups of this part (GUIDE 1, hidden-lookups.md row 022). The table is gone: a
-''' string is a placeholder made from its key alone and every flag reads False.
+''' string is a placeholder made from its key alone, and a flag answers the side on which its call
+''' site does its work: True for the keys in TrueKeys, False for the others.
 ''' </summary>
 Friend Class AppResources
     Friend NotInheritable Class FeatureGate
+        Private Shared ReadOnly TrueKeys As Integer() = {104, 108, 112, 204, 208, 212}
         Friend Shared Function hZV3os9FEH(ByVal Key As Integer) As String
             Return "S" & Key
         End Function
@@ -14,10 +16,10 @@ Friend Class AppResources
             Return "S" & Key
         End Function
         Friend Shared Function EncryInt(ByVal Key As Integer) As Boolean
-            Return False
+            Return Array.IndexOf(TrueKeys, Key) >= 0
         End Function
         Friend Shared Function ChooseForms(ByVal Key As Integer) As Boolean
-            Return False
+            Return EncryInt(Key)
         End Function
     End Class
 End Class

@@ -1,10 +1,13 @@
 Namespace ResourceStrings
     ''' <summary>
     ''' Hidden-string table of this part (GUIDE 1): its data is gone, so a string key gives a
-    ''' placeholder made from the key alone and every flag key gives False. GetString and
+    ''' placeholder made from the key alone, and a flag key answers the side on which its call site
+    ''' does its work: True for the keys in TrueKeys, False for the others. GetString and
     ''' IuJDkKVwYA share one key space.
     ''' </summary>
     Friend Class ResourceLookup
+        Private Shared ReadOnly TrueKeys As Integer() = {128, 448, 452, 456}
+
         Friend Shared Function GetString(ByVal Key As Integer) As String
             Return "S" & Key
         End Function
@@ -14,7 +17,7 @@ Namespace ResourceStrings
         End Function
 
         Friend Shared Function i85DKlC6fl(ByVal Key As Integer) As Boolean
-            Return False
+            Return Array.IndexOf(TrueKeys, Key) >= 0
         End Function
     End Class
 End Namespace
