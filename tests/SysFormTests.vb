@@ -129,7 +129,7 @@ Public Class SysFormTests
 
 End Class
 
-''' <summary>J20: 设计资料's feedback button packs the user's system folder and posts it to the server (stand-in).</summary>
+''' <summary>J20: 设计资料's feedback button packs the user's system folder, posts it to the server (stand-in) and confirms.</summary>
 <Collection("Server")>
 Public Class SysFormFeedbackTests
     Implements IClassFixture(Of ServerFixture)
@@ -145,12 +145,23 @@ Public Class SysFormFeedbackTests
     Public Sub FeedbackButtonPostsSystemFolder()
         Dim UP As String = SysFormTests.NewUserPath()
         IO.File.WriteAllText(IO.Path.Combine(UP, "System", "Params", "CADStyle.txt"), "x")
-        Using Host As New Form
-            Dim SysModule As New SysForm.MainForm(UP, SysFormTests.Pane(Host), SysFormTests.Pane(Host))
-            SysFormTests.Find(Of Button)(SysModule, "Button1").PerformClick()
+        ' The confirmation "信息已发送给服务器…" is answered as a user would, and its caption kept.
+        Dim Confirmed As String = Nothing
+        Using Answer As New Timer With {.Interval = 200, .Enabled = True}
+            AddHandler Answer.Tick, Sub()
+                                        For Each F In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                            Confirmed = F.Text
+                                            F.Close()
+                                        Next
+                                    End Sub
+            Using Host As New Form
+                Dim SysModule As New SysForm.MainForm(UP, SysFormTests.Pane(Host), SysFormTests.Pane(Host))
+                SysFormTests.Find(Of Button)(SysModule, "Button1").PerformClick()
+            End Using
         End Using
         Dim Sent As String = IO.Directory.GetFiles(Server.Root, "*.res", IO.SearchOption.AllDirectories).Single()
         Assert.Contains("CADStyle.txt", Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(Sent)))
+        Assert.Equal("发送信息", Confirmed)
     End Sub
 
 End Class

@@ -73,7 +73,7 @@ Public Class 用户登录
             a = loginMsg.Split("|")(1)
             b = loginMsg.Split("|")(2)
             c = loginMsg.Split("|")(4)
-            Dim ver As New UserAction.Version(a, b, c)
+            Dim ver As New UserAction.Version(a, b, c, loginMsg.Split("|")(3))
             ver.ShowDialog()
         ElseIf loginMsg = "" Then
             Application.Exit()

@@ -42,7 +42,7 @@ Partial Class Version
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(75, 23)
         Me.Button2.TabIndex = 16
-        Me.Button2.Text = "立即更新"
+        Me.Button2.Text = "稍后更新"
         Me.Button2.UseVisualStyleBackColor = True
         '
         'Button1
@@ -52,7 +52,7 @@ Partial Class Version
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(75, 23)
         Me.Button1.TabIndex = 15
-        Me.Button1.Text = "稍后更新"
+        Me.Button1.Text = "立即更新"
         Me.Button1.UseVisualStyleBackColor = True
         '
         'Label5

@@ -10,14 +10,16 @@ Public Class Version
     Private bool As Boolean = False '判断文件是否下载完毕
 
     ''' <summary>
-    ''' 用户登录.CheckVersion passes fields 1, 2 and 4 of the version reply. The installer is saved
-    ''' under its own name in the temp folder, where Button1 downloads it and msiexec runs it.
+    ''' 用户登录.CheckVersion passes fields 1, 2 and 4 of the version reply, then field 3, the forced flag
+    ''' ("true"/"false"). The installer is saved under its own name in the temp folder, where Button1
+    ''' downloads it and msiexec runs it.
     ''' </summary>
-    Public Sub New(ByVal downLoadUrl As String, ByVal newVersion As String, ByVal fileSize As String)
+    Public Sub New(ByVal downLoadUrl As String, ByVal newVersion As String, ByVal fileSize As String, ByVal forcibly As String)
         InitializeComponent()
         Me.downLoadUrl = downLoadUrl
         Me.newVersion = newVersion
         Me.fileSize = fileSize
+        Me.forcibly = forcibly
         Me.downSavePath = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetFileName(downLoadUrl))
     End Sub
 

@@ -113,12 +113,25 @@ Module Program
         Return d
     End Function
 
-    ' 检查版本 never offers an update; 获取登录线路 gives this server as the main server; 登陆 gives ServerID 1 and a key.
+    ' 检查版本 offers the update of Offer; 获取登录线路 gives this server as the main server; 登陆 gives ServerID 1 and a key.
     Function SignIn(f As Dictionary(Of String, String)) As String
-        If G(f, "ClientName") = "检查版本" Then Return "1"
+        If G(f, "ClientName") = "检查版本" Then Return Offer(G(f, "ClientVersion"))
         Dim pw As String = Nothing, ok = Accounts().TryGetValue(G(f, "UserID"), pw) AndAlso pw = G(f, "Password")
         If G(f, "ClientName") = "获取登录线路" Then Return If(ok, Base & "|1", "0|用户名或密码错误")
         Return If(ok, "0|ok|1|" & Guid.NewGuid.ToString("N"), "1|用户名或密码错误")
+    End Function
+
+    ' The newest client installer _update\<version>.msi (<version>.forced.msi: a forced update) above the client's
+    ' version, as "0|<download address>|<version>|<forced: true/false>|<size>k"; "1" (no update) when there is none.
+    Function Offer(client As String) As String
+        Dim r = "1", newest = New Version(client)
+        For Each fi In Directory.CreateDirectory(InRoot("_update")).GetFiles("*.msi")
+            Dim m = Regex.Match(fi.Name, "^(\d+(\.\d+)+)(\.forced)?\.msi$")
+            If Not m.Success OrElse New Version(m.Groups(1).Value) <= newest Then Continue For
+            newest = New Version(m.Groups(1).Value)
+            r = String.Join("|", "0", Base & "Home/DownFile?path=_update/" & fi.Name, newest, If(m.Groups(3).Success, "true", "false"), fi.Length \ 1024 & "k")
+        Next
+        Return r
     End Function
 
     ' values = password, ..., [8] nickname (the account), ... as Register sends them; kept as sent.
@@ -212,7 +225,8 @@ Module Program
                 Console.WriteLine(f & ": " & ex.Message)
             End Try
         End If
-        Return "ok"
+        ' 发送意见 (029_SysForm MainForm.Button1) posts "<account>.zip.res" and looks for a status line; the other uploads look for "ok".
+        Return If(f.EndsWith(".res"), "HTTP/1.1 200 OK", "ok")
     End Function
 
     ' The start-up packages: _system\270 becomes the client's <UserPath>\System (what SystemData reads below
