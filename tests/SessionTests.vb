@@ -38,6 +38,8 @@ Public Class SessionTests
         Assert.True(M.Visible)
         Assert.Equal(5, SysFormTests.Find(Of MenuStrip)(M, "MenuStrip2").Items.Count)
         M.Close()
+        ' Logout's Application.Exit leaves a quit message that would end the next test's first dialog at once: take it here.
+        Application.DoEvents()
         Environment.CurrentDirectory = Cwd
         Assert.Equal("4", IO.File.ReadAllLines(IO.Path.Combine(Server.Root, "demo.txt"))(0))
     End Sub
