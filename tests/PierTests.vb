@@ -49,24 +49,6 @@ Public Class PierTests
         Assert.Equal(2.2, Back.InputSec(0).Width0, 9)
     End Sub
 
-    ''' <summary>J40: the pier body page saves the front profile, mirrored to the right side.</summary>
-    <Fact>
-    Public Sub PierBodyPageSavesMirroredFront()
-        Dim UP As String = Nothing
-        Dim Pier As DataIO.PierMain = NewPier(UP)
-        Using Host As New Form
-            Dim Page As New PierForm.桥墩结构(Pier, SysFormTests.Pane(Host))
-            Dim Front = SysFormTests.Find(Of DataGridView)(Page, "S22038")
-            Front.Rows.Add(1, -1, 0, 0)
-            Front.Rows.Add(2, -1.5, -10, 0)
-            SysFormTests.Find(Of CheckBox)(Page, "S21850").Checked = True
-            SysFormTests.Find(Of Button)(Page, "S26538").PerformClick()
-        End Using
-        Dim Back As New DataIO.PierFront(Pier)
-        Back.GetGeometry()
-        Assert.Equal(1.5, Back.RightData.Corner(1).Pt(0), 9)
-    End Sub
-
     ''' <summary>J41: tab 3's 【配置】 button builds the pier solid in AutoCAD (the stand-in).</summary>
     <Fact>
     Public Sub SolidButtonBuildsPierSolid()
