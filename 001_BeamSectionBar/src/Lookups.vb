@@ -45,8 +45,11 @@ Friend Class DORVODEX
 End Class
 
 Friend Module TestLookup
+    ' The part's one flag key space (TEST, Dbg.GetDebug, SoftInstall.InstallBars, GetSystemValue): the keys on
+    ' whose True side the guarded code does its work; every other key answers False.
+    Friend ReadOnly TrueKeys As Integer() = {132, 136, 140, 144, 148, 312, 328, 524, 528, 532, 540, 556, 560, 564, 588, 620}
     Friend Function TEST(ByVal Key As Integer) As Boolean
-        Return False
+        Return TrueKeys.Contains(Key)
     End Function
 End Module
 
@@ -58,13 +61,13 @@ End Module
 
 Friend Class Dbg
     Friend Shared Function GetDebug(ByVal Key As Integer) As Boolean
-        Return False
+        Return TEST(Key)
     End Function
 End Class
 
 Friend Class SoftInstall
     Friend Shared Function InstallBars(ByVal Key As Integer) As Boolean
-        Return False
+        Return TEST(Key)
     End Function
 End Class
 
@@ -86,11 +89,11 @@ Friend Class SystemValue
     End Sub
 
     Public Shared Operator =(ByVal v As SystemValue, ByVal b As Boolean) As Boolean
-        Return b = False
+        Return TEST(v.Key) = b
     End Operator
 
     Public Shared Operator <>(ByVal v As SystemValue, ByVal b As Boolean) As Boolean
-        Return b <> False
+        Return TEST(v.Key) <> b
     End Operator
 
     Public Shared Operator &(ByVal s As String, ByVal v As SystemValue) As String

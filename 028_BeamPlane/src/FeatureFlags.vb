@@ -10,8 +10,10 @@ Namespace FeatureRoot
         Friend Shared Function IdFindNum(ByVal k As Integer) As String
             Return "S" & k
         End Function
+        ' The keys on whose True side the guarded code does its work; every other key answers False.
+        Friend Shared ReadOnly TrueKeys As Integer() = {224, 228, 236, 240, 244, 252}
         Friend Shared Function nIG3FHHHtM(ByVal k As Integer) As Boolean
-            Return False
+            Return TrueKeys.Contains(k)
         End Function
     End Class
 End Namespace
