@@ -41,12 +41,16 @@ Public Class CheckSerFile
 
             If Directory.Exists(sPath) Then
                 Dim fName = DataIO.BeamMain.GetDataPath(Http.HttpTool.keyname, BeamSize.BeamDir, BeamSize.BeamID, BeamSize.RailWay) + "\App.zip"
-                Dim dName = sPath + "\AppJs.zip"
+                Dim dName = sPath + ".AppJs.zip"
                 Http.DataDeCompress.PackageFolder(sPath, dName, True)
                 Dim s = Http.HttpTool.PostFile(dName, fName)
                 If s.StartsWith("OK=") Then
                 End If
                 File.Delete(dName)
+                ' The beam's files that lie beside its folder (<ID>DataWeb.cx, <ID>DWG.SMBD, <ID>Data.BeamSite, ...) go up as they are.
+                For Each f In Directory.GetFiles(Path.GetDirectoryName(Path.GetFullPath(sPath)), BeamSize.BeamID & "?*")
+                    Http.HttpTool.PostFile(f, fName.Substring(0, fName.Length - 8) & Path.GetFileName(f).Substring(BeamSize.BeamID.Length))
+                Next
             Else
                 '数据文件不存在
                 Msg.AddMsg(DateTime.Now.ToString("T") + " " + BeamSize.BeamID + " 数据不存在", True)

@@ -425,9 +425,10 @@ Public Class 绘箱梁构造图
         ' Takes the third backslash-separated part of the reply; for example, "a\b\c" gives Path2
         ' & "\c". A reply with fewer than three parts raises an error here.
         Dim tmpPath As String = Path2 & "\" & Result1.Split("\")(2), File1 As String
-        Dim Path1 As String = Path2 & ".Drawing", Path5 As String
+        ' The downloaded archive holds that file: it is unpacked into Path2, where tmpPath looks for it.
+        Dim Path1 As String = Path2, Path5 As String
 
-        Path5 = Path3 & ".drw"
+        Path5 = Path3 & ".Temp"
         Http.DataDeCompress.UncompressFile(Path1, Path5, True)
         IO.File.Delete(Path5)
 

@@ -125,6 +125,8 @@ Public Class DataDeCompress
         If Not Directory.Exists(folderName) Then
             Return success
         End If
+        ' The file paths below come back normalised ("\\" and, under Mono, "\" as "/"), so the folder is too.
+        folderName = Path.GetFullPath(folderName)
 
         If Not overrideExisting AndAlso File.Exists(compressedFileName) Then
             Return success

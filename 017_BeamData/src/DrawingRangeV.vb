@@ -41,9 +41,22 @@ Public Class DrawingRangeV
 
     Public Beam As Datas
     Public SystemInfo As SystemData.Datas
-    Private _DwgSeg As Segment
-    Private _DwgGrids As List(Of DataGrid)
-    Private _DwgSize As BeamSize
+    ' The range's segment, diaphragms and size are those of its beam.
+    Private ReadOnly Property _DwgSeg As Segment
+        Get
+            Return Beam.Segment
+        End Get
+    End Property
+    Private ReadOnly Property _DwgGrids As List(Of DataGrid)
+        Get
+            Return Beam.Grids
+        End Get
+    End Property
+    Private ReadOnly Property _DwgSize As BeamSize
+        Get
+            Return Beam.SizeData
+        End Get
+    End Property
     Private _BarExtendOutLength As Double   '锚固长度
     Private _StaggerLength As Double     '错台距离
     '*************************

@@ -22,6 +22,17 @@ Public Class PlaneExchange
     Public LowPlaneBoundheight As Double        '范围间的顶（右）的最高高度
     Private ExChangeOriginPt As Double()        '平面旋转基点
 
+    ''' <summary>
+    ''' The frame of a plan between two side lines: StartLine (from Pt1 towards Pt2) becomes the X axis.
+    ''' </summary>
+    Public Sub New(ByVal StartSide As Entity.Pline, ByVal EndSide As Entity.Pline, ByVal StartLine As Entity.Line)
+        mStartSide = StartSide
+        mEndSide = EndSide
+        Me.StartLine = StartLine
+        StartLineAngle = Math.Atan2(StartLine.Pt2(1) - StartLine.Pt1(1), StartLine.Pt2(0) - StartLine.Pt1(0))
+        GetExChangeType()
+    End Sub
+
     Private Sub GetExChangeType()
         '获取坐标转换基本数据
         Dim mStartPt(2) As Double

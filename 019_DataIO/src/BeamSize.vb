@@ -159,9 +159,8 @@ Public Class BeamSize
     '数据文件名
     Public Overridable ReadOnly Property FileName() As String Implements IData.FileName
         Get
-            ' Concatenating with an empty string turns a Nothing result into "", so callers always
-            ' get a String.
-            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & ""
+            ' A file inside the beam's folder (the folder path itself cannot hold the record).
+            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "\Size.dat"
         End Get
     End Property
 

@@ -208,7 +208,8 @@ Public Class Method
         On Error Resume Next
 
         FilesArr = Nothing
-        AllFilesArr = System.IO.Directory.GetFiles(Path, ParamArrayWildCards)
+        ' Callers write the pattern as "\*.OSEC"; Mono takes a pattern only without the leading "\".
+        AllFilesArr = System.IO.Directory.GetFiles(Path, ParamArrayWildCards.TrimStart("\"c))
 
         If AllFilesArr IsNot Nothing AndAlso AllFilesArr.Length > 0 Then
 

@@ -65,6 +65,12 @@ Module Program
                 s = Browse(f)
             ElseIf p = "修改文件夹名" Then
                 FolderEdit(body)
+            ElseIf k = "Draw_Reinforced_Concrete_Beam_Cross_Section" Then
+                s = GirderDrawing.Draw(Root, G(f, "keyname"), G(f, "PostString"))
+            ElseIf k = "Get_Timer_Text" Then
+                s = GirderDrawing.ProgressText(G(f, "MsgFile"))
+            ElseIf k = "Remove_MsgFile_Text" Then
+                GirderDrawing.RemoveProgress(G(f, "MsgFile"))
             ElseIf Compute.ContainsKey(k) Then
                 s = Compute(k)
             End If
