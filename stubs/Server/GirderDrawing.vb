@@ -25,7 +25,14 @@ Module GirderDrawing
     Function Draw(Root As String, Key As String, PostString As String) As String
         Dim Job = New JavaScriptSerializer().Deserialize(Of List(Of Dictionary(Of String, Object)))(PostString)(0)
         Dim Reply As String = "No_UserOperation"
-        Dim T As New Threading.Thread(Sub() Reply = Run(Path.Combine(Root, Key), Key, CStr(Job("BeamDir")), CStr(Job("BeamID")), CBool(Job("RailWay")), CStr(Job("MsgFile")), Path.Combine(Root, "_system", "270")))
+        Dim T As New Threading.Thread(Sub()
+                                          Try
+                                              Reply = Run(Path.Combine(Root, Key), Key, CStr(Job("BeamDir")), CStr(Job("BeamID")), CBool(Job("RailWay")), CStr(Job("MsgFile")), Path.Combine(Root, "_system", "270"))
+                                          Catch ex As Exception
+                                              ' No display for the classes' message box, for one.
+                                              Console.WriteLine(ex.ToString())
+                                          End Try
+                                      End Sub)
         T.SetApartmentState(Threading.ApartmentState.STA)
         T.Start()
         T.Join()
