@@ -27,8 +27,8 @@ Public Class CheckSerFile
                 '传送模式文件
                 Dim s As String
                 Dim fName = Http.HttpTool.keyname + "\Temp\App.zip"
-                Dim dName = tempPath + "\AppJs.zip"
-                ' The zip is built inside the folder it packs and deleted once posted.
+                Dim dName = tempPath + ".AppJs.zip"
+                ' The zip is built beside the folder it packs (inside, it would pack itself) and deleted once posted.
                 Http.DataDeCompress.PackageFolder(tempPath, dName, True)
                 s = Http.HttpTool.PostFile(dName, fName)
                 If s.StartsWith("OK=") Then
@@ -86,7 +86,7 @@ Public Class CheckSerFile
                 Else
 
                     Dim sServerPathJs = DataIO.RouteMain.GetDataPath(Http.HttpTool.keyname, BeamSite.ItemDir, BeamSite.RouteID, BeamSize.RailWay) + "\App.zip"
-                    Dim fName = sRoute + "\AppJs.zip"
+                    Dim fName = sRoute + ".AppJs.zip"
                     Http.DataDeCompress.PackageFolder(sRoute, fName, True)
                     Dim s = Http.HttpTool.PostFile(fName, sServerPathJs)
                     If s.StartsWith("OK=") Then
