@@ -27,8 +27,8 @@ Public Class CheckSerFile
                 '传送模式文件
                 Dim s As String
                 Dim fName = Http.HttpTool.keyname + "\Temp\App.zip"
-                Dim dName = tempPath + "\AppJs.zip"
-                ' The zip is built inside the folder it packs and deleted once posted.
+                Dim dName = tempPath + ".AppJs.zip"
+                ' The zip is built beside the folder it packs (inside, it would pack itself) and deleted once posted.
                 Http.DataDeCompress.PackageFolder(tempPath, dName, True)
                 s = Http.HttpTool.PostFile(dName, fName)
                 If s.StartsWith("OK=") Then
@@ -41,12 +41,16 @@ Public Class CheckSerFile
 
             If Directory.Exists(sPath) Then
                 Dim fName = DataIO.BeamMain.GetDataPath(Http.HttpTool.keyname, BeamSize.BeamDir, BeamSize.BeamID, BeamSize.RailWay) + "\App.zip"
-                Dim dName = sPath + "\AppJs.zip"
+                Dim dName = sPath + ".AppJs.zip"
                 Http.DataDeCompress.PackageFolder(sPath, dName, True)
                 Dim s = Http.HttpTool.PostFile(dName, fName)
                 If s.StartsWith("OK=") Then
                 End If
                 File.Delete(dName)
+                ' The beam's files that lie beside its folder (<ID>DataWeb.cx, <ID>DWG.SMBD, <ID>Data.BeamSite, ...) go up as they are.
+                For Each f In Directory.GetFiles(Path.GetDirectoryName(Path.GetFullPath(sPath)), BeamSize.BeamID & "?*")
+                    Http.HttpTool.PostFile(f, fName.Substring(0, fName.Length - 8) & Path.GetFileName(f).Substring(BeamSize.BeamID.Length))
+                Next
             Else
                 '数据文件不存在
                 Msg.AddMsg(DateTime.Now.ToString("T") + " " + BeamSize.BeamID + " 数据不存在", True)
@@ -82,7 +86,7 @@ Public Class CheckSerFile
                 Else
 
                     Dim sServerPathJs = DataIO.RouteMain.GetDataPath(Http.HttpTool.keyname, BeamSite.ItemDir, BeamSite.RouteID, BeamSize.RailWay) + "\App.zip"
-                    Dim fName = sRoute + "\AppJs.zip"
+                    Dim fName = sRoute + ".AppJs.zip"
                     Http.DataDeCompress.PackageFolder(sRoute, fName, True)
                     Dim s = Http.HttpTool.PostFile(fName, sServerPathJs)
                     If s.StartsWith("OK=") Then
