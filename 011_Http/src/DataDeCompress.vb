@@ -146,8 +146,9 @@ Public Class DataDeCompress
                     End If
 
                     ' For folder "C:\data" and file "C:\data\sub\a.txt" this builds
-                    ' "\sub\/a.txt". A file directly in the folder gives "\/a.txt".
-                    relFilePath = Path.GetDirectoryName(newRelName).Replace(folderName, String.Empty) & "\/" & Path.GetFileName(newRelName)
+                    ' "\sub\/a.txt". A file directly in the folder gives "\/a.txt". The folder is
+                    ' stripped in the form GetDirectoryName gives it (Mono turns "\" into "/").
+                    relFilePath = Path.GetDirectoryName(newRelName).Replace(Path.GetDirectoryName(Path.Combine(folderName, "_")), String.Empty) & "\/" & Path.GetFileName(newRelName)
 
                     Dim fileUri As Uri = System.IO.Packaging.PackUriHelper.CreatePartUri(New Uri(relFilePath, UriKind.Relative))
 

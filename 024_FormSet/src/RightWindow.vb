@@ -11,6 +11,15 @@ Public Class RightWindow
 
 #Region "窗体架构（拉分隔码试验）"
     ''' <summary>
+    ''' Builds the split window and docks it into the page's panel (pnlParentForm).
+    ''' </summary>
+    Public Sub New(ByVal pnlParentForm As Panel)
+        Me.pnlParentForm = pnlParentForm
+        RightWindow_Load()
+        pnlParentForm.Controls.Add(SplitContainer1)
+    End Sub
+
+    ''' <summary>
     ''' Calls LoadControl before touching any colors, so the menu is built first. It then tints the
     ''' two panes and attaches Me_Show to SplitContainer1's double-click. Because Hide also hides
     ''' MenuStrip1, that double-click is how the user reaches Show again. Each call adds the handler
@@ -196,6 +205,7 @@ Public Class RightWindow
         If InstanceReference.Instance.Check(280) Then Return
 
 
+        Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.FileItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.OpenAutoCADItem = New System.Windows.Forms.ToolStripMenuItem()

@@ -16,6 +16,7 @@ Public Class 有效宽度曲线
     Public Sub New(ByVal UserID As String, ByVal RailWay As Boolean, ByVal FormPanel As Panel)
         InitializeComponent()
         Me.UserID = UserID
+        RW = New FormSet.RightWindow(FormPanel)
         Me.TopLevel = False
         Me.TopMost = False
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
