@@ -28,3 +28,32 @@ Public Class DataCentreTests
     End Sub
 
 End Class
+
+''' <summary>Jobs of issue 23 that the server stand-in serves: the system package's drawing frame.</summary>
+<Collection("Server")>
+Public Class DataCentreServerTests
+    Implements IClassFixture(Of ServerFixture)
+
+    Public Sub New(Server As ServerFixture)
+        Http.HttpTool.ServerUrl = Server.Url
+    End Sub
+
+    ''' <summary>J11: the frame of the system package is listed on 图框设置, stored again, and 出图 draws it.</summary>
+    <Fact>
+    Public Sub SystemFrameIsListedStoredAndDrawn()
+        Http.InitUserPath.UserPath = SessionTests.TempDir()
+        Http.InitUserPath.InitPath()
+        Dim App As AcadApplication = CreateObject("AutoCAD.Application")
+        App.Documents.Add()
+        Using Host As New Form
+            Dim Page As New SysForm.设置图框(Http.InitUserPath.UserPath, False, SysFormTests.Pane(Host))
+            Assert.Equal("A3", SysFormTests.Find(Of ComboBox)(Page, "ComboBoxBlock").Text)
+            SysFormTests.Find(Of Button)(Page, "ButtonSave").PerformClick()
+            SysFormTests.Find(Of Button)(Page, "ButtonDrawing").PerformClick()
+        End Using
+        Dim Back As Entity.List = New Entity.ReadDrawing(Nothing).ReadingEntities()
+        ' The stored 180 x 56 title block, drawn beside the sheet's borders.
+        Assert.Contains(Back.PLines, Function(P) P.PtNum >= 4 AndAlso Math.Abs(Maths.Geometry.Distance(P.Pts(0).Pt, P.Pts(2).Pt) - Math.Sqrt(180 ^ 2 + 56 ^ 2)) < 0.001)
+    End Sub
+
+End Class

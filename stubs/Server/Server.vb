@@ -232,6 +232,19 @@ Module Program
         ' Prestress.Write: one tendon type with the defaults the material form of 029_SysForm writes.
         Put(s & "Data/Prestresstypes/12-7-12.7.Prestress", "OVM15型夹片锚系统", 0, CShort(12), 1.0, 0.35, 0.003, "12-7-12.7",
             1860.0, 1395.0, 1260.0, 390.0, 195000.0, "Steel", 6.0, 1.0, 1.0, False, False)
+        ' 图框设置 lists the frames System\<id>.dxf and reads System\BlocksLibrary\Border\<id>.frm: one frame "A3",
+        ' Border's default sheet with a 180 x 56 title block, written by Entity.Border in a scratch user folder.
+        File.WriteAllText(s & "A3.dxf", "0" & vbLf & "EOF" & vbLf)
+        Dim U = InRoot("_system/frame"), Title As New Global.Entity.Pline With {.Closed = True}, Frame As New Global.Entity.List
+        For Each P In {New Double() {0, 0, 0}, New Double() {180, 0, 0}, New Double() {180, 56, 0}, New Double() {0, 56, 0}}
+            Title.Pts.Add(New Global.Entity.Point With {.Pt = P})
+        Next
+        Frame.PLines.Add(Title)
+        Directory.CreateDirectory(U & "/System/BlocksLibrary/Border")
+        Dim A3 As New Global.Entity.Border(U, "A3") With {.OutLength = 420, .OutHeight = 297, .LeftSide = 25, .TopSide = 10}
+        A3.WriteEntity(Frame)
+        Directory.Move(U & "/System/BlocksLibrary", s & "BlocksLibrary")
+        Directory.Delete(U, True)
     End Sub
 
     Sub Put(f As String, ParamArray v() As Object)
