@@ -29,13 +29,32 @@ Public Class DataCentreTests
 
 End Class
 
-''' <summary>Jobs of issue 23 that the server stand-in serves: the system package's drawing frame.</summary>
+''' <summary>Jobs of issue 23 that the server stand-in serves: the data centre's records, the system package's drawing frame.</summary>
 <Collection("Server")>
 Public Class DataCentreServerTests
     Implements IClassFixture(Of ServerFixture)
 
+    ReadOnly Server As ServerFixture
+
     Public Sub New(Server As ServerFixture)
+        Me.Server = Server
         Http.HttpTool.ServerUrl = Server.Url
+    End Sub
+
+    ''' <summary>J09: 数据中心 opens with the library's records under their categories, and a category lists its own.</summary>
+    <Fact>
+    Public Sub DataCentreListsRecordsPerCategory()
+        For Each Record In {"桥A主墩", "桥B台帽"}
+            IO.Directory.CreateDirectory(IO.Path.Combine(Server.Root, Http.HttpTool.datacenteruser, Record))
+        Next
+        Using Browser As New UserAction.文件管理(SysFormTests.NewUserPath(), Http.HttpTool.datacenteruser, False)
+            Browser.Show()
+            Dim Pier As TreeNode = Browser.TreeView1.Nodes(0).Nodes("主墩")
+            Assert.Equal({"桥A主墩"}, Pier.Nodes.Cast(Of TreeNode)().Select(Function(N) N.Text))
+            Browser.TreeView1.SelectedNode = Browser.TreeView1.Nodes(0).Nodes("台帽")
+            Dim Rows = SysFormTests.Find(Of ListView)(Browser, "ListViewA").Items.Cast(Of ListViewItem)()
+            Assert.Equal({"桥B台帽"}, Rows.Select(Function(R) R.Text))
+        End Using
     End Sub
 
     ''' <summary>J11: the frame of the system package is listed on 图框设置, stored again, and 出图 draws it.</summary>

@@ -58,8 +58,7 @@ Partial Public Class 文件管理
         '排水专业
         Dim pNode As New TreeNode("排水专业")
         pNode.Name = "排水专业"
-        ' Neither dispatcher tests a Tag equal to this value, so selecting this root only changes
-        ' the list if one of the key suffix tests happens to match it.
+        ' getSelectedListView treats this Tag as a request to rebuild the whole tree.
         pNode.Tag = "RailWayS"
         TreeView1.Nodes.Add(pNode)
 
@@ -233,8 +232,8 @@ Partial Public Class 文件管理
 
             mSNode = New TreeNode(systemKey)
             mSNode.Name = systemKey
-            ' Name is systemKey but Tag is meSystemKey. Only the branches that match meSystemKey
-            ' act on this node; first-root branches that test for systemKey skip it.
+            ' Name is systemKey and Tag meSystemKey, the same 系统: the first root's system branch
+            ' lists it, then the meSystemKey branch lists it again under HttpTool.keyname.
             mSNode.Tag = meSystemKey
             AddChildNodes(mNode, mSNode)
         End If
@@ -269,7 +268,7 @@ Partial Public Class 文件管理
     Public Sub getSelectedListView()
         '桥梁
 
-        If SelectedNode.Tag = "主墩" Then
+        If SelectedNode.Tag = "RailWayS" Then
             ' Rebuilding clears TreeView1, so SelectedNode then refers to a node that is no longer
             ' in the tree.
             Call getTreeView()
@@ -555,16 +554,17 @@ Partial Public Class 文件管理
     ''' <summary>
     ''' These category keys are compared by exact Tag equality to choose a summary list and by
     ''' EndsWith to recognise leaves. A leaf Tag is a filepath that ends in its category's key.
+    ''' Each key is the 主keyType that its own branch sends.
     ''' </summary>
-    Dim pierKey As String
-    Dim abutmentKey As String
-    Dim pierBodyKey As String
-    Dim systemKey As String
-    Dim modelKey As String
+    Dim pierKey As String = "主墩"
+    Dim abutmentKey As String = "台帽"
+    Dim pierBodyKey As String = "墩身"
+    Dim systemKey As String = "系统"
+    Dim modelKey As String = "模型"
     ''' <summary>
     ''' In each B/A sub-key pair, the sub key a leaf Tag equals picks the RailWay selector in the
     ''' list query and the Boolean in the download. A gives True and B gives False in every download
-    ''' dispatch.
+    ''' dispatch. No file shows their values, so they stay unset.
     ''' </summary>
     Dim abutmentSubKeyB As String
     Dim abutmentSubKeyA As String
@@ -576,11 +576,11 @@ Partial Public Class 文件管理
     ''' These keys serve the second root's categories. getMeSelectedListView and ContextMenu_ClickA
     ''' use them in the same equality and suffix tests as the first root's keys.
     ''' </summary>
-    Dim drainKey As String
-    Dim drawingKey As String
-    Dim displayKey As String
-    Dim meSystemKey As String
-    Dim meModelKey As String
+    Dim drainKey As String = "原始资料"
+    Dim drawingKey As String = "成图"
+    Dim displayKey As String = "三维展示"
+    Dim meSystemKey As String = "系统"
+    Dim meModelKey As String = "模型"
     Dim drawingSubKeyB As String
     Dim drawingSubKeyA As String
     ''' <summary>

@@ -159,6 +159,8 @@ Module Program
         Dim l As New List(Of Dictionary(Of String, String))
         If d IsNot Nothing AndAlso Directory.Exists(d) Then
             For Each e In Directory.GetFileSystemEntries(d)
+                ' A category query (主keyType without Filepath) gets the records filed under it, by name suffix as the client files them.
+                If G(f, "Filepath") = "" AndAlso Not e.EndsWith(G(f, "主keyType") & "") Then Continue For
                 l.Add(New Dictionary(Of String, String) From {{"file_name", Path.GetFileName(e)}, {"filepath", rel & "\" & Path.GetFileName(e)},
                     {"lastWriteTime", File.GetLastWriteTime(e).ToString("yyyy-MM-dd HH:mm:ss")}, {"Createtime", File.GetCreationTime(e).ToString("yyyy-MM-dd HH:mm:ss")}, {"UserName", G(f, "主keyname")}})
             Next
