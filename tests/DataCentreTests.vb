@@ -1,4 +1,4 @@
-''' <summary>Jobs of issue 23: effective-width curves, drawing frames, packing of mixed-separator paths.</summary>
+''' <summary>Jobs of issue 23: effective-width curves.</summary>
 Public Class DataCentreTests
 
     ''' <summary>J17: 有效宽度 → 绘制 shows the right window and draws both curves into AutoCAD (stand-in).</summary>
@@ -14,22 +14,9 @@ Public Class DataCentreTests
         Assert.Equal(2, Back.PLines.Count)
     End Sub
 
-    ''' <summary>A folder given with "\" under Mono is packed with part names relative to it, as on Windows.</summary>
-    <Fact>
-    Public Sub PackageOfMixedPathKeepsRelativeNames()
-        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "src", "sub"))
-        IO.File.WriteAllText(IO.Path.Combine(Dir, "src", "sub", "a.txt"), "pier")
-
-        Assert.True(Http.DataDeCompress.PackageFolder(Dir & "\src", IO.Path.Combine(Dir, "p.zip"), True))
-        Http.DataDeCompress.UncompressFile(IO.Path.Combine(Dir, "out"), IO.Path.Combine(Dir, "p.zip"), True)
-
-        Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Dir, "out", "sub", "a.txt")))
-    End Sub
-
 End Class
 
-''' <summary>Jobs of issue 23 that the server stand-in serves: the data centre's records, the system package's drawing frame.</summary>
+''' <summary>Jobs of issue 23 that the server stand-in serves: the data centre's records, uploads, the system package's drawing frame.</summary>
 <Collection("Server")>
 Public Class DataCentreServerTests
     Implements IClassFixture(Of ServerFixture)
@@ -57,6 +44,21 @@ Public Class DataCentreServerTests
         End Using
     End Sub
 
+    ''' <summary>The force job's upload (ForceForm.CheckSerFile) of a beam folder, given with "\", lands under the beam's own name.</summary>
+    <Fact>
+    Public Sub UploadedBeamFolderLandsUnderItsName()
+        Dim UP As String = SessionTests.TempDir(), Cwd As String = Environment.CurrentDirectory
+        IO.Directory.CreateDirectory(IO.Path.Combine(UP, "钢梁", "D", "B", "sub"))
+        IO.File.WriteAllText(IO.Path.Combine(UP, "钢梁", "D", "B", "sub", "a.txt"), "pier")
+        Http.HttpTool.keyname = "demo"
+        ' The server key is built by the same path function, which makes its folders in the working folder.
+        Environment.CurrentDirectory = SessionTests.TempDir()
+        Dim Sender As New ForceForm.CheckSerFile(New DataIO.BeamSize(UP, "D", "B", False), New FormSet.ShowMsg(New Panel), "")
+        Sender.CheckFile(False)
+        Environment.CurrentDirectory = Cwd
+        Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Server.Root, "demo", "钢梁", "D", "B", "sub", "a.txt")))
+    End Sub
+
     ''' <summary>J11: the frame of the system package is listed on 图框设置, stored again, and 出图 draws it.</summary>
     <Fact>
     Public Sub SystemFrameIsListedStoredAndDrawn()
@@ -71,8 +73,8 @@ Public Class DataCentreServerTests
             SysFormTests.Find(Of Button)(Page, "ButtonDrawing").PerformClick()
         End Using
         Dim Back As Entity.List = New Entity.ReadDrawing(Nothing).ReadingEntities()
-        ' The stored 180 x 56 title block, drawn beside the sheet's borders.
-        Assert.Contains(Back.PLines, Function(P) P.PtNum >= 4 AndAlso Math.Abs(Maths.Geometry.Distance(P.Pts(0).Pt, P.Pts(2).Pt) - Math.Sqrt(180 ^ 2 + 56 ^ 2)) < 0.001)
+        ' The stored 180 x 56 title block, drawn in the inner border's lower right corner (410, 10).
+        Assert.Contains(Back.Lines, Function(L) Math.Abs(Maths.Geometry.Distance(L.Pt1, L.Pt2) - 180) < 0.001 AndAlso Math.Max(L.Pt1(0), L.Pt2(0)) = 410)
     End Sub
 
 End Class

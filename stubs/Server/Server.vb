@@ -235,13 +235,12 @@ Module Program
         Put(s & "Data/Prestresstypes/12-7-12.7.Prestress", "OVM15型夹片锚系统", 0, CShort(12), 1.0, 0.35, 0.003, "12-7-12.7",
             1860.0, 1395.0, 1260.0, 390.0, 195000.0, "Steel", 6.0, 1.0, 1.0, False, False)
         ' 图框设置 lists the frames System\<id>.dxf and reads System\BlocksLibrary\Border\<id>.frm: one frame "A3",
-        ' Border's default sheet with a 180 x 56 title block, written by Entity.Border in a scratch user folder.
+        ' Border's default sheet with a 180 x 56 title block (four lines), written by Entity.Border in a scratch user folder.
         File.WriteAllText(s & "A3.dxf", "0" & vbLf & "EOF" & vbLf)
-        Dim U = InRoot("_system/frame"), Title As New Global.Entity.Pline With {.Closed = True}, Frame As New Global.Entity.List
-        For Each P In {New Double() {0, 0, 0}, New Double() {180, 0, 0}, New Double() {180, 56, 0}, New Double() {0, 56, 0}}
-            Title.Pts.Add(New Global.Entity.Point With {.Pt = P})
+        Dim U = InRoot("_system/frame"), C = {New Double() {0, 0, 0}, New Double() {180, 0, 0}, New Double() {180, 56, 0}, New Double() {0, 56, 0}}, Frame As New Global.Entity.List
+        For i = 0 To 3
+            Frame.Lines.Add(New Global.Entity.Line With {.Pt1 = C(i), .Pt2 = C((i + 1) Mod 4)})
         Next
-        Frame.PLines.Add(Title)
         Directory.CreateDirectory(U & "/System/BlocksLibrary/Border")
         Dim A3 As New Global.Entity.Border(U, "A3") With {.OutLength = 420, .OutHeight = 297, .LeftSide = 25, .TopSide = 10}
         A3.WriteEntity(Frame)
