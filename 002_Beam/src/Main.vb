@@ -176,12 +176,12 @@ Public Class Main
     Private Sub ShowStartMessage()
 
         If BeamDirCount <= 1 Then
-            Dim dir As String = Http.InitUserPath.GetFilePath(mUserKey, "data1", False)
+            Dim dir As String = DataIO.BeamMain.GetDirPath(mUserKey, False) & "data1"
             If System.IO.Directory.Exists(dir) = False Then
                 Dim remoteFile As String = Http.InitUserPath.GetFilePath(Http.HttpTool.datacenteruser, "downdata1", False)
 
-                ' The archive name is appended to dir with no separator, so the path from
-                ' GetFilePath has to end in one for the archive to land inside the directory.
+                ' The archive name is appended to dir with no separator, so the archive lands
+                ' beside the group folder, in the beam root, until it is deleted below.
                 Dim FrameFile As String = dir & "data1.xy"
                 Http.HttpTool.downFile(remoteFile, FrameFile, True)
                 Http.HttpTool.PostSend("ServiceBeam/Device/DownLog", "operate=down&user=" & Http.HttpTool.datacenteruser & "&file=" & remoteFile & "&obj=")
@@ -480,10 +480,51 @@ Public Class Main
                 Dim dirTree As New FormSet.SetDirTree(mUserKey, RailWay, mMsgPanel, _
                                        mFormMain.FolderCombo, mFormMain.PathCombo2)
                 DirTreeAct = True
-            Case "布筋出图"
+            Case "预应力钢筋"
 
+                Try
+
+                    ' The button stays disabled while the beam folder is packed and posted, so a
+                    ' second click cannot start another upload.
+                    mButtonPanel.Button1.Enabled = False
+
+                    Dim rand As New System.Random
+
+                    Dim localDataPath As String = DataIO.BeamMain.GetDataPath(mUserKey, Me.BeamDir, Me.BeamID, Me.RailWay)
+
+                    ' The remote path is built by the same GetDataPath routine, with keyname plus
+                    ' "datacenter" as the user. The upload file name from FormDns is then
+                    ' appended.
+                    Dim remotePath As String = DataIO.BeamMain.GetDataPath(Http.HttpTool.keyname & "datacenter", Me.BeamDir, Me.BeamID, Me.RailWay) & "\" & FormSet.FormDns.datacenterUpFile
+
+                    Dim BeamPack As String = localDataPath & "\Pack.xy"
+
+                    ' The archive is written inside the folder being packed and removed again once
+                    ' the upload has returned.
+                    Http.DataDeCompress.PackageFolder(localDataPath, BeamPack, True)
+                    Dim msg As String = Http.HttpTool.PostFile(BeamPack, remotePath)
+
+                    ' Only a reply starting with "ok" produces a confirmation. Any other reply,
+                    ' and any exception caught below, ends silently.
+                    If msg.StartsWith("ok") Then
+                        MsgBox("已经发送给““上部预应力钢筋数量表””程序", MsgBoxStyle.OkOnly, "提示")
+                    End If
+
+                    If System.IO.File.Exists(BeamPack) Then System.IO.File.Delete(BeamPack)
+
+                    mButtonPanel.Button1.Enabled = True
+                Catch ex As Exception
+
+                End Try
+
+            Case "构造图"
+                mFormMain.MainSplit.SplitterDistance = 160
                 Global.FormSet.FormMethod.Clear(mMsgPanel)
-                Dim rebarSetting As New SysForm.钢筋图设置(mUserKey, RailWay, mMsgPanel)
+                ' Here the draw panel is emptied with ClearPanel, not Clear as elsewhere, before
+                ' the structure drawing is built into it.
+                Global.FormSet.FormMethod.ClearPanel(mDrawPanel)
+                mSize = ReadBeamSize()
+                Dim structureDrawing As New 绘箱梁构造图(mSize, mDrawPanel, mMsgPanel)
             Case "计算书"
 
                 ' Actions reread the beam from disk rather than trusting mSize, so edits saved by
@@ -524,43 +565,10 @@ Public Class Main
 
         Select Case mButtonPanel.Button2.Name
 
-            Case "预应力钢筋"
+            Case "布筋出图"
 
-                Try
-
-                    ' The button stays disabled while the beam folder is packed and posted, so a
-                    ' second click cannot start another upload.
-                    mButtonPanel.Button2.Enabled = False
-
-                    Dim rand As New System.Random
-
-                    Dim localDataPath As String = DataIO.BeamMain.GetDataPath(mUserKey, Me.BeamDir, Me.BeamID, Me.RailWay)
-
-                    ' The remote path is built by the same GetDataPath routine, with keyname plus
-                    ' "datacenter" as the user. The upload file name from FormDns is then
-                    ' appended.
-                    Dim remotePath As String = DataIO.BeamMain.GetDataPath(Http.HttpTool.keyname & "datacenter", Me.BeamDir, Me.BeamID, Me.RailWay) & "\" & FormSet.FormDns.datacenterUpFile
-
-                    Dim BeamPack As String = localDataPath & "\Pack.xy"
-
-                    ' The archive is written inside the folder being packed and removed again once
-                    ' the upload has returned.
-                    Http.DataDeCompress.PackageFolder(localDataPath, BeamPack, True)
-                    Dim msg As String = Http.HttpTool.PostFile(BeamPack, remotePath)
-
-                    ' Only a reply starting with "ok" produces a confirmation. Any other reply,
-                    ' and any exception caught below, ends silently.
-                    If msg.StartsWith("ok") Then
-                        MsgBox("已经发送给““上部预应力钢筋数量表””程序", MsgBoxStyle.OkOnly, "提示")
-                    End If
-
-                    If System.IO.File.Exists(BeamPack) Then System.IO.File.Delete(BeamPack)
-
-                    mButtonPanel.Button2.Enabled = True
-                Catch ex As Exception
-
-                End Try
-
+                Global.FormSet.FormMethod.Clear(mMsgPanel)
+                Dim rebarSetting As New SysForm.钢筋图设置(mUserKey, RailWay, mMsgPanel)
             Case "预应力钢筋图"
 
                 Global.FormSet.FormMethod.Clear(mMsgPanel)
@@ -639,14 +647,6 @@ Public Class Main
     Private Sub DoButton4()
 
         Select Case Me.mButtonPanel.Button4.Name
-            Case "构造图"
-                mFormMain.MainSplit.SplitterDistance = 160
-                Global.FormSet.FormMethod.Clear(mMsgPanel)
-                ' Here the draw panel is emptied with ClearPanel, not Clear as elsewhere, before
-                ' the structure drawing is built into it.
-                Global.FormSet.FormMethod.ClearPanel(mDrawPanel)
-                mSize = ReadBeamSize()
-                Dim structureDrawing As New 绘箱梁构造图(mSize, mDrawPanel, mMsgPanel)
         End Select
 
     End Sub

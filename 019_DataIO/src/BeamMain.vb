@@ -542,7 +542,7 @@ Public Class BeamMain
     Public Function GetPreShapeFiles() As String()
         Dim DataPath As String = GetDataPath(Me.UserID, Me.FileDir, Me.FileID, Me.RailWay)
 
-        Dim FileEx As String = "." & EXPreShapeData
+        Dim FileEx As String = "*." & EXPreShapeData
 
         Return Method.GetFiles(DataPath, FileEx)
 

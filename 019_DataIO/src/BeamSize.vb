@@ -161,7 +161,7 @@ Public Class BeamSize
         Get
             ' Concatenating with an empty string turns a Nothing result into "", so callers always
             ' get a String.
-            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & ""
+            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "\xy寸"
         End Get
     End Property
 

@@ -47,17 +47,17 @@ Public Class PreShape
     ''' </summary>
     Public Overrides ReadOnly Property FileName As String
         Get
-            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "PreShape_" & DataID & FileEXT
+            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "\PreShape_" & DataID & FileEXT
         End Get
     End Property
     Public ReadOnly Property pSiteFileName As String
         Get
-            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "PreShape_pSite_" & DataID & FileEXT
+            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "\PreShape_pSite_" & DataID & FileEXT
         End Get
     End Property
     Public ReadOnly Property vSiteFileName As String
         Get
-            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "PreShape_vSite_" & DataID & FileEXT
+            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "\PreShape_vSite_" & DataID & FileEXT
         End Get
     End Property
 

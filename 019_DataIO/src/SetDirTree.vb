@@ -110,11 +110,11 @@ Public Class SetDirTree
         DirTreeViewAPathBox = New FolderEdit(MySpliter1GroupBoxA1, ItemTree, DirPath, MyDirComboBox)
 
         If DirTreeText = "梁构件" Then
-            DirTreeViewAPathBox.ServerFilePath = BeamMain.GetFilePath(Http.HttpTool.keyname, MyDir, RailWay)
+            DirTreeViewAPathBox.ServerFilePath = BeamMain.GetDirPath(Http.HttpTool.keyname, RailWay)
         ElseIf DirTreeText = "快速铁路工点工程" Then
             DirTreeViewAPathBox.ServerFilePath = RouteMain.GetRoutePath(Http.HttpTool.keyname, MyDir, RailWay)
-        ElseIf DirTreeText = "桥墩构件" Then
-            DirTreeViewAPathBox.ServerFilePath = PierMain.GetFilePath(Http.HttpTool.keyname, MyDir, RailWay)
+        ElseIf DirTreeText = "桥墩(台）信息" Then
+            DirTreeViewAPathBox.ServerFilePath = PierMain.GetDirPath(Http.HttpTool.keyname, RailWay)
         End If
 
         ' Selects the first folder so the right pane is filled on opening; with no folders the
@@ -174,7 +174,7 @@ Public Class SetDirTree
             FileTreeViewAPathBox.ServerFilePath = BeamMain.GetFilePath(Http.HttpTool.keyname, MyDir, RailWay)
         ElseIf DirTreeText = "快速铁路工点工程" Then
             FileTreeViewAPathBox.ServerFilePath = RouteMain.GetRoutePath(Http.HttpTool.keyname, MyDir, RailWay)
-        ElseIf DirTreeText = "桥墩构件" Then
+        ElseIf DirTreeText = "桥墩(台）信息" Then
             FileTreeViewAPathBox.ServerFilePath = PierMain.GetFilePath(Http.HttpTool.keyname, MyDir, RailWay)
         End If
 

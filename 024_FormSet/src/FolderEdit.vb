@@ -45,13 +45,13 @@ Public Class FolderEdit
     ''' </summary>
     Public Overridable Sub GetToolStripMenuItem_ClickEvent()
         ContextMenu.Items.Clear()
-        ContextMenu.Items.Add("正在重分类")
         ContextMenu.Items.Add("重载")
         ContextMenu.Items.Add("新建根节点")
+        ContextMenu.Items.Add("正在重分类")
         ContextMenu.Items.Add("新建子节点")
+        ContextMenu.Items.Add("复制节点")
         ContextMenu.Items.Add("重命名节点")
         ContextMenu.Items.Add("删除")
-        ContextMenu.Items.Add("复制节点")
         ContextMenu.Items.Add("新建兄弟节点")
         ContextMenu.Items.Add("粘贴节点")
         AddHandler ContextMenu.Opened, AddressOf ContextMenuStrip1_Opened
