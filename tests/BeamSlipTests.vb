@@ -80,7 +80,10 @@ Public Class BeamSlipTests
             BeamTests.ShowTab(Host, "TabPage4")
             Dim Added As New List(Of Type)
             AddHandler Right.ControlAdded, Sub(s, e) Added.Add(e.Control.GetType())
-            SysFormTests.Find(Of Button)(Host, "模板图").PerformClick()
+            ' The constant-height form warns in a message box when the beam has no site yet.
+            Using ModalCloser()
+                SysFormTests.Find(Of Button)(Host, "模板图").PerformClick()
+            End Using
             Assert.Contains(GetType(Beam.变高度梁模板), Added)
         End Using
     End Sub
@@ -186,7 +189,8 @@ Public Class BeamSlipServerTests
         IO.File.WriteAllText(OnServer(Http.HttpTool.datacenteruser, "gonglu", "downdata1", "S1", "xy寸"), "")
         Using Host As New Form
             BeamTests.OpenModule(Host, SysFormTests.NewUserPath())
-            Assert.Equal("data1/S1", SysFormTests.Find(Of ComboBox)(Host, "ComboBox1").Text & "/" & SysFormTests.Find(Of ComboBox)(Host, "ComboBox2").Text)
+            Assert.Equal("data1", SysFormTests.Find(Of ComboBox)(Host, "ComboBox1").Text)
+            Assert.Contains("S1", SysFormTests.Find(Of ComboBox)(Host, "ComboBox2").Items.Cast(Of String)())
         End Using
     End Sub
 

@@ -221,6 +221,13 @@ Module Program
         For Each d In {"_sysmsg", "_profiles", "_system/310", "_system/320", "_system/270/Params", "_system/270/Data/Prestresstypes"}
             Directory.CreateDirectory(InRoot(d))
         Next
+        ' The first-start package <dcu>\gonglu\downdata1 (Beam.Main.ShowStartMessage unpacks it as the user's beam group
+        ' data1): one beam whose size record xy寸 holds a new constant-height beam, in the order of BeamSize.Write.
+        Dim b = InRoot(Global.Http.HttpTool.datacenteruser & "/gonglu/downdata1/B1")
+        If Not File.Exists(b & "/xy寸") Then
+            Directory.CreateDirectory(b)
+            Put(b & "/xy寸", "0", 0, 0, 0, "", 10.0, 0.0, 0.0, 0.0, 0.0, 0.0, 0.05, 0.05, 0.0, 0.0, 0.0, 0.0, 0.0, 0.0, "", 0.0, 0)
+        End If
         Dim s = InRoot("_system/270") & "/"
         If File.Exists(s & "Params/CADStyle.txt") Then Return
         ' SetDWG.Write: 23 strings in the order SetDWG.Input maps them, with the values of SetDWG.InitialValues.
