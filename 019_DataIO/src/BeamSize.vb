@@ -159,8 +159,8 @@ Public Class BeamSize
     '数据文件名
     Public Overridable ReadOnly Property FileName() As String Implements IData.FileName
         Get
-            ' Concatenating with an empty string turns a Nothing result into "", so callers always
-            ' get a String.
+            ' The size record xy寸 inside the beam folder, the name under which Main.DownForceInput
+            ' fetches it from the server.
             Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "\xy寸"
         End Get
     End Property
