@@ -159,8 +159,9 @@ Public Class BeamSize
     '数据文件名
     Public Overridable ReadOnly Property FileName() As String Implements IData.FileName
         Get
-            ' A file inside the beam's folder (the folder path itself cannot hold the record).
-            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "\Size.dat"
+            ' The size record xy寸 inside the beam folder, the name under which Main.DownForceInput
+            ' fetches it from the server.
+            Return BeamMain.GetDataPath(UserID, BeamDir, BeamID, RailWay) & "\xy寸"
         End Get
     End Property
 
