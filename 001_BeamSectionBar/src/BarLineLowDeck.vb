@@ -299,9 +299,9 @@ Public Class BarLineLowDeck
         Dim CenterToEdge As Double
         '----------------------------------------------------------------------
         Dim DX As Double, DY As Double
-        ' The box number is compared with InLine.BoxNum here, whereas CharmferDX and
+        ' The box number is compared with the last box (BoxNum - 1) here, whereas CharmferDX and
         ' CharmferDY test for BoxID = 0.
-        If BoxID = InLine.BoxNum Then
+        If BoxID = BoxNum - 1 Then
             DX = InLine.LowSec.SideDX
             DY = InLine.LowSec.SideDY
         Else
@@ -315,7 +315,7 @@ Public Class BarLineLowDeck
         LeftOutTrimLine = GetCharmferOutTrimLine(Bar, CenterToEdge)
         RightOutTrimLine = RightNoCharmferOutTrimLine(BoxID, Bar, CenterToEdge)
         BaseLine = GetRightCharmferBaseLine(BoxID, Bar, CenterToEdge)
-        BaseLine = Entity.GetTrim.TrimRight(BaseLine, RightOutTrimLine)
+        BaseLine = Entity.GetTrim.TrimLeft(BaseLine, RightOutTrimLine)
         BaseLine = Entity.GetTrim.TrimRight(BaseLine, LeftOutTrimLine)
 
         '创建配筋线
