@@ -788,7 +788,7 @@ Public Class Drawing
         End If
 
         If Math.Abs(OutLine.OutSec.LeftL - OutLine.OutSec.RightL) < 0.001 _
-                Or DrawingLeft = True And DrawingRight = False Then
+                Or DrawingLeft = False And DrawingRight = True Then
             Dim XX As String
             XX = ""
             If Math.Abs(OutLine.OutSec.LeftL - OutLine.OutSec.RightL) < 0.001 Then
@@ -807,7 +807,7 @@ Public Class Drawing
 
 
         If Math.Abs(OutLine.LeftLowCorner(0) + OutLine.RightLowCorner(0)) < 0.001 _
-            Or DrawingLeft = True And DrawingRight = False Then
+            Or DrawingLeft = False And DrawingRight = True Then
             Dim XX As String
             XX = ""
             If Math.Abs(OutLine.LeftLowCorner(0) + OutLine.RightLowCorner(0)) < 0.001 Then
@@ -1104,6 +1104,8 @@ Public Class Drawing
         MidDy = Me.InLine.TopSec.MidDY       '中间高度
         If SideDx > 0.01 And SideDy > 0.01 Or MidDx > 0.01 And MidDy > 0.01 Then
             For Ma = 0 To Me.InLine.BoxNum - 1  '这个地方支座需要的
+                m9999w = Me.InLine.BoxTopMidLine(Ma).MidPoint(1) - Me.InLine.BoxLowMidLine(Ma).MidPoint(1)
+                m9999w = m9999w * MySys.ScaleK
                 LastLine = Me.InLine.LeftTopCharmferLine(Ma)
                 If Not LastLine Is Nothing Then
                     If LastLine.Length > 0.001 Then
