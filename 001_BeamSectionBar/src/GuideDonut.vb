@@ -473,7 +473,7 @@ Public Class GuideDonut
         ' Side clearance is half the bar's outer diameter plus the stirrup diameter, both divided
         ' down by 1000 to match BeamNetCover, plus the cover. E.g. bar 25, stirrup 12 and cover
         ' 0.03 give 0.0125 + 0.012 + 0.03 = 0.0545, and LeftSide then adds 1.5 / ScaleK.
-        WebSys = ArmLowBar.OutDiameter / 2000 + ZbarBarSide / 1000 + sys.SetBar.BeamNetCover
+        WebSys = If(ArmLowBar Is Nothing, 0, ArmLowBar.OutDiameter) / 2000 + ZbarBarSide / 1000 + sys.SetBar.BeamNetCover
         LeftSide = 1.5 / sys.ScaleK + WebSys
         '
         If Not ArmLowBar Is Nothing And Not Me.BarDonut.TopDeckLowSpace.LeftArmSpace Is Nothing Then
