@@ -160,6 +160,7 @@ Public Class HookLowDeck
         If Bars.HooKBar.LowHookBar Is Nothing Then Return Nothing
 
         Dim LowLine As Pline = LowHookLine(0)
+        If InboxPt Is Nothing Then Return Nothing
         Dim InboxX(InboxPt.Count - 1) As Double
         For I = 0 To InboxPt.Count - 1
             InboxX(I) = InboxPt(I).Pt(0)
