@@ -333,11 +333,11 @@ Public Class HookWeb
     End Function
 
     Private Function GetDonutLine(ByVal i As Integer) As List(Of Entity.Point)
-        ' Returns Nothing for every web, edge webs included, when WebRightDonut is unset. Edge
-        ' webs read WebLeftDonut, and inner webs read WebRightDonut.
+        ' Returns Nothing for every web, edge webs included, when WebRightDonut is unset. The
+        ' last web reads WebLeftDonut, and the first and inner webs read WebRightDonut.
         If DonutWeb.WebRightDonut Is Nothing Then Return Nothing
         If i = 0 Then
-            GetDonutLine = DonutWeb.WebLeftDonut(0)
+            GetDonutLine = DonutWeb.WebRightDonut(0)
         ElseIf i = BoxNum Then
             GetDonutLine = DonutWeb.WebLeftDonut(BoxNum)
         Else
