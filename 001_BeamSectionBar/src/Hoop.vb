@@ -99,7 +99,7 @@ Public Class Hoop
         GetHoopCenterLine.Pt1(0) = InsertPt(0) + OffsetX
         GetHoopCenterLine.Pt1(1) = InsertPt(1) + OffsetX * SlopeX
         GetHoopCenterLine.Pt2(0) = GetHoopCenterLine.Pt1(0) + 100 * SlopeY
-        GetHoopCenterLine.Pt2(1) = InsertPt(1) + 100
+        GetHoopCenterLine.Pt2(1) = GetHoopCenterLine.Pt1(1) + 100
 
     End Function
 
