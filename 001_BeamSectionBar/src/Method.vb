@@ -52,7 +52,7 @@ Public Class Method
         If Pt Is Nothing Then Return Pt0
         '------------------------
         Mini = 10000
-        If Pt IsNot Nothing AndAlso Pt.Count > 0 Then
+        If Pt IsNot Nothing AndAlso Pt.Count > 1 Then
             For i As Integer = 0 To Pt.Count - 2
                 XValue = Maths.Geometry.Distance(Pt(i).Pt, MidPt) + Maths.Geometry.Distance(Pt(i + 1).Pt, MidPt)
                 If Mini > XValue Then Mini = XValue : Index = i
