@@ -100,6 +100,7 @@ Public Class SampleArmLowZ
         ArcTanX = 0
 
         If OutLine.OutSec.RightR1 > 0.001 Then
+            Me.RightLowCharmferArmCurve = Nothing
             Dim EdgePt As New OutDonutLine(OutLine, Zbar)
             RightArmLowArcTanPt = EdgePt.GetRightArmLowArcTanPt
             ' The right face is at +RightL, so the run is RightL minus the tangent x.
@@ -121,6 +122,7 @@ Public Class SampleArmLowZ
                 RightLowCharmferArmCurve = GetRightLowCharmferArmShape()
                 Return
             Else
+                RightLowCharmferArmCurve = Nothing
                 RightSideLowArmCurve = GetRightSideLowArmShape()
                 Return
             End If
@@ -247,7 +249,7 @@ Public Class SampleArmLowZ
         LeftVerticalLine = Entity.OffSet.OffsetAtRight(LeftVerticalLine, Distance)
 
         Dim VCoord As Double
-        If OutLine.OutSec.LeftD2 > 0.001 And OutLine.OutSec.LeftD1 - OutLine.OutSec.LeftD2 > 0.01 Then
+        If OutLine.OutSec.LeftD2 > 0.01 And OutLine.OutSec.LeftD1 - OutLine.OutSec.LeftD2 > 0.01 Then
             VCoord = -(OutLine.OutSec.LeftL) + OutLine.OutSec.LeftD2
         Else
             VCoord = -(OutLine.OutSec.LeftL) + OutLine.OutSec.LeftD1
@@ -341,7 +343,7 @@ Public Class SampleArmLowZ
         RightVerticalLine = Entity.OffSet.OffsetAtLeft(RightVerticalLine, Distance)
         Dim XCoord As Double
 
-        If OutLine.OutSec.RightD2 > 0.001 And OutLine.OutSec.RightD1 - OutLine.OutSec.RightD2 > 0.01 Then
+        If OutLine.OutSec.RightD2 > 0.01 And OutLine.OutSec.RightD1 - OutLine.OutSec.RightD2 > 0.01 Then
             XCoord = OutLine.OutSec.RightL - OutLine.OutSec.RightD2
         Else
             XCoord = OutLine.OutSec.RightL - OutLine.OutSec.RightD1
