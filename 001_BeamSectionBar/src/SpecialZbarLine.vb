@@ -574,7 +574,7 @@ Public Class SpecialZbarLine
 
         FrontSide = Entity.OffSet.OffsetAtLeft(BackSide, StartHeadToSide)
 
-        FrontSide.Extend(10, 10)
+        FrontSide = FrontSide.Extend(10, 10)
 
         ' For example, anchors of 30 and 40 with AverageBottomDeckH 15 place Arm1Side 55 beyond
         ' FrontSide.
