@@ -251,9 +251,9 @@ Public Class XSpaceLowDeckTop
     End Property
     Public Overridable ReadOnly Property RightCharmferDX(ByVal BoxId As Integer) As Double
         Get
-            ' The side chamfer size is used only when BoxId equals BoxNum; any other value
+            ' The side chamfer size is used only when BoxId equals BoxNum - 1; any other value
             ' gets the middle size.
-            If BoxId = BoxNum Then   ''顶 板 大 圆 倒 角 侧 边 X
+            If BoxId = BoxNum - 1 Then   ''顶 板 大 圆 倒 角 侧 边 X
                 RightCharmferDX = Me.BasePt.InLine.LowSec.SideDX
             Else
                 RightCharmferDX = Me.BasePt.InLine.LowSec.MidDX   'X
@@ -262,7 +262,7 @@ Public Class XSpaceLowDeckTop
     End Property
     Public Overridable ReadOnly Property RightCharmferDY(ByVal BoxId As Integer) As Double
         Get
-            If BoxId = BoxNum Then   ''顶 板 大 圆 倒 角 侧 边 Y
+            If BoxId = BoxNum - 1 Then   ''顶 板 大 圆 倒 角 侧 边 Y
                 RightCharmferDY = Me.BasePt.InLine.LowSec.SideDY
             Else
                 RightCharmferDY = Me.BasePt.InLine.LowSec.MidDY   'Y

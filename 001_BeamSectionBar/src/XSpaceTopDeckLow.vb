@@ -176,9 +176,9 @@ Partial Public Class XSpaceTopDeckLow
     End Property
     Public Overrides ReadOnly Property RightCharmferDX(ByVal BoxId As Integer) As Double
         Get
-            ' On the right, the side chamfer size goes to the box whose id equals BoxNum, and
+            ' On the right, the side chamfer size goes to the last box (BoxNum - 1), and
             ' all others get the middle size.
-            If BoxId = BoxNum Then
+            If BoxId = BoxNum - 1 Then
                 Return BasePt.InLine.TopSec.SideDX
             Else
                 Return BasePt.InLine.TopSec.MidDX
@@ -187,7 +187,7 @@ Partial Public Class XSpaceTopDeckLow
     End Property
     Public Overrides ReadOnly Property RightCharmferDY(ByVal BoxId As Integer) As Double
         Get
-            If BoxId = BoxNum Then
+            If BoxId = BoxNum - 1 Then
                 Return BasePt.InLine.TopSec.SideDY
             Else
                 Return BasePt.InLine.TopSec.MidDY
