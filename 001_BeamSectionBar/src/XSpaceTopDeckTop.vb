@@ -74,6 +74,7 @@ Partial Public Class XSpaceTopDeckTop
         SpreadData.OrderPt(RightArmSpace)
         SpreadData.OrderPt(InBoxSpace)
         SpreadData.OrderPt(DeckSpace)
+        SpreadData.OrderPt(InBox_WebSpace)
     End Sub
 
     Private Sub GetTopLowZbars()
