@@ -11,8 +11,9 @@ Public Class AutoDivide
         ' last shrinks by Xp, so the total length is unchanged; spans 30, 40, 30 with Xp 5 give
         ' 35, 40, 25. Every segment gets day DayI.
         Dim MyData() As List(Of String)
+        If MySize Is Nothing Then Return Nothing
         ' A single span becomes one segment covering SumL, with order index 1.
-        If MySize Is Nothing OrElse MySize.SpanNum = 1 Then
+        If MySize.SpanNum = 1 Then
             ReDim MyData(0)
             MyData(0) = New List(Of String)
             MyData(0).Add(1)
