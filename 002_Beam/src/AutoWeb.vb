@@ -11,7 +11,7 @@ Public Class AutoWeb
     ''' <summary>
     ''' 获取视图内腹板信息
     ''' </summary>
-    Public Sub GetWebData(ByRef MyIO As BeamMain, ByVal CatchError As String)
+    Public Sub GetWebData(ByRef MyIO As BeamMain, ByRef CatchError As String)
         ' Rows are read through MyIO, and each row's interior webs are laid out on the
         ' cross-section at its position. The edited rows are then written back before MyIO reloads
         ' its array.
