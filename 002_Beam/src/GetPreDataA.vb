@@ -73,8 +73,10 @@ Public Class GetPreDataA
         Mid1 = PreBeamH - H0 - AsL - AsL - 0.15
         ' A3 scales the rounded text already in TextBoxThirteenth, not PreL / 3 - 0.15 itself, by
         ' Mid1 / Mid2. With the numbers above that is 0.8 times that value.
-        A3 = MyForm.TextBoxThirteenth().Text() / Mid2 * Mid1
-        MyForm.TextBox3().Text() = FormatNumber(A3, 1)
+        If Mid2 > 0 Then
+            A3 = MyForm.TextBoxThirteenth().Text() / Mid2 * Mid1
+            MyForm.TextBox3().Text() = FormatNumber(A3, 1)
+        End If
         ' The minimum web height is taken over the first web group only. If that group is empty,
         ' Web_Min stays at 9999 and the widest-web branches below are chosen.
         Dim Web_Min = 9999.0
