@@ -16,9 +16,9 @@ Public Class GetPreDataB1
         Dim Arm() As ArmData = Edge.Datas.Arm
         Dim SizeData As BeamSize = Edge.Datas.SizeData
 
-        ' From here on, any run-time error skips to the next statement instead of leaving the sub,
-        ' so the loop carries on and CheckDataOK is the only test before a shape is written.
-        On Error Resume Next
+        ' Run-time errors are not trapped here and leave the sub for the caller to handle, and
+        ' CheckDataOK is the only test before a shape is written.
+        On Error GoTo 0
         Dim tStr As String = ""
         Dim tInt As Integer
 
