@@ -15,9 +15,9 @@ Public Class GetPreDataB2
         Dim Arm() As ArmData = Edge.Datas.Arm
         Dim SizeData As BeamSize = Edge.Datas.SizeData
 
-        ' Any run-time error skips to the next statement, so CheckDataOK is the only gate before a
+        ' Any run-time error is passed to the caller, and CheckDataOK is the last gate before a
         ' shape is written.
-        On Error Resume Next
+        On Error GoTo 0
         Dim tStr As String = ""
         Dim tInt As Integer
         Dim nW As Integer
