@@ -162,6 +162,7 @@ Public Class GetPreDataB3
                     ' SpaceS.
                     If Data1.MidPreCount = 1 Then
                         G1 = 0
+                        G2 = 0
                     ElseIf Data1.MidPreCount = 2 Then
                         G1 = -Data1.SpaceM / 2
                         G2 = Data1.SpaceM / 2
@@ -270,13 +271,12 @@ Public Class GetPreDataB3
             pModel.R1 = Data3.Radius
             pModel.StartX = PressModel.StartID.中间点 ' 左上角 0，中间点 1
             ' The profile uses Thickness3 and Extent3Y for depths. Its half length is A1 + B1 =
-            ' Extent3X + Length3/2 − Length1, so for example Extent3X 3, Length3 40 and Length1 10
-            ' give 3 + 10 = 13.
+            ' Length3/2, so for example Extent3X 3 and Length3 40 give 3 + 17 = 20.
             pModel.H0 = -Data3.Thickness3
             pModel.H1 = -Data3.Extent3Y
             pModel.H2 = pModel.H1
             pModel.A1 = Data3.Extent3X
-            pModel.B1 = Data3.Length3 / 2 - Data3.Length1
+            pModel.B1 = Data3.Length3 / 2 - Data3.Extent3X
             pModel.A2 = pModel.A1
             pModel.B2 = pModel.B1
             '--------------------返回点数组
@@ -316,6 +316,7 @@ Public Class GetPreDataB3
                 If i > 1 Then
                     If Data1.MidPreCount = 1 Then
                         G1 = 0
+                        G2 = 0
                     ElseIf Data1.MidPreCount = 2 Then
                         G1 = -Data1.SpaceM / 2
                         G2 = Data1.SpaceM / 2
@@ -459,6 +460,7 @@ Public Class GetPreDataB3
                 If i > 1 Then
                     If Data1.MidPreCount = 1 Then
                         G1 = 0
+                        G2 = 0
                     ElseIf Data1.MidPreCount = 2 Then
                         G1 = -Data1.SpaceM / 2
                         G2 = Data1.SpaceM / 2
@@ -618,6 +620,7 @@ Public Class GetPreDataB3
                 If i > 1 Then
                     If Data1.MidPreCount = 1 Then
                         G1 = 0
+                        G2 = 0
                     ElseIf Data1.MidPreCount = 2 Then
                         G1 = -Data1.SpaceM / 2
                         G2 = Data1.SpaceM / 2
