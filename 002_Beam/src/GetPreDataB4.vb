@@ -16,9 +16,9 @@ Public Class GetPreDataB4
             If Data4 Is Nothing OrElse Data4.Count = 0 Then Exit Sub
 
             Dim Web As DataIO.BeamSize = Edge.Datas.SizeData
-            ' From here on, a runtime error sends execution to the next statement, so a step
-            ' that fails leaves its target at its earlier value and the loop carries on.
-            On Error Resume Next
+            ' From here on, a runtime error ends the call and is passed to the caller, so no
+            ' record is built from a step that failed.
+            On Error GoTo 0
             ' This is the highest index in Webs; with a zero-based array of three webs it is
             ' 2, which turns on the inner-web branch below.
             Dim WebIndex As Integer = UBound(Edge.Datas.Webs)
@@ -210,7 +210,7 @@ Public Class GetPreDataB4
                         PSNew.vSite = New List(Of DataIO.VerticalSite)
                         For k = 1 To Edge.Datas.SizeData.SpanNum - 2
                             VS = New DataIO.VerticalSite
-                            VS.FileID = PSH.DataID
+                            VS.FileID = PSNew.DataID
                             VS.PierID = k & k + 1
                             VS.Xp = 0
                             VS.Mirror = 0
