@@ -24,7 +24,7 @@ Public Class GetPreDataB5
         Dim CC As PressModel, BB As PreShape, TBB As PreShape
         Dim BC As String, ZZ As PlaneSite, LK As Integer
 130:    Dim BS As BeamSize = Edge.Datas.SizeData
-140:    On Error Resume Next
+140:    On Error GoTo 0
         ' Webs are indexed 0..UBW. UBW > 1 means there are interior webs 1..UBW-1, and that
         ' triggers the name suffix and the second, interior-web record.
         Dim UBW As Integer = UBound(Edge.Datas.Webs)
@@ -185,7 +185,7 @@ g10:        CC.A1 = Data5.Lengths(k) / 2 - Data5.StartX(k) : CC.A2 = Data5.Lengt
         Dim BD As Boolean
 940:    Dim n As Integer, TBB As PreShape
         Dim BS As BeamSize = Edge.Datas.SizeData
-140:    On Error Resume Next
+140:    On Error GoTo 0
         Dim UBW As Integer = UBound(Edge.Datas.Webs)
 
 160:    Dim FDV As VerticalSite
@@ -242,7 +242,7 @@ g10:        CC.A1 = TL / 2 - Data5.EndX(k) : CC.A2 = TL / 2 - Data5.StartX(k) : 
             If Math.Abs(Zb0(0) - Za0(0)) < 0.001 Then
                 BB.pBasePts = Nothing
             Else
-                BB.pBasePts = PublicClass.GetRightHalfPlaneCurve(Zb0(0) - Za0(0), Data5.Lengths(k), Data5.ChamferStart, Data5.ChamferEnd, Data5.RadiusEnd)
+                BB.pBasePts = PublicClass.GetRightHalfPlaneCurve(Zb0(0) - Za0(0), TL, Data5.ChamferStart, Data5.ChamferEnd, Data5.RadiusEnd)
             End If
 
             For m = 0 To UBound(Za0)
@@ -277,7 +277,7 @@ g00:                ZZ.WebIDStr = CStr(UBW) : ZZ.DZi = -CDbl(FormatNumber(Za0(m)
                 If Math.Abs(Zb1(0) - Za1(0)) < 0.001 Then
                     TBB.pBasePts = Nothing
                 Else
-                    TBB.pBasePts = PublicClass.GetRightHalfPlaneCurve(Zb1(0) - Za1(0), Data5.Lengths(k), Data5.ChamferStart, Data5.ChamferEnd, Data5.RadiusEnd)
+                    TBB.pBasePts = PublicClass.GetRightHalfPlaneCurve(Zb1(0) - Za1(0), TL, Data5.ChamferStart, Data5.ChamferEnd, Data5.RadiusEnd)
                 End If
                 For m = 0 To UBound(Za1)
                     For LK = 1 To UBound(Edge.Datas.Webs) - 1
