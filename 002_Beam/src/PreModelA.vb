@@ -14,8 +14,8 @@ Public Class PreModelA
     ''' </summary>
     Public DataTop As DeckPreSameH
     ''' <summary>
-    ''' Bottom slab tendons; SplitWebOffsetShapes also takes anchor and material indexes for every
-    ''' split part from this object, whatever the shape's location.
+    ''' Bottom slab tendons; SplitWebOffsetShapes gives every split part the anchor and material
+    ''' indexes of the shape it was split from.
     ''' </summary>
     Public DataLow As DeckPreSameH
     Public UserID As String
@@ -222,6 +222,7 @@ Public Class PreModelA
     Public Sub Write()
         ' File number 6 is fixed, so no other file may be open on number 6 while Write runs.
         FileOpen(6, FileName, OpenMode.Binary)
+        Try
         FilePutObject(6, DataWeb.Mat)
         FilePutObject(6, DataWeb.LeftAnchor)
         FilePutObject(6, DataWeb.RightAnchor)
@@ -333,7 +334,9 @@ Public Class PreModelA
         FilePutObject(6, DataLow.R2)
 
         ' Closing file number 6 flushes the data to disk.
-        FileClose(6)
+        Finally
+            FileClose(6)
+        End Try
     End Sub
     ''' <summary>
     ''' 保存预结构线型至数据库
@@ -851,9 +854,9 @@ Public Class PreModelA
                     vPreShape.DataID = pShape.DataID & "_负偏" & nID
                     vPreShape.Location = pShape.Location
                     vPreShape.NumberIndex = pShape.NumberIndex & "_负偏" & nID
-                    vPreShape.StartAnchorIndex = DataLow.LeftAnchor
-                    vPreShape.EndAnchorIndex = DataLow.RightAnchor
-                    vPreShape.MaterialIndex = DataLow.Mat
+                    vPreShape.StartAnchorIndex = pShape.StartAnchorIndex
+                    vPreShape.EndAnchorIndex = pShape.EndAnchorIndex
+                    vPreShape.MaterialIndex = pShape.MaterialIndex
                     vPreShape.vSite = pShape.vSite
                     vPreShape.pSite = pTmps
 
@@ -888,9 +891,9 @@ Public Class PreModelA
                     vPreShape.DataID = pShape.DataID & "_正偏" & nID
                     vPreShape.Location = pShape.Location
                     vPreShape.NumberIndex = pShape.NumberIndex & "_正偏" & nID
-                    vPreShape.StartAnchorIndex = DataLow.LeftAnchor
-                    vPreShape.EndAnchorIndex = DataLow.RightAnchor
-                    vPreShape.MaterialIndex = DataLow.Mat
+                    vPreShape.StartAnchorIndex = pShape.StartAnchorIndex
+                    vPreShape.EndAnchorIndex = pShape.EndAnchorIndex
+                    vPreShape.MaterialIndex = pShape.MaterialIndex
                     vPreShape.vSite = pShape.vSite
                     vPreShape.pSite = pTmps2
 
