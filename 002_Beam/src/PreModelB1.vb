@@ -60,9 +60,8 @@ Public Class PreModelB1
         FileGetObject(1, MidPreCount)
 
         Dim i As Int32
-        ' The curve arrays are read only when PointCount > 1, the same test Write uses, so a
-        ' single stored point is never written or read back.
-        If PointCount > 1 Then
+        ' The curve arrays are read only when PointCount > 0, the same test Write uses.
+        If PointCount > 0 Then
             ReDim CurveX(PointCount - 1), CurveY(PointCount - 1), CurveRadius(PointCount - 1)
             For i = 0 To PointCount - 1
                 FileGetObject(1, CurveX(i))
@@ -91,7 +90,7 @@ Public Class PreModelB1
         FilePutObject(6, MidPreCount)
 
         Dim i As Int32
-        If PointCount > 1 Then
+        If PointCount > 0 Then
             For i = 0 To PointCount - 1
                 FilePutObject(6, CurveX(i))
                 FilePutObject(6, CurveY(i))
