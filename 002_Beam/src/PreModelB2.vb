@@ -54,9 +54,9 @@ Public Class PreModelB2
         FileGetObject(1, InnerRadius)
         FileGetObject(1, OuterRadius)
         FileGetObject(1, ArmCount)
-        ' With zero or one arm no arrays were written, so the arrays are left as they were and the
+        ' With no arm no arrays were written, so the arrays are left as they were and the
         ' method jumps straight to closing the file.
-        If ArmCount <= 1 Then GoTo 11
+        If ArmCount <= 0 Then GoTo 11
 
 
         ReDim XCoords(ArmCount - 1)
@@ -92,9 +92,9 @@ Public Class PreModelB2
         FilePutObject(6, InnerRadius)
         FilePutObject(6, OuterRadius)
         FilePutObject(6, ArmCount)
-        ' Arrays are stored only when there is more than one arm, which is the same test Input
+        ' Arrays are stored only when there is at least one arm, which is the same test Input
         ' uses before it reads them.
-        If ArmCount > 1 Then
+        If ArmCount > 0 Then
             For i = 0 To ArmCount - 1
                 FilePutObject(6, XCoords(i))
                 FilePutObject(6, YCoords(i))
