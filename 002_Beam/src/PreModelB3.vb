@@ -128,6 +128,7 @@ Public Class PreModelB3
     Public Sub Write()
 
         FileOpen(6, FileName, OpenMode.Binary)
+        Try
         FilePutObject(6, Mat)
         FilePutObject(6, LeftAnchor)
         FilePutObject(6, RightAnchor)
@@ -143,7 +144,9 @@ Public Class PreModelB3
         FilePutObject(6, Z2STR)
         FilePutObject(6, Length3)
         FilePutObject(6, Thickness3) : FilePutObject(6, Extent3X) : FilePutObject(6, Extent3Y) : FilePutObject(6, Z3STR)
+        Finally
         FileClose(6)
+        End Try
     End Sub
     ''' <summary>
     ''' Builds and shows defaults only when there is more than one span; otherwise the form is left
