@@ -243,7 +243,7 @@ Public Class PreModelB4
                     If j <= 1 Then
                         ReDim Za(0 To 2), Zb(0 To 2)
                         Za(0) = C1 / 2 * Hk - WebData.SpaceS
-                        Za(1) = 0
+                        Za(1) = C1 / 2 * Hk
                         Za(2) = C1 / 2 * Hk + WebData.SpaceS
                         Zb(0) = System.Math.Max(Za(0), W5 * Hk + 0.25)
                         Zb(1) = Zb(0) + WebData.SpaceS
