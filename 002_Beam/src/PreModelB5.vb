@@ -56,9 +56,8 @@ Public Class PreModelB5
         End Get
     End Property
     Public Sub Input()
-        ' With this in force, a failing read does not stop the routine; execution continues at the
-        ' next statement and the field keeps whatever value it held before.
-        On Error Resume Next
+        ' A failing read closes the file and passes the error on to the caller.
+        On Error GoTo ReadFailed
         If Not File.Exists(FileName) Then Exit Sub
         FileOpen(1, FileName, OpenMode.Binary)
         ' Puts the read position on the first byte, so reading always starts at the beginning of
@@ -103,6 +102,11 @@ Public Class PreModelB5
             Next
         End If
         FileClose(1)
+        Exit Sub
+ReadFailed:
+        Dim ReadError As Exception = Err.GetException()
+        FileClose(1)
+        Throw ReadError
     End Sub
     Public Sub Write()
         ' Uses file number 6 while Input uses 1; the values are written in the same order that
@@ -268,7 +272,7 @@ Public Class PreModelB5
                     ReDim Dxsi(2)
                     ReDim Xwi(2)
                     Dxsi(0) = Wz / 2 * Jiao - DataWeb.SpaceS
-                    Dxsi(1) = 0
+                    Dxsi(1) = Wz / 2 * Jiao
                     Dxsi(2) = Wz / 2 * Jiao + DataWeb.SpaceS
                     Xwi(0) = Math.Max(Dxsi(0), Wz0 * Jiao + 0.25)
                     Xwi(1) = Xwi(0) + DataWeb.SpaceS
