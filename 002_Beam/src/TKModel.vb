@@ -172,7 +172,7 @@ Public Class PressModel
             Else
                 ' In 切点 mode each inner corner is moved out by the tangent offset TB. A grows and
                 ' B shrinks by the same amount, so A1 + B1 still equals Me.A1 + Me.B1 + Me.C1.
-                ' Example: Me.B1 = 3 and R1 = 5 give TB1 ≈ 0.465.
+                ' Example: Me.B1 = 3 and R1 = 5 give TB1 ≈ 1.667.
                 TB1 = tan_R2alpha(Me.B1, R1)
                 TB2 = tan_R2alpha(Me.B2, R1)
                 A1 = Me.A1 + TB1
@@ -298,14 +298,14 @@ Public Class PressModel
         Return Fig
     End Function
     ''' <summary>
-    ''' Tangent offset for a bend of radius R: Alpha = Atan(T / (R² − T²)), result |R·tan(Alpha/2)|.
-    ''' Example T = 3, R = 5: W = 16, Alpha ≈ 0.1854, result ≈ 0.465. If |T| &lt; 0.001 the result
+    ''' Tangent offset for a bend of radius R: Alpha = Atan(T / √(R² − T²)), result |R·tan(Alpha/2)|.
+    ''' Example T = 3, R = 5: W = 4, Alpha ≈ 0.6435, result ≈ 1.667. If |T| &lt; 0.001 the result
     ''' is 0. If T equals R, the Double division gives infinity, Alpha = π/2, and the result is R.
     ''' </summary>
     Private Function tan_R2alpha(ByVal T As Double, ByVal R As Double) As Double
         Dim Alpha, W As Double
 
-        W = R ^ 2 - T ^ 2
+        W = Math.Sqrt(R ^ 2 - T ^ 2)
         If Math.Abs(T) >= 0.001 Then
             Alpha = Math.Atan(T / W)
         Else
