@@ -176,12 +176,11 @@ Partial Public Class 箱梁定位
     End Sub
     ''' <summary>
     ''' Unlike the other guarded handlers, this body runs only when CheckRegister returns True.
-    ''' Under On Error Resume Next, a failing step moves on to the next line instead of raising an
-    ''' error.
+    ''' A failing step stops the export and shows the error instead of the completion message.
     ''' </summary>
     Private Sub ExportSideLine(ByVal IsLeft As Boolean)
         If ResourceLookup.Lookup.CheckRegister(148) Then
-            On Error Resume Next
+            On Error GoTo ExportError
             '根据箱梁起止中线按给定偏移设置箱梁外边线
             Dim DivideData As New SystemData.SetDivide(_beamSettings.UserID)
             DivideData.Input()
@@ -219,6 +218,9 @@ Partial Public Class 箱梁定位
             End If
             MsgBox(Str & "写入完成！")
         End If
+        Exit Sub
+ExportError:
+        MsgBox("侧边线写入失败：" & Err.Description, MsgBoxStyle.OkOnly, "错误")
     End Sub
 
     '****************************************获取文件列表事件响应****************************************
