@@ -152,9 +152,9 @@ Partial Public Class 箱梁定位
     Private Sub SaveBeamData()
         '在“替换”时，刷新数据
         If ResourceLookup.Store.Check(128) Then
-            ' Any failing conversion, for example CDbl on an empty box, skips only that statement,
-            ' and the remaining assignments and p.Write still run.
-            On Error Resume Next
+            ' Any failing conversion, for example CDbl on an empty box, jumps to BadInput, which
+            ' reports the error and returns without calling p.Write.
+            On Error GoTo BadInput
             Dim p As New BeamSite(_beamSettings)
             Dim idx As Integer
             Dim t As OffsetData
@@ -250,6 +250,9 @@ Partial Public Class 箱梁定位
             End With
             p.Write()
         End If
+        Exit Sub
+BadInput:
+        System.Windows.Forms.MessageBox.Show("输入数据有误，未保存：" & Err.Description)
     End Sub
 
 #End Region
