@@ -187,8 +187,18 @@ Partial Public Class 变高度梁模板
         End If
     End Sub
     Private Sub OnCancelClick(ByVal e As Object, ByVal o As EventArgs) Handles ButtonCancel.Click
+        ReleaseImage(PictureBox墩梁数值)
+        ReleaseImage(PictureBox支座数值)
+        ReleaseImage(PictureBox1)
+        ReleaseImage(DiagramPictureBox)
+        ReleaseImage(PreviewPictureBox)
         ' Disposing the embedded form closes it without saving anything.
         Me.Dispose()
+    End Sub
+    Private Shared Sub ReleaseImage(ByVal Box As PictureBox)
+        Dim Img As Image = Box.Image
+        Box.Image = Nothing
+        If Img IsNot Nothing Then Img.Dispose()
     End Sub
     ''' <summary>
     ''' Recomputes the three labels from the typed count. Text that CInt cannot convert becomes 0
