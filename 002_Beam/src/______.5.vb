@@ -163,7 +163,7 @@ Public Class 绘箱梁构造图
         '-----------------------------
         If Me.TextBoxBlock.Text = "" Then Me.TextBoxBlock.Text = "梁构造详图("
         If Me.ScaleV.Text = "1:0.0" Then Me.ScaleV.Text = "1:10.0"
-        If Me.ScaleP.Text = "1:10.0" Then Me.ScaleP.Text = "1:10.0"
+        If Me.ScaleP.Text = "1:0.0" Then Me.ScaleP.Text = "1:10.0"
         If Me.ScaleS.Text = "1:0.0" Then Me.ScaleS.Text = "1:10.0"
         '-----------------------------
     End Sub
@@ -256,6 +256,9 @@ Public Class 绘箱梁构造图
         Dim tmpTx As Char, i As Integer
         l = Len(Tmpg)
         Me._checkList.ClearSelected()
+        For i = 0 To Me._checkList.Items.Count - 1
+            Me._checkList.SetItemChecked(i, False)
+        Next
         If l = 0 Then Exit Sub
         For i = 1 To l
             tmpTx = Mid(Tmpg, i, 1)
@@ -384,7 +387,10 @@ Public Class 绘箱梁构造图
 
         Dim mCheck As New CheckSerFile(Me._beamSize, Msg, StrJson)
         ' Returns before the timer starts if the check fails, so no polling begins.
-        If Not mCheck.CheckFile() Then Exit Sub
+        If Not mCheck.CheckFile() Then
+            Me.ButtonDwg.Enabled = True
+            Exit Sub
+        End If
 
         ' Polling runs only while the request is in flight; UploadDataCallback stops it.
         Timer1.Start()
@@ -404,6 +410,10 @@ Public Class 绘箱梁构造图
     Public Overridable Sub UploadDataCallback(ByVal sender As System.Object, ByVal e As System.Net.UploadDataCompletedEventArgs)
         Timer1.Stop()
         Me.ButtonDwg.Enabled = True
+        If e.Cancelled OrElse e.Error IsNot Nothing Then
+            Msg.AddMsg(Date.Now.ToString("yyyy年MM月dd日 HH时mm分ss秒") & "绘图请求失败", True)
+            Exit Sub
+        End If
         Dim Result1 As String = System.Text.Encoding.UTF8.GetString(e.Result)
         ' The test user loses saving after any draw.
         If Http.HttpTool.keyname = Http.HttpTool.testuser Then Me.ButtonSave.Enabled = False

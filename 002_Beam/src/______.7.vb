@@ -300,9 +300,11 @@ Public Class 绘预应力图
         Dim i As Integer
         length = Len(boxText)
         With list
-            ' ClearSelected clears only the selection highlight; checks set on an earlier showing
-            ' stay set.
+            ' Checks set on an earlier showing are cleared, so the list follows the box text.
             .ClearSelected()
+            For i = 0 To .Items.Count - 1
+                .SetItemChecked(i, False)
+            Next
             If length = 0 Then
             Else
                 ' Each character is tested on its own, so "上塔" checks items 0 and 2; the default
