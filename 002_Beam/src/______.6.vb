@@ -19,7 +19,7 @@ Public Class 绘箱梁钢筋图
 
     Public Overrides Sub ShowText()
 
-        GetMainGroupBox().Text = "显示内容：" & _beamSize.BeamDir & "" & _beamSize.BeamID & "构造图"
+        GetMainGroupBox().Text = "显示内容：" & _beamSize.BeamDir & "" & _beamSize.BeamID & "钢筋图"
     End Sub
 
 
@@ -64,6 +64,7 @@ Public Class 绘箱梁钢筋图
         Dim MyLen As Int16 = Len(myCstring)
         Dim I As Integer
         _checkList.ClearSelected()
+        For I = 0 To _checkList.Items.Count - 1 : _checkList.SetItemChecked(I, False) : Next
         If MyLen = 0 Then
             Exit Sub
         Else
@@ -112,7 +113,7 @@ Public Class 绘箱梁钢筋图
 
     End Sub
     ''' <summary>
-    ''' The button stays disabled until UploadDataCallback turns it back on. MsgFile tags this
+    ''' The button stays disabled until UploadDataCallback turns it back on, or the file check fails. MsgFile tags this
     ''' request in the logs: month, day and 12-hour time plus a random number from 10000 to 99998,
     ''' for example "0315-021530" followed by "48213".
     ''' </summary>
@@ -136,7 +137,7 @@ Public Class 绘箱梁钢筋图
         SbItemJSON = HttpTool.ListToJson(currentList)
         Dim ChkSerFile As New CheckSerFile(_beamSize, Msg, SbItemJSON)
         ' When the file check fails, nothing is sent and the timer is never started.
-        If ChkSerFile.CheckFile = False Then Exit Sub
+        If ChkSerFile.CheckFile = False Then GetDwgButton().Enabled = True : Exit Sub
         '与服务器交互，服务器完成计算
         Timer1.Start()
         ' The post runs asynchronously. The server's reply arrives in UploadDataCallback, which
@@ -151,11 +152,11 @@ Public Class 绘箱梁钢筋图
         Me.Timer1.Stop()
         Me.GetDwgButton().Enabled = True
         ' The reply text is treated as a server-side path to the generated drawing.
-        Dim back As String = System.Text.Encoding.UTF8.GetString(e.Result)
+        Dim back As String = If(e.Error Is Nothing AndAlso Not e.Cancelled, System.Text.Encoding.UTF8.GetString(e.Result), "")
         If keyname = testuser Then Me.GetSaveButton().Enabled = False
-        ' An empty reply, or one starting with rightUstr, goes to the failure branch. Replies
+        ' An empty reply, or one starting with errUstr, goes to the failure branch. Replies
         ' starting with errUstr also get a message that includes the server text.
-        If back = "" Or back = vbNullString Or back = Nothing Or back.StartsWith(rightUstr) Then
+        If back = "" Or back = vbNullString Or back = Nothing Or back.StartsWith(errUstr) Then
             If back.StartsWith(errUstr) Then
                 Msg.AddMsg(Date.Now.ToString("(MM月dd日 HH:mm)") & back & "生成DWG文件失败，操作取消。", True)
             End If
@@ -185,21 +186,21 @@ Public Class 绘箱梁钢筋图
             ' The compressed file is removed once it has been unpacked.
             System.IO.File.Delete(SaveFile)
             ' Two success entries record the reply path and its ".dwg" form. The third entry logs
-            ' MsgFile with isNormal=0, just as the failure branch does.
+            ' MsgFile with isNormal=1.
             HttpTool.PostSend(serverURL & "/SysLogs/" _
                               , usridURL & keyname & "&isNormal=1&logStr=" & DwgFileName)
 
             HttpTool.PostSend(serverURL & "/SysLogs/" _
                             , usridURL & keyname & "&isNormal=1&logStr=" & DwgPath)
             HttpTool.PostSend(serverURL & "/SysLogs/" _
-                             , usridURL & keyname & "&isNormal=0&logStr=" & MsgFile)
+                             , usridURL & keyname & "&isNormal=1&logStr=" & MsgFile)
 
             Msg.AddMsg(Date.Now.ToString("(MM月dd日 HH:mm)") & "生成DWG文件成功，准备为你打开CAD并显示构造图。", True)
             If DwgLocalFile = Nothing Or DwgLocalFile = "" Then Exit Sub
             ' The readable name is directory + beam ID + 钢筋加工图 + MMddHHmm + ".dwg". Copying and
             ' then deleting the source leaves a single file under this name.
             Dim DiwgfileName1 As String = DwgFileDir & "\" & _beamSize.BeamDir & "" & _beamSize.BeamID & "钢筋加工图" & Date.Now.ToString("MMddHHmm") & ".dwg"
-            System.IO.File.Copy(DwgLocalFile, DiwgfileName1)
+            System.IO.File.Copy(DwgLocalFile, DiwgfileName1, True)
             System.IO.File.Delete(DwgLocalFile)
             ' Opens the renamed file through Apps so it appears in CAD.
             Dim drw As New Entity.Drawing(PanelForm, Nothing, False, False)
