@@ -188,7 +188,11 @@ Public Class 绘预应力图
     End Sub
 
     Private Sub ButtonSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonSave.Click
-        SaveData()
+        Try
+            SaveData()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
     End Sub
 
     Public Sub SaveData()
@@ -242,6 +246,7 @@ Public Class 绘预应力图
             DataIO.SecSite.GetSecLocation(DataGridView1)
         ' Write is called last, after every field and the section list have been copied from the
         ' form.
+        On Error GoTo 0
         preDwgSet.Write()
     End Sub
 
@@ -333,7 +338,11 @@ Public Class 绘预应力图
         ' time.
         Dim lastIndex As Integer = sender.Items.Count - 1
         For index = 0 To lastIndex
-            state = sender.getitemchecked(index)
+            If sender.getitemchecked(index) Then
+                state = index
+            Else
+                state = -1
+            End If
             If state = 0 Then
                 checkText = checkText + "上"
             End If
@@ -366,7 +375,12 @@ Public Class 绘预应力图
     Private Sub ButtonVerticalDrawing_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonVerticalDrawing.Click
         ' Saving first means the stored settings match what is on screen when the server is asked
         ' for the drawing.
-        SaveData()
+        Try
+            SaveData()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Return
+        End Try
         FormSet.FormMethod.Clear(mShowPanel)
         Drwing()
     End Sub
@@ -444,6 +458,7 @@ Public Class 绘预应力图
         ' When the check fails the method returns before the timer starts and before anything is
         ' posted.
         If checker.CheckFile() = False Then
+            ButtonVerticalDrawing.Enabled = True
             Return
         End If
 
@@ -463,6 +478,10 @@ Public Class 绘预应力图
 
         Timer1.Stop()
         ButtonVerticalDrawing.Enabled = True
+        If e.Error IsNot Nothing Then
+            mShowMsg.AddMsg(Date.Now.ToString("HH:mm:ss") + e.Error.Message, True)
+            Return
+        End If
         Dim result As String
         ' The server reply is read as UTF-8 text and used both as a status marker and as a remote
         ' path.
@@ -511,7 +530,7 @@ Public Class 绘预应力图
             Dim targetPath As String
             targetPath = drawingPath + "\finsh.txt"
             Dim archiveFile As String
-            archiveFile = localFile + "\finsh.rar"
+            archiveFile = localFile
             DataDeCompress.UncompressFile(targetPath, archiveFile, True)
             System.IO.File.Delete(archiveFile)
             ' Three follow-up posts tell the server, in turn, about the remote path, the DXF name
