@@ -142,7 +142,7 @@ Partial Public Class ActionsPaneA
         Dim Cover As New Cover(SheetNames, BeamSize)
         Cover.Input()
         '新建数据
-        If Cover.EngName = "" And Cover.ItemName = "" And Cover.EngName = "" Then
+        If Cover.EngName = "" And Cover.ItemName = "" And Cover.BeamName = "" Then
             Cover.AutoData()
         End If
         With Cover

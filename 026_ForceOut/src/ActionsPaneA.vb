@@ -116,9 +116,9 @@ Partial Public Class ActionsPaneA
     Private Sub ShowCover()
         Dim cv = New Cover(DirJob, MBeamSize)
         cv.Input()
-        ' AutoData runs only when EngName and ItemName are both empty. A saved value in either one
-        ' keeps the stored cover as it is.
-        If cv.EngName = "" And cv.ItemName = "" And cv.EngName = "" Then
+        ' AutoData runs only when EngName, ItemName and BeamName are all empty. A saved value in
+        ' any one keeps the stored cover as it is.
+        If cv.EngName = "" And cv.ItemName = "" And cv.BeamName = "" Then
             Call cv.AutoData()
         End If
         With cv
