@@ -112,10 +112,10 @@ Public Class AddCover
                     TitleParas = Pages.Item(i).Rectangles(n).Range.Paragraphs
                     ParNumC = TitleParas.Count
                     For m = 1 To ParNumC
-                        ' The in-page percentage multiplies the two counters. On a page with 2
-                        ' rectangles of 4 paragraphs each, n = 1 and m = 2 show Int(2 / 8 * 100) =
-                        ' 25%.
-                        ShowMsg.ShowMsg("正在检索标题... 第" & i & " 页 , 共 " & Pages.Count & " 页... 页内进度：" & Int((n * m) / (ParNumB * ParNumC) * 100) & "%...", False)
+                        ' The in-page percentage counts the finished rectangles plus the share of
+                        ' the current one. On a page with 2 rectangles of 4 paragraphs each, n = 1
+                        ' and m = 2 show Int(0.5 / 2 * 100) = 25%.
+                        ShowMsg.ShowMsg("正在检索标题... 第" & i & " 页 , 共 " & Pages.Count & " 页... 页内进度：" & Int(((n - 1) + m / ParNumC) / ParNumB * 100) & "%...", False)
                         '搜寻含有标题的段落并获得其编号
                         TitleRange = TitleParas(m).Range
                         ' Word returns -1 only when the whole range is bold, so paragraphs with
