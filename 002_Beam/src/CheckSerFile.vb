@@ -13,7 +13,7 @@ Public Class CheckSerFile
     ''' <summary>
     ''' Sends the user's Temp folder, then the beam data folder, then the route data, posting each
     ''' zip to the same path layout with HttpTool.keyname in place of the user ID. Returns False
-    ''' only when the beam data folder is missing; any exception still returns True.
+    ''' when the beam data folder is missing or when any step throws.
     ''' </summary>
     Public Function CheckFile() As Boolean
         Try
@@ -100,7 +100,7 @@ Public Class CheckSerFile
             Return True
 
         Catch ex As System.Exception
-            Return True
+            Return False
         End Try
     End Function
 

@@ -15,8 +15,9 @@ Public Class CheckSerFile
     End Sub
     ''' <summary>
     ''' Runs three steps in a fixed order: upload the beam folder, then upload or request the route,
-    ''' then, when JISuan is True, upload the force input folder. It returns False only when the
-    ''' beam folder is missing, or when JISuan is True and the force input folder is missing.
+    ''' then, when JISuan is True, upload the force input folder. It returns False when the
+    ''' beam folder is missing, when JISuan is True and the force input folder is missing, or
+    ''' when any step throws.
     ''' </summary>
     Public Function CheckFile(ByVal JISuan As Boolean) As Boolean
         Try
@@ -90,7 +91,7 @@ Public Class CheckSerFile
             End If
             Return True
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 End Class
