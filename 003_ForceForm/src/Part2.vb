@@ -90,7 +90,7 @@ Public Class Part2
             For n = 1 To StageNum
                 j = 1
 
-                Title(I) = String.Format("表 5. {0}.{1}  施工断面の断面力等", StageID(n - 1), StageID(n - 1))
+                Title(I) = String.Format("表 5. {0}  施工断面の断面力等", StageID(n - 1))
                 I = I + 1
                 ' A figure title appears when its ID list is non-empty or its draw flag is set.
                 If Me.ForceID Is Nothing = False OrElse Me.DwgForce = True Then
