@@ -14,8 +14,8 @@ Public Class Part3
     Public PageTextFont As String
     Public PageTextSize As Integer
     ''' <summary>
-    ''' Headings for the load-case part; GetData gives it 101 slots, then trims it to the count
-    ''' used, or sets it to Nothing when no heading was added.
+    ''' Headings for the load-case part; GetData gives it 101 slots, resizes it per load file as
+    ''' needed, then trims it to the count used, or sets it to Nothing when no heading was added.
     ''' </summary>
     Public Title3() As String
     ''' <summary>
@@ -120,6 +120,7 @@ Public Class Part3
 
         ForceID = Part1.GetStringID(ForceSTR, EleData.EleNum)
         StressID = Part1.GetStringID(StressSTR, EleData.EleNum)
+        StrengthID = Part1.GetStringID(StrengthSTR, EleData.EleNum)
 
         DisID = Part1.GetStringID(DisSTR, EleData.Nodes.NodePt.Count)
 
@@ -170,6 +171,8 @@ Public Class Part3
         ' 2.
         If OutUnitLoad And Not Files Is Nothing Then
             For k = 0 To UBound(Files)
+                ReDim Preserve Title3(i + 3)
+                ReDim Preserve TitlePage3(i + 3)
                 Title3(i) = ("组号" & k + 1 & "：" & Files(k))
                 i = i + 1
                 m = 1
@@ -203,6 +206,8 @@ Public Class Part3
         '车辆荷载
         If OutLiveLoad And Not Files Is Nothing Then
             For k = 0 To UBound(Files)
+                ReDim Preserve Title3(i + 3)
+                ReDim Preserve TitlePage3(i + 3)
                 Title3(i) = ("组号" & j + k + 1 & "：" & Files(k))
                 i = i + 1
                 m = 1
@@ -263,6 +268,8 @@ Public Class Part3
             ' refer to combinations 3 and 5.
             GroupNum = UBound(GroupID) + 1
             For j = 1 To GroupNum
+                ReDim Preserve Title4(i + 6)
+                ReDim Preserve TitlePage4(i + 6)
                 Title4(i) = Ch2 & j & "：第" & GroupID(j - 1) & "组内力"
                 i = i + 1
                 ' k numbers the check items within one combination and restarts at 1 for each
