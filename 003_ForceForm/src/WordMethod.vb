@@ -117,6 +117,7 @@ Public Class WordMethod
         ReDim TempArr(UBound(Arr))
         For I = 0 To UBound(Arr)
             If GetBindID = True Then '需要获取BINDID
+                BindID = ""
                 GetBindIndex(Arr(I)(0), BindNum, BindID)
                 ' The caller's list is changed, because the row is a reference: its first field
                 ' keeps only the part after the dot.

@@ -143,6 +143,7 @@ Public Class WordMethod
             ' is matched against the IDs, and the caller's list is overwritten with the part after
             ' it, so Arr is changed in place.
             If GetBindID Then
+                Reg1 = ""
                 GetBindIndex(Arr(I)(0), Reg2, Reg1)
                 Arr(I)(0) = Reg1
             Else
