@@ -120,10 +120,10 @@ Public Class Cover
         Rng.Paragraphs(9).Range.Font.Name = EngName_Font_Name
         Rng.Paragraphs(9).Range.Bold = True
         Rng.Paragraphs(13).Range.Font.Name = EngName_Font_Name
+        Rng.Paragraphs(14).Range.Font.Name = EngName_Font_Name
         Rng.Paragraphs(15).Range.Font.Name = EngName_Font_Name
-        Rng.Paragraphs(17).Range.Font.Name = EngName_Font_Name
-        Rng.Paragraphs(20).Range.Font.Name = Department_Font_Name
-        Rng.Paragraphs(21).Range.Font.Name = Date_Font_Name
+        Rng.Paragraphs(17).Range.Font.Name = Department_Font_Name
+        Rng.Paragraphs(18).Range.Font.Name = Date_Font_Name
     End Sub
 
     ''' <summary>
