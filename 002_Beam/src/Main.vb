@@ -794,6 +794,8 @@ Public Class Main
 
 
         Catch ex As Exception
+            Me.EnableButtons()
+            Me.mMsg.AddMsg(DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss") & "  计算失败：" & ex.Message, True)
 
             ' On any exception the download is still logged and the server's message file deleted.
             ' remotePath is still "" if the failure came before it was set.

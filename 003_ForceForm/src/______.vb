@@ -263,6 +263,8 @@ Public Class 自动生成数据
             IO.File.Delete(localtozipfile)
 
         Catch ex As Exception
+            EnableButtons()
+            vrShowMsg.AddMsg(DateTime.Now.ToString("yyyy.MM.dd HH:mm:ss") & "  自动生成数据时出现异常：" & ex.Message, True)
             '调用远程程序解压
             HttpTool.PostSend("PostDe_ForceData_KF.aspx", "serid=" & HttpTool.keyname & "&serverpath=" & serserverpath & "&MsgFile=")
             ' As on the success path, the log is fetched after the decompress request;
