@@ -288,9 +288,10 @@ Public Class BarAmout
         If _Sys.Unit = DrawingUnit.mm Then
             SumLengthTemp = SysCAD.IniText(112)
         End If
-        ' The scratch grid gets a fixed 100 rows here, and Mergecell later trims it. Row 0 is the
-        ' header, and bar J goes to row J + 1.
-        DataT.RowCount = 100
+        ' The scratch grid gets room for the header, the bars, the per-diameter rows and the
+        ' summary row here, and Mergecell later trims it. Row 0 is the header, and bar J goes to
+        ' row J + 1.
+        DataT.RowCount = Math.Max(100, BarCount + UBound(SameDiameter) + 3)
         DataT.ColumnCount = TableTitleData.Count
         ' A column is filled only when its title equals the IniText entry of a Case, so columns
         ' that match no Case, such as the sketch column, stay empty. Both length headers get the
@@ -368,7 +369,7 @@ Public Class BarAmout
                 Else
                     UnionCell.LeftColumnID = 2
                 End If
-                If _Sys.SetTable.TotleAmountWidth > 1 Then
+                If _Sys.SetTable.TotleAmountWidth > 0.1 Then
                     UnionCell.RightColumnID = Table.ColumnCount - 3
                 Else
                     UnionCell.RightColumnID = Table.ColumnCount - 2
@@ -482,6 +483,7 @@ Public Class BarAmout
                     Exit For
                 End If
             Next
+            If RowID = -1 Then Continue For
             Temp = 1
             Max = Sample(I).DetailLine.GetMaxPt
             Min = Sample(I).DetailLine.GetMinPt
@@ -497,7 +499,7 @@ Public Class BarAmout
 
             ' Subtracting Min times the scale brings the sketch's lower-left corner to the cell
             ' origin before the centering offset is added.
-            Sample(I).InsertPt(0) = BasePt(0) + Table.ColumnX(RowID) - Min.Pt(0) * _Sys.ScaleK + CX
+            Sample(I).InsertPt(0) = BasePt(0) + Table.ColumnX(2) - Min.Pt(0) * _Sys.ScaleK + CX
             Sample(I).InsertPt(1) = BasePt(1) + Table.RowY(RowID + 1) - Min.Pt(1) * _Sys.ScaleK + CY
 
         Next
