@@ -33,7 +33,7 @@ Public Class ReadTable
         Else
             TextRowYi = GetTextRowYi(Texts, TextH)    '   根据文字位置找表分线
         End If
-        If Lines.Count = 0 Then
+        If Lines.Count = 0 OrElse TextRowYi Is Nothing Then
             MsgBox("没有形成表格的线条")
             Exit Sub
         End If
@@ -51,6 +51,10 @@ Public Class ReadTable
                 LColumnXi += 1
             End If
         Next i
+        If LColumnXi = 0 Then
+            MsgBox("没有形成表格的线条")
+            Exit Sub
+        End If
         ReDim Preserve ColumnXi(0 To LColumnXi - 1)
         '   合并相近的值
         ColumnXi = Maths.Array.RejectSame(ColumnXi, TextH / 2)
@@ -155,7 +159,7 @@ Public Class ReadTable
         If ColumnXi IsNot Nothing Then
             DataA.ColumnCount = UBound(ColumnXi)
             For i As Integer = 0 To DataA.ColumnCount - 1
-                DataA.Columns(i).Width = ColumnW(i)
+                DataA.Columns(i).Width = Math.Max(ColumnW(i), DataA.Columns(i).MinimumWidth)
                 ' NotSortable stops header clicks from reordering rows away from the drawing's
                 ' layout.
                 DataA.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
