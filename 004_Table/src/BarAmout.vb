@@ -101,6 +101,7 @@ Public Class BarAmout
     ''' </summary>
     Public Sub AddList(ByVal List As List, ByVal BasePt() As Double, ByVal Sample As List(Of BarSample))
         Dim Tableview As New DataGridView
+        Tableview.AllowUserToAddRows = False
 
         ' GetTable must run first, because GetCell reads the per-bar arrays and Mergecell reads
         ' SameDiameter and BarCount.

@@ -250,14 +250,15 @@ Public Class Table
     ''' </summary>
     Sub GetCell(ByVal DataA As DataGridView)
         ' An empty grid leaves the table unchanged.
-        If DataA.RowCount = 0 Or DataA.ColumnCount = 0 Then Exit Sub
+        If DataA.RowCount = 0 OrElse DataA.ColumnCount = 0 OrElse DataA.Rows(0).IsNewRow Then Exit Sub
 
         RowCount = DataA.RowCount
+        If DataA.Rows(DataA.RowCount - 1).IsNewRow Then RowCount = DataA.RowCount - 1
         ColumnCount = DataA.ColumnCount
 
         Dim D(,) As String = SystemData.EditDataGridView.GetAllData(DataA)
 
-        If D Is Nothing = False Then ReDim Rows(DataA.RowCount - 1)
+        If D Is Nothing = False Then ReDim Rows(RowCount - 1)
 
         ReDim RowHeight(RowCount - 1)
         For I As Int32 = 0 To RowCount - 1
@@ -432,10 +433,10 @@ Public Class Table
     ''' visible.
     ''' </summary>
     Private Sub GetUnion()
-        ' Preserve keeps flags left from earlier calls; this method only sets flags and never
-        ' clears them.
-        ReDim Preserve LeftLine(RowCount, ColumnCount)
-        ReDim Preserve UpLine(RowCount, ColumnCount)
+        ' The arrays are rebuilt on every call, so flags from earlier calls are cleared before
+        ' the merges set them again.
+        ReDim LeftLine(RowCount, ColumnCount)
+        ReDim UpLine(RowCount, ColumnCount)
 
         If Union.Count = 0 Then Exit Sub
 
@@ -651,7 +652,7 @@ Public Class Table
 
                     TextHeight2 = TextHeight
 
-                    Dim AngleA As Double = ColumnRotation(I)
+                    Dim AngleA As Double = ColumnRotation(Union(I).LeftColumnID)
 
                     Dim Alignment As Entity.Text.acAlignment = Union(I).Alignment
 
@@ -735,6 +736,7 @@ Public Class Table
     ''' </summary>
     Sub Input()
         FileOpen(11, FileName, OpenMode.Binary)
+        Try
         ' Reading starts from the first byte of the file.
         Seek(11, 1)
 
@@ -795,7 +797,9 @@ Public Class Table
             Next
         End If
 
-        FileClose(11)
+        Finally
+            FileClose(11)
+        End Try
     End Sub
     ''' <summary>
     ''' Writes the table in the order Input reads it. Each array is padded to the current counts
@@ -803,6 +807,7 @@ Public Class Table
     ''' </summary>
     Sub Write()
         FileOpen(12, FileName, OpenMode.Binary)
+        Try
 
         Dim I, J As Int32
         Dim St As String
@@ -864,7 +869,9 @@ Public Class Table
             Next
         End If
 
-        FileClose(12)
+        Finally
+            FileClose(12)
+        End Try
     End Sub
 #End Region
 
