@@ -59,11 +59,13 @@ Public Class UnionCell
         For Index = 0 To Count - 1
             SortRowIndexR(Index) = DataGridViewA.SelectedCells.Item(Index).RowIndex
             SortColumnIndexR(Index) = DataGridViewA.SelectedCells.Item(Index).ColumnIndex
-            ' The first selected cell seeds the top and left bounds so that Math.Min does not
-            ' compare against a starting value of 0.
+            ' The first selected cell seeds every bound so that Math.Min and Math.Max do not
+            ' compare against earlier values.
             If Index = 0 Then
                 TopRowID = SortRowIndexR(Index)
                 LeftColumnID = SortColumnIndexR(Index)
+                LowRowID = SortRowIndexR(Index)
+                RightColumnID = SortColumnIndexR(Index)
             End If
             TopRowID = Math.Min(TopRowID, SortRowIndexR(Index))
             LowRowID = Math.Max(LowRowID, SortRowIndexR(Index))
@@ -111,6 +113,7 @@ Public Class UnionCell
         ' Hidden first, so if no case matches, for example when the range lies wholly above or
         ' below the view, the overlay stays hidden.
         RichTextBoxA.Visible = False
+        If MinRowID > MaxRowID Then Exit Sub
         ' The range starts above the view and ends inside it. For rows 2 to 6 with rows 4 to
         ' 10 visible, the box runs from row 4's top to row 6's bottom.
         If LowRowID <= MaxRowID And LowRowID >= MinRowID And TopRowID < MinRowID Then
@@ -120,18 +123,18 @@ Public Class UnionCell
             RichTextBoxA.Width = CInt(Width)
             ' Width is the full sum of the column widths, so the box is not clipped
             ' horizontally.
-            RichTextBoxA.Left = DataGridViewA.GetColumnDisplayRectangle(LeftColumnID, True).Left
+            RichTextBoxA.Left = GetLeft(DataGridViewA)
             RichTextBoxA.Visible = True
         ElseIf TopRowID <= MaxRowID And TopRowID >= MinRowID And LowRowID > MaxRowID Then
             RichTextBoxA.Top = DataGridViewA.GetRowDisplayRectangle(TopRowID, True).Top
             Bottom = DataGridViewA.GetRowDisplayRectangle(MaxRowID, True).Top + DataGridViewA.Rows.Item(MaxRowID).Height
             RichTextBoxA.Height = CInt(Bottom - RichTextBoxA.Top)
             RichTextBoxA.Width = CInt(Width)
-            RichTextBoxA.Left = DataGridViewA.GetColumnDisplayRectangle(LeftColumnID, True).Left
+            RichTextBoxA.Left = GetLeft(DataGridViewA)
             RichTextBoxA.Visible = True
         ElseIf LowRowID <= MaxRowID And LowRowID >= MinRowID And TopRowID <= MaxRowID And TopRowID >= MinRowID Then
             RichTextBoxA.Top = DataGridViewA.GetCellDisplayRectangle(LeftColumnID, TopRowID, True).Top
-            RichTextBoxA.Left = DataGridViewA.GetColumnDisplayRectangle(LeftColumnID, True).Left
+            RichTextBoxA.Left = GetLeft(DataGridViewA)
             RichTextBoxA.Height = CInt(Height)
             RichTextBoxA.Width = CInt(Width)
             RichTextBoxA.Visible = True
@@ -140,10 +143,22 @@ Public Class UnionCell
             Bottom = DataGridViewA.GetRowDisplayRectangle(MaxRowID, True).Top + DataGridViewA.Rows.Item(MaxRowID).Height
             RichTextBoxA.Height = CInt(Bottom - RichTextBoxA.Top)
             RichTextBoxA.Width = CInt(Width)
-            RichTextBoxA.Left = DataGridViewA.GetColumnDisplayRectangle(LeftColumnID, True).Left
+            RichTextBoxA.Left = GetLeft(DataGridViewA)
             RichTextBoxA.Visible = True
         End If
     End Sub
+    Private Function GetLeft(ByVal DataGridViewA As DataGridView) As Integer
+        Dim Index As Integer
+        Dim FirstID As Integer = DataGridViewA.FirstDisplayedScrollingColumnIndex
+        If DataGridViewA.Columns.Item(LeftColumnID).Displayed Or FirstID < LeftColumnID Then
+            Return DataGridViewA.GetColumnDisplayRectangle(LeftColumnID, True).Left
+        End If
+        Dim Left As Integer = DataGridViewA.GetColumnDisplayRectangle(FirstID, False).Left
+        For Index = LeftColumnID To FirstID - 1
+            If DataGridViewA.Columns.Item(Index).Visible Then Left = Left - DataGridViewA.Columns.Item(Index).Width
+        Next
+        Return Left
+    End Function
     ''' <summary>
     ''' Places the text at the centre of the overlay in the grid's client coordinates. The third
     ''' coordinate stays at its default of 0.
