@@ -120,7 +120,7 @@ Public Class DimFront
         ' This group is drawn only when HstApp contains 36.
         If HstApp.Contains(36) Then
             Dim PileLineBase As New Entity.Line
-            ' All four dimensions share this negative text offset, which grows with
+            ' All three dimensions share this negative text offset, which grows with
             ' MySys.DimSpace. For example, DimSpace 2 gives -8.
             Dim DimTextDistance As Double = -6 - MySys.DimSpace
             PileLineBase.Pt1(0) = LeftDimBaseX
@@ -159,16 +159,6 @@ Public Class DimFront
 
             ' This dimension runs from pile-top level upward by pData.MainBarToPileTop scaled to
             ' drawing units.
-            PileLineBase.Pt1(0) = LeftDimBaseX
-            PileLineBase.Pt1(1) = BaseBottomY + pData.HeadIn * ScaleK
-            PileLineBase.Pt2(0) = LeftDimBaseX
-            PileLineBase.Pt2(1) = BaseBottomY + (pData.HeadIn + pData.MainBarToPileTop) * ScaleK
-            PileLine = New Entity.DimHV(MySys)
-            PileLine.BaseLine = PileLineBase.Copy()
-            PileLine.TextReplace = ""
-            PileLine.TextDistance = DimTextDistance
-            List.HVdims.Add(PileLine)
-
             PileLineBase.Pt1(0) = LeftDimBaseX
             PileLineBase.Pt1(1) = BaseBottomY + pData.HeadIn * ScaleK
             PileLineBase.Pt2(0) = LeftDimBaseX
