@@ -403,7 +403,7 @@ Public Class LayoutHeight
             Line(n) = Entity.GetTrim.TrimRight(TLine, ArcSec2.TopWholePline.Extend(0.1, 0.1))
             If Line(n) IsNot Nothing Then Line(n).Layer = Layer
             n += 1
-            TLine = Entity.GetTrim.TrimLeft(TLine, ArcSec2.LowWholePline)
+            TLine = Entity.GetTrim.TrimLeft(TLine, ArcSec2.LowWholePline.Extend(0.1, 0.1))
         End If
         If SectionY1 > 0 Then
             Line(n) = Entity.GetTrim.TrimRight(TLine, ArcSec1.TopWholePline.Extend(0.1, 0.1))
