@@ -73,9 +73,9 @@ Public Class LayoutWidth
     End Property
     Public ReadOnly Property ShortMainBarDetailWidth() As Double
         Get
-            ' Either a zero count or a zero diameter means no short main bars, and the width of 0
+            ' A zero second-bar count means no short main bars, and the width of 0
             ' then drops this detail from the gap and table sums.
-            If mPile.SecondBarCount = 0 Or mPile.SecondBarDiameter = 0 Then
+            If mPile.SecondBarCount = 0 Then
                 Return 0
             Else
                 Return 30
