@@ -410,10 +410,10 @@ Public Class MainBar
             If pData.ScrewBarDenseRange > 6.25 * pData.ScrewBarDenseSpace Then
                 H2 = MO + (pData.HeadIn - pData.HoopToPileTop) * Me.mDrawingScale - 4.25 * pData.ScrewBarDenseSpace * Me.mDrawingScale
             Else
-                H2 = MO + (pData.HeadIn - pData.HoopToPileTop) - 2.25 * pData.ScrewBarSpace * Me.mDrawingScale
+                H2 = MO + (pData.HeadIn - pData.HoopToPileTop) * Me.mDrawingScale - 2.25 * pData.ScrewBarSpace * Me.mDrawingScale
             End If
         Else
-            H2 = MO + (pData.HeadIn - pData.HoopToPileTop) - 2.25 * pData.ScrewBarSpace * Me.mDrawingScale
+            H2 = MO + (pData.HeadIn - pData.HoopToPileTop) * Me.mDrawingScale - 2.25 * pData.ScrewBarSpace * Me.mDrawingScale
         End If
 
         ' Right end of every leader: the pile edge plus 5 units. Each leader runs 1000 units
