@@ -167,7 +167,7 @@ Public Class ScrewBarLine
             ' type scale K/100 so its pattern grows with the scale. With Num = 4 that is 4
             ' front and 3 back strokes, seven lines in all.
             If n < Num - 1 Then
-                LinePt1(0) = PtXs(n)
+                LinePt1(0) = PtXs(n + 1)
                 LinePt1(1) = PtYs(n + 1)
                 TopLines(K) = New Line()
                 TopLines(K).Pt1 = CType(LinePt1.Clone, System.Double())
