@@ -24,6 +24,10 @@ Public Class 绘桩基钢筋图
         Dim tx As Double = 0.0
         ' A blank or non-numeric scale leaves tx at 0, which the check below treats as missing.
         If IsNumeric(TextBoxScaleK.Text) Then tx = CDbl(TextBoxScaleK.Text)
+        If Not IsNumeric(TextBoxLength.Text) Then
+            MsgBox("请输入长度")
+            Exit Sub
+        End If
         Dim length As Double = CDbl(TextBoxLength.Text)
         ' Stops before drawing, though the pile data has already been loaded.
         If tx = 0.0 Then
