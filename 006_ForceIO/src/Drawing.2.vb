@@ -167,7 +167,7 @@ Public Class DwgForce
                 LinePt1(1) = NI(1) + Fi
             End If
             Fj = Force(i).Fj(ForceI) * SignFj * ForceScale
-            If TerS > 1 Then
+            If TerS > 0.5 Then
                 If Fj > 0 Then
                     LinePt2 = Geometry.RightPoint(NI, NJ, Fj)
                 Else
@@ -223,7 +223,7 @@ Public Class DwgForce
             If i > 0 Then
                 If Force(i).NI = Force(i - 1).NJ Then
                     Dim TherF As Double = Math.Abs(Force(i).Fi(ForceI) - Force(i - 1).Fj(ForceI) * SignFj)
-                    If TherF = 0 Or Math.Sign(Force(i).Fi(ForceI)) <> Math.Sign(Force(i - 1).Fj(ForceI)) Then
+                    If TherF < 0.0001 Or Math.Sign(Force(i).Fi(ForceI)) <> Math.Sign(Force(i - 1).Fj(ForceI)) Then
                         TherFi = Force(i).Fi(ForceI)
                     ElseIf Math.Sign(Force(i).Fi(ForceI)) = Math.Sign(Force(i - 1).Fj(ForceI)) And Math.Abs(Force(i).Fi(ForceI)) < Math.Abs(Force(i - 1).Fj(ForceI)) Then
                         TherFi = 0
