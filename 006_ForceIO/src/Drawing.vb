@@ -152,9 +152,11 @@ Public Class Drawing
             ' The index tag sits at the member midpoint plus the offset and is pushed 0.2 sideways
             ' by LeftPoint, inside a circle of radius 0.15.
             If WriteElementIndex Then
-                Pt12(0) = (PtI(0) + PtJ(0)) / 2 + X0
-                Pt12(1) = (PtI(1) + PtJ(1)) / 2 + Y0
+                Pt12(0) = (PtI(0) + PtJ(0)) / 2
+                Pt12(1) = (PtI(1) + PtJ(1)) / 2
                 Pt12 = LeftPoint(PtI, Pt12, 0.2)
+                Pt12(0) = Pt12(0) + X0
+                Pt12(1) = Pt12(1) + Y0
                 Dim TIC As New Entity.TextInCircle
                 TIC.Center = Pt12
                 TIC.Radius = 0.15
@@ -207,6 +209,7 @@ Public Class Drawing
         ' match, the result is Nothing.
         If Pline Is Nothing Then
             'No Cut
+            Orders = Nodes
         Else
             ReDim Orders(UBound(Nodes))
             For i = 0 To UBound(Nodes)
@@ -216,6 +219,7 @@ Public Class Drawing
                     If D < 0.0001 Then
                         Orders(N) = Nodes(i)
                         N = N + 1
+                        Exit For
                     End If
                 Next
             Next
