@@ -262,6 +262,7 @@ Public Class DisplacementDrawer : Inherits Drawing
         Pt1 = Nothing
         'Ve bieu do--------
         For i = 0 To Dis.Count - 1
+            If Dis(i).Dis Is Nothing Then Continue For
             ' These are reset for each node, so a node found in no element draws nothing instead
             ' of reusing the previous node's points.
             Pt2 = Nothing : SectPt2 = Nothing
@@ -507,7 +508,7 @@ Public Class DwgElementSection : Inherits Drawing
             If i > 0 Then
                 If Force(i).NI = Force(i - 1).NJ Then
                     A = Abs(Force(i).Fi(nFor) - Force(i - 1).Fj(nFor) * SignFj)
-                    If A = 0 Or Sign(Force(i).Fi(nFor)) <> Sign(Force(i - 1).Fj(nFor)) Then
+                    If A < 0.0001 Or Sign(Force(i).Fi(nFor)) <> Sign(Force(i - 1).Fj(nFor)) Then
                         FIClone = Force(i).Fi(nFor)
                     ElseIf Sign(Force(i).Fi(nFor)) = Sign(Force(i - 1).Fj(nFor)) And Abs(Force(i).Fi(nFor)) < Abs(Force(i - 1).Fj(nFor)) Then
                         FIClone = 0
