@@ -30,7 +30,7 @@ Public Class DwgStagePcStress
         Y0 = BaseY0
         X0 = 0
         PosL(0) = X0 + MaxX / 2
-        PosL(1) = MaxY + 25
+        PosL(1) = Y0 + MaxY + 25
         ' Both panels get the same title text, so they are told apart only by their position.
         NameID = StageID & "--" & ForceID & "--正截面强度(设计值)"
         DrawingTitle(PosL, NameID, False, _entityList)
@@ -43,7 +43,7 @@ Public Class DwgStagePcStress
         ' outline, whose width is MaxX.
         X0 = Me.MaxX + 20
         PosL(0) = X0 + MaxX / 2
-        PosL(1) = MaxY + 25
+        PosL(1) = Y0 + MaxY + 25
         NameID = StageID & "--" & ForceID & "--正截面强度(设计值)"
         DrawingTitle(PosL, NameID, False, _entityList)
         DrawingElement(0.5, False, False, X0, Y0)
@@ -134,9 +134,8 @@ Public Class DwgStengthM
             maxSum = Math.Max(maxSum, Math.Abs(Fx.Fj(fID)))
             FF.Add(Fx)
         Next
-        ' If every value is zero, maxSum stays 0 and the Double division makes FScale positive
-        ' infinity.
-        FScale = Me.ForceScaleK / maxSum
+        ' If every value is zero, maxSum stays 0 and FScale falls back to ForceScaleK.
+        If maxSum > 0 Then FScale = Me.ForceScaleK / maxSum Else FScale = Me.ForceScaleK
         DrawMemberForces(X0, Y0, FF, fID, True, True, FScale)
         FF = New List(Of Force)
         For i = 0 To EleF.Count - 1
@@ -182,7 +181,7 @@ Public Class DwgStengthM
             FF.Add(Fx)
         Next
         ' Recomputed from the minimum values only.
-        FScale = Me.ForceScaleK / maxSum
+        If maxSum > 0 Then FScale = Me.ForceScaleK / maxSum Else FScale = Me.ForceScaleK
         DrawMemberForces(X0, Y0, FF, fID, True, True, FScale)
         FF = New List(Of Force)
         For i = 0 To EleF.Count - 1
@@ -240,7 +239,7 @@ Public Class DwgStengthM
         Next
         ' FScale is derived from the maximum forces only, and every later call in this method
         ' reuses it.
-        FScale = Me.ForceScaleK / maxSum
+        If maxSum > 0 Then FScale = Me.ForceScaleK / maxSum Else FScale = Me.ForceScaleK
         DrawMemberForces(X0, Y0, FF, fID, True, True, FScale)
         FF = New List(Of Force)
         For i = 0 To EleF.Count - 1
@@ -347,7 +346,7 @@ Public Class DwgStengthM
             FF.Add(Fx)
         Next
         ' This scale is shared by all four DrawMemberForces calls below.
-        FScale = Me.ForceScaleK / maxSum
+        If maxSum > 0 Then FScale = Me.ForceScaleK / maxSum Else FScale = Me.ForceScaleK
         DrawMemberForces(X0, Y0, FF, fID, True, True, FScale)
         FF = New List(Of Force)
         For i = 0 To EleF.Count - 1
