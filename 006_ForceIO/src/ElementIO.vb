@@ -98,6 +98,7 @@ Public Class ElementIO
         ' FilePutObject writes each value in sequence, so a reader must take them back in
         ' exactly this order.
         FileOpen(3, File, OpenMode.Binary)
+        Try
         ' The file starts with five material values: E, then the four strength values.
         FilePutObject(3, Ele.MainMat.E)
         FilePutObject(3, Ele.MainMat.fck_fc)
@@ -153,8 +154,10 @@ Public Class ElementIO
                 Next
             End If
         End With
+        Finally
         ' Closing releases file number 3 for the next element.
         FileClose(3)
+        End Try
 
     End Sub
 
@@ -209,9 +212,11 @@ Public Class StageEleSectionIO
             ' The minimum web width starts at 100, so the value written is never above 100.
             ' For example, widths 0.5 and 0.8 give 0.5.
             Dim WebWidth As Double = 100.0#
+            If StageEles(i).SectionI.SecV.WebWidth IsNot Nothing Then
             For j As Integer = 0 To UBound(StageEles(i).SectionI.SecV.WebWidth)
                 WebWidth = Math.Min(WebWidth, StageEles(i).SectionI.SecV.WebWidth(j))
             Next
+            End If
             Dim Height As Double = StageEles(i).SectionI.BeamH
 
             Src = Src & StageEles(i).ID & Space
@@ -228,9 +233,11 @@ Public Class StageEleSectionIO
             Src = Src & FormatNumber(StageEles(i).SectionI.SecH.Y0 + Height, 3, True) & EnterKey
 
             WebWidth = 100.0#
+            If StageEles(i).SectionJ.SecV.WebWidth IsNot Nothing Then
             For j As Integer = 0 To UBound(StageEles(i).SectionJ.SecV.WebWidth)
                 WebWidth = Math.Min(WebWidth, StageEles(i).SectionJ.SecV.WebWidth(j))
             Next
+            End If
             Height = StageEles(i).SectionJ.BeamH
 
             ' The J-end line repeats the element ID, paired with NJ and PtJ.
