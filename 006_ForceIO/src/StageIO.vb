@@ -408,6 +408,7 @@ Public Class StagePC_StressIO
     ''' Fj(0..1). Fi(2) and Fj(2) stay 0, and the limit and flag columns are ignored.
     ''' </summary>
     Public Shared Function GetEleStress(ByVal Ele As DataElement, ByVal Arr As List(Of String)()) As List(Of Force)
+        If Arr Is Nothing Then Return Nothing
         Dim N As Integer
         Dim IF1 As Force
         N = UBound(Arr) + 1
