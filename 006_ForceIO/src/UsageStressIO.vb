@@ -428,8 +428,8 @@ Public Class UsageStressIO
                 Force0(ii).Fj(0) = TempEle(i + 1)(2 + ii)
                 Force0(ii).MaxKi = CDbl(TempEle(i)(8))
                 Force0(ii).MinKi = CDbl(TempEle(i)(9))
-                Force0(ii).MaxKi = CDbl(TempEle(i)(10))
-                Force0(ii).MinKi = CDbl(TempEle(i)(11))
+                Force0(ii).MaxKj = CDbl(TempEle(i)(10))
+                Force0(ii).MinKj = CDbl(TempEle(i)(11))
                 ' Each Fs(ii) receives one entry per element, in file order.
                 Fs(ii).Add(Force0(ii))
             Next
