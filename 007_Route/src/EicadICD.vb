@@ -34,7 +34,9 @@ Public Class EicadICD
             ' Resetting Tx means blank or one-field lines, and lines whose type matches no case,
             ' fail the 0.1 test below.
             Tx = 0
+            Err.Clear()
             If s IsNot Nothing AndAlso s.Length > 1 Then ParseElement(s, L, H, Tx, Clockwise)
+            If Err.Number <> 0 Then Tx = 0
             ' Only elements with Tx above 0.1 become rows: running number, L, H, Tx, then 1 for
             ' clockwise or 0.
             If Tx > 0.1 Then
