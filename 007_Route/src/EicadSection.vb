@@ -63,7 +63,7 @@ Public Class EicadSection
                         If s Is Nothing OrElse s.Length < 10 Then Continue Do
 
                         sx(k) = s(0) : LeftTopW(k) = s(1) : LeftTopH(k) = s(2) : LeftTopD(k) = s(3) : LeftBottomW(k) = s(4) : LeftBottomH(k) = s(5)
-                        RightTopW(k) = s(6) : RightTopH(k) = s(7) : RightTopD(k) = s(8) : RightBottomW(k) = s(9) : RightBottomW(k) = s(10)
+                        RightTopW(k) = s(6) : RightTopH(k) = s(7) : RightTopD(k) = s(8) : RightBottomW(k) = s(9) : Slope(k) = s(10)
                         k = k + 1
                     Loop
                 End If
@@ -83,8 +83,8 @@ Public Class EicadSection
                     Next
                     Do While Not EOF(1)
                         ss = LineInput(1) : s = Array.ApartString(ss, False)
-                        ' Rows with fewer than eight fields are skipped; Slope is filled only in
-                        ' this form, LeftTopD only in the other.
+                        ' Rows with fewer than eight fields are skipped; LeftTopD is filled only in
+                        ' the other form.
                         If s Is Nothing OrElse s.Length < 8 Then Continue Do
 
                         sx(k) = s(0) : LeftTopW(k) = s(1) : LeftTopH(k) = s(2) : LeftBottomW(k) = s(3) : LeftBottomH(k) = s(4)
