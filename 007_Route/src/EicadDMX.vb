@@ -24,6 +24,7 @@ Public Class EicadDMX
             ' Lines with fewer than two fields, a first field starting with "#", or an empty
             ' second field are skipped and take no number.
             If s1 Is Nothing OrElse UBound(s1) < 1 OrElse (Left(s1(0), 1) = "#" Or s1(1) = "") Then Continue Do
+            If k > UBound(TopPo) Then ReDim Preserve TopPo(UBound(TopPo) * 2 + 1)
             TopPo(k) = New List(Of String)
             ' Each row holds a 1-based running number followed by the first two fields as text.
             TopPo(k).Add(k + 1)
@@ -32,7 +33,7 @@ Public Class EicadDMX
             k = k + 1
         Loop
 
-        ' Trims the 20001 slots to the rows read; with none, Nothing is returned instead of an
+        ' Trims the slots to the rows read; with none, Nothing is returned instead of an
         ' empty array.
         If k > 0 Then
             ReDim Preserve TopPo(k - 1)

@@ -10,7 +10,8 @@ Public Class EicadICD
         If FileName = "" Or Not File.Exists(FileName) Then Exit Sub
 
         On Error Resume Next
-        ' Up to 10001 elements fit; the ReDim after the loop trims the array to the count read.
+        ' Room for 10001 elements to start, grown when full; the ReDim after the loop trims the
+        ' array to the count read.
         REC = New List(Of String) : TopPoint = New Collections.Generic.List(Of String)(10000) {}
 
         Dim Tx As Double, s() As String
@@ -40,6 +41,7 @@ Public Class EicadICD
             ' Only elements with Tx above 0.1 become rows: running number, L, H, Tx, then 1 for
             ' clockwise or 0.
             If Tx > 0.1 Then
+                If t > UBound(TopPoint) Then ReDim Preserve TopPoint(UBound(TopPoint) * 2 + 1)
                 TopPoint(t) = New List(Of String)
                 TopPoint(t).Add(t + 1)
                 TopPoint(t).Add(L)

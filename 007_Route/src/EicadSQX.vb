@@ -6,7 +6,8 @@ Public Class EicadSQX
         If FileName = "" Or Not File.Exists(FileName) Then Return Nothing
 
         On Error Resume Next
-        ' Holds up to 10001 rows; the ReDim after the loop trims it to the count read.
+        ' Starts with room for 10001 rows and grows when full; the ReDim after the loop trims it
+        ' to the count read.
         Dim SQX(10000) As List(Of String)
         Dim k As Integer, ss As String = ""
 
@@ -18,6 +19,7 @@ Public Class EicadSQX
             ' Lines with fewer than two fields or a first field starting with "@" are skipped and
             ' take no number.
             If s Is Nothing OrElse UBound(s) < 1 OrElse Left(s(0), 1) = "@" Then Continue Do
+            If k > UBound(SQX) Then ReDim Preserve SQX(UBound(SQX) * 2 + 1)
             SQX(k) = New List(Of String)
             SQX(k).Add(k + 1) : SQX(k).Add(s(0)) : SQX(k).Add(s(1))
             ' A missing third field is stored as 0, so every row has four items: running number,

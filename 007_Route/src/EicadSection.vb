@@ -14,8 +14,8 @@ Public Class EicadSection
         Dim LeftTopFx As Fx = Nothing
 
         Dim k As Integer, ss As String = ""
-        ' Every column array has 1001 slots, one per section row, all indexed by the same counter
-        ' k.
+        ' Every column array starts with 1001 slots, one per section row, all indexed by the same
+        ' counter k, and all grow together when full.
         Dim sx(1000) As String
         Dim LeftBottomW(1000) As String
         Dim LeftBottomH(1000) As String
@@ -61,6 +61,8 @@ Public Class EicadSection
                     Do While Not EOF(1)
                         ss = LineInput(1) : s = Array.ApartString(ss, False)
                         If s Is Nothing OrElse s.Length < 10 Then Continue Do
+                        If k > UBound(sx) Then ReDim Preserve sx(2 * k + 1) : ReDim Preserve LeftTopW(2 * k + 1) : ReDim Preserve LeftTopH(2 * k + 1) : ReDim Preserve LeftTopD(2 * k + 1) : ReDim Preserve LeftBottomW(2 * k + 1) : ReDim Preserve LeftBottomH(2 * k + 1) : _
+                            ReDim Preserve RightTopW(2 * k + 1) : ReDim Preserve RightTopH(2 * k + 1) : ReDim Preserve RightTopD(2 * k + 1) : ReDim Preserve RightBottomW(2 * k + 1) : ReDim Preserve Slope(2 * k + 1)
 
                         sx(k) = s(0) : LeftTopW(k) = s(1) : LeftTopH(k) = s(2) : LeftTopD(k) = s(3) : LeftBottomW(k) = s(4) : LeftBottomH(k) = s(5)
                         RightTopW(k) = s(6) : RightTopH(k) = s(7) : RightTopD(k) = s(8) : RightBottomW(k) = s(9) : Slope(k) = s(10)
@@ -86,6 +88,8 @@ Public Class EicadSection
                         ' Rows with fewer than eight fields are skipped; LeftTopD is filled only in
                         ' the other form.
                         If s Is Nothing OrElse s.Length < 8 Then Continue Do
+                        If k > UBound(sx) Then ReDim Preserve sx(2 * k + 1) : ReDim Preserve LeftTopW(2 * k + 1) : ReDim Preserve LeftTopH(2 * k + 1) : ReDim Preserve LeftTopD(2 * k + 1) : ReDim Preserve LeftBottomW(2 * k + 1) : ReDim Preserve LeftBottomH(2 * k + 1) : _
+                            ReDim Preserve RightTopW(2 * k + 1) : ReDim Preserve RightTopH(2 * k + 1) : ReDim Preserve RightTopD(2 * k + 1) : ReDim Preserve RightBottomW(2 * k + 1) : ReDim Preserve Slope(2 * k + 1)
 
                         sx(k) = s(0) : LeftTopW(k) = s(1) : LeftTopH(k) = s(2) : LeftBottomW(k) = s(3) : LeftBottomH(k) = s(4)
                         RightTopW(k) = s(5) : RightTopH(k) = s(6) : RightBottomW(k) = s(7) : Slope(k) = s(8)

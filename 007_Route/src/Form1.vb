@@ -83,8 +83,9 @@ Public Class EicadCross
 
         Dim sec As New DataIO.RouteSection(m_RouteMain)
         sec.Input()
+        On Error GoTo ReadFailed
 
-        ' Holds up to 10001 rows, indexes 0 to 10000.
+        ' Starts with room for 10001 rows, indexes 0 to 10000, and grows when full.
         Dim TempDatActData(10000) As List(Of String)
         Dim DatActITEM As Integer
         Dim Temp_ItemLine() As String                   '一行记录
@@ -135,6 +136,7 @@ Public Class EicadCross
                     TempLeftStartID = CInt(Temp_ItemLine(1))
                     TempRightStartID = CInt(Temp_ItemLine(2))
                 End If
+                If DatActITEM > UBound(TempDatActData) Then ReDim Preserve TempDatActData(UBound(TempDatActData) * 2 + 1)
                 TempDatActData(DatActITEM) = New List(Of String)
                 TempDatActData(DatActITEM).Add(CStr(TempNumBerInteger)) '是直接的编号，不在乘10
                 TempDatActData(DatActITEM).Add(CStr(TempLeftLength))
@@ -155,6 +157,9 @@ Public Class EicadCross
         End If
         FileClose(1)
         Return TempDatActData
+ReadFailed:
+        FileClose(1)
+        Return Nothing
     End Function
 
 End Class

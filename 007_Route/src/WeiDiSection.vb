@@ -37,8 +37,8 @@ Public Class WeiDiSection
         On Error Resume Next
         Dim s As String = ""
         FileOpen(1, Me._FileName, OpenMode.Input)
-        ' Each side holds at most 1001 rows, at indices 0 to 1000. After the loop, both arrays are
-        ' trimmed to the rows actually stored, or set to Nothing when empty.
+        ' Each side starts with room for 1001 rows, at indices 0 to 1000, and grows when full. After
+        ' the loop, both arrays are trimmed to the rows actually stored, or set to Nothing when empty.
         Dim Lefts As List(Of String)() = New List(Of String)(1000) {}
         Dim Ris As List(Of String)() = New List(Of String)(1000) {}
 
@@ -68,6 +68,7 @@ Public Class WeiDiSection
                     ' station, then five section values. Shorter lines are dropped.
                     If arr.Length >= 6 Then
                         If LeftData Then
+                            If Nm1 > UBound(Lefts) Then ReDim Preserve Lefts(UBound(Lefts) * 2 + 1)
                             Lefts(Nm1) = New List(Of String)
                             For I As Integer = 0 To 5
                                 Lefts(Nm1).Add(arr(I))
@@ -75,6 +76,7 @@ Public Class WeiDiSection
                             Nm1 = Nm1 + 1
 
                         Else
+                            If Nm2 > UBound(Ris) Then ReDim Preserve Ris(UBound(Ris) * 2 + 1)
                             Ris(Nm2) = New List(Of String)
                             For I As Integer = 0 To 5
                                 Ris(Nm2).Add(arr(I))
