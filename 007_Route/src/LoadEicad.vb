@@ -261,7 +261,7 @@ Public Class LoadEicad
     ''' </summary>
     Friend Function GetShortName(ByVal WorkPath As String, ByVal FileName As String) As String
         If WorkPath = "" Or FileName = "" Then Return ""
-        Dim NameLength As Integer = Len(FileName) - Len(WorkPath)
+        Dim NameLength As Integer = Len(FileName) - Len(WorkPath.TrimEnd(System.IO.Path.DirectorySeparatorChar, System.IO.Path.AltDirectorySeparatorChar))
         Return Right(FileName, NameLength - 1)
     End Function
 
