@@ -18,19 +18,20 @@ Public Class WeiDiCross
         ' Or evaluates both tests, but an empty name also fails IO.File.Exists, so an empty or
         ' missing path returns Nothing before any file channel is opened.
         If RouteFileName = "" Or Not IO.File.Exists(RouteFileName) Then Return Nothing
-        ' From here on, a statement that raises an error is skipped and execution carries on, so a
-        ' badly formed line does not abort the read.
+        ' While the section data loads, a statement that raises an error is skipped and execution
+        ' carries on.
         On Error Resume Next
 
         ' The section data must be loaded with Input before the loop, because every data line
         ' queries its separator width by radius.
         Dim RouteSection As New RouteSection(RouteMain)
         RouteSection.Input()
+        On Error GoTo ReadFailed
 
         Dim Share() As String
         Dim Ri, Ls1, Ls2 As Double
-        ' Holds up to 10001 records (indices 0 to 10000) and is trimmed to the real count after
-        ' the loop.
+        ' Starts with room for 10001 records (indices 0 to 10000), grows when full and is trimmed
+        ' to the real count after the loop.
         Dim RouteAll(10000) As List(Of String)
         Dim i As Integer = 0
         Dim m_StrLine As String = ""
@@ -51,6 +52,7 @@ Public Class WeiDiCross
 
             ' Each record holds seven strings: radius, left offset, right offset, X from field 2,
             ' Y from field 4, then the constants "180" and "1".
+            If i > UBound(RouteAll) Then ReDim Preserve RouteAll(UBound(RouteAll) * 2 + 1)
             RouteAll(i) = New List(Of String)
             RouteAll(i).Add(Ri)
             RouteAll(i).Add(Ls1)
@@ -72,6 +74,9 @@ Public Class WeiDiCross
 
         FileClose(1)
         Return RouteAll
+ReadFailed:
+        FileClose(1)
+        Return Nothing
     End Function
 
 End Class
@@ -98,6 +103,7 @@ Public Class WeiDiDMX
             Share = Maths.Array.ApartString(m_StrLine, False)
             ' A line needs at least two fields, and the first two must both be non-empty.
             If (Share.Length <= 1 OrElse Not (Share(0) <> "" And Share(1) <> "")) Then Continue Do
+            If i > UBound(RouteAll) Then ReDim Preserve RouteAll(UBound(RouteAll) * 2 + 1)
             RouteAll(i) = New List(Of String)
             ' Each record is a 1-based sequence number followed by X (field 0) and Y (field 1).
             RouteAll(i).Add(i + 1)
@@ -130,7 +136,7 @@ Public Class WeiDiPlaneA
         AllData = Nothing
         RouteAll = Nothing
         If ROdFileName = "" Or Not IO.File.Exists(ROdFileName) Then Return
-        On Error Resume Next
+        On Error GoTo ReadFailed
         AllData = New List(Of String)
         Dim Share() As String
         Dim aData As DataCenterTypeA
@@ -238,6 +244,12 @@ Public Class WeiDiPlaneA
         Next
 
         FileClose(1)
+        Exit Sub
+ReadFailed:
+        If Not TypeOf Err.GetException() Is IO.EndOfStreamException Then Resume Next
+        FileClose(1)
+        AllData = Nothing
+        RouteAll = Nothing
     End Sub
 End Class
 
@@ -251,7 +263,7 @@ Public Class WeiDiPlaneB
 
 
         If ROdFileName = "" Or Not IO.File.Exists(ROdFileName) Then Return
-        On Error Resume Next
+        On Error GoTo ReadFailed
 
         AllData = New List(Of String)
 
@@ -366,6 +378,12 @@ Public Class WeiDiPlaneB
         Next
 
         FileClose(1)
+        Exit Sub
+ReadFailed:
+        If Not TypeOf Err.GetException() Is IO.EndOfStreamException Then Resume Next
+        FileClose(1)
+        AllData = Nothing
+        RouteAll = Nothing
     End Sub
 
 End Class
