@@ -124,9 +124,8 @@ Public Class WeiDiSection
         Dim FRis(4) As Fx
 
         ' There is one slot per input row of both sides, filled left first and then right. For
-        ' example, 3 left rows and 4 right rows give UBound values 2 and 3, so 2 + 3 + 2 = 7
-        ' slots.
-        Dim myBDX(UBound(Lefts) + UBound(Ris) + 2) As Double
+        ' example, 3 left rows and 4 right rows give 3 + 4 = 7 slots.
+        Dim myBDX(If(Lefts Is Nothing, 0, Lefts.Length) + If(Ris Is Nothing, 0, Ris.Length) - 1) As Double
 
 
         Dim Nm1 As Integer
