@@ -25,12 +25,13 @@ Public Class WeiDiZDM
 
         Dim NList As List(Of String)() = New List(Of String)(n - 1) {}
         Dim Nm1 As Integer
-        ' Exactly n more lines are read, and lines with fewer than three fields are dropped. Kept
-        ' rows are numbered in sequence, not by line position: if the second of three lines is
-        ' short, the rows are numbered 1 and 2. Each row is that number followed by the first
-        ' three fields.
+        ' Up to n more lines are read, stopping at end of file, and lines with fewer than three
+        ' fields are dropped. Kept rows are numbered in sequence, not by line position: if the
+        ' second of three lines is short, the rows are numbered 1 and 2. Each row is that number
+        ' followed by the first three fields.
         For I As Integer = 0 To CInt(n - 1)
 
+            If EOF(1) Then Exit For
             s = LineInput(1)
             arr = Maths.Array.ApartString(s, False)
             If arr IsNot Nothing Then
