@@ -181,6 +181,7 @@ Public Partial Class 导入线路
     ''' no filter. The returned Object is converted to String by the callers.
     ''' </summary>
     Private Function OpenSystems(ByVal kind As String) As Object
+        If OpenFile IsNot Nothing Then OpenFile.Dispose()
         OpenFile = New OpenFileDialog
         ' Any error in the steps below is skipped, and execution goes on to return whatever
         ' FileName holds.
