@@ -36,16 +36,18 @@ Public Class 绘桩位平面
 
         Me.Hide()
 
-        ' From here on, any failed statement is skipped, so the form always reaches Close.
-        On Error Resume Next
-
-        Dim main As New General.Main(RouteMain)
-        main.ScaleK = TextBoxScale.Text
-        ' A zero scale falls back to 500, the same default the load handler puts in the box.
-        If main.ScaleK = 0 Then main.ScaleK = 500
-        Dim txtFile As String = main.DrawingBasePilePlane      '生成文本文件
-        Dim drawing As New Entity.Drawing(DwgPanel, data, False, True)    'cad 显示
-        drawing.OpenDxfFile(txtFile)
+        ' Any failure is reported to the user, and the form still reaches Close.
+        Try
+            Dim main As New General.Main(RouteMain)
+            main.ScaleK = TextBoxScale.Text
+            ' A zero scale falls back to 500, the same default the load handler puts in the box.
+            If main.ScaleK = 0 Then main.ScaleK = 500
+            Dim txtFile As String = main.DrawingBasePilePlane      '生成文本文件
+            Dim drawing As New Entity.Drawing(DwgPanel, data, False, True)    'cad 显示
+            drawing.OpenDxfFile(txtFile)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
         Me.Close()
     End Sub
 
