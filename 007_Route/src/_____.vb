@@ -26,16 +26,21 @@ Public Class 绘支座平面
 
     Private Sub ButtonPlane_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPlane.Click
         Hide()
-        ' From here any error goes on to the next statement, so text that CDbl cannot convert
-        ' skips the scale assignment and the dialog still closes.
+        ' Until the scale is set, any error goes on to the next statement, so text that CDbl
+        ' cannot convert skips the scale assignment and the drawing still goes ahead.
         On Error Resume Next
         Dim Main As New General.Main(RouteMain)
         Main.ScaleK = CDbl(TextBoxScale.Text)
         ' Entering "0" gives a 1:500 drawing.
         If Main.ScaleK = 0 Then Main.ScaleK = 500
+        On Error GoTo DrawFailed
         Dim FileName = Main.DrawingSupport()
         Dim Drawing = New Entity.Drawing(DwgPanel, Data, False, True)
         Drawing.OpenDxfFile(FileName)
+        Close()
+        Exit Sub
+DrawFailed:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
         Close()
     End Sub
 
