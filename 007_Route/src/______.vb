@@ -33,7 +33,7 @@ Public Class 绘墩台构造图
     End Sub
 
     Private Sub ButtonDrawing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDrawing.Click
-        On Error Resume Next
+        On Error GoTo DrawFailed
 
         Dim pierID As String = Me.TextBoxP.Text
         Dim d1 As String
@@ -59,5 +59,8 @@ Public Class 绘墩台构造图
             Dim m As Entity.Drawing = New Entity.Drawing(Me.pDwgPanel, Me.pData, False, True)
             m.OpenDxfFile(d1) : Me.Close()
         End If
+        Exit Sub
+DrawFailed:
+        MsgBox("绘图失败：" & Err.Description)
     End Sub
 End Class
