@@ -247,7 +247,6 @@ Public Class DimAlignedGroup
                             AllDim(num).BaseLine.Pt1 = Point.ChangeCoordinates(dim1.BaseLine.Pt1, _system.ScaleK, _system.BasePt)
                             AllDim(num).BaseLine.Pt2 = Point.ChangeCoordinates(dim1.BaseLine.Pt2, _system.ScaleK, _system.BasePt)
                         End If
-                        AllDim(num).BaseLine = dim1.BaseLine.Copy
                     End If
                     ' Every kept dimension takes the group's text distance, extension line lengths
                     ' and BaseLineChanged flag.
@@ -353,6 +352,10 @@ Public Class DimAlignedGroup
                 TextReplace(k) = ""
                 k = k + 1
             End If
+        ElseIf u = 0 Then
+            _spaces(k) = oldSpace(0)
+            TextReplace(k) = ""
+            k = k + 1
         End If
         If LastSpace > 0.001 Then
             TextReplace(k) = ""
@@ -421,6 +424,10 @@ Public Class DimAlignedGroup
                 TextReplace(k) = ""
                 k = k + 1
             End If
+        ElseIf u = 0 Then
+            dimSpace(k) = oldSpace(0)
+            TextReplace(k) = ""
+            k = k + 1
         End If
         If LastSpace > 0.001 Then
             TextReplace(k) = ""
