@@ -131,7 +131,7 @@ Public Class ARC
 
         ' D is the wanted spacing along the arc. For example, Radius 10 over a quarter turn gives
         ' Length ≈ 15.708, so D 0.1 gives NDiv 157 (Int truncates) and Dw ≈ 0.01 radians.
-        Dim NDiv As Integer = Int(System.Math.Abs(Me.Length / D))
+        Dim NDiv As Integer = System.Math.Max(1, Int(System.Math.Abs(Me.Length / D)))
         Dim Dw As Double = (Me.EndAngle - Me.StartAngle) / NDiv
         Dim Plinei As Pline = New Pline()
         Dim Wi As Double
