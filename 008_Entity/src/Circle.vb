@@ -53,8 +53,8 @@ Public Class Circle
             Move = Nothing
             Exit Function
         End If
-        ' With no base point, the origin is used, so Pt1 then acts as a plain offset. Pt1 must
-        ' have three elements, because index 2 is read.
+        ' With no base point, the origin is used, so Pt1 then acts as a plain offset. Z is moved
+        ' only when both points have a third element.
         If Pt0 Is Nothing Then
             ReDim Pt0(2)
             Pt0(0) = 0
@@ -68,7 +68,7 @@ Public Class Circle
 
         NewC.Center(0) = Center(0) + Pt1(0) - Pt0(0)
         NewC.Center(1) = Center(1) + Pt1(1) - Pt0(1)
-        NewC.Center(2) = Center(2) + Pt1(2) - Pt0(2)
+        If Pt1.Length > 2 AndAlso Pt0.Length > 2 Then NewC.Center(2) = Center(2) + Pt1(2) - Pt0(2)
         NewC.Layer = Layer
         NewC.Radius = Radius
         NewC.LineType = LineType
