@@ -57,19 +57,15 @@ Public Class Cross
         d2 = Math.Pow(Math.Pow(p3(0) - ptA2(0), 2) + Math.Pow(p3(1) - ptA2(1), 2), 0.5)
         l = Math.Pow(Math.Pow(ptA1(0) - ptA2(0), 2) + Math.Pow(ptA1(1) - ptA2(1), 2), 0.5)
         ' By the triangle inequality, d1 + d2 equals the length only when the point lies
-        ' between the endpoints. Example: A1=(0,0), A2=(4,0), p3=(1,0) gives 1 + 3 = 4. The
-        ' flags are only ever set to True, so a caller's True is never cleared.
-        If Math.Abs(d1 + d2 - l) < 0.0000001 Then
-            AtInsideA = True
-        End If
+        ' between the endpoints. Example: A1=(0,0), A2=(4,0), p3=(1,0) gives 1 + 3 = 4. Each
+        ' flag is set to the result of its own test, True or False.
+        AtInsideA = Math.Abs(d1 + d2 - l) < 0.0000001
         '=================================
         'Check AtInsideB
         d1 = Math.Pow(Math.Pow(p3(0) - ptB1(0), 2) + Math.Pow(p3(1) - ptB1(1), 2), 0.5)
         d2 = Math.Pow(Math.Pow(p3(0) - ptB2(0), 2) + Math.Pow(p3(1) - ptB2(1), 2), 0.5)
         l = Math.Pow(Math.Pow(ptB1(0) - ptB2(0), 2) + Math.Pow(ptB1(1) - ptB2(1), 2), 0.5)
-        If Math.Abs(d1 + d2 - l) < 0.0000001 Then
-            AtInsideB = True
-        End If
+        AtInsideB = Math.Abs(d1 + d2 - l) < 0.0000001
 
     End Sub
     ''' <summary>
