@@ -211,9 +211,9 @@ Public Class DimCurve
         Arrow(0).Pt(0) = Pt1(0)
         Arrow(0).Pt(1) = Pt1(1)
         Arrow(0).Pt(2) = Pt1(2)
-        ' The threshold here is 2*ArrowSize, for example 6 with ArrowSize 3, without the +1 used
+        ' The threshold here is 2*ArrowSize+1, for example 7 with ArrowSize 3, the same as used
         ' for the left arrow.
-        If Me.DimLine.Length < 2 * DimSettings.SetDWG.ArrowSize Then
+        If Me.DimLine.Length < 2 * DimSettings.SetDWG.ArrowSize + 1 Then
             Pt3 = Geometry.PointAtLine(-DimSettings.SetDWG.ArrowSize, Pt1, Pt2)
         Else
             Pt3 = Geometry.PointAtLine(DimSettings.SetDWG.ArrowSize, Pt1, Pt2)
