@@ -333,8 +333,8 @@ Public Class DimHVGroup
             Dim Txt2 As String
             dimSpace = Spaces
             With Me
-                ReDim .TextReplace(UBound(dimSpace))
-                ReDim .Spaces(UBound(dimSpace))
+                ReDim .TextReplace(UBound(dimSpace) + 2)
+                ReDim .Spaces(UBound(dimSpace) + 2)
                 j = 0
                 If FirstSpace > 1 / 1000 Then
                     .TextReplace(j) = ""
@@ -394,7 +394,7 @@ Public Class DimHVGroup
                     j = j + 1
                 End If
                 .DimNum = j
-                ReDim Preserve TextReplace(j - 1)
+                ReDim Preserve .TextReplace(j - 1)
                 ReDim Preserve .Spaces(j - 1)
 
             End With
@@ -417,8 +417,8 @@ Public Class DimHVGroup
             ' OldSpace keeps the old array after dimSpace is redimensioned, so the loop reads the
             ' original values while it writes the merged ones.
             Dim OldSpace() As Double = dimSpace
-            ReDim TextReplace(UBound(OldSpace))
-            ReDim dimSpace(UBound(OldSpace))
+            ReDim TextReplace(UBound(OldSpace) + 2)
+            ReDim dimSpace(UBound(OldSpace) + 2)
             j = 0
             If FirstSpace > 1 / 1000 Then
                 TextReplace(j) = ""
@@ -467,7 +467,7 @@ Public Class DimHVGroup
                 j = j + 1
             End If
 
-            ReDim Preserve TextReplace1(j - 1)
+            ReDim Preserve TextReplace(j - 1)
             ReDim Preserve dimSpace(j - 1)
 
         End With
