@@ -32,7 +32,7 @@ Public Class Donut
 
     Public Function Copy() As Donut
         Copy = New Donut
-        Copy.Points = Points.Clone
+        If Points IsNot Nothing Then Copy.Points = Points.Clone
         Copy.Radius = Radius
         Copy.Layer = Layer
     End Function
