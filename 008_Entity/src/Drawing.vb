@@ -44,6 +44,7 @@ Public Class Drawing
     ''' a fresh document is added to a running instance.
     ''' </summary>
     Sub New(ByVal PanelA As Windows.Forms.Panel, MySys As SystemData.Datas, Optional ByVal SetVBA As Boolean = True, Optional ByVal NewDocument As Boolean = True)
+        Me.MySys = MySys
         m_PanelA = PanelA
         GetAcadApp(NewDocument)
         If SetVBA Then
@@ -237,7 +238,7 @@ Public Class Drawing
         If PLine1.Layer = Nothing Then
             PlineNew.Layer = "VYSTRIH"
         Else
-            PlineNew.Layer = "SYM"
+            PlineNew.Layer = PLine1.Layer
         End If
     End Sub
     ''' <summary>
@@ -530,10 +531,12 @@ Public Class Drawing
             Dim TextLen As Double = MyText.Length
             Dim GridCenter(2) As Double
             If TextLen > 0 Then
+                Err.Clear()
                 TXT.GetBoundingBox(MinPt, MaxPt)
                 Dim erro As Double
                 Do
                     Dim delta As Double = MaxPt(0) - MinPt(0)
+                    If Err.Number <> 0 Or delta <= 0 Then Exit Do
                     erro = Math.Abs(delta - TextLen)
                     Dim w_factor = TXTStyle.Width * TextLen / delta
                     ' Update width by factor and redraw text
