@@ -142,7 +142,7 @@ End Sub
 ''' <summary>
 ''' Tries to attach to a running instance first, and adds a new document only on that path. If
 ''' attaching fails, it starts a new instance without adding a document. If that also fails,
-''' only a message box is shown.
+''' a message box is shown and the error is passed on to the caller.
 ''' </summary>
 Sub LinkAutoCad(ByVal NewDocument As Boolean)
     Try
@@ -160,6 +160,7 @@ Sub LinkAutoCad(ByVal NewDocument As Boolean)
             ' Display error message if AutoCAD is not 
             ' installed on end user's computer.
             MsgBox("CADNotInstall")
+            Throw
         End Try
     End Try
     AcadApp.Visible = True
