@@ -72,6 +72,8 @@ Public Class DimTextMove
         If MaxDimdis(0) < TextMaxL(0) Then
             If StartToLeftSide Then
                 DimI(0).TextMoveDir = TextMoveDirection.MoveLeft
+            ElseIf Num = 1 Then
+                DimI(0).TextMoveDir = TextMoveDirection.MoveUp
             Else
                 Dim sign As Double = (MaxDimdis(1) - TextMaxL(1)) / 2 - TextMaxL(0)
                 If sign > 2 Then
@@ -87,6 +89,8 @@ Public Class DimTextMove
         If MaxDimdis(Num - 1) < TextMaxL(Num - 1) Then
             If LastToRightSide Then
                 DimI(Num - 1).TextMoveDir = TextMoveDirection.MoveRight
+            ElseIf Num = 1 Then
+                DimI(Num - 1).TextMoveDir = TextMoveDirection.MoveUp
             Else
                 Dim sign As Double = (MaxDimdis(Num - 2) - TextMaxL(Num - 2)) / 2 - TextMaxL(Num - 1)
                 If sign > 2 Then
@@ -507,6 +511,7 @@ Public Class ChangeCoord
             NewPoint.Pt = Mirror(PLine.Pts(i).Pt, Axis)
             Newpline.Pts.Add(NewPoint)
         Next
+        Newpline.Layer = PLine.Layer
         Return Newpline
     End Function
 
