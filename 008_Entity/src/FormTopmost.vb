@@ -8,7 +8,7 @@ Public Class FormTopmost
     Private Declare Function ShowWindow Lib "user32" (ByVal hWnd As Integer, ByVal nCmdShow As Integer) As Integer
 
     Private Const SW_RESTORE As Integer = 9
-    Private Const SW_SHOWNA As Integer = 5
+    Private Const SW_SHOWNA As Integer = 8
     ''' <summary>
     ''' Returns at once if hWnd already has the foreground. The result is SetForegroundWindow's
     ''' return value, which is nonzero when it succeeds.
