@@ -18,6 +18,7 @@ Public Class GetMultpTrim
         ' The result stays Nothing when no segment contributes a point, for example when every
         ' segment of Pline1 lies on the discarded side.
         MultipleTrimRight = Nothing				'初始化返回值
+        Trimed = False
 
         '检查输入的合法性
         If Pline1 Is Nothing OrElse Pline1.Pts Is Nothing OrElse Pline1.Pts.Count = 0 Then Return Nothing
@@ -124,6 +125,7 @@ Public Class GetMultpTrim
             ' every piece it returns.
             TrimedPline.Layer = Pline1.Layer
             MultipleTrimRight = GetEnabledPLines(TrimedPline)
+            Trimed = MultipleTrimRight IsNot Nothing AndAlso MultipleTrimRight.Length > 0
         End If
 
     End Function
@@ -180,6 +182,7 @@ Public Class GetMultpTrim
                 ' A new Pline is created only when a disabled point is directly followed by an
                 ' enabled one. A run that starts at index 0 uses the Pline made before the loop.
                 If boolC = True Then
+                    If IndexNewPl > NewPL.GetUpperBound(0) Then ReDim Preserve NewPL(IndexNewPl * 2)
                     NewPL(IndexNewPl) = New Pline
                 End If
             End If
@@ -212,6 +215,7 @@ Public Class GetMultpTrim
         ' Mirror of the Line-based MultipleTrimRight: here the points AtLeft reports as not left
         ' are kept.
         MultipleTrimLeft = Nothing				'初始化返回值
+        Trimed = False
 
         '检查输入的合法性
         If Pline1 Is Nothing OrElse Pline1.Pts Is Nothing OrElse Pline1.Pts.Count = 0 Then Return Nothing
@@ -309,6 +313,7 @@ Public Class GetMultpTrim
         If TrimedPline.Pts IsNot Nothing AndAlso TrimedPline.Pts.Count > 1 Then     '如果修剪后的多段线存在，则提取有效部分
             TrimedPline.Layer = Pline1.Layer
             MultipleTrimLeft = GetEnabledPLines(TrimedPline)
+            Trimed = MultipleTrimLeft IsNot Nothing AndAlso MultipleTrimLeft.Length > 0
         End If
 
     End Function
@@ -323,6 +328,7 @@ Public Class GetMultpTrim
     ''' <remarks></remarks>
     Public Shared Function MultipleTrimRight(ByVal Pline1 As Pline, ByVal TrimPline As Pline, Optional ByRef Trimed As Boolean = False) As Pline()				'获得多段线在线左侧的部分
         MultipleTrimRight = Nothing				'初始化返回值
+        Trimed = False
 
         '检查输入的合法性
         If Pline1 Is Nothing OrElse Pline1.PtNum = 0 Then Return Nothing
@@ -404,6 +410,7 @@ Public Class GetMultpTrim
         If TrimedPline.Pts IsNot Nothing AndAlso TrimedPline.Pts.Count > 1 Then     '如果修剪后的多段线存在，则提取有效部分
             TrimedPline.Layer = Pline1.Layer
             MultipleTrimRight = GetEnabledPLines(TrimedPline)
+            Trimed = MultipleTrimRight IsNot Nothing AndAlso MultipleTrimRight.Length > 0
         End If
 
     End Function
@@ -420,6 +427,7 @@ Public Class GetMultpTrim
         ' Mirror of the Pline-based MultipleTrimRight: points AtLeft reports as not left of
         ' TrimPline are kept.
         MultipleTrimLeft = Nothing				'初始化返回值
+        Trimed = False
 
         '检查输入的合法性
         If Pline1 Is Nothing OrElse Pline1.PtNum = 0 Then Return Nothing
@@ -496,6 +504,7 @@ Public Class GetMultpTrim
         If TrimedPline.Pts IsNot Nothing AndAlso TrimedPline.Pts.Count > 1 Then     '如果修剪后的多段线存在，则提取有效部分
             TrimedPline.Layer = Pline1.Layer
             MultipleTrimLeft = GetEnabledPLines(TrimedPline)
+            Trimed = MultipleTrimLeft IsNot Nothing AndAlso MultipleTrimLeft.Length > 0
         End If
 
     End Function
