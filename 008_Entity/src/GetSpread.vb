@@ -246,7 +246,13 @@ Public Class GetSpread
                 End If
             End If
         End If
-        Return GetSpaceI(SpaceNum, MidSpace, A0, A1, B0, B1, LastD, LastD2, LastD3)
+        Dim Spaces() As Double = GetSpaceI(SpaceNum, MidSpace, A0, A1, B0, B1, LastD, LastD2, LastD3)
+        If Xj < Xi AndAlso Spaces IsNot Nothing Then
+            For i = 0 To UBound(Spaces)
+                Spaces(i) = -Spaces(i)
+            Next
+        End If
+        Return Spaces
     End Function
     Public Shared Function GetSpreadXi(ByVal Xi As Double, ByVal Xj As Double, ByVal MidSpace As Double, ByVal MinSpace As Double, ByVal StartSpace As Double, ByVal EndSpace As Double, ByVal IncludeI As Boolean, ByVal IncludeJ As Boolean) As Double()
         Dim Dim_Space() As Double = GetSpreadSpace(Xi, Xj, MidSpace, MinSpace, StartSpace, EndSpace, IncludeI, IncludeJ)
@@ -402,6 +408,13 @@ Public Class GetSpread
             ' A single input value never enters the loop, so it is emitted here.
             DimSpace(Num) = DimLast(DimArray)
             TextReplace(Num) = ""
+            If ForcedReplaceText Then
+                If ChangedScale = False Then
+                    TextReplace(Num) = CTR.DimTextReplace(DimSpace(Num))
+                Else
+                    TextReplace(Num) = CTR.DimTextReplace(DimSpace(Num) / CTR.ScaleK)
+                End If
+            End If
             Num += 1
         ElseIf DimArray > 0 AndAlso Math.Abs(DimLast(DimArray) - DimLast(DimArray - 1)) > 0.0005 Then
             ' The last value is emitted only when it differs from its neighbour; otherwise it was
