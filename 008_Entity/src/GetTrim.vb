@@ -86,9 +86,9 @@ Public Class GetTrim
    
     ''' <summary>
     ''' Parses a dimension replacement text of the form Num/Space or Num/Space+Sum into its three
-    ''' numbers. When neither '/' nor '+' appears, Num is set to 0 to signal that form, and Space
-    ''' and Sum are left as passed. Example: "5/200+30" has '/' at 2 and '+' at 6, giving Num = 5,
-    ''' Space = 200 and Sum = 30; "5/200" gives Sum = 0.
+    ''' numbers. When no '/' appears, or a '+' comes before it, Num is set to 0 to signal that
+    ''' form, and Space and Sum are left as passed. Example: "5/200+30" has '/' at 2 and '+' at
+    ''' 6, giving Num = 5, Space = 200 and Sum = 30; "5/200" gives Sum = 0.
     ''' </summary>
     Shared Sub SeparateString(ByVal Text As String, ByRef Num As Integer, ByRef Space As Double, ByRef Sum As Double)
         Dim i As Integer
@@ -99,7 +99,7 @@ Public Class GetTrim
             If (Mid(Text, i, 1) = "/") Then SpaceP = i
             If (Mid(Text, i, 1) = "+") Then SumP = i
         Next
-        If (SpaceP = 0 And SumP = 0) Then Num = 0 : Exit Sub
+        If (SpaceP = 0 Or (SumP > 0 And SumP < SpaceP)) Then Num = 0 : Exit Sub
         ' Without '+', everything after '/' becomes Space. The remaining lines expect '/' before
         ' '+'. CInt and CDbl raise an exception when a piece is not numeric.
         If SumP = 0 Then Num = CInt(Mid(Text, 1, SpaceP - 1)) : Space = CDbl(Mid(Text, SpaceP + 1, Len(Text) - SpaceP)) : Sum = 0 : Exit Sub
@@ -846,7 +846,8 @@ KeepLine:
     End Function
     ''' <summary>
     ''' Makes TrimedPline run the same way as OriginalPline. If its start matches the original
-    ''' start, or its end the original end, within 0.0001, it is returned as is; otherwise a
+    ''' start, or its end the original end, within 0.0001, it is returned as is. It is also kept
+    ''' when its ends lie nearer the matching original ends than the opposite ones; otherwise a
     ''' reversed copy is built. TrimedPline must have at least one vertex. Example: original (0,0)
     ''' to (10,0) and trimmed (8,0) to (0,0) match at neither end, so the result is (0,0) to (8,0).
     ''' </summary>
@@ -862,7 +863,8 @@ KeepLine:
         OriginalEnd = OriginalPline.Pts(OriginalPline.PtNum - 1).Pt.Clone
         TrimedStart = TrimedPline.Pts(0).Pt.Clone
         TrimedEnd = TrimedPline.Pts(TrimedPline.PtNum - 1).Pt.Clone
-        If Maths.Geometry.Distance(OriginalStart, TrimedStart) < 0.0001 Or Maths.Geometry.Distance(OriginalEnd, TrimedEnd) < 0.0001 Then
+        If Maths.Geometry.Distance(OriginalStart, TrimedStart) < 0.0001 Or Maths.Geometry.Distance(OriginalEnd, TrimedEnd) < 0.0001 Or
+            Maths.Geometry.Distance(OriginalStart, TrimedStart) + Maths.Geometry.Distance(OriginalEnd, TrimedEnd) <= Maths.Geometry.Distance(OriginalStart, TrimedEnd) + Maths.Geometry.Distance(OriginalEnd, TrimedStart) Then
             TrimedPline2 = TrimedPline
         Else
             Dim PtNum As Integer = 0
@@ -1031,7 +1033,7 @@ KeepLine:
 
                 ' An earlier replacement in Num/Space or Num/Space+Sum form is rewritten: Num and
                 ' Space keep their labels and a trailing Sum is halved. Example: "5/200+30"
-                ' becomes 5, the halving label, then 200+15. Text with neither '/' nor '+' just
+                ' becomes 5, the halving label, then 200+15. Text with no '/' before any '+' just
                 ' gets the halving label appended.
                 SeparateString(OldDim.TextReplace, Num, Space, Sum)
                 If Num = 0 Then
