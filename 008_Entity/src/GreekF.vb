@@ -101,7 +101,7 @@ Public Class GreekF
 
         '------------------计算文字的离钢筋的距离-------------------------------
         Dim TempLen As Double       'ReLen标记的是文字的左下方插入点，这里标的是文字的长度
-        TempLen = TextDist0 + Len(TextA.TextString) * 0.1
+        TempLen = TextDist0 + Len(TextStr1) * 0.1
         Dim len2 As Double          'TextStr的长度
         len2 = Len(TextStr1) * Ctr.SetDWG.DimTextH * Ctr.SetDWG.TextWidth * 0.6
         Dim NeedLen As Double '定制的Len到直径
@@ -110,7 +110,7 @@ Public Class GreekF
         ' ReTexLen is how far along the bar the symbol sits. For example, DimTextH 3, TextWidth
         ' 0.7 and text "2" give TempLen 0.375 + 0.1 = 0.475, len2 1.26 and NeedLen 1.26, so
         ' ReTexLen is 2.995. Empty text gives 1.
-        If TextA.TextString = "" Then
+        If TextStr1 = "" Then
             ReTexLen = 1
         Else
             ReTexLen = TempLen + len2 + NeedLen   '得到Text的长度
@@ -130,7 +130,7 @@ Public Class GreekF
         ' Text that is already placed keeps its position. Instead, the reference point dim1 is
         ' moved according to the text's alignment: a centered text uses the bar midpoint and
         ' TempLen.
-        If TextA.InsertPt IsNot Nothing Then
+        If TextA IsNot Nothing AndAlso TextA.InsertPt IsNot Nothing Then
 
             If TextA.Alignment = Text.acAlignment.Left Then
                 dim1 = Maths.Geometry.LeftPoint(Line.Pt1, Line.Pt2, ReTexLen)
