@@ -410,9 +410,8 @@ Public Class List
     ''' </summary>
     Public Sub Write()
         Dim i, j As Integer
-        ' As in Input, errors are passed over, so a failed write leaves a partial file without
-        ' notice.
-        On Error Resume Next
+        ' Unlike Input, an error closes file number 12 and is passed on to the caller.
+        On Error GoTo WriteFailed
         FileOpen(12, FileIndex, OpenMode.Binary)
         FilePutObject(12, BlockIndex)
         ' Section counts come from the list sizes. The inner counts PtNum, OutPlineNum and
@@ -577,6 +576,11 @@ Public Class List
 
         ' Closing flushes the data and frees file number 12.
         FileClose(12)
+        Exit Sub
+WriteFailed:
+        Dim writeError As Exception = Err.GetException()
+        FileClose(12)
+        Throw writeError
     End Sub
 
     ''' <summary>
