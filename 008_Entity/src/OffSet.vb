@@ -273,11 +273,10 @@ Public Class OffSet
                 A2 = (A + a1) / 2
             End With
             ' The next vertex is shifted beside the outgoing segment by the same DI(I), and the
-            ' slope B1 of the line from D2 to that point replaces the fixed-offset version's
-            ' incoming slope.
+            ' slope B1 is the incoming segment's slope, as in the fixed-offset version.
             D1 = SidePt(p2, D1, D3)
             With BasePLine
-                B1 = System.Math.Tan(Geometry.Angle(D2, D1))
+                B1 = System.Math.Tan(A)
             End With
             Dim SLMP As Double = -1 / (System.Math.Tan(A2) + 10 ^ -20)
             Dim MP As Point
