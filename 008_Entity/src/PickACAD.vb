@@ -73,11 +73,15 @@ Public Class PickACAD
         AcadApp = Nothing
         Call LinkAutoCad()
         If AcadApp Is Nothing Then Return Nothing
-        ' With On Error Resume Next, a cancelled pick does not throw here.
-        On Error Resume Next
-
-        Dim Pt1() As Double = CType(ThisDrawing.Utility.GetPoint(, "拾取数据\第一个点"), Double())
-        Dim Pt2() As Double = CType(ThisDrawing.Utility.GetPoint(, "拾取数据\第二个点"), Double())
+        ' A cancelled pick throws, and Nothing is returned.
+        Dim Pt1() As Double = Nothing
+        Dim Pt2() As Double = Nothing
+        Try
+            Pt1 = CType(ThisDrawing.Utility.GetPoint(, "拾取数据\第一个点"), Double())
+            Pt2 = CType(ThisDrawing.Utility.GetPoint(, "拾取数据\第二个点"), Double())
+        Catch ex As Exception
+            Return Nothing
+        End Try
         Dim Ang As Double = Angle(Pt1, Pt2)
 
 
