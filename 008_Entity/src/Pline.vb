@@ -231,7 +231,9 @@ Public Class Pline
         pl.Pts = New List(Of Point)
         For i = 0 To Pts.Count - 1
             If Not (Pts(i) Is Nothing) Then
-                pl.Pts.Add(Pts(i).Copy)
+                Dim cp As Point = Pts(i).Copy
+                If Copy2D Then cp.Pt(2) = 0.0
+                pl.Pts.Add(cp)
             End If
         Next
         pl.Enabled = Enabled
@@ -654,8 +656,8 @@ Public Class Pline
     ''' <param name="Pline1">该其中一个线</param>
     ''' <returns></returns>
     Public Shared Function Distance(ByVal Point() As Double, ByVal Pline1 As Pline) As Double
-        ' Returns the smallest distance from Point to any vertex, not to the segments between
-        ' them. Example: line (0,0),(10,0) and point (5,3) give about 5.83, not 3. A polyline
+        ' Returns the smallest distance from Point to any vertex or to the segments between
+        ' them. Example: line (0,0),(10,0) and point (5,3) give 3. A polyline
         ' with no vertices gives 1e50.
         Dim ln As New Line
         Dim Dis, MinDis As Double
@@ -666,6 +668,14 @@ Public Class Pline
             Dis = Geometry.Distance(pt, Point)
             MinDis = Math.Min(MinDis, Dis)
         Next
+        ' A segment counts only where the foot of the perpendicular falls between its ends.
+        Dim Segs As List(Of Line) = Pline1.GetLines()
+        If Segs IsNot Nothing Then
+            For Each Seg As Line In Segs
+                Dim ptN() As Double = Seg.GetNearestPt(Point)
+                If Geometry.Distance(Seg.Pt1, ptN) + Geometry.Distance(ptN, Seg.Pt2) - Geometry.Distance(Seg.Pt1, Seg.Pt2) < 0.0001 Then MinDis = Math.Min(MinDis, Geometry.Distance(ptN, Point))
+            Next
+        End If
         Return MinDis
     End Function
     ''' <summary>
@@ -974,7 +984,7 @@ Public Class Pline
         End If
         If UBound(Plines) <= 0 Then Return Res
         For i = 1 To UBound(Plines)
-            Res = LinkTwoPlines(Res, True, Plines(i), True, Closed)
+            Res = LinkTwoPlines(Res, True, Plines(i), True, Closed AndAlso i = UBound(Plines))
         Next
         Return Res
     End Function
