@@ -137,7 +137,7 @@ Public Class PointDir
     ''' <summary>
     ''' Tra Ve True Neu Pline nam ben trai duong truong TrimPline
     ''' </summary>
-    Public Overloads Shared Function AtLeft(PLine1 As Pline, TrimPline As Pline, Optional ByVal Crossed As Boolean = False) As Boolean
+    Public Overloads Shared Function AtLeft(PLine1 As Pline, TrimPline As Pline, Optional ByRef Crossed As Boolean = False) As Boolean
 
 
         'Crossing
