@@ -209,8 +209,8 @@ Public Class ReadDrawing
         End If
         objText.CenterPt = tempPt.Clone
         objText.Height = atx.Height
-        ' Length is always the X extent of the box, for rotated text too.
-        objText.Length = objRetb(0) - objReta(0)
+        ' Length is the X extent of the box for horizontal text and the Y extent for rotated text.
+        objText.Length = If(Math.Abs(atx.Rotation) < 0.0001, objRetb(0) - objReta(0), objRetb(1) - objReta(1))
         objText.Alignment = Text.acAlignment.Fit
         objText.TextString = atx.TextString
         objText.Width = 0.7
