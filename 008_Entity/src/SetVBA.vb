@@ -264,9 +264,12 @@ Public Class SetVBA
             ' File number 15 is fixed, so it must not already be open elsewhere when this runs.
             FileOpen(15, "C:\Program Files\CalleRio\PlCad.ini", OpenMode.Input)
             ' LineInput raises an error if the file has fewer than two lines.
-            ItemPath = LineInput(15)
-            ItemName = LineInput(15)
-            FileClose(15)
+            Try
+                ItemPath = LineInput(15)
+                ItemName = LineInput(15)
+            Finally
+                FileClose(15)
+            End Try
         Else
             ' When the file is absent, a message is shown and both ByRef arguments keep whatever
             ' the caller passed in.
