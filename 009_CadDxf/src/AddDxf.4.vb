@@ -1,3 +1,4 @@
+Imports System.Globalization
 Imports StringTable = Resources.StringTable
 
 Partial Public Class AddDxf
@@ -8,9 +9,8 @@ Partial Public Class AddDxf
 
     ''' <summary>
     ''' Appends one line entity to F, and optionally trailing scale lines, built from two coordinate
-    ''' sets: Pt1/Pt2 and the endpoints of VecLine. Numeric arguments are added to the string list
-    ''' through Visual Basic's implicit conversion, so doubles are formatted with the current
-    ''' culture.
+    ''' sets: Pt1/Pt2 and the endpoints of VecLine. Numbers are written with a point as the
+    ''' decimal separator.
     ''' </summary>
     Private Sub AddLine2(ByVal Add2DLine As Boolean, _
                          ByVal Index As Integer, _
@@ -46,12 +46,12 @@ Partial Public Class AddDxf
             ' Each coordinate is written as a label line followed by a value line, taking X, Y and
             ' Z of Pt1 and then of Pt2; both arrays need at least three elements or indexing
             ' fails.
-            F.Add(StringTable.GgkeComUK(4882)) : F.Add(Pt1(0))
-            F.Add(StringTable.GgkeComUK(4890)) : F.Add(Pt1(1))
-            F.Add(StringTable.GgkeComUK(4898)) : F.Add(Pt1(2))
-            F.Add(StringTable.GgkeComUK(4906)) : F.Add(Pt2(0))
-            F.Add(StringTable.GgkeComUK(4914)) : F.Add(Pt2(1))
-            F.Add(StringTable.GgkeComUK(4922)) : F.Add(Pt2(2))
+            F.Add(StringTable.GgkeComUK(4882)) : F.Add(Pt1(0).ToString(CultureInfo.InvariantCulture))
+            F.Add(StringTable.GgkeComUK(4890)) : F.Add(Pt1(1).ToString(CultureInfo.InvariantCulture))
+            F.Add(StringTable.GgkeComUK(4898)) : F.Add(Pt1(2).ToString(CultureInfo.InvariantCulture))
+            F.Add(StringTable.GgkeComUK(4906)) : F.Add(Pt2(0).ToString(CultureInfo.InvariantCulture))
+            F.Add(StringTable.GgkeComUK(4914)) : F.Add(Pt2(1).ToString(CultureInfo.InvariantCulture))
+            F.Add(StringTable.GgkeComUK(4922)) : F.Add(Pt2(2).ToString(CultureInfo.InvariantCulture))
             F.Add(StringTable.GgkeComUK(4930))
             ' Add2DLine picks one of two table entries here, and the same flag later decides
             ' whether the xScale block is appended.
@@ -108,8 +108,8 @@ Partial Public Class AddDxf
             F.Add(StringTable.GgkeComUK(5156))
             F.Add(StringTable.GgkeComUK(5162))
             F.Add(StringTable.GgkeComUK(5184))
-            ' Uses the counter's next value without storing it, so a later AddArc or AddArrow call
-            ' will issue that same number. With a counter of 9, this writes "A".
+            ' Uses the counter's next value without storing it; the caller, AddCurveDim, moves the
+            ' counter past it afterwards. With a counter of 9, this writes "A".
             F.Add(Hex(_handleCounter + 1))
             F.Add(StringTable.GgkeComUK(5190))
             F.Add(StringTable.GgkeComUK(5200))
@@ -203,7 +203,7 @@ Partial Public Class AddDxf
                     Handle = Hex(_handleCounter)
                     F.Add(StringTable.GgkeComUK(5756))
                     F.Add(StringTable.GgkeComUK(5762))
-                    F.Add(StringTable.GgkeComUK(5772))
+                    F.Add(StringTable.GgkeComUK(5772)) : F.Add(Handle)
                     F.Add(StringTable.GgkeComUK(5778))
                     F.Add(StringTable.GgkeComUK(5788))
                     F.Add(StringTable.GgkeComUK(5796))
