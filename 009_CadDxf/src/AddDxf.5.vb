@@ -36,17 +36,17 @@ Partial Public Class AddDxf
             F.Add("6") '线型
             F.Add(LineType)
             F.Add("48")
-            F.Add(LineTypeScale)
+            F.Add(LineTypeScale.ToString(System.Globalization.CultureInfo.InvariantCulture))
             F.Add("100")
             F.Add("AcDbCircle")
             F.Add("10") '圆心,X
-            F.Add(C.Center(0))
+            F.Add(C.Center(0).ToString(System.Globalization.CultureInfo.InvariantCulture))
             F.Add("20") '圆心,Y
-            F.Add(C.Center(1))
+            F.Add(C.Center(1).ToString(System.Globalization.CultureInfo.InvariantCulture))
             F.Add("30") '圆心,Z
-            F.Add(C.Center(2))
+            F.Add(C.Center(2).ToString(System.Globalization.CultureInfo.InvariantCulture))
             F.Add("40")
-            F.Add(C.Radius)
+            F.Add(C.Radius.ToString(System.Globalization.CultureInfo.InvariantCulture))
         Next
     End Sub
 
