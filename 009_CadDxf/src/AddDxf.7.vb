@@ -35,7 +35,7 @@ Partial Public Class AddDxf
                 ' belongs to it until the next 0 line.
                 F.Add("0")
                 F.Add("HATCH")
-                F.Add("330")
+                F.Add("5")
                 ' Hex gives uppercase digits with no prefix, so a counter of 26 is written as "1A"
                 ' and 255 as "FF".
                 F.Add(Hex(_handleCounter))
@@ -66,10 +66,9 @@ Partial Public Class AddDxf
                 ' The pattern name is written as given and is also the value that picks the branch
                 ' further down, so the same text controls both the header and the tail.
                 F.Add(Hat.PatternName)
-                ' Code 70 is written as 1 for every entity here, whether or not the pattern name
-                ' is SOLID.
+                ' Code 70 is written as 1 when the pattern name is SOLID, and 0 otherwise.
                 F.Add("70")
-                F.Add("1")
+                F.Add(If(Hat.PatternName = "SOLID", "1", "0"))
                 ' In the DXF convention, code 71 is the associativity flag, and 0 leaves the hatch
                 ' unlinked to any boundary object.
                 F.Add("71")
@@ -99,16 +98,16 @@ Partial Public Class AddDxf
                     ' The start point writes Pt(0) under code 10 and Pt(1) under code 20, which
                     ' DXF reads as X and Y; no Z value is written for edges.
                     F.Add("10")
-                    F.Add(CStr(Hat.OutPline(c).Pts(ze).Pt(0)))
+                    F.Add(Convert.ToString(Hat.OutPline(c).Pts(ze).Pt(0), System.Globalization.CultureInfo.InvariantCulture))
                     F.Add("20")
-                    F.Add(CStr(Hat.OutPline(c).Pts(ze).Pt(1)))
+                    F.Add(Convert.ToString(Hat.OutPline(c).Pts(ze).Pt(1), System.Globalization.CultureInfo.InvariantCulture))
                     ' The end point is the next point in the outline, so every interior point
-                    ' appears twice in the output, once as an end and once as a start. CStr
-                    ' formats these numbers with the current culture's number settings.
+                    ' appears twice in the output, once as an end and once as a start. These
+                    ' numbers are formatted with the invariant culture's number settings.
                     F.Add("11")
-                    F.Add(CStr(Hat.OutPline(c).Pts(ze + 1).Pt(0)))
+                    F.Add(Convert.ToString(Hat.OutPline(c).Pts(ze + 1).Pt(0), System.Globalization.CultureInfo.InvariantCulture))
                     F.Add("21")
-                    F.Add(CStr(Hat.OutPline(c).Pts(ze + 1).Pt(1)))
+                    F.Add(Convert.ToString(Hat.OutPline(c).Pts(ze + 1).Pt(1), System.Globalization.CultureInfo.InvariantCulture))
                 Next
                 ' The comparison is against the exact text SOLID, and any other name, including
                 ' Nothing, takes the pattern branch.
@@ -399,11 +398,11 @@ Partial Public Class AddDxf
                     F.Add(Resources.StringTable.GetString(11142))
                     ' PatternAngle is written unchanged; the same value is reused below, offset by
                     ' 45, as the angle of the pattern line itself.
-                    F.Add(CStr(Hat.PatternAngle))
+                    F.Add(Convert.ToString(Hat.PatternAngle, System.Globalization.CultureInfo.InvariantCulture))
                     ' Code 41 carries PatternScale as written, and the scale also multiplies the
                     ' line offset below.
                     F.Add("41")
-                    F.Add(CStr(Hat.PatternScale))
+                    F.Add(Convert.ToString(Hat.PatternScale, System.Globalization.CultureInfo.InvariantCulture))
                     ' In the DXF convention, code 77 is the pattern double flag, and 0 means the
                     ' lines are not crossed with a second set.
                     F.Add("77")
@@ -415,7 +414,7 @@ Partial Public Class AddDxf
                     ' The line angle is PatternAngle plus 45, so an angle of 0 gives "45" and an
                     ' angle of 30 gives "75".
                     F.Add("53")
-                    F.Add(CStr(45.0 + Hat.PatternAngle))
+                    F.Add(Convert.ToString(45.0 + Hat.PatternAngle, System.Globalization.CultureInfo.InvariantCulture))
                     ' The base point is fixed at the origin for every entity, so pattern placement
                     ' does not follow the outline's position.
                     F.Add("43")    '窗帘布线
@@ -427,9 +426,9 @@ Partial Public Class AddDxf
                     ' square to the 45 degree lines, so they sit 5√2 × scale apart, about 7.07
                     ' when the scale is 1.
                     F.Add("45")    '窗帘布线
-                    F.Add(CStr(-5 * Hat.PatternScale))
+                    F.Add(Convert.ToString(-5 * Hat.PatternScale, System.Globalization.CultureInfo.InvariantCulture))
                     F.Add("46")    '窗帘布线
-                    F.Add(CStr(5 * Hat.PatternScale))
+                    F.Add(Convert.ToString(5 * Hat.PatternScale, System.Globalization.CultureInfo.InvariantCulture))
                     ' Eight fixed lines finish the pattern entity, and the next entity, if any,
                     ' starts with the following 0 line.
                     F.Add(Resources.StringTable.GetString(11238))
