@@ -35,8 +35,8 @@ Partial Public Class AddDxf
         dxf.Add(Resources.StringTable.GetString(1898))
         dxf.Add(Resources.StringTable.GetString(1908))
         dxf.Add(Resources.StringTable.GetString(1930)) 'x 10
-        ' CStr formats the Double using the current culture, so the decimal separator follows the
-        ' machine's settings: 1.5 may be written as "1,5" on a machine that uses a comma.
+        ' CStr formats the Double in the invariant culture that New and AddList set, so 1.5 is
+        ' written as "1.5" whatever the machine's settings.
         dxf.Add(CStr(StPt(0)))
         dxf.Add(Resources.StringTable.GetString(1938)) 'y 20
         dxf.Add(CStr(StPt(1))) 'y
@@ -49,8 +49,7 @@ Partial Public Class AddDxf
         dxf.Add(Resources.StringTable.GetString(1962))
         dxf.Add(Resources.StringTable.GetString(1970))
         dxf.Add(Resources.StringTable.GetString(1976))
-        ' Scale is written exactly as passed, with the same culture-dependent number formatting as
-        ' the coordinates.
+        ' Scale is written exactly as passed, with the same number formatting as the coordinates.
         dxf.Add(CStr(Scale))
         dxf.Add(Resources.StringTable.GetString(1984))
         dxf.Add(Resources.StringTable.GetString(1992))

@@ -45,7 +45,15 @@ Partial Public Class AddDxf
         _objectLines = New List(Of String)
         If MinPt Is Nothing Then MinPt = New Double(2) {}
         If MaxPt Is Nothing Then MaxPt = New Double(2) {}
-        Call AddEntitiesBetween(MinPt, MaxPt)
+        ' DXF numbers take a point as the decimal separator, so the lines are built under the
+        ' invariant culture, whatever the regional settings of the machine; AddList does the same.
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        Try
+            Call AddEntitiesBetween(MinPt, MaxPt)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
     End Sub
 
     ''' <summary>
@@ -91,12 +99,15 @@ Partial Public Class AddDxf
 
     ''' <summary>
     ''' Appends every entity of the list to _entityLines by kind: lines, polylines, circles, text,
-    ''' donuts, arrows, the three kinds of dimension, hatches and FAIs, in that order. Calling it
-    ''' again appends more entities after the earlier ones. Does nothing when the aatBQZicd(8) check
-    ''' is True.
+    ''' donuts, arrows, the three kinds of dimension, hatches and FAIs, in that order, with numbers
+    ''' in the invariant culture as in New. Calling it again appends more entities after the earlier
+    ''' ones. Does nothing when the aatBQZicd(8) check is True.
     ''' </summary>
     Public Sub AddList(ByVal List As Entity.List)
         If Resources.StringTable.aatBQZicd(8) = True Then Exit Sub
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        Try
         Call AddLine(List.Lines, _entityLines)
         Call AddPLine(List.PLines, _entityLines)
         Call AddCircle(List.Circles, _entityLines)
@@ -121,6 +132,9 @@ Partial Public Class AddDxf
         For i = 0 To List.FAIs.Count - 1
             Call InsertFai(List.FAIs(i), _entityLines)
         Next
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
     End Sub
 
     ''' <summary>
@@ -332,21 +346,21 @@ Partial Public Class AddDxf
         lines.Add(Resources.StringTable.GgkeComUK(1484))
         lines.Add(Resources.StringTable.GgkeComUK(1490) & DrawingData.SetDWG.ArrowBlock)
         lines.Add(Resources.StringTable.GgkeComUK(1496))
-        ' Doubles added to a List(Of String) are converted implicitly, which Option Strict Off
-        ' allows, using the current culture's number format.
-        lines.Add(firstPoint(0))
+        ' Numbers added to the List(Of String) are converted with the invariant culture's number
+        ' format, so the decimal separator is always a dot.
+        lines.Add(firstPoint(0).ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1504))
-        lines.Add(firstPoint(1))
+        lines.Add(firstPoint(1).ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1512))
-        lines.Add(firstPoint(2))
+        lines.Add(firstPoint(2).ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1520))
-        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1528))
-        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1536))
-        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1544))
-        lines.Add(firstAngle)
+        lines.Add(firstAngle.ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1552))
         lines.Add(Resources.StringTable.GgkeComUK(1558))
         lines.Add(Resources.StringTable.GgkeComUK(1574))
@@ -366,19 +380,19 @@ Partial Public Class AddDxf
         lines.Add(Resources.StringTable.GgkeComUK(1734))
         lines.Add(Resources.StringTable.GgkeComUK(1740) & DrawingData.SetDWG.ArrowBlock)
         lines.Add(Resources.StringTable.GgkeComUK(1746))
-        lines.Add(secondPoint(0))
+        lines.Add(secondPoint(0).ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1754))
-        lines.Add(secondPoint(1))
+        lines.Add(secondPoint(1).ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1762))
-        lines.Add(secondPoint(2))
+        lines.Add(secondPoint(2).ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1770))
-        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1778))
-        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1786))
-        lines.Add(DrawingData.SetDWG.ArrowSize)
+        lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
         lines.Add(Resources.StringTable.GgkeComUK(1794))
-        lines.Add(secondAngle)
+        lines.Add(secondAngle.ToString(System.Globalization.CultureInfo.InvariantCulture))
         ' Advancing by two afterwards leaves the counter on the last handle written, so the next
         ' record writer starts after "B" in the example above.
         _handleCounter = _handleCounter + 2
