@@ -1,3 +1,5 @@
+Imports System.Globalization
+
 Public Class Block_FAI
     Public Sub New()
 
@@ -77,17 +79,17 @@ Public Class Block_FAI
             F.Add("90")
             F.Add("70")
             F.Add("10")
-            ' Double values added to the list of strings are converted implicitly with the current
-            ' culture, so the decimal separator follows the machine settings.
-            F.Add(l)
+            ' Double values added to the list of strings are converted with the invariant
+            ' culture, so the decimal separator is always a point.
+            F.Add(l.ToString(CultureInfo.InvariantCulture))
             F.Add("20")
             ' With h = 2, this Y is 1, the symbol's mid height, and the width on the next line is
             ' 0.6.
-            F.Add(t + h / 2)
+            F.Add((t + h / 2).ToString(CultureInfo.InvariantCulture))
             F.Add("30")
             F.Add("0")
             F.Add("40")
-            F.Add(0.3 * h)
+            F.Add((0.3 * h).ToString(CultureInfo.InvariantCulture))
             F.Add("42")
             F.Add("0")
             F.Add("5")
@@ -103,15 +105,15 @@ Public Class Block_FAI
             F.Add("10")
             ' This is the left vertical stroke at X = l - 0.08h, running from t to t + h. With h =
             ' 2 it is X = 0.84 from Y = 0 to Y = 2.
-            F.Add(l - 0.08 * h)
+            F.Add((l - 0.08 * h).ToString(CultureInfo.InvariantCulture))
             F.Add("20")
             F.Add(t)
             F.Add("40")
             F.Add("0")
             F.Add("10")
-            F.Add(l - 0.08 * h)
+            F.Add((l - 0.08 * h).ToString(CultureInfo.InvariantCulture))
             F.Add("20")
-            F.Add(t + h)
+            F.Add((t + h).ToString(CultureInfo.InvariantCulture))
             F.Add("40")
             F.Add("0")
             F.Add("42")
@@ -128,15 +130,15 @@ Public Class Block_FAI
             F.Add("70")
             F.Add("10")
             ' This is the mirror of the left stroke. With h = 2 it sits at X = 1.16.
-            F.Add(l + 0.08 * h)
+            F.Add((l + 0.08 * h).ToString(CultureInfo.InvariantCulture))
             F.Add("20")
             F.Add(t)
             F.Add("40")
             F.Add("0")
             F.Add("10")
-            F.Add(l + 0.08 * h)
+            F.Add((l + 0.08 * h).ToString(CultureInfo.InvariantCulture))
             F.Add("20")
-            F.Add(t + h)
+            F.Add((t + h).ToString(CultureInfo.InvariantCulture))
             F.Add("40")
             F.Add("0")
             F.Add("42")
@@ -154,13 +156,13 @@ Public Class Block_FAI
             F.Add("10")
             ' This is a horizontal base line from l - 0.2h to l + 0.2h at Y = t, which is X 0.6 to
             ' 1.4 when h = 2.
-            F.Add(l - 0.2 * h)
+            F.Add((l - 0.2 * h).ToString(CultureInfo.InvariantCulture))
             F.Add("20")
             F.Add(t)
             F.Add("40")
             F.Add("0")
             F.Add("10")
-            F.Add(l + 0.2 * h)
+            F.Add((l + 0.2 * h).ToString(CultureInfo.InvariantCulture))
             F.Add("20")
             F.Add(t)
             F.Add("40")
@@ -179,13 +181,13 @@ Public Class Block_FAI
             F.Add("90")
             F.Add("10")
             ' These values are absolute, not offset by l or t. With h = 2 they are 1.6 and then 2.
-            F.Add(0.8 * h)
+            F.Add((0.8 * h).ToString(CultureInfo.InvariantCulture))
             F.Add("20")
             F.Add(0)
             F.Add("40")
             F.Add("0")
             F.Add("10")
-            F.Add(h)
+            F.Add(h.ToString(CultureInfo.InvariantCulture))
             F.Add("20")
             ' The shortened identifier c is written where the other records place a Y value.
             F.Add(c)
@@ -266,7 +268,7 @@ Public Class Block_FAI
             F.Add("40")
             ' FaiHeight is written as it is stored, without the 1.5 minimum that BuildFaiTable
             ' applies.
-            F.Add(.SetDWG.FaiHeight)
+            F.Add(Convert.ToString(.SetDWG.FaiHeight, CultureInfo.InvariantCulture))
             F.Add("1")
             ' Unlike c in BuildFaiTable, the whole FID is written here, first character included.
             F.Add(FID)
