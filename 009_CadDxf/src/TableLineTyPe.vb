@@ -79,20 +79,20 @@ Public Class TableLineType
                 ' method's own output, that makes it the first half of the pair that the centre
                 ' point's first coordinate completes.
                 .Add(Resources.StringTable.GetString(45446))
-                ' CStr on a Double formats with the current thread culture, so the decimal
-                ' separator written here follows the regional settings of the process running the
-                ' export. Counting from the first line this method adds, this is the 40th line, an
-                ' even position. That puts the coordinate in the value half of its pair.
-                .Add(CStr(CenterPt(0)))
+                ' The coordinate is formatted with the invariant culture, so the decimal separator
+                ' written here is always a period, whatever the regional settings of the process
+                ' running the export. Counting from the first line this method adds, this is the
+                ' 40th line, an even position. That puts the coordinate in the value half of its pair.
+                .Add(CenterPt(0).ToString(System.Globalization.CultureInfo.InvariantCulture))
                 ' One fetched line separates the two coordinates, so CenterPt(0) and CenterPt(1)
                 ' land on the 40th and 42nd lines. Each keeps the value slot of its own pair, and
                 ' moving either coordinate by one line would swap its role with the fetched line
                 ' beside it.
                 .Add(Resources.StringTable.GetString(45454))
-                ' Formatting is culture-dependent here too. For CenterPt = {10.5, 20} under a
-                ' culture whose decimal separator is a period, the two coordinate lines read 10.5
-                ' and 20. A whole-number Double is written without a fractional part.
-                .Add(CStr(CenterPt(1)))
+                ' Formatting uses the invariant culture here too. For CenterPt = {10.5, 20}, the
+                ' two coordinate lines read 10.5 and 20. A whole-number Double is written without
+                ' a fractional part.
+                .Add(CenterPt(1).ToString(System.Globalization.CultureInfo.InvariantCulture))
                 ' From here down to the first settings value, the 407 lines depend on no argument:
                 ' 405 come from the string table and two are empty literals. For a given string
                 ' table this stretch of output is identical on every call, whatever CTR and
