@@ -22,6 +22,9 @@ Public Class AutoBeamSection
     Sub New(ByVal Edge As PlaneSide)
         MySide = Edge
         MySize = Edge.Datas.SizeData
+        UserID = MySize.UserID
+        BeamDir = MySize.BeamDir
+        BeamID = MySize.BeamID
         ' Runs on construction, so node-section and cross-beam files written by an earlier run are
         ' gone before any new files are written.
         DelPreBeamSection()
