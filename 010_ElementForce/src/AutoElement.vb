@@ -131,7 +131,7 @@ Public Class AutoElement
         If DataBeam.SizeData.SpanNum = 1 Then
             nXi(n) = Xi + (DataBeam.SizeData.SpanXI(0) + DataBeam.SizeData.SpanXJ(0)) / 2 : n += 1
         Else
-            For i As Integer = 1 To DataBeam.SizeData.SpanNum - 2 '桥跨中点
+            For i As Integer = 0 To DataBeam.SizeData.SpanNum - 1 '桥跨中点
                 nXi(n) = Xi + (DataBeam.SizeData.SpanXI(i) + DataBeam.SizeData.SpanXJ(i)) / 2 : n += 1
             Next
         End If
