@@ -307,6 +307,7 @@ Public Class AutoStage
                             Exit For
                         End If
                     Next
+                    If EleI < 1 OrElse EleI >= EleData.Eles.Count Then Continue For
                     Dim M0 As Integer
                     iReault(iCount) = New ForceElementP(Me.sideI.Datas.SizeData, EleID)
                     ReDim iReault(iCount).ForceI(0)
