@@ -80,8 +80,8 @@ Public Class LoadGroup
     ''' 0.01.
     ''' </summary>
     Public Sub GetData()
-        If Vehicle.LoadType <> LoadTypeID.无 Then Vehicle.GetTransverseFx()
-        If SpVehicle.LoadType <> LoadTypeID.无 Then SpVehicle.GetTransverseFx()
+        If Not Vehicle Is Nothing AndAlso Vehicle.LoadType <> LoadTypeID.无 Then Vehicle.GetTransverseFx()
+        If Not SpVehicle Is Nothing AndAlso SpVehicle.LoadType <> LoadTypeID.无 Then SpVehicle.GetTransverseFx()
         If Crowd.Width > 0.01 And Crowd.Q > 0.1 Then Crowd.GetTransverseFx()
         If CrowdFull.Width > 0.01 And CrowdFull.Q > 0.1 Then CrowdFull.GetTransverseFx()
     End Sub
@@ -165,7 +165,7 @@ Public Class LoadGroup
         Crowd.Width = Arr0(13)
         Crowd.Q = Arr0(14)
         Crowd.TransverseID = Arr0(15)
-        CrowdFull = New Crowd(Size)
+        CrowdFull = New CrowdFull(Size)
         CrowdFull.Width = Arr0(16)
         CrowdFull.Q = Arr0(17)
         CrowdFull.TransverseID = Arr0(18)
@@ -204,14 +204,14 @@ Public Class LoadGroup
         Arr0(0) = T1.CreepDays
         Arr0(1) = T1.MaxT
         Arr0(2) = T1.MinT
-        If Me.Vehicle.LoadType <> LoadTypeID.无 Then
+        If Not Me.Vehicle Is Nothing AndAlso Me.Vehicle.LoadType <> LoadTypeID.无 Then
             Arr0(3) = Me.Vehicle.LoadType.ToString
             Arr0(4) = Me.Vehicle.LaneNum
             Arr0(5) = Me.Vehicle.ImpactK
             Arr0(6) = Me.Vehicle.BrakeK
             Arr0(7) = Me.Vehicle.TransverseID
         End If
-        If Me.SpVehicle.LoadType <> LoadTypeID.无 Then
+        If Not Me.SpVehicle Is Nothing AndAlso Me.SpVehicle.LoadType <> LoadTypeID.无 Then
             Arr0(8) = Me.SpVehicle.LoadType.ToString
             Arr0(9) = Me.SpVehicle.LaneNum
             Arr0(10) = Me.SpVehicle.ImpactK
