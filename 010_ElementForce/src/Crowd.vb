@@ -95,18 +95,20 @@ Public Class Crowd
 
         FileClose(2)
 
-        LoadType = Type.ToString
+        LoadType = Type
 
     End Sub
 
     Public Sub Write()
         FileOpen(3, DataIndex, OpenMode.Binary)
-
-        FilePutObject(3, Q)
-        FilePutObject(3, Width)
-        FilePutObject(3, GroupSTR)
-        FilePutObject(3, TransverseID)
-        FileClose(3)
+        Try
+            FilePutObject(3, Q)
+            FilePutObject(3, Width)
+            FilePutObject(3, GroupSTR)
+            FilePutObject(3, TransverseID)
+        Finally
+            FileClose(3)
+        End Try
     End Sub
 
 
