@@ -211,14 +211,14 @@ Public Class DataElement
         Next : Return OutBars
     End Function
     ''' <summary>
-    ''' Maps 1-based element numbers to elements of AllEle; a number above the count is skipped
+    ''' Maps 1-based element numbers to elements of AllEle; a number outside 1 to the count is skipped
     ''' after a message naming the stage and the number.
     ''' </summary>
     Shared Function GetElements(ByVal ID() As Integer, ByVal AllEle As List(Of Element2D), ByVal StageID As Integer) As List(Of Element2D)
         If ID Is Nothing Then Return Nothing
         Dim M As New List(Of Element2D)
         For i As Integer = 0 To UBound(ID)
-            If ID(i) <= AllEle.Count Then
+            If ID(i) >= 1 AndAlso ID(i) <= AllEle.Count Then
                 M.Add(AllEle(ID(i) - 1))
             Else
                 MsgBox("第" & StageID & "阶段的单元号" & ID(i) & "不存在!")
@@ -283,6 +283,7 @@ Public Class DataElement
         If Eles Is Nothing Then Exit Sub
         If Eles.Count = 0 Then Exit Sub
         ReDim MinPt(2), MaxPt(2)
+        MinPt(0) = Eles(0).PtI(0) : MinPt(1) = Eles(0).PtI(1) : MaxPt(0) = Eles(0).PtI(0) : MaxPt(1) = Eles(0).PtI(1)
         For i As Integer = 0 To Eles.Count - 1
             MaxPt(0) = Math.Max(MaxPt(0), Eles(i).PtI(0)) : MaxPt(1) = Math.Max(MaxPt(1), Eles(i).PtI(1))
             MinPt(0) = Math.Min(MinPt(0), Eles(i).PtI(0)) : MinPt(1) = Math.Min(MinPt(1), Eles(i).PtI(1))
