@@ -97,16 +97,16 @@ Public Class DataNodes
     End Function
     Public Overrides Sub Input()
         If NoSub() Then Exit Sub
-        ' Errors are skipped, so if index.dat cannot be opened or read, Num stays 0 and NodePt
+        ' Errors are skipped, so if index.dat cannot be opened or read, Num stays -1 and NodePt
         ' keeps its previous list.
         On Error Resume Next
         FileOpen(2, DataIndex, OpenMode.Binary)
         Seek(2, 1)
-        Dim Num As Integer
+        Dim Num As Integer = -1
         Dim i As Integer
         ' The layout is the node count, then ID, x, y, z for each node, matching Write.
         FileGetObject(2, Num)
-        If Num > 0 Then
+        If Num >= 0 Then
             NodePt = New List(Of Entity.Point)
             For i = 0 To Num - 1
                 ' Declared with New inside the loop, so each node gets its own Point object.
