@@ -24,7 +24,7 @@ Public Class DataSec : Inherits DataMain
          Return _BeamH
       End Get
       Set(value As Double)
-         _BeamH = 0
+         _BeamH = value
       End Set
    End Property
    ''' <summary>
@@ -50,7 +50,7 @@ Public Class DataSec : Inherits DataMain
    ''' later section are not used here.
    ''' </summary>
    Private Sub GetMainAddMaterial()
-      If Not DataIO.SectionTypeNum = SectionTypeName.BorderSection Then Exit Sub
+      If DataIO.SectionTypeNum = SectionTypeName.BorderSection Then Exit Sub
       If MainSEC Is Nothing Then Exit Sub
       ' A separate DataMain for the same beam is loaded only to supply the RH value given to
       ' the main material.
