@@ -582,9 +582,6 @@ Public Class AutoStage
             result(J).StageID = J + 1
             result(J).Input()
             If J > 0 Then M = result(J - 1)
-            ' GetDatas receives the previous stage, or Nothing for the first, so each stage can be
-            ' built on the one before it.
-            result(J).GetDatas(M, EleData, Binds)
             If J > 0 Then
                 ' StageTime is the running total of Days. With Days 15 for every stage, the times
                 ' are 15, 30, 45 and so on.
@@ -592,6 +589,9 @@ Public Class AutoStage
             Else
                 result(J).StageTime = result(J).Data.Days
             End If
+            ' GetDatas receives the previous stage, or Nothing for the first, so each stage can be
+            ' built on the one before it.
+            result(J).GetDatas(M, EleData, Binds)
             If Binds IsNot Nothing Then
                 ' Every stage is given the same Binds list object; no separate copy is made.
                 result(J).Binds = Binds

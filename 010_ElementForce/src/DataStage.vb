@@ -157,6 +157,11 @@ Public Class DataStage
         SupportDis.Input()
     End Sub
     Public Sub Write()
+        Dim Path As String
+        Path = BeamMain.GetForceInputPath(Size.UserID, Size.BeamDir, Size.BeamID, Size.RailWay) & "分析\" & StageID
+        If Not IO.Directory.Exists(Path) Then
+            My.Computer.FileSystem.CreateDirectory(Path)
+        End If
         FileOpen(3, DataIndex, OpenMode.Binary)
         ' The four ID strings are compressed before saving, so after Write, Data holds the
         ' compressed form.
@@ -181,11 +186,6 @@ Public Class DataStage
         FilePutObject(3, Data.Temp0)
 
         FileClose(3)
-        Dim Path As String
-        Path = BeamMain.GetForceInputPath(Size.UserID, Size.BeamDir, Size.BeamID, Size.RailWay) & "分析\" & StageID
-        If Not IO.Directory.Exists(Path) Then
-            My.Computer.FileSystem.CreateDirectory(Path)
-        End If
         ' WritePre must run first, because WriteEle and WriteSupRByStage read the integer arrays
         ' it fills.
         WritePre()
@@ -339,12 +339,12 @@ Public Class DataStage
 
 
             If J > 0 Then LastStage = Stages(J - 1) Else LastStage = Nothing
-            Stages(J).GetDatas(LastStage, EleData, Binds)
             If J > 0 Then
                 Stages(J).StageTime = Stages(J - 1).StageTime + Stages(J).Data.Days
             Else
                 Stages(J).StageTime = Stages(J).Data.Days
             End If
+            Stages(J).GetDatas(LastStage, EleData, Binds)
             ' Every stage refers to the same Binds list object.
             Stages(J).Binds = Binds
 
