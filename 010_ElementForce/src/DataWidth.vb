@@ -98,6 +98,8 @@ Public Class DataWidth
     Overrides Sub Input()
         ' With no DataID or no file, the method returns and leaves the current widths unchanged.
         If DataID = "" Or File.Exists(SecFileIndex) = False Then Exit Sub
+        Dim OldSumWidth = SumWidth, OldCount = Count
+        Dim OldtB0 = tB0, OldtBmL = tBmL, OldtBmR = tBmR, OlddB0 = dB0, OlddBmL = dBmL, OlddBmR = dBmR
         On Error Resume Next
         FileOpen(2, SecFileIndex, OpenMode.Binary)
         Seek(2, 1)
@@ -115,6 +117,11 @@ Public Class DataWidth
             FileGetObject(2, dBmL(i))
             FileGetObject(2, dBmR(i))
         Next
+        If Err.Number <> 0 Then
+            SumWidth = OldSumWidth : Count = OldCount
+            tB0 = OldtB0 : tBmL = OldtBmL : tBmR = OldtBmR
+            dB0 = OlddB0 : dBmL = OlddBmL : dBmR = OlddBmR
+        End If
         FileClose(2)
     End Sub
     Overrides Sub Write()
@@ -155,12 +162,13 @@ Public Class DataWidth
             For i = 0 To Size.SpanNum - 1
                 If i = 0 Then
                     LEH(i) = Size.SpansL(i) - Size.LeftSupportToSide - Size.LeftGap
-                    ' The 0.001 offsets widen each span interval slightly, so a point exactly on a
-                    ' span boundary still matches a span in the search below.
+                    ' The first interval stops 0.001 short of the first pier and the next one starts
+                    ' 0.001 before it, so a point on that pier matches the next span in the search
+                    ' below and no point near a pier is left without a span.
                     xA(i) = -0.001 : xB(i) = Size.PierCenterX(1) - 0.001
                 ElseIf i = Size.SpanNum - 1 Then
                     LEH(i) = Size.SpansL(i) - Size.RightSupportToSide - Size.RightGap
-                    xA(i) = Size.PierCenterX(i) : xB(i) = Size.SumL + 0.001
+                    xA(i) = Size.PierCenterX(i) - 0.001 : xB(i) = Size.SumL + 0.001
                 Else
                     LEH(i) = Size.SpansL(i)
                     xA(i) = Size.PierCenterX(i) - 0.001 : xB(i) = Size.PierCenterX(i + 1) + 0.001
@@ -178,7 +186,7 @@ Public Class DataWidth
                     ElseIf i = Size.SpanNum - 1 Then
                         d0 = Math.Min(Bi, 0.25 * LEH(i))
                         Laverage = 0.8 * LEH(i)
-                        LL = Size.SumL - Size.LeftSupportToSide
+                        LL = Size.SumL - Size.RightSupportToSide
                     Else
                         d0 = 0.1 * LEH(i)
                         Laverage = 0.6 * LEH(i)
@@ -221,7 +229,7 @@ Public Class DataWidth
         Return Size2
     End Function
     Shared Function TheSame(ByVal WI As DataWidth, ByVal WJ As DataWidth) As Boolean
-        Dim ArrayB(1000) As Boolean, i As Integer
+        Dim ArrayB(6 * WI.Count) As Boolean, i As Integer
         If WI.Count <> WJ.Count Then Return False
         ' Compares Count, then the total top width, then every entry. A 0.001 tolerance matches
         ' the three-decimal storage. Any mismatch returns False.
