@@ -53,7 +53,7 @@ Public Class DrawingSec
         Dim HN1 As Double = CDbl(UBound(Sec.WebYi)) + 1
 
         Dim Width As Double = HN0 * (HN1 - 1)
-        If Width < Ymax - Ymin Then
+        If Width < Ymax - Ymin AndAlso HN1 > 1 Then
             Width = Ymax - Ymin
             HN0 = Width / (HN1 - 1)
         End If
