@@ -450,7 +450,7 @@ r:      '得到多段线的截面属性
         Dim i As Integer
         Dim arrY As Double(), arrWidth As Double(), n As Integer, ywidth As Double
         ' Two slots are reserved per trapezoid, one for the bottom Y and one for the top Y.
-        ReDim arrY(SecO.Trapezoids.Count * 2 + 1)  '先假设数组不重复
+        ReDim arrY(SecO.Trapezoids.Count * 2 - 1)  '先假设数组不重复
         For i = 0 To SecO.Trapezoids.Count - 1
             arrY(n) = SecO.Trapezoids(i).LowY0
             n += 1
