@@ -213,11 +213,10 @@ Public Class Element2D
 
         '获取面积发生变化需要考虑自应力计算时的单元刚度矩阵
         ReDim Me.KFe(5, 5)
-        ' Only the upper-left 3x3 block of Ke is scaled, e.g. Ke(0,0)=1000 with Gma=0.2 gives 200.
-        ' All other KFe entries stay zero, so the J and cross blocks are zero. Ke must already
+        ' Every entry of Ke is scaled, e.g. Ke(0,0)=1000 with Gma=0.2 gives 200. Ke must already
         ' exist from GetGK.
-        For i = 0 To 2
-            For j = 0 To 2
+        For i = 0 To 5
+            For j = 0 To 5
                 Me.KFe(i, j) = Me.Ke(i, j) * Gma
             Next j
         Next i
@@ -291,7 +290,7 @@ Public Class Element2D
 
         Dim r6(,) As Double = Me.GetR6
         Dim O() As Double = Maths.Matrix.Multip(r6, Fe)
-        Dim r() As Double = Maths.Matrix.Multip(Me.Kije, O)
+        Dim r() As Double = Maths.Matrix.Multip(Me.Ke, O)
 
         Return r
     End Function
