@@ -324,10 +324,10 @@ Public Class EquivalentForce
             Xj = jtemp
         End If
 
-        '将单元以20等分
+        '将荷载分布段以20等分
         ReDim Q(20)
         num = 20
-        h = (L) / num
+        h = (Xj - Xi) / num
         Q(0) = Xi
         For i = 1 To num
             Q(i) = Q(i - 1) + h
@@ -338,15 +338,15 @@ Public Class EquivalentForce
             Pi = Q(i)
             Pj = Q(i + 1)
             '单元中心点的集度
-            Dim qi As Double = GetMidQ(q1, q2, Pi, Pj, h, Pi)
-            Dim qj As Double = GetMidQ(q1, q2, Pi, Pj, h, Pj)
+            Dim qi As Double = GetMidQ(q1, q2, Xi, Xj, L, Pi)
+            Dim qj As Double = GetMidQ(q1, q2, Xi, Xj, L, Pj)
             '荷载等效集中力
             FY = (qi + qj) / 2R * (Pj - Pi)
             '集中力到杆件左节点的距离
-            jtemp = Pi + (Pj - Pi) * (2R * qj + qi) / 3R / (qi + qj + 0.001R) - Xi
-            ' The point-load case is solved on the span Xj - Xi, and the results of all strips are
+            jtemp = Pi + (Pj - Pi) * (2R * qj + qi) / 3R / (qi + qj + 0.001R)
+            ' The point-load case is solved on the element length L, and the results of all strips are
             ' added into Fj.
-            Fx = GetPYForce2D(FY, jtemp, Xj - Xi)
+            Fx = GetPYForce2D(FY, jtemp, L)
 
             For j = 0 To 5
                 Fj(j) = Fj(j) + Fx(j)
@@ -395,13 +395,12 @@ Public Class EquivalentForce
     '＊＊＊单元发生集中荷载时求等效节点力＊＊＊＊＊＊＊＊＊＊＊＊＊＊＊
 
     Public Shared Function GetPXForce2D(ByVal FX As Double, ByVal Xi As Double, ByVal L As Double) As Double()
-        ' For an axial point load, the end shears of the matching transverse point load become the
-        ' axial end forces. FX = 10 at x = 2 on L = 4 gives 5 at each end.
+        ' For an axial point load, FX is split linearly between the two axial end forces.
+        ' FX = 10 at x = 2 on L = 4 gives 5 at each end.
         Dim m() As Double
-        Dim MID = GetPYForce2D(FX, Xi, L)
         m = New Double(5) {}
-        m(0) = MID(1)
-        m(3) = MID(4)
+        m(0) = FX * (L - Xi) / L
+        m(3) = FX * Xi / L
         Return m
     End Function
 
