@@ -246,17 +246,18 @@ Public Class ForceBeamQ
 
                     ' These bounds are the part of the load that falls on this element. For
                     ' example, a load from 0 to 10 on an element from 8 to 12 gives TI = 8 and TJ
-                    ' = 10.01.
-                    TI = Math.Max(PI, Xi)
-                    TJ = Math.Min(PJ, Xj)
+                    ' = 10.
+                    TI = Math.Max(PI, St.Xi)
+                    TJ = Math.Min(PJ, St.Xj)
 
                     Dim L As Double = Math.Abs(Eles(Ie).PtJ(0) - Eles(Ie).PtI(0))
-                    ' Elements with a horizontal length near zero are skipped.
-                    If L > 0.001 Then
+                    ' Elements with a horizontal length near zero, or that only touch the load's
+                    ' end within the margin, are skipped.
+                    If L > 0.001 And TJ > TI Then
                         Dim q As Double = St.Qi
 
-                        ' The uniform intensity over TI to TJ is solved on the span TJ - TI.
-                        Dim Fij() As Double = EquivalentForce.GetQYForce2D(q, TI, TJ, TJ - TI)
+                        ' The uniform intensity over TI to TJ is solved on the element length L, with offsets from the left node.
+                        Dim Fij() As Double = EquivalentForce.GetQYForce2D(q, TI - PI, TJ - PI, L)
                         Dim PPP As New Force
                         PPP.EleID = Eles(Ie).ID
                         PPP.NI = Eles(Ie).NI
