@@ -424,6 +424,7 @@ Public Class ForceDead
     ''' </summary>
     Public Shared Sub PrintForce(ByVal EleF As List(Of Force), ByVal fName As String)
         FileOpen(1, fName, OpenMode.Output)
+        Try
         Dim I As Integer
         Dim S As String
         For I = 0 To EleF.Count - 1
@@ -437,7 +438,9 @@ Public Class ForceDead
                 Space(6) & EleF(I).Fij(5)
             PrintLine(1, S)
         Next
+        Finally
         FileClose({1})
+        End Try
     End Sub
     ''' <summary>
     ''' Returns a new list holding the same Force objects, sorted by ascending EleID through
