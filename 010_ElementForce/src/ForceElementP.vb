@@ -329,6 +329,7 @@ Public Class ForceElementP
 
         For i = 0 To Forces.Count - 1
             Force1 = Forces(i)
+            PX = 0 : PY = 0 : Pz = 0
             With Force1
                 ' Dir selects which of the three components PX, PY or Pz receives F.
                 If .Dir = 0 Then PX = .F
