@@ -188,11 +188,10 @@ Public Class ForceElementQ
         For i As Integer = 0 To IQ.Count - 1
             With IQ(i)
                 ' Dir 0 fills the vertical pair and any other value the horizontal pair; the
-                ' pair not filled keeps the values left by earlier loads in this loop,
-                ' starting from zero.
+                ' pair not filled is set to zero for this load.
                 If .Dir = 0 Then
-                    QyI = IQ(i).Qi : QyJ = IQ(i).Qj
-                Else : QxI = IQ(i).Qi : QxJ = IQ(i).Qj
+                    QyI = IQ(i).Qi : QyJ = IQ(i).Qj : QxI = 0.0 : QxJ = 0.0
+                Else : QxI = IQ(i).Qi : QxJ = IQ(i).Qj : QyI = 0.0 : QyJ = 0.0
                 End If
             End With
             Dim MX, MY, L As Double, FSF As Force
@@ -203,7 +202,7 @@ Public Class ForceElementQ
                         MX = MX * L / Math.Abs((Eles(j).PtJ(0) - Eles(j).PtI(0)))
                         MY = MY * L / Math.Abs((Eles(j).PtJ(0) - Eles(j).PtI(0)))
                     End If
-                    Qy = EquivalentForce.GetQYForce2D(QxI, QxJ, MX, MY, L)
+                    Qy = EquivalentForce.GetQYForce2D(QyI, QyJ, MX, MY, L)
                     Qx = EquivalentForce.GetQXForce2D(QxI, QxJ, MX, MY, L)
                     ' The element passed on is taken by position EleID - 1, so this relies on
                     ' element IDs running from 1 in the same order as Eles.
