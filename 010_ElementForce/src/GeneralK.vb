@@ -34,7 +34,7 @@ Public Class GeneralK
                     For j = 0 To 2
                         Dim k As Integer
                         For k = 0 To 2
-                            GK(ni + j).K(njm + k - j) = Eles(m).Kij0(j, k)
+                            GK(ni + j).K(njm + k - j) += Eles(m).Kij0(j, k)
                         Next
                     Next
                 End If
@@ -91,7 +91,7 @@ Public Class GeneralK
                     For j = 0 To 2
                         Dim k As Integer
                         For k = 0 To 2
-                            GK(ni + j).K(njm + k - j) = Eles(m).KFij0(j, k)
+                            GK(ni + j).K(njm + k - j) += Eles(m).KFij0(j, k)
                         Next
                     Next
                 End If
