@@ -99,12 +99,13 @@ Public Class GetOutSection
         Return M
     End Function
     Private Shared Function getYList(PLines As List(Of Pline)) As Double()
-        ' Holds at most 1001 vertex Y values across all outlines before the array is trimmed to
-        ' the count actually filled.
+        ' Starts with room for 1001 vertex Y values across all outlines, grows as needed, and is
+        ' trimmed to the count actually filled.
         Dim yList As Double() = New Double(1000) {}
         Dim index As Integer = 0
         For i As Integer = 0 To PLines.Count - 1
             For n As Integer = 0 To PLines(i).PtNum - 1
+                If index > UBound(yList) Then ReDim Preserve yList(index * 2)
                 yList(index) = PLines(i).Pts(n).Pt(1)
                 index += 1
             Next
