@@ -94,9 +94,10 @@ Public Class HoopBar
     ''' </summary>
     ''' <remarks></remarks>
     Public Overrides Sub Input()
-        ' Any read error, such as a missing file, is skipped and the following statements
-        ' still run, so the method goes on to FileClose.
-        On Error Resume Next
+        ' A missing file leaves Hoops as it was; any other read error closes the file and is
+        ' raised to the caller.
+        If Not File.Exists(DataIndex) Then Exit Sub
+        On Error GoTo ReadFailed
         FileOpen(2, DataIndex, OpenMode.Binary)
         Seek(2, 1)
         FileGetObject(2, DataNum)
@@ -127,6 +128,11 @@ Public Class HoopBar
             Next
         End If
         FileClose(2)
+        Exit Sub
+ReadFailed:
+        Dim ReadError As Exception = Err.GetException()
+        FileClose(2)
+        Throw ReadError
     End Sub
     ''' <summary>
     ''' 写入该元素信息
@@ -530,8 +536,8 @@ Public Class DataSecXBar
     ''' </summary>
     ''' <remarks></remarks>
     Public Overrides Sub Write()
-        ' Errors are skipped here as well, so a failed open or write does not raise.
-        On Error Resume Next
+        ' A failed open or write closes the file and is raised to the caller.
+        On Error GoTo WriteFailed
         FileOpen(3, BarFileIndex, OpenMode.Binary)
         ' BarCount is written as it stands and that many entries are read from BarData, so the
         ' two must agree; field order must match Input.
@@ -550,5 +556,10 @@ Public Class DataSecXBar
             Next
         End If
         FileClose(3)
+        Exit Sub
+WriteFailed:
+        Dim WriteError As Exception = Err.GetException()
+        FileClose(3)
+        Throw WriteError
     End Sub
 End Class
