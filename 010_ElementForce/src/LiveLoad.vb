@@ -77,7 +77,7 @@ Public Class LiveLoad
         Return Sum
     End Function
     Public Function GetMinArea(ByVal StartX#, ByVal EndX#, ByRef FX As Fx) As Double
-        Dim CmpF As New CompareY(AddressOf CompareIsUp)
+        Dim CmpF As New CompareY(AddressOf CompareIsDown)
         Dim Sum# = GetFxArea(StartX, EndX, FX, CmpF)
         Return Sum
     End Function
@@ -356,7 +356,7 @@ Public Class LiveLoad
             FXs(i) = New Fx
             FXs(i).Xi = Xis.Clone
             ReDim FXs(i).Yi(UBound(FXs(i).Xi))
-            For j = 0 To UBound(Xis) - 1
+            For j = 0 To UBound(Xis)
                 FXs(i).Yi(j) = Infm(i).GetMidY(Xis(j))
             Next
         Next
