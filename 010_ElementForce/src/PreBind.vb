@@ -125,13 +125,13 @@ Partial Public Class PreBind
     End Sub
     Public Function Copy() As PreBind
         Dim nPreBind As PreBind
-        ' Copy returns Nothing when there is no PLine3D, and GetStageBinds still adds that Nothing
-        ' to its list.
+        ' Copy returns Nothing when there is no PLine3D, and GetStageBinds skips that Nothing
+        ' when building its list.
         If PLine3D Is Nothing Then Return Nothing
         nPreBind = New PreBind()
         ' Bind, Eles, the polylines, Mat, Pipe and SecXi are passed as references, so the copy
         ' shares these objects and arrays with the source. X0, Enabled, StartTime, PreForced,
-        ' InstallDays, SecYi and SecAngle are not assigned and stay at their defaults in the copy.
+        ' InstallDays, SecYi and SecAngle are copied by value.
         nPreBind.Bind = Bind
         nPreBind.Eles = Eles
         nPreBind.PLine3D = PLine3D
@@ -146,6 +146,13 @@ Partial Public Class PreBind
         nPreBind.LeftAnchor = LeftAnchor
         nPreBind.RightAnchor = RightAnchor
         nPreBind.SecXi = Me.SecXi
+        nPreBind.X0 = X0
+        nPreBind.Enabled = Enabled
+        nPreBind.StartTime = StartTime
+        nPreBind.PreForced = PreForced
+        nPreBind.InstallDays = InstallDays
+        nPreBind.SecYi = SecYi
+        nPreBind.SecAngle = SecAngle
         ' Each loss object is rebuilt from the shared geometry and material, so the source and the
         ' copy never share loss objects. Only the computed curves are carried over, below.
         nPreBind.Loss1 = New StressLoss1(PLine3D, Mat)
@@ -434,9 +441,9 @@ EndFunction:
         Dim XJ As Double = ELE.PtJ(0)
         Dim mForce(5) As Double 'Nx,Ny,Mz
         For i = 0 To Binds.Count - 1
-            ' Coverage is inclusive, so a tendon that starts or ends exactly at XI still counts at
-            ' end I.
-            If Binds(i).StartX <= XI And Binds(i).EndX >= XI Then
+            ' Coverage is inclusive, so a tendon that starts exactly at XI still counts at end I.
+            ' A tendon with no vertex beyond XI is skipped at end I.
+            If Binds(i).StartX <= XI And Binds(i).EndX >= XI AndAlso Binds(i).PtAtx(XI) IsNot Nothing Then
                 Dim iSec As SecProperty = ELE.SECTIONI.SecH
                 Dim iFx As Fx = Binds(i).StageStress
                 Dim iForce As Entity.Line = Binds(i).GetStartDirForce(iFx, XI)
@@ -451,7 +458,7 @@ EndFunction:
                 mForce(1) += Ny
                 mForce(2) += Mz
             End If
-            If Binds(i).StartX <= XJ And Binds(i).EndX >= XJ Then
+            If Binds(i).StartX <= XJ And Binds(i).EndX >= XJ AndAlso Binds(i).PtAtBack(XJ) IsNot Nothing Then
                 Dim jSec As SecProperty = ELE.SECTIONJ.SecH
                 Dim iFx As Fx = Binds(i).StageStress
                 ' At end J the direction is taken toward the vertex behind XJ. With positive
@@ -605,9 +612,9 @@ EndFunction:
         If LastBinds IsNot Nothing Then
             For i = 0 To LastBinds.Count - 1
                 If LastBinds(i) Is Nothing Then Continue For
-                ' Copy returns Nothing for a tendon without PLine3D, and that Nothing is still
+                ' Copy returns Nothing for a tendon without PLine3D, and that Nothing is not
                 ' added.
-                mBind = LastBinds(i).Copy : mBinds.Add(mBind)
+                mBind = LastBinds(i).Copy : If mBind IsNot Nothing Then mBinds.Add(mBind)
             Next
         End If
         If OutBinds IsNot Nothing Then
@@ -637,7 +644,7 @@ EndFunction:
         ' the call.
         If StageID > 99 Then
             For i = 0 To StageBinds.Count - 1
-                StageBinds(i).Enabled = True
+                If StageBinds(i) IsNot Nothing Then StageBinds(i).Enabled = True
             Next
         End If
         For i = 0 To StageBinds.Count - 1
