@@ -323,7 +323,7 @@ Public Class SecBindSress0
         GetStress0(N, M, EL.SectionI)
     End Sub
     Sub GetStress0J()
-        Dim N As Double = Me.PreFij(0), M As Double = PreFij(2)
+        Dim N As Double = Me.PreFij(3), M As Double = PreFij(5)
         GetStress0(N, M, EL.SectionJ)
     End Sub
     Private Sub GetStress0(ByVal N As Double, ByVal M As Double, ByRef Sec As EleSec)
@@ -411,7 +411,7 @@ Public Class SecForce
         Dim N0 = Mid(0) + Np0 + ForceSec(0)
         Dim M0 = Mid(2) + Mp0 + ForceSec(2)
         Dim Ycon = Yc - Bind.SecYi
-        Dim Sc As Double = Mid(0) / mSec.SecV.A + Mid(2) / mSec.SecV.IZ * Ycon / 1000
+        Dim Sc As Double = (Mid(0) / mSec.SecV.A + Mid(2) / mSec.SecV.IZ * Ycon) / 1000
         Dim EpRatio As Double = Bind.Mat.Ep / mSec.MainMat.E
 
         Return Bind.Stress - EpRatio * Sc
@@ -443,7 +443,7 @@ Public Class SecForce
         '计算预钢筋的经摩擦损失力以后，截面上下缘砼初始总应力
         For Num = 0 To mSec.SecBind.Count - 1
             '钢绞线
-            A = mSec.SecBind.Count * mSec.SecBind(Num).Area / 1000 ^ 2
+            A = mSec.SecBind(Num).Area / 1000 ^ 2
             If mSec.SecBind(Num).SecYi > Yc Then
                 Ap += A : a1 += A * mSec.SecBind(Num).SecYi
             Else
