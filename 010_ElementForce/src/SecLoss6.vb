@@ -65,8 +65,9 @@ Public Class SecLoss6
         Dim ShrinkCreep As ShrinkCreep = ShrinkCreep.GetShrinkCreep(Sec.SecM, Sec.MainMat)
 
         Yc = Sec.SecV.Y0
+        Ap = 0 : Ap_ = 0 : Sp = 0 : Sp_ = 0 : Ag = 0 : Ag_ = 0 : Sg = 0 : Sg_ = 0
         For i = 0 To Sec.SecBind.Count - 1
-            Area = Sec.SecBind.Count * Sec.SecBind(i).Area / 10 ^ 6
+            Area = Sec.SecBind(i).Area / 10 ^ 6
             If Sec.SecBind(i).SecYi > Yc Then
                 Ap += Area
                 Sp += Area * Sec.SecBind(i).SecYi
