@@ -107,9 +107,9 @@ Public Class SecMaxM_HW : Inherits SecMinM_HW
     , Optional ByRef Traps As List(Of Shape.Trapezoid) = Nothing)
         Traps = New List(Of Shape.Trapezoid)
         For i = 0 To Sec.SecH.Trapezoids.Count - 1
-            ' Trapezoids with TopY0 below Ym are kept whole, and one straddling Ym is clipped to
-            ' its lower part; a trapezoid whose TopY0 equals Ym is left out.
-            If Sec.SecH.Trapezoids(i).TopY0 < Ym Then
+            ' Trapezoids with TopY0 at or below Ym are kept whole, and one straddling Ym is
+            ' clipped to its lower part.
+            If Sec.SecH.Trapezoids(i).TopY0 <= Ym Then
                 Traps.Add(Sec.SecH.Trapezoids(i))
             ElseIf Sec.SecH.Trapezoids(i).LowY0 < Ym And Sec.SecH.Trapezoids(i).TopY0 > Ym Then
                 Dim HTz As Shape.Trapezoid = Shape.Trapezoid.GetMidLowTrapezoid(Sec.SecH.Trapezoids(i), Ym)

@@ -340,9 +340,9 @@ Public Class SecMinM_HW
         ' call's trapezoids.
         Traps = New List(Of Trapezoid)
         For In0 = 0 To Sec.SecH.Trapezoids.Count - 1
-            ' Trapezoids entirely above Ym count whole; one crossing Ym is cut at Ym by
+            ' Trapezoids with LowY0 at or above Ym count whole; one crossing Ym is cut at Ym by
             ' GetMidTopTrapezoid.
-            If Sec.SecH.Trapezoids(In0).LowY0 > Ym Then
+            If Sec.SecH.Trapezoids(In0).LowY0 >= Ym Then
                 Traps.Add(Sec.SecV.Trapezoids(In0))
             ElseIf Sec.SecV.Trapezoids(In0).LowY0 < Ym And Sec.SecV.Trapezoids(In0).TopY0 > Ym Then
                 Trap = Trapezoid.GetMidTopTrapezoid(Sec.SecV.Trapezoids(In0), Ym)
