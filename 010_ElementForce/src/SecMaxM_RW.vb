@@ -56,8 +56,8 @@ Public Class SecMaxM_RW : Inherits SecMinM_HW
         '获取本身力，然后计算偏心力的弯矩
         Dim X_H0 As Double = 0 : H0 = 0
         GetLowCompressX_H0(_SecBind, _SecBar, X_H0, H0)
-        ' The sequence matches the highway class, but here H0 comes from tendons alone, so bars no
-        ' longer shift the H0 line.
+        ' The sequence matches the highway class, but here H0 comes from tendons alone when they
+        ' carry tension, and from bars otherwise.
         Yc = -(H - X_H0)
         GetSectionForce(_GetTopSite, _GetLowSite, Yc, N, Faz, Fap, Ma, Fbp, Mb, Fcp, Mc, Fcz, Mpj)
         M0 = Ma + Mb + Mc + Mpj + Faz
@@ -132,7 +132,7 @@ Public Class SecMaxM_RW : Inherits SecMinM_HW
         ' Traps is always replaced by a new list, so a list passed in by the caller is not filled.
         Traps = New List(Of Shape.Trapezoid)
         For i = 0 To Sec.SecH.Trapezoids.Count - 1
-            If Sec.SecH.Trapezoids(i).TopY0 < Ym Then
+            If Sec.SecH.Trapezoids(i).TopY0 <= Ym Then
                 Traps.Add(Sec.SecH.Trapezoids(i))
             ElseIf Sec.SecH.Trapezoids(i).LowY0 < Ym And Sec.SecH.Trapezoids(i).TopY0 > Ym Then
                 Dim HTz As Shape.Trapezoid = Shape.Trapezoid.GetMidLowTrapezoid(Sec.SecH.Trapezoids(i), Ym)
@@ -150,10 +150,13 @@ Public Class SecMaxM_RW : Inherits SecMinM_HW
     End Function
     Overrides Function GetCompress_H0(ByVal Mp As Double, ByVal Ms As Double, ByVal Fp As Double, ByVal Fs As Double) As Double
         Dim H0 As Double
-        ' Only tendon moment over tendon force is used, and Ms and Fs are ignored; Mp 450 with Fp
-        ' 1500 gives 0.3 - BottomY, and H0 stays 0 when the tendon force is below 0.0001.
+        ' Tendon moment over tendon force is used when the tendons carry tension; Mp 450 with Fp
+        ' 1500 gives 0.3 - BottomY. Otherwise the bar resultant is used, and H0 stays 0 when
+        ' neither force reaches 0.0001.
         If Abs(Fp) > 0.0001 Then
             H0 = Mp / Fp - BottomY
+        ElseIf Abs(Fp + Fs) > 0.0001 Then
+            H0 = (Mp + Ms) / (Fp + Fs) - BottomY
         End If
         Return H0
     End Function
