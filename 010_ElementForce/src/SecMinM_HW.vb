@@ -303,16 +303,12 @@ Public Class SecMinM_HW
 
         If _SecBind IsNot Nothing AndAlso _SecBind.Count > 0 Then
             GetBindTensionForce(_SecBind, fpd(_SecBind(0).Mat), Ym, LowSite, Fp, Mp, BindTension)
-            If Fp_ <> 0.0# Then
-                GetBindCompressForce(_SecBind, fpd_(_SecBind(0).Mat), YLine, TopSite, Fp_, Mp_, BindCompress)
-            End If
+            GetBindCompressForce(_SecBind, fpd_(_SecBind(0).Mat), YLine, TopSite, Fp_, Mp_, BindCompress)
         End If
 
         If _SecBar IsNot Nothing AndAlso _SecBar.Count > 0 Then
             GetBarTensionForce(_SecBar, fsd(_SecBar(0).Mat), Ym, LowSite, Fs, Ms, BarTension)
-            If Fs_ <> 0.0# Then
-                GetBarCompressForce(_SecBar, fsd_(_SecBar(0).Mat), YLine, TopSite, Fs_, Ms_, BarCompress)
-            End If
+            GetBarCompressForce(_SecBar, fsd_(_SecBar(0).Mat), YLine, TopSite, Fs_, Ms_, BarCompress)
         End If
 
     End Sub
