@@ -66,11 +66,12 @@ Public Class SecMinM_RW : Inherits SecMinM_HW
     End Function
 
     ''' <summary>
-    ''' Effective depth comes from tendon tension alone; bar tension is ignored here.
+    ''' Effective depth comes from tendon tension alone when there is any; otherwise the base rule applies.
     ''' </summary>
     Public Overrides Function GetCompress_H0(ByVal Mp As Double, ByVal Ms As Double, ByVal Fp As Double, ByVal Fs As Double) As Double
         If System.Math.Abs(Fp) > 0.0001 Then
             Return TopY - Mp / Fp
         End If
+        Return MyBase.GetCompress_H0(Mp, Ms, Fp, Fs)
     End Function
 End Class
