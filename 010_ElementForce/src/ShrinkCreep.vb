@@ -215,13 +215,16 @@ Public Class ShrinkCreep
         '设定了一个大于2天的时间间隔，如果小于2天，则强制拉大时间间隔
         Dim tempT As Double = (Ti + Ti_1) / 2
 
-        ' Widens intervals under 2 days to 10 days, so FaiTi stays positive and 1/FaiTi below is
-        ' defined.
+        ' Widens intervals under 2 days to 10 days. FaiTi can still be zero once GetFai clamps the
+        ' ages, and then no creep develops, so the factor takes its limit of 1.
         If Ti - Ti_1 < 2 Then
             Ti = Ti_1 + 10
         End If
 
         Dim FaiTi As Double = SC.GetFai(Ti, Ti_1)
+        If FaiTi = 0 Then
+            Return 1
+        End If
         Dim b As Double = 1 / (1 - e ^ -FaiTi) - 1 / FaiTi
 
         ' Example: FaiTi = 1 gives b = 1/(1 - 0.368) - 1 ≈ 0.582 and GamaTi = 1/1.582 ≈ 0.632.
