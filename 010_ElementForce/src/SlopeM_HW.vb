@@ -313,9 +313,9 @@ Partial Public Class SlopeM_HW
             For i = 0 To Bar.Count - 1
                 Dim SlopeDistance As Double
                 ' The lever arm is the vertical distance from the bar's Yi to the centre level.
-                ' Site tests this distance, not Yi itself, against CenterPt(1).
+                ' Site tests Yi itself, not this distance, against CenterPt(1).
                 SlopeDistance = Math.Abs(Bar(i).Yi - CenterPt(1))
-                If Site(SlopeDistance, CenterPt(1)) Then
+                If Site(Bar(i).Yi, CenterPt(1)) Then
                     Dim dHeghtness As Double
                     Dim Area As Double
                     dHeghtness = fsd(Bar(i).Mat)
@@ -383,7 +383,7 @@ Partial Public Class SlopeM_HW
             Dim Pt1() As Double = Entity.Cross.GetIntersection(aPLine, Lpt1)
             Dim Pt2() As Double = Entity.Cross.GetIntersection(aPLine, Lpt2)
             If Not Pt1 Is Nothing And Not Pt2 Is Nothing Then
-                If Site(Pt1(1), CenterPt(1)) And Site(Pt1(1), CenterPt(1)) Then
+                If Site(Pt1(1), CenterPt(1)) And Site(Pt2(1), CenterPt(1)) Then
                     Dim avLine As New Entity.Line
                     avLine.Pt1 = Pt1.Clone
                     avLine.Pt2 = Pt2.Clone
@@ -426,7 +426,7 @@ Partial Public Class SlopeM_HW
             Dim Pt1() As Double = Entity.Cross.GetIntersection(Binds(i).vPline, Lpt1)
             Dim Pt2() As Double = Entity.Cross.GetIntersection(Binds(i).vPline, Lpt2)
             If Not Pt1 Is Nothing And Not Pt2 Is Nothing Then
-                If Site(Pt1(1), CenterPt(1)) And Site(Pt1(1), CenterPt(1)) Then
+                If Site(Pt1(1), CenterPt(1)) And Site(Pt2(1), CenterPt(1)) Then
                     Dim avLine As New Entity.Line
                     avLine.Pt1 = Pt1.Clone
                     avLine.Pt2 = Pt2.Clone
