@@ -365,7 +365,7 @@ Partial Public Class SlopeM_HW
         Dim Overlapline As Entity.Line
 
         ' Overlapline runs vertically at the section line's first x up to y = 100. CutLine runs
-        ' from y = -100 at that same x to the section line's second point. Each bent bar's
+        ' vertically from y = -100 at the second point's x to that point. Each bent bar's
         ' polyline is trimmed by these two before the intersections are taken.
         Overlapline = New Entity.Line
         Overlapline.Pt1 = SecLine.Pt1.Clone
@@ -373,7 +373,7 @@ Partial Public Class SlopeM_HW
         Overlapline.Pt2(1) = 100
         Dim CutLine As New Entity.Line
         CutLine.Pt2 = SecLine.Pt2.Clone
-        CutLine.Pt1(0) = Overlapline.Pt2(0)
+        CutLine.Pt1(0) = CutLine.Pt2(0)
         CutLine.Pt1(1) = -100
 
         For i = 0 To SlopeBar.Count - 1

@@ -276,8 +276,8 @@ SKIP:
         Dim Total As Double = 0.0#
         Dim Area As Double = 0.0#
 
-        ' The trim bounds are a vertical at the crack start x rising to y=100, and a line from
-        ' (that x, -100) to the crack end.
+        ' The trim bounds are a vertical at the crack start x rising to y=100, and a vertical
+        ' from (the crack end x, -100) to the crack end.
         Dim MainLine As Line = New Line()
         MainLine.Pt1 = CType(SecLine.Pt1.Clone(), Double())
         MainLine.Pt2(0) = MainLine.Pt1(0)
@@ -285,7 +285,7 @@ SKIP:
 
         Dim SecondLine As Line = New Line()
         SecondLine.Pt2 = CType(SecLine.Pt2.Clone(), Double())
-        SecondLine.Pt1(0) = MainLine.Pt2(0)
+        SecondLine.Pt1(0) = SecondLine.Pt2(0)
         SecondLine.Pt1(1) = -100.0#
 
         For i As Integer = 0 To SlopeBar.Count - 1 Step 1

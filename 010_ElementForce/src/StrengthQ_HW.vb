@@ -507,7 +507,7 @@ Public Class StrengthQ_HW
         ' These two lines are built from the section line's end points and used to trim each bar
         ' to the section's extent. They reach y ±100 so that the trim covers the full beam depth.
         Dim XY As New Line() : XY.Pt1 = SecLine.Pt1.Clone : XY.Pt2(0) = XY.Pt1(0) : XY.Pt2(1) = 100
-        Dim X_Y As New Line : X_Y.Pt2 = SecLine.Pt2.Clone : X_Y.Pt1(0) = XY.Pt2(0) : X_Y.Pt1(1) = -100
+        Dim X_Y As New Line : X_Y.Pt2 = SecLine.Pt2.Clone : X_Y.Pt1(0) = X_Y.Pt2(0) : X_Y.Pt1(1) = -100
         For J As Integer = 0 To SlopeBar.Count - 1
             Dim PL = Entity.GetTrim.Trim(SlopeBar(J).PLine, XY, X_Y)
             Dim PT1 = Entity.Cross.GetIntersection(PL, LeftKL)
