@@ -195,10 +195,13 @@ Public Class StrengthQ_RW
             ' is the same value.
             Dim PreFpd As Double = 0.9 * Binds(J).Mat.fpk
             Dim Angle = Binds(J).vPline.GetMidAngle(Pt(0))
-            ' Each tendon gives 0.9·(0.9·fpk)·area·count·|sin θ|, scaled down by 10⁶ and
+            ' The angle is folded and negated as in the highway version, so the sign of Sin marks
+            ' which way the tendon rises.
+            Angle = -Atan(Tan(Angle))
+            ' Each tendon gives 0.9·(0.9·fpk)·area·count·sin θ, scaled down by 10⁶ and
             ' multiplied by 1000 after the loop. For example, fpk=1860, area 140, count 7 and θ=8°
             ' give 1506.6·980·0.1392 / 10⁶ ≈ 0.2055, which becomes about 205.5.
-            R = 0.9 * PreFpd * Binds(J).Mat.Area * Binds(J).Count * Abs(Sin(Angle)) / 1000 / 1000
+            R = 0.9 * PreFpd * Binds(J).Mat.Area * Binds(J).Count * Sin(Angle) / 1000 / 1000
             ' Keeps the same sign rule as the highway version, applied to each tendon's term.
             If MaxQ = True Then If R < 0 Then R = 0
             If MaxQ = False Then If R > 0 Then R = 0
