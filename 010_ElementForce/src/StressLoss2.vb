@@ -79,8 +79,8 @@ Public Class StressLoss2
 
             Loss = New Maths.Fx
 
-            ' A Nothing left curve leaves Loss as an empty Fx.
-            If LeftFx Is Nothing Then Exit Sub
+            ' A Nothing left or right curve leaves Loss as an empty Fx.
+            If LeftFx Is Nothing OrElse RightFx Is Nothing Then Exit Sub
 
             Loss.Xi = Maths.Array.AddArray(LeftFx.Xi, RightFx.Xi)
             Loss.Yi = Maths.Array.AddArray(LeftFx.Yi, RightFx.Yi)
