@@ -55,7 +55,7 @@ Public Class StressLoss4
         End If
 
 
-        If EleInForce Is Nothing Then Exit Sub
+        If EleInForce Is Nothing OrElse SecXi Is Nothing Then Exit Sub
         Dim NewXi() As Double
         NewXi = SecXi.Clone
         NewXi = Maths.Array.RejectSame(NewXi, 0.01)
