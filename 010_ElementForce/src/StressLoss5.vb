@@ -129,6 +129,7 @@ Public Class StressLoss5
         Dim DL As Double, Fai As Double
         Dim i As Integer
 
+        If SecXi Is Nothing Then Exit Sub
         If Not Mat.LowLoss Then
             DL = 0.4 * (Mat.fcon / Mat.fpk - 0.5)
         Else
