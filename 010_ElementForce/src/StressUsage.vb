@@ -187,7 +187,7 @@ Public Class StressUsage
         ' The vertical prestress inputs are read only when the section has vertical bars;
         ' otherwise PkV stays zero.
         If Num > 0 Then
-            Ap = (Sec.SecPreV.Diameter ^ 2) * 3.1416 / 3
+            Ap = (Sec.SecPreV.Diameter ^ 2) * 3.1416 / 4
             SpjV = Sec.SecPreV.X_Space
             fckc = Sec.SecPreV.Mat.Stress
         End If
