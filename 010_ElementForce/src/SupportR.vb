@@ -255,6 +255,7 @@ EndThisCal:
     Shared Function GetSupportR(ByVal Dis() As NodeDis, _
                                 ByVal Supp As List(Of SupportR)) As List(Of SupportR)
 
+        If Supp Is Nothing Then Return Nothing
         If Dis Is Nothing Then Return Nothing
         Dim Reslt As New List(Of SupportR)
         For i As Integer = 0 To Supp.Count - 1
@@ -423,8 +424,8 @@ skp1:
 
     End Function
     ''' <summary>
-    ''' Makes one NodeDis per entry with the value in component 1 only; components 0 and 2 stay zero
-    ''' and Dir is not read.
+    ''' Makes one NodeDis per entry with the value in component Dir only; the other components stay
+    ''' zero.
     ''' </summary>
     Shared Function GetNodeDis(ByVal ForceSupF As ForceSupportDis.DataF) As List(Of NodeDis)
 
@@ -437,7 +438,7 @@ skp1:
             Nd = New NodeDis With {.Dis = New Double(2) {}}
             With Nd
                 .NodeID = DataDis(i).NodeID
-                .Dis(1) = DataDis(i).Dis
+                .Dis(DataDis(i).Dir) = DataDis(i).Dis
             End With
             Nodes.Add(Nd)
         Next
