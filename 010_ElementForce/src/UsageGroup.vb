@@ -33,7 +33,7 @@ Public Class UsageGroup
         Veh = Vehic(Group.Vehicle)
         SpVeh = SpVehi(Group.SpVehicle)
         Crow = Crow_(Group.Crowd)
-        CrowF = Crow_(Group.CrowdFull)
+        CrowF = CrowF_(Group.CrowdFull)
         Str = Str_(Group.SuppDis)
         T2 = T2_(Group.T2)
         T1 = T1_(Group.T1)
@@ -59,7 +59,7 @@ Public Class UsageGroup
             IND = IND + 1
         End If
         ' The support, T2 and T1 helpers return arrays and add one row per element. T1_ always
-        ' returns two slots, and a slot it left as Nothing is copied through as-is.
+        ' returns two slots, and a slot it left as Nothing adds no row.
         If Not Str Is Nothing Then
             For i = 0 To UBound(Str)
                 Arr(IND) = Str(i)
@@ -74,8 +74,10 @@ Public Class UsageGroup
         End If
         If Not T1 Is Nothing Then
             For i = 0 To UBound(T1) Step 1
-                Arr(IND) = T1(i)
-                IND = IND + 1
+                If Not T1(i) Is Nothing Then
+                    Arr(IND) = T1(i)
+                    IND = IND + 1
+                End If
             Next i
         End If
         ' Q is added before P. Row order carries no meaning, because GetForceGroup matches rows by
@@ -137,13 +139,13 @@ Public Class UsageGroup
                     Selec(L - 1) = CType(Arr(i)(L), Short)
                 End If
             Next L
-            ' k holds only the last character of the name and UL the first four. For "Support3",
+            ' k holds the trailing digits of the name and UL the first four. For "Support3",
             ' UL is "Supp" and k is "3", which gives ForceI(2).
-            k = Right(ForceName, 1)
+            k = ForceName.Substring(ForceName.TrimEnd("0123456789".ToCharArray()).Length)
             UL = Left(ForceName, 4)
             ' The vehicle row is named by its LoadType text in Vehic, so it is matched on the
             ' whole name. Every other case is matched on its four-letter prefix.
-            If ForceName = Group.Vehicle.LoadType.ToString Then
+            If Not Group.Vehicle Is Nothing AndAlso ForceName = Group.Vehicle.LoadType.ToString Then
                 SetGroupID(Selec, Group.Vehicle.GroupSTR)
             ElseIf UL = "Spcl" Then
                 SetGroupID(Selec, Group.SpVehicle.GroupSTR)
@@ -154,12 +156,12 @@ Public Class UsageGroup
             ElseIf UL = "Supp" Then
                 SetGroupID(Selec, Group.SuppDis.ForceI(k - 1).GroupSTR)
             ElseIf UL = "Type" Then
-                ' T2 rows are named "Type1", "Type2" and so on, so the last character picks the
+                ' T2 rows are named "Type1", "Type2" and so on, so the trailing number picks the
                 ' GroupSTR entry. For "Type2", that is GroupSTR(1).
                 SetGroupID(Selec, Group.T2.GroupSTR(k - 1))
-            ElseIf UL = "MAXT" Then
+            ElseIf UL = "MaxT" Then
                 SetGroupID(Selec, Group.T1.MaxGroupSTR)
-            ElseIf UL = "MINT" Then
+            ElseIf UL = "MinT" Then
                 SetGroupID(Selec, Group.T1.MinGroupSTR)
             ElseIf UL = "EleP" Then
                 SetGroupID(Selec, Group.EleP.GroupSTR)
@@ -333,7 +335,7 @@ Public Class UsageGroup
         On Error Resume Next
         Arr = New List(Of String)
         ' The name starts with "Crof", the prefix GetForceGroup uses for Group.CrowdFull.
-        Arr.Add("CrowFull")
+        Arr.Add("CrofFull")
         For k = 1 To 10 Step 1
             Arr.Add(0)
         Next k
