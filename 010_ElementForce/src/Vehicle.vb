@@ -133,20 +133,22 @@ Public Class Vehicle
     Overridable Sub Write()
 
         If DEBUG_ = True Then Exit Sub
-        On Error Resume Next
         ' The fields are written in exactly the order Input reads them.
         FileOpen(3, DataIndex, OpenMode.Binary)
+        Try
 
-        FilePutObject(3, LoadType)
-        FilePutObject(3, LaneNum)
-        FilePutObject(3, LaneNumKx)
+            FilePutObject(3, LoadType)
+            FilePutObject(3, LaneNum)
+            FilePutObject(3, LaneNumKx)
 
-        FilePutObject(3, BrakeK)
-        FilePutObject(3, CentrifugalK)
-        FilePutObject(3, ImpactK)
-        FilePutObject(3, TransverseID)
-        FilePutObject(3, GroupSTR)
-        FileClose(3)
+            FilePutObject(3, BrakeK)
+            FilePutObject(3, CentrifugalK)
+            FilePutObject(3, ImpactK)
+            FilePutObject(3, TransverseID)
+            FilePutObject(3, GroupSTR)
+        Finally
+            FileClose(3)
+        End Try
 
     End Sub
 
