@@ -69,9 +69,9 @@ Public Class vPreStress
     End Sub
 
     Public Overrides Sub Input()
-        ' Any failing statement is skipped and execution carries on with the next one, so a failed
-        ' open or read raises nothing to the caller.
-        On Error Resume Next
+        ' A failed open or read closes the file, drops any groups and passes the error on to the
+        ' caller.
+        On Error GoTo ReadFailed
         FileOpen(2, DataIndex, OpenMode.Binary)
         ' Binary file positions start at 1, so this rewinds to the first byte.
         Seek(2, 1)   '重定位文件指针到文件开头处
@@ -82,6 +82,7 @@ Public Class vPreStress
         ' The material is loaded once from the stored ID and shared by every group read below.
         Mat = New SystemData.vPreStress(UserID, MatID)
         Mat.Input()
+        vPREs = Nothing
         If DataNum > 0 Then
             vPREs = New List(Of SecPreV)
             For i = 0 To DataNum - 1
@@ -103,6 +104,13 @@ Public Class vPreStress
             Next
         End If
         FileClose(2)
+        Exit Sub
+ReadFailed:
+        Dim readErr As Exception = Err.GetException()
+        FileClose(2)
+        vPREs = Nothing
+        DataNum = 0
+        Throw readErr
     End Sub
 
     Public Overrides Sub Write()
