@@ -54,10 +54,11 @@ Public Class xBar
     ''' 读取
     ''' </summary>
     Public Overrides Sub Input()
-        ' Any runtime error, such as a missing file, makes execution resume at the next statement
-        ' instead of raising, so Input returns without throwing.
-        On Error Resume Next
+        ' Without a file nothing is read. Any other runtime error, such as a truncated file,
+        ' reaches the caller after the file is closed. In both cases Bars is left as it was.
+        If Not IO.File.Exists(DataIndex) Then Exit Sub
         FileOpen(2, DataIndex, OpenMode.Binary)
+        Try
         ' Position 1 is the first byte of a binary file, so the count is read from the very start,
         ' where Write put it.
         Seek(2, 1)
@@ -66,7 +67,7 @@ Public Class xBar
 
         ' With a zero count Bars is not replaced, so whatever list was already there stays.
         If DataNum > 0 Then
-            Bars = New System.Collections.Generic.List(Of xBarData)
+            Dim ReadBars As New System.Collections.Generic.List(Of xBarData)
             '读取数据！
             Dim i As Int32
             Dim Bar As xBarData
@@ -92,12 +93,15 @@ Public Class xBar
                 ' follow the current size data.
                 Bar.Xj = Me.Size.GetAbsoluteX(Bar.xID, Bar.Xidj)
 
-                Bars.Add(Bar)
+                ReadBars.Add(Bar)
             Next
+            Bars = ReadBars
         End If
 
-        ' Under Resume Next this close still runs after a failed read.
-        FileClose(2)
+        ' This close still runs after a failed read.
+        Finally
+            FileClose(2)
+        End Try
     End Sub
 
     ''' <summary>
