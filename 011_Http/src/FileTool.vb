@@ -16,10 +16,13 @@ Public Class FileTool
             ' File number 11 is fixed, so no other FileOpen may hold it while this runs; 102
             ' DateTime records are written per unit of FileSize.
             FileOpen(11, FilePath, OpenMode.Binary)
-            For WriteIndex = 1 To (102 * FileSize)
-                FilePutObject(11, DateTime.Now)
-            Next
-            FileClose(11)
+            Try
+                For WriteIndex = 1 To (102 * FileSize)
+                    FilePutObject(11, DateTime.Now)
+                Next
+            Finally
+                FileClose(11)
+            End Try
         Catch ex As Exception
             ' Failures are shown in a message box, and the function still returns an empty string.
             MsgBox(ex.ToString())
