@@ -88,12 +88,14 @@ Public Class HttpTool
             requestStream.Close()
             ' GetResponse raises WebException for error statuses, so a bad status and a network
             ' failure both end in the Catch and return "".
-            Dim response As HttpWebResponse = request.GetResponse()
-            Dim streamReader As New StreamReader(response.GetResponseStream(), System.Text.Encoding.UTF8)
-            Dim responseContent As String = streamReader.ReadToEnd()
-            streamReader.Close()
-            response.Close()
-            Return responseContent
+            Using response As HttpWebResponse = request.GetResponse()
+                Using streamReader As New StreamReader(response.GetResponseStream(), System.Text.Encoding.UTF8)
+                    Dim responseContent As String = streamReader.ReadToEnd()
+                    streamReader.Close()
+                    response.Close()
+                    Return responseContent
+                End Using
+            End Using
         Catch ex As Exception
             Return ""
         End Try
@@ -157,6 +159,8 @@ Public Class HttpTool
             ' becomes "a%2Bb%25c".
             targetPath = targetPath.Replace("%", "%25")
             targetPath = targetPath.Replace("+", "%2B")
+            targetPath = targetPath.Replace("&", "%26")
+            targetPath = targetPath.Replace("#", "%23")
             ' saveDir is a full file path, and its folder is created below so that DownloadFile
             ' can write there.
             Dim localPath As String = getPathByName(saveDir)
@@ -208,6 +212,8 @@ Public Class HttpTool
             ' Uses the same escaping order as downFile: % first, then +.
             targetPath = targetPath.Replace("%", "%25")
             targetPath = targetPath.Replace("+", "%2B")
+            targetPath = targetPath.Replace("&", "%26")
+            targetPath = targetPath.Replace("#", "%23")
             Dim client As New WebClient()
             Dim values As New Specialized.NameValueCollection()
             values.Add("loginkey", loginkey)
