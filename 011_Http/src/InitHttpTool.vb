@@ -27,12 +27,13 @@ Public Class InitHttpTool
             '在此添加获取请求内容的代码
             Dim postData As Byte() = System.Text.Encoding.UTF8.GetBytes(poststring & "" & loginkey & "" & keyname)
             'Post请求方式
-            Dim client As New WebClient
+            Using client As New WebClient
             client.Headers.Add("Content-Type", "application/x-www-form-urlencoded")
             'Post请求方式
             Dim responseData As Byte() = client.UploadData(Url, "POST", postData)
             Dim responseStr As String = System.Text.Encoding.UTF8.GetString(responseData)
             Return responseStr
+            End Using
         Catch ex As Exception
             MsgBox("网络异常", vbOKOnly, "错误")
             Return ""
