@@ -40,6 +40,7 @@ Public Class InitUserPath
         Dim postData As String = ""
         If Not Directory.Exists(Systempath) Then
             Directory.CreateDirectory(Systempath)
+            Err.Clear()
             filemd5 = Systempath
             downfilename = HttpTool.datacenteruser & ".270"
             savefilepath = filemd5 & ".zip"
@@ -48,6 +49,7 @@ Public Class InitUserPath
             postData = "sso=5&root=" & HttpTool.datacenteruser & "&file=" & downfilename & "&md5key="
             HttpTool.PostSend(scForm, postData)
             DataDeCompress.UncompressFile(filemd5, savefilepath, True)
+            If Err.Number <> 0 Or Not System.IO.File.Exists(savefilepath) Then Directory.Delete(Systempath, True)
             System.IO.File.Delete(savefilepath)
             scForm = "suw.ashx"
             postData = "sso=0&root=" + HttpTool.datacenteruser + "&file=" + downfilename + "&md5key=" + HttpTool.keyname
@@ -78,6 +80,7 @@ Public Class InitUserPath
         End If
         If Not Directory.Exists(GongluModelPath) Then
             Directory.CreateDirectory(GongluModelPath)
+            Err.Clear()
             filemd5 = GongluModelPath
             downfilename = HttpTool.datacenteruser & ".310"
             savefilepath = filemd5 & ".zip"
@@ -86,10 +89,12 @@ Public Class InitUserPath
             postData = "sso=5&root=" & HttpTool.datacenteruser & "&file=" & downfilename & "&md5key="
             HttpTool.PostSend(scForm, postData)
             DataDeCompress.UncompressFile(filemd5, savefilepath, True)
+            If Err.Number <> 0 Or Not System.IO.File.Exists(savefilepath) Then Directory.Delete(GongluModelPath, True)
             System.IO.File.Delete(savefilepath)
         End If
         If Not Directory.Exists(TieluModelPath) Then
             Directory.CreateDirectory(TieluModelPath)
+            Err.Clear()
             filemd5 = TieluModelPath
             downfilename = HttpTool.datacenteruser & ".320"
             savefilepath = filemd5 & ".zip"
@@ -98,6 +103,7 @@ Public Class InitUserPath
             postData = "sso=5&root=" & HttpTool.datacenteruser & "&file=" & downfilename & "&md5key="
             HttpTool.PostSend(scForm, postData)
             DataDeCompress.UncompressFile(filemd5, savefilepath, True)
+            If Err.Number <> 0 Or Not System.IO.File.Exists(savefilepath) Then Directory.Delete(TieluModelPath, True)
             System.IO.File.Delete(savefilepath)
         End If
 #End If
