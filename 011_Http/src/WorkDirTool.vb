@@ -12,18 +12,20 @@ Public Class WorkDirTool
             Return ""
         End If
         FileOpen(21, proFilePath, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
-        Seek(21, 1)
+        Try
+            Seek(21, 1)
 
-        FileGetObject(21, str, -1)
-
-        FileClose(21)
+            FileGetObject(21, str, -1)
+        Finally
+            FileClose(21)
+        End Try
         Return str
 #End If
     End Function
 
     Public Shared Function GetWorkPath(ByVal UserID As String) As String
         Dim proFileDir As String
-        proFileDir = "\DatCache\" & UserID '真正的工作目录
+        proFileDir = System.Environment.CurrentDirectory & "\DatCache\" & UserID '真正的工作目录
         If Not My.Computer.FileSystem.DirectoryExists(proFileDir) Then
             My.Computer.FileSystem.CreateDirectory(proFileDir)
         End If
