@@ -62,9 +62,24 @@ Public Class Algebra
             Exit Function
         End If
         Xi = Fi.Clone
-        ' Forward elimination with no row swapping: each row below i has cF times row i subtracted
+        ' Forward elimination with row swapping: the row with the largest entry in column i is moved
+        ' to row i, then each row below i has cF times row i subtracted
         ' from it, so column i below the diagonal becomes zero.
         For i = 0 To UBound(Kl, 1) - 1
+            Dim p As Integer = i
+            For j = i + 1 To UBound(Kl, 1)
+                If Math.Abs(Kl(j, i)) > Math.Abs(Kl(p, i)) Then p = j
+            Next j
+            If p <> i Then
+                For k = 0 To UBound(Kl, 1)
+                    Dim t As Double = Kl(i, k)
+                    Kl(i, k) = Kl(p, k)
+                    Kl(p, k) = t
+                Next k
+                Dim tx As Double = Xi(i)
+                Xi(i) = Xi(p)
+                Xi(p) = tx
+            End If
             For j = i + 1 To UBound(Kl, 1)
                 ' Adding 1e-20 to the pivot keeps a zero pivot from dividing by exactly zero.
                 Dim cF As Double = Kl(j, i) / (Kl(i, i) + 0.00000000000000000001)
