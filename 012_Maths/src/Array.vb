@@ -81,9 +81,10 @@ Public Class Array
         Next ii
         Dim kk As Integer
         ' colNum is recomputed as the index of the first column whose cells are empty in every
-        ' row, so a column that is empty throughout ends the count even if later columns hold
-        ' data.
-        For kk = 0 To 10000
+        ' row, or the column count of arr when there is none, so a column that is empty
+        ' throughout ends the count even if later columns hold data.
+        colNum = UBound(arr, 2) + 1
+        For kk = 0 To UBound(arr, 2)
             s = ""
             For ii As Integer = 0 To rowNum - 1
                 s += arr(ii, kk)
@@ -99,10 +100,10 @@ Public Class Array
     ''' <summary>--------------------------------------------将剪贴板中表格数据对应到
     ''' data集合：集体对应----------------------------------------</summary>
     Public Shared Function GetStringFromEnterKey(ByVal RichString As String) As String()
-        ' Text that does not end in LF gets a CR appended. CR characters are never separators here
-        ' and stay inside the returned items.
+        ' Text that does not end in LF gets an LF appended, so its last line is closed like the
+        ' others. CR characters are never separators here and stay inside the returned items.
         If Right(RichString, 1) <> Chr(10) Then
-            RichString = RichString & Chr(13)
+            RichString = RichString & Chr(10)
         End If
         Dim n As Integer = 0
         Dim STR As String
@@ -137,9 +138,9 @@ Public Class Array
                 End If
             Next i
             n += 1
-            ' Ends when the next start is within one character of the end of the text, or after
+            ' Ends when the next start is past the end of the text, or after
             ' 2000 passes; the pass limit bounds the loop when no further LF is found.
-            If tem1 + 1 >= Len(RichString) Or n > 2000 Then Exit Do
+            If tem1 > Len(RichString) Or n > 2000 Then Exit Do
         Loop
         ' Trims the buffer to the tem2 items actually stored.
         ReDim Preserve ArrayStr(tem2 - 1)
@@ -161,8 +162,9 @@ Public Class Array
         Dim ArrayStr(1000) As String
         Dim complete As Integer
         C = CChar(Right(STR, 1))
-        ' A space is appended when the text does not end in one of the delimiter digits.
-        If C <> "0" And C <> "1" And C <> "2" And C <> "3" Then STR = STR & " "
+        ' A 0 is appended when the text does not end in one of the delimiter digits, so the
+        ' trailing piece is closed.
+        If C <> "0" And C <> "1" And C <> "2" And C <> "3" Then STR = STR & "0"
         complete = Len(STR)
         ' Each pass collects characters from tem2 up to the next delimiter digit, stores the
         ' trimmed piece and restarts just after it. Two delimiter digits in a row store an empty
@@ -185,7 +187,7 @@ Public Class Array
             ' 2001 passes.
             If tem2 > Len(STR) Or jum > 2000 Then Exit Do
         Loop
-        ' Text with no delimiter digit comes back as one trimmed item: "ab" becomes "ab " and then
+        ' Text with no delimiter digit comes back as one trimmed item: "ab" becomes "ab0" and then
         ' "ab".
         If tem1 = 0 Then
             tem1 = 1
@@ -424,8 +426,8 @@ Public Class Array
         If ni < Nj1 Then ni = Nj1
         If nj < Nj2 Then nj = Nj2
         ReDim c(ni - 1, nj - 1)
-        ReDim Preserve AI(ni - 1, nj - 1)
-        ReDim Preserve AJ(ni - 1, nj - 1)
+        Resize2D(AI, ni, nj)
+        Resize2D(AJ, ni, nj)
         Dim n1 As Integer = Ni1
         Dim n2 As Integer = Ni2
         Dim i, j As Integer
@@ -450,9 +452,21 @@ Public Class Array
             Next
         Next
         ' Each array is cut back to the size of the block it now holds.
-        ReDim Preserve AI(Ni1 - 1, Ni2 - 1)
-        ReDim Preserve AJ(Nj1 - 1, Nj2 - 1)
+        Resize2D(AI, Ni1, Ni2)
+        Resize2D(AJ, Nj1, Nj2)
         '******** Code End ********
+    End Sub
+
+    Private Shared Sub Resize2D(ByRef A As Double(,), ByVal n1 As Integer, ByVal n2 As Integer)
+        Dim B(n1 - 1, n2 - 1) As Double
+        If A IsNot Nothing Then
+            For i As Integer = 0 To Math.Min(UBound(A, 1), n1 - 1)
+                For j As Integer = 0 To Math.Min(UBound(A, 2), n2 - 1)
+                    B(i, j) = A(i, j)
+                Next
+            Next
+        End If
+        A = B
     End Sub
 
     ''' <summary>
@@ -1075,7 +1089,7 @@ Public Class Array
             dNum = CharA(i) - CharA(i - 1) - 1
             c = Mid(Strings, CharA(i - 1) + 1, dNum)
             c = Trim(c)
-            If dNum > 0 And c <> "" And c <> Chr(13) And c <> vbCrLf And c <> Chr(10) And num <> 9 Then
+            If dNum > 0 And c <> "" And c <> Chr(13) And c <> vbCrLf And c <> Chr(10) And c <> vbTab Then
                 Arr(CharNum) = c
                 CharNum += 1
             End If
@@ -1106,10 +1120,10 @@ Public Class Array
             Have = False
             For j = 1 To Len(ArrOne(i))
                 c = Mid(ArrOne(i), j, 1)
-                ' The first "-" splits a piece into start and end. The letters from the start side
+                ' The first "-" past the leading character splits a piece into start and end. The letters from the start side
                 ' become the prefix, and only the number of the end side is used: "A1-A3" gives
                 ' A1, A2, A3, and "3-5" gives 3, 4, 5.
-                If c = "-" Then
+                If c = "-" And j > 1 Then
                     pre = Left(ArrOne(i), j - 1) : suffix = Right(ArrOne(i), Len(ArrOne(i)) - j)
                     SeparateString_Int(pre, pre, NumPre)
                     SeparateString_Int(suffix, suffix, NumSuffix)
@@ -1178,11 +1192,11 @@ Public Class Array
         Dim c As String
         Dim n, Num, start As Integer
         Dim r As Double
-        ' Capacity is 100 separators, 256 pieces and 1001 values; pieces are stored from index 1
-        ' onwards.
-        ReDim TStr(256)
-        Dim ArrayStrInteger(100) As Integer
-        ReDim TDou(1000)
+        ' There is room for a boundary at every character, a piece between each pair and at least
+        ' 1001 values; pieces are stored from index 1 onwards.
+        ReDim TStr(Len(Characte) + 1)
+        Dim ArrayStrInteger(Len(Characte) + 1) As Integer
+        ReDim TDou(Math.Max(1000, Len(Characte) + 1))
         Num = 0
         ArrayStrInteger(0) = 0
         For i As Integer = 1 To Len(Characte)
@@ -1753,9 +1767,9 @@ Public Class Array
         For i = 0 To UBound(DD)
             hj = 0
             For j = 0 To UBound(DA)
-                ' The count uses exact equality with the kept value, so a near-duplicate merged by
-                ' RejectSame adds nothing to it.
-                If DA(j) = DD(i) Then
+                ' The count takes every value within 0.001 of the kept value, so a near-duplicate
+                ' merged by RejectSame is counted too.
+                If Math.Abs(DA(j) - DD(i)) < 0.001 Then
                     hj += 1
                 End If
             Next

@@ -326,9 +326,10 @@ Public Class EditDataGridView
             Next
         Next
 
-        ' Resets colNum to the first column that is empty in every line; if columns 0 and 1 hold
-        ' text and column 2 does not, colNum = 2.
-        For iCol = 0 To 10000
+        ' Resets colNum to the first column that is empty in every line, or to the column count of
+        ' arr when there is none; if columns 0 and 1 hold text and column 2 does not, colNum = 2.
+        colNum = UBound(arr, 2) + 1
+        For iCol = 0 To UBound(arr, 2)
             tempStr = ""
             For iRow = 0 To rowNum - 1
                 tempStr = tempStr & arr(iRow, iCol)
