@@ -124,10 +124,13 @@ Public Class Files
         ' number 15 is fixed, and the file is closed before returning.
         If System.IO.File.Exists("\Setup.ini") Then
             FileSystem.FileOpen(15, "\Setup.ini", OpenMode.Input)
-            ' The first line of the file is taken as ItemPath and the second as ItemName.
-            ItemPath = FileSystem.LineInput(15)
-            ItemName = FileSystem.LineInput(15)
-            FileSystem.FileClose(15)
+            Try
+                ' The first line of the file is taken as ItemPath and the second as ItemName.
+                ItemPath = FileSystem.LineInput(15)
+                ItemName = FileSystem.LineInput(15)
+            Finally
+                FileSystem.FileClose(15)
+            End Try
         Else
             MsgBox("指令文件不存在,请根据帮助说明添加指令文件!")
             Exit Sub
