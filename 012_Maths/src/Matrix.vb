@@ -45,11 +45,11 @@ Public Class Matrix
 
     Public Shared Function Multip(ByVal M1(,) As Double, ByVal M2() As Double) As Double()
         If M1 Is Nothing Or M2 Is Nothing Then Return Nothing
-        If UBound(M1, 1) <> UBound(M2, 1) Then
+        If UBound(M1, 2) <> UBound(M2, 1) Then
             MsgBox("Multip(M1(,),M2()): dimension not conformant", MsgBoxStyle.OkOnly, "Error")
             Return Nothing
         End If
-        Dim MR(UBound(M2, 1)) As Double
+        Dim MR(UBound(M1, 1)) As Double
         ' MR(i) accumulates M1(i, j) * M2(j), so a 3x3 matrix times a 3-vector gives a 3-vector.
         For i = 0 To UBound(M1, 1)
             For j = 0 To UBound(M2, 1)
@@ -62,8 +62,8 @@ Public Class Matrix
     Public Shared Function Add(M1(,) As Double, M2(,) As Double) As Double(,)
         Dim B(UBound(M1, 1), UBound(M1, 2)) As Double
 
-        ' Only the row bounds are compared, so M2 must have at least as many columns as M1.
-        If UBound(M1, 1) = UBound(M2, 1) Then
+        ' Row bounds must match and M2 must have at least as many columns as M1.
+        If UBound(M1, 1) = UBound(M2, 1) And UBound(M2, 2) >= UBound(M1, 2) Then
             For i = 0 To UBound(M1, 1)
                 For j = 0 To UBound(M1, 2)
                     B(i, j) = M1(i, j) + M2(i, j)
@@ -80,7 +80,7 @@ Public Class Matrix
 
 
         ' A Nothing argument counts as absent and the other array object is returned as is; when
-        ' both exist, a length mismatch is only reported and the sum still runs over A's length.
+        ' both exist, a length mismatch is reported; a shorter B gives Nothing, else the sum runs over A's length.
         If (A Is Nothing) And (B Is Nothing) Then
             Return Nothing
         ElseIf (Not A Is Nothing) And (B Is Nothing) Then
@@ -94,6 +94,7 @@ Public Class Matrix
             DimenB = UBound(B)
             If Dimen <> DimenB Then
                 MsgBox("Add(A(),B()): Not Conformant...")
+                If DimenB < Dimen Then Return Nothing
             End If
         End If
 
@@ -124,6 +125,7 @@ Public Class Matrix
             DimenB = UBound(B)
             If Dimen <> DimenB Then
                 MsgBox("Subs(A(),B()): Not Conformant...")
+                If DimenB < Dimen Then Return Nothing
             End If
 
         End If
