@@ -111,4 +111,28 @@ Public Class PierTests
         Assert.Equal(1.5, CDbl(Back.Diameter), 9)
     End Sub
 
+    ''' <summary>J45: the pile rebar form asks for the length when its box is left blank.</summary>
+    <Fact>
+    Public Sub PileRebarFormAsksForBlankLength()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Dim Asked As Boolean = False
+        Using Host As New Form, Page As New PileDrawing.绘桩基钢筋图(Pier, SysFormTests.Pane(Host))
+            Page.Show()
+            SysFormTests.Find(Of TextBox)(Page, "TextBoxScaleK").Text = "100"
+            SysFormTests.Find(Of TextBox)(Page, "TextBoxLength").Text = ""
+            ' The message "请输入长度" is answered as a user would.
+            Using Answer As New Timer With {.Interval = 200, .Enabled = True}
+                AddHandler Answer.Tick, Sub()
+                                            For Each F In Application.OpenForms.Cast(Of Form)().Where(Function(M) M.Modal).ToList()
+                                                Asked = True
+                                                F.Close()
+                                            Next
+                                        End Sub
+                SysFormTests.Find(Of Button)(Page, "ButtonDrawing").PerformClick()
+            End Using
+        End Using
+        Assert.True(Asked)
+    End Sub
+
 End Class
