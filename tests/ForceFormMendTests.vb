@@ -1,0 +1,31 @@
+Imports Word = Microsoft.Office.Interop.Word
+
+''' <summary>J31, the calculation report (003_ForceForm): the cover and the load-case headings.</summary>
+Public Class ForceFormMendTests
+
+    ''' <summary>The report's cover is laid into a new document, the department and the date lines in their own fonts.</summary>
+    <Fact>
+    Public Sub ReportCoverIsLaidOut()
+        Dim Size As New DataIO.BeamSize(BeamTests.NewUserPath(), "G1", "B1", False)
+        Dim Cover As New ForceForm.Cover("", Size) With {.Department = "设计院", .Department_Font_Name = "黑体", .DateID = "2024", .Date_Font_Name = "楷体"}
+        Dim Doc As Word.Document = New Word.Application().Documents.Add()
+        Call New ForceForm.AddCover(Cover, New FormSet.ShowMsg(New Panel)).Add(Doc, New ForceForm.Part1(Size), New ForceForm.Part2(Size), New ForceForm.Part3(Size))
+        Assert.Equal({"设计院" & vbCr, "黑体", "2024" & vbCr, "楷体"}, {Doc.Paragraphs(17).Range.Text, Doc.Paragraphs(17).Range.Font.Name, Doc.Paragraphs(18).Range.Text, Doc.Paragraphs(18).Range.Font.Name})
+    End Sub
+
+    ''' <summary>Thirty load files, each with force, deflection and reaction output, give 120 load-case headings.</summary>
+    <Fact>
+    Public Sub ReportHeadsEveryLoadFile()
+        Http.HttpTool.keyname = "demo"
+        Dim Size As New DataIO.BeamSize(BeamTests.NewUserPath(), "G1", "B1", False)
+        Dim Folder As String = DataIO.BeamMain.GetForceBookPath(Size.UserID, Size.BeamDir, Size.BeamID, Size.RailWay) & "Part3\"
+        IO.Directory.CreateDirectory(Folder)
+        For i As Integer = 1 To 30
+            IO.File.WriteAllText(Folder & "荷载" & i & ".txt", "")
+        Next
+        Dim Nodes As New ElementForce.DataNodes(Size) With {.NodePt = New List(Of Entity.Point) From {New Entity.Point}}
+        Dim Part As New ForceForm.Part3(Size) With {.OutUnitLoad = True, .DwgForce = True, .ForceSTR = "1", .DwgDis = True, .DisSTR = "1", .OutSuportR = True}
+        Part.GetData(New ElementForce.DataMain(Size), New ElementForce.DataElement(Size) With {.EleNum = 1, .Nodes = Nodes})
+        Assert.Equal(120, Part.Title3.Length)
+    End Sub
+End Class
