@@ -22,4 +22,13 @@ Public Class MathsTests
         Assert.Equal({0.0, 5.0, 1.0}, F.Yi)
     End Sub
 
+    ''' <summary>ResultEquation solves a system whose first diagonal entry is zero.</summary>
+    <Fact>
+    Public Sub ResultEquationSolvesZeroOnDiagonal()
+        Dim K(,) As Double = {{0.0, 1.0}, {1.0, 1.0}}
+        Dim X() As Double = Maths.Algebra.ResultEquation(K, {2.0, 5.0})
+        Assert.Equal(3.0, X(0), 9)
+        Assert.Equal(2.0, X(1), 9)
+    End Sub
+
 End Class
