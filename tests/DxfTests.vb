@@ -24,6 +24,29 @@ Public Class DxfTests
         Dim Kinds As String() = {"LINE", "LWPOLYLINE", "CIRCLE", "S7450"}
         Assert.Equal(Kinds, Lines.Skip(System.Array.IndexOf(Lines, "S52")).Where(Function(L) Kinds.Contains(L)))
     End Sub
+    ''' <summary>On a machine whose regional settings use a decimal comma, the file still writes its numbers with a point.</summary>
+    <Fact>
+    Public Sub WriteFileWritesDecimalPointUnderCommaCulture()
+        Dim Before = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim Lines As String()
+        Try
+            Dim Ents As New Entity.List
+            Ents.Lines.Add(New Entity.Line With {.Pt1 = {0.5, 0.0, 0.0}, .Pt2 = {3.5, 4.0, 0.0}})
+            Dim Sys As New SystemData.Datas(SysFormTests.NewUserPath())
+            Sys.GetData()
+            Dim Dxf As New CadDxf.AddDxf(Sys, Nothing, Nothing)
+            Dxf.AddList(Ents)
+            Dim File As String = IO.Path.GetTempFileName()
+            Dxf.WriteFile(File)
+            Lines = IO.File.ReadAllLines(File)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Before
+        End Try
+        Assert.Contains("3.5", Lines)
+        Assert.DoesNotContain(Lines, Function(L) Text.RegularExpressions.Regex.IsMatch(L.Trim(), "^-?[0-9]+,[0-9]+$"))
+    End Sub
+
     ''' <summary>J43: 下部, tab 4 导出混凝土数量图 draws the footing, writes its DXF and opens it in AutoCAD (the stand-in).</summary>
     <Fact>
     Public Sub FootingDrawingWritesDxfAndOpensIt()
