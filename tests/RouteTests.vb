@@ -63,4 +63,13 @@ Public Class RouteTests
         Back.Input()
         Assert.Equal(250.0, CDbl(Back.ScaleK), 9)
     End Sub
+
+    ''' <summary>J47: a four-column cross-section file keeps each row's right bottom width and slope in their own cells.</summary>
+    <Fact>
+    Public Sub SectionImportKeepsRightBottomWidthAndSlope()
+        Dim File As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(File, {"N", "1", "0,1,2,3", "100,1,2,3,4,5,6,7,8,9,0.02"})
+        Dim Rows = Route.EicadSection.GetData(File)
+        Assert.Equal({"9", "0.02"}, {Rows(0)(15), Rows(0)(16)})
+    End Sub
 End Class
