@@ -19,4 +19,28 @@ Public Class EntityTests
         Assert.Equal(5.0, Maths.Geometry.Distance(Back.Lines(0).Pt1, Back.Lines(0).Pt2), 9)
     End Sub
 
+    ''' <summary>A route arc shorter than the 1 m step the plan drawing passes still becomes a polyline on the arc.</summary>
+    <Fact>
+    Public Sub ShortArcBecomesPolylineOnTheArc()
+        Dim A As New Entity.ARC With {.Radius = 100, .StartAngle = 0, .EndAngle = 0.005}
+        Dim PL As Entity.Pline = A.GetPLine(1)
+        Assert.Equal(100.0, Maths.Geometry.Distance(PL.Pts(0).Pt, A.Center), 6)
+        Assert.Equal(100.0, Maths.Geometry.Distance(PL.Pts(1).Pt, A.Center), 6)
+    End Sub
+
+    ''' <summary>A polyline cut at both ends by a cutter that crosses it twice keeps its direction.</summary>
+    <Fact>
+    Public Sub PolylineCutAtBothEndsKeepsItsDirection()
+        Dim PL As New Entity.Pline
+        PL.Pts.Add(New Entity.Point With {.Pt = {0.0, 0.0, 0.0}})
+        PL.Pts.Add(New Entity.Point With {.Pt = {10.0, 0.0, 0.0}})
+        Dim Cutter As New Entity.Pline
+        For Each P In {New Double() {2, -5, 0}, New Double() {2, 5, 0}, New Double() {8, 5, 0}, New Double() {8, -5, 0}}
+            Cutter.Pts.Add(New Entity.Point With {.Pt = P})
+        Next
+        Dim Kept As Entity.Pline = Entity.GetTrim.TrimLeft(PL, Cutter)
+        Assert.Equal(2.0, Kept.Pts(0).Pt(0), 6)
+        Assert.Equal(8.0, Kept.Pts(Kept.PtNum - 1).Pt(0), 6)
+    End Sub
+
 End Class
