@@ -1,0 +1,39 @@
+Imports ElementForce
+
+''' <summary>010_ElementForce: loads on elements turned into equivalent nodal forces.</summary>
+Public Class ForceComputationMendTests
+
+    Private Shared Function NewElement(ByVal ID As Integer, ByVal Type As ElementType, ByVal X1 As Double, ByVal X2 As Double) As Element2D
+        Dim E As New Element2D(New DataIO.BeamSize("u", "d", "b", False)) With {.ID = ID, .NI = ID, .NJ = ID + 1, .Type = Type}
+        E.PtI = {X1, 0, 0} : E.PtJ = {X2, 0, 0} : E.CenterI = E.PtI : E.CenterJ = E.PtJ
+        E.R6 = New Double(5, 5) {} : E.RT6 = New Double(5, 5) {}
+        For i As Integer = 0 To 5 : E.R6(i, i) = 1 : E.RT6(i, i) = 1 : Next
+        Return E
+    End Function
+
+    ''' <summary>A girder load of 6 from x = 1 to 4 lies on the element 0-4 only; its end shears follow the load's position.</summary>
+    <Fact>
+    Public Sub PartialGirderLoadGivesFixedEndShears()
+        Dim Eles As New List(Of Element2D) From {NewElement(1, ElementType.桥面单元, 0, 4), NewElement(2, ElementType.桥面单元, 4, 8)}
+        Dim Q As New ForceBeamQ(New DataIO.BeamSize("u", "d", "b", False), 1)
+        Q.Forces = New List(Of ForceBeamQ.DataQ) From {New ForceBeamQ.DataQ With {.Xi = 1, .Xj = 4, .Qi = 6}}
+        Dim F = Q.GetBeamQForce(Eles)
+        Assert.Equal(1, F.Count)
+        Assert.Equal(6.328, F(0).Fij(1), 0.05)
+        Assert.Equal(11.672, F(0).Fij(4), 0.05)
+    End Sub
+
+    ''' <summary>A vertical then an axial point load of 8 on one element: each keeps its own direction, and the axial one splits by lever.</summary>
+    <Fact>
+    Public Sub PointLoadsKeepTheirOwnDirection()
+        Dim Eles As New List(Of Element2D) From {NewElement(1, ElementType.桥墩单元, 0, 4)}
+        Dim Loads As New List(Of ForceElementP.DataF) From {
+            New ForceElementP.DataF With {.EleID = 1, .Dir = 1, .F = 8, .U1 = 2},
+            New ForceElementP.DataF With {.EleID = 1, .Dir = 0, .F = 8, .U1 = 1}}
+        Dim F = ForceElementP.GetElementPForce(Loads, Eles)
+        Dim Expected As Double() = {6, 4, 4, 2, 4, -4}
+        For i As Integer = 0 To 5
+            Assert.Equal(Expected(i), F(0).Fij(i), 0.000001)
+        Next
+    End Sub
+End Class
