@@ -1,0 +1,33 @@
+''' <summary>010_ElementForce force computation: live-load placement, stage tendons and the creep factor.</summary>
+Public Class ElementForceCheckMendTests
+
+    ''' <summary>A companion line resampled onto the deciding line's grid keeps its last ordinate, so its area under the load is whole.</summary>
+    <Fact>
+    Public Sub LimitedValueKeepsCompanionLineToItsEnd()
+        Dim Decide As New Fx With {.Xi = {0.0, 10.0, 20.0}, .Yi = {0.0, 1.0, 0.0}}
+        Dim Flat As New Fx With {.Xi = {0.0, 20.0}, .Yi = {1.0, 1.0}}
+        Dim Load As New SystemData.LoadData With {.NumQ = 1, .Q = {1000.0}, .QXi = {0.0}, .QXj = {20.0}}
+        Dim Live As New ElementForce.LiveLoad With {.LaneNum = 1}
+        Dim MaxF() As Double = Nothing, MinF() As Double = Nothing, MaxXp, MinXp As Double
+        Live.GetLimitedValue(Load, False, 0, {Decide, Flat, Flat}, MaxXp, MinXp, MaxF, MinF)
+        Assert.Equal(10.0, MaxF(0), 6)
+        Assert.Equal(20.0, MaxF(1), 6)
+    End Sub
+
+    ''' <summary>A previous-stage tendon without a 3D line is left out of the stage, and the element's tendon forces are summed without it.</summary>
+    <Fact>
+    Public Sub StageWithoutTendonLineSumsElementForces()
+        Dim Stage = ElementForce.PreBind.GetStageBinds(New List(Of ElementForce.PreBind) From {New ElementForce.PreBind()}, Nothing, Nothing)
+        Dim Ele As New ElementForce.Element2D(Nothing) With {.PtI = {0.0, 0.0, 0.0}, .PtJ = {5.0, 0.0, 0.0}}
+        Assert.Equal(New Double(5) {}, ElementForce.PreBind.GetElementSectionPrestressForce(Stage, Ele))
+    End Sub
+
+    ''' <summary>A stage loaded after 600 days develops no more creep, and its creep factor is 1 rather than NaN.</summary>
+    <Fact>
+    Public Sub LateStageCreepFactorIsOne()
+        Dim Sec As New ElementForce.SecProperty With {.A = 5.0, .PerimeterU = 20.0}
+        Dim Mat As New SystemData.Properties(SystemData.MaterialType.混凝土, "C50", False) With {.RH = 80}
+        Assert.Equal(1.0, ElementForce.ShrinkCreep.GetGama(Sec, Mat, 3650, 1000))
+    End Sub
+
+End Class
