@@ -303,16 +303,12 @@ Public Class SecMinM_HW
 
         If _SecBind IsNot Nothing AndAlso _SecBind.Count > 0 Then
             GetBindTensionForce(_SecBind, fpd(_SecBind(0).Mat), Ym, LowSite, Fp, Mp, BindTension)
-            If Fp_ <> 0.0# Then
-                GetBindCompressForce(_SecBind, fpd_(_SecBind(0).Mat), YLine, TopSite, Fp_, Mp_, BindCompress)
-            End If
+            GetBindCompressForce(_SecBind, fpd_(_SecBind(0).Mat), YLine, TopSite, Fp_, Mp_, BindCompress)
         End If
 
         If _SecBar IsNot Nothing AndAlso _SecBar.Count > 0 Then
             GetBarTensionForce(_SecBar, fsd(_SecBar(0).Mat), Ym, LowSite, Fs, Ms, BarTension)
-            If Fs_ <> 0.0# Then
-                GetBarCompressForce(_SecBar, fsd_(_SecBar(0).Mat), YLine, TopSite, Fs_, Ms_, BarCompress)
-            End If
+            GetBarCompressForce(_SecBar, fsd_(_SecBar(0).Mat), YLine, TopSite, Fs_, Ms_, BarCompress)
         End If
 
     End Sub
@@ -340,9 +336,9 @@ Public Class SecMinM_HW
         ' call's trapezoids.
         Traps = New List(Of Trapezoid)
         For In0 = 0 To Sec.SecH.Trapezoids.Count - 1
-            ' Trapezoids entirely above Ym count whole; one crossing Ym is cut at Ym by
+            ' Trapezoids with LowY0 at or above Ym count whole; one crossing Ym is cut at Ym by
             ' GetMidTopTrapezoid.
-            If Sec.SecH.Trapezoids(In0).LowY0 > Ym Then
+            If Sec.SecH.Trapezoids(In0).LowY0 >= Ym Then
                 Traps.Add(Sec.SecV.Trapezoids(In0))
             ElseIf Sec.SecV.Trapezoids(In0).LowY0 < Ym And Sec.SecV.Trapezoids(In0).TopY0 > Ym Then
                 Trap = Trapezoid.GetMidTopTrapezoid(Sec.SecV.Trapezoids(In0), Ym)

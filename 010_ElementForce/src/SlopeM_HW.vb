@@ -313,9 +313,9 @@ Partial Public Class SlopeM_HW
             For i = 0 To Bar.Count - 1
                 Dim SlopeDistance As Double
                 ' The lever arm is the vertical distance from the bar's Yi to the centre level.
-                ' Site tests this distance, not Yi itself, against CenterPt(1).
+                ' Site tests Yi itself, not this distance, against CenterPt(1).
                 SlopeDistance = Math.Abs(Bar(i).Yi - CenterPt(1))
-                If Site(SlopeDistance, CenterPt(1)) Then
+                If Site(Bar(i).Yi, CenterPt(1)) Then
                     Dim dHeghtness As Double
                     Dim Area As Double
                     dHeghtness = fsd(Bar(i).Mat)
@@ -365,7 +365,7 @@ Partial Public Class SlopeM_HW
         Dim Overlapline As Entity.Line
 
         ' Overlapline runs vertically at the section line's first x up to y = 100. CutLine runs
-        ' from y = -100 at that same x to the section line's second point. Each bent bar's
+        ' vertically from y = -100 at the second point's x to that point. Each bent bar's
         ' polyline is trimmed by these two before the intersections are taken.
         Overlapline = New Entity.Line
         Overlapline.Pt1 = SecLine.Pt1.Clone
@@ -373,7 +373,7 @@ Partial Public Class SlopeM_HW
         Overlapline.Pt2(1) = 100
         Dim CutLine As New Entity.Line
         CutLine.Pt2 = SecLine.Pt2.Clone
-        CutLine.Pt1(0) = Overlapline.Pt2(0)
+        CutLine.Pt1(0) = CutLine.Pt2(0)
         CutLine.Pt1(1) = -100
 
         For i = 0 To SlopeBar.Count - 1
@@ -383,7 +383,7 @@ Partial Public Class SlopeM_HW
             Dim Pt1() As Double = Entity.Cross.GetIntersection(aPLine, Lpt1)
             Dim Pt2() As Double = Entity.Cross.GetIntersection(aPLine, Lpt2)
             If Not Pt1 Is Nothing And Not Pt2 Is Nothing Then
-                If Site(Pt1(1), CenterPt(1)) And Site(Pt1(1), CenterPt(1)) Then
+                If Site(Pt1(1), CenterPt(1)) And Site(Pt2(1), CenterPt(1)) Then
                     Dim avLine As New Entity.Line
                     avLine.Pt1 = Pt1.Clone
                     avLine.Pt2 = Pt2.Clone
@@ -426,7 +426,7 @@ Partial Public Class SlopeM_HW
             Dim Pt1() As Double = Entity.Cross.GetIntersection(Binds(i).vPline, Lpt1)
             Dim Pt2() As Double = Entity.Cross.GetIntersection(Binds(i).vPline, Lpt2)
             If Not Pt1 Is Nothing And Not Pt2 Is Nothing Then
-                If Site(Pt1(1), CenterPt(1)) And Site(Pt1(1), CenterPt(1)) Then
+                If Site(Pt1(1), CenterPt(1)) And Site(Pt2(1), CenterPt(1)) Then
                     Dim avLine As New Entity.Line
                     avLine.Pt1 = Pt1.Clone
                     avLine.Pt2 = Pt2.Clone
