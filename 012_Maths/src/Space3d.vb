@@ -75,16 +75,15 @@ Public Class Space3d
         Else
 
             ' The line is expressed as two planes through P1 and P2: one from the x-y projection
-            ' (no z term) and one from the x-z projection (no y term); each coefficient is nudged
-            ' by 0.00001.
-            A2 = P2(1) - P1(1) + 0.00001
-            B2 = P1(0) - P2(0) + 0.00001
+            ' (no z term) and one from the x-z projection (no y term).
+            A2 = P2(1) - P1(1)
+            B2 = P1(0) - P2(0)
             C2 = 0
-            D2 = -P1(0) * (P2(1) - P1(1)) + P1(1) * (P2(0) - P1(0)) + 0.00001
-            A3 = P2(2) - P1(2) + 0.00001
+            D2 = -P1(0) * (P2(1) - P1(1)) + P1(1) * (P2(0) - P1(0))
+            A3 = P2(2) - P1(2)
             B3 = 0
-            C3 = P1(0) - P2(0) + 0.00001
-            D3 = -P1(0) * (P2(2) - P1(2)) + P1(2) * (P2(0) - P1(0)) + 0.00001
+            C3 = P1(0) - P2(0)
+            D3 = -P1(0) * (P2(2) - P1(2)) + P1(2) * (P2(0) - P1(0))
 
             ReDim A(2, 3)
             A(0, 0) = A1
@@ -265,15 +264,15 @@ Public Class Space3d
 
 
         ' Row 0 is the unit vector from PtI to PtJ. Row 1 is (A, B, C) divided by its length,
-        ' where A and C are the x and z parts of (PtK - PtI) x (PtK - PtJ) and B is the negated y
-        ' part. Row 2 is PtK - PtI with its component along row 0 removed, then normalised.
+        ' where A, B and C are the x, y and z parts of (PtK - PtI) x (PtK - PtJ).
+        ' Row 2 is PtK - PtI with its component along row 0 removed, then normalised.
         LL = Geometry.Distance(PtI, PtJ)
         XJX = (PtJ(0) - PtI(0)) / LL
         YJY = (PtJ(1) - PtI(1)) / LL
         ZJZ = (PtJ(2) - PtI(2)) / LL
 
         A = ((PtK(1) - PtI(1)) * (PtK(2) - PtJ(2))) - ((PtK(2) - PtI(2)) * (PtK(1) - PtJ(1)))
-        B = ((PtK(0) - PtI(0)) * (PtK(2) - PtJ(2))) - ((PtK(2) - PtI(2)) * (PtK(0) - PtJ(0)))
+        B = ((PtK(2) - PtI(2)) * (PtK(0) - PtJ(0))) - ((PtK(0) - PtI(0)) * (PtK(2) - PtJ(2)))
         C = ((PtK(0) - PtI(0)) * (PtK(1) - PtJ(1))) - ((PtK(1) - PtI(1)) * (PtK(0) - PtJ(0)))
 
         D = (((A) ^ 2 + (B) ^ 2 + (C) ^ 2)) ^ 0.5
