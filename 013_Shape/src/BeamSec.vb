@@ -449,7 +449,8 @@ Public Class BeamSec
 
     ''' <summary>
     ''' Returns the previous and next indices, wrapping at the ends. For example, with Count 5, N=0
-    ''' gives i=4 and j=1, N=5 gives i=4 and j=0, and N=2 gives i=1 and j=3.
+    ''' gives i=4 (or i=3 when corner 4 repeats corner 0) and j=1, N=5 gives i=4 and j=0, and N=2
+    ''' gives i=1 and j=3.
     ''' </summary>
     Public Shared Sub GetNearNum(ByVal Pt As List(Of CornerPt), ByVal N As Integer, ByRef i As Integer, ByRef j As Integer)
 
@@ -461,11 +462,13 @@ Public Class BeamSec
         End If
         If N = 0 Then
             i = Pt.Count - 1
+            If Pt.Count > 2 AndAlso Geometry.Distance(Pt(0).Pt, Pt(i).Pt) < 0.0001 Then i = Pt.Count - 2
             j = N + 1
             Exit Sub
         End If
         i = N - 1
         j = N + 1
+        If j >= Pt.Count Then j = If(Geometry.Distance(Pt(0).Pt, Pt(N).Pt) < 0.0001, 1, 0)
     End Sub
 
     ''' <summary>
@@ -484,6 +487,7 @@ Public Class BeamSec
                         ' This clears Pt on the caller's PtsI Point objects themselves, because
                         ' Point is a reference type. The copy loop below then skips them.
                         PtsI(N).Pt = Nothing
+                        Exit For
                     End If
                 Next
             Next
