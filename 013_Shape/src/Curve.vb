@@ -104,6 +104,7 @@ Public Class Curve
         'this function is made for beam,plate,profile
 
         Dim pline As Pline = GetPLine()
+        If pline Is Nothing Then Return Nothing
 
         Dim i As Integer
         For i = 0 To pline.Pts.Count - 1
@@ -218,7 +219,7 @@ Public Class Curve
             NewPt = New Point
             NewPt.Pt = Corner(Corner.Count - 1).Pt.Clone
             pline.Pts.Add(NewPt)
-        Else
+        ElseIf pline.Pts.Count > 0 Then
             pline.Pts.Add(pline.Pts.Item(0))
         End If
 
