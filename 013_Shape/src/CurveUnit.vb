@@ -286,9 +286,9 @@ Public Class CurveUnit
         num8 = 4.0 * Math.Atan(1.0) - num3 - angle
 
         ' When Xm is directly above or below the center, the sine form would divide by zero. The
-        ' offset is then taken to the top of the circle.
+        ' offset is then taken to the circle point on the side of the chord away from the center.
         If Math.Abs(angle) < 0.00001 Then
-            num3 = array2(1) + Radius - array(1)
+            num3 = array2(1) - Radius * Math.Sign(array2(1) - array(1)) - array(1)
         Else
             num3 = Math.Sin(num8) * Math.Abs(Radius / Math.Sin(angle)) * Math.Sign(array2(1) - array(1))
         End If
