@@ -92,7 +92,8 @@ Public Class I_Shape
 
     ''' <summary>
     ''' Builds 16 corners counterclockwise from the bottom-left, then repeats the first point to
-    ''' close the polyline. Both flange edges are placed at ±LowWidth/2. Later corners copy
+    ''' close the polyline. The bottom flange edges are placed at ±LowWidth/2 and the top flange
+    ''' edges at ±TopWidth/2. Later corners copy
     ''' coordinates from earlier ones by list index, so the order of the additions must be kept.
     ''' </summary>
     Public Overridable Function GetOutLine() As Pline
@@ -141,24 +142,24 @@ Public Class I_Shape
         item1.Pts.Add(item2)
 
         item2 = New Point()
-        item2.Pt(0) = item1.Pts(1).Pt(0)
+        item2.Pt(0) = Me.TopWidth / 2.0
         item2.Pt(1) = item1.Pts(6).Pt(1)
         item1.Pts.Add(item2)
 
         ' The top flange's outer edge is at Height/2, and its inner face at MidHeight/2 is taken
         ' from corner 6.
         item2 = New Point()
-        item2.Pt(0) = item1.Pts(1).Pt(0)
+        item2.Pt(0) = item1.Pts(7).Pt(0)
         item2.Pt(1) = Me.Height / 2.0
         item1.Pts.Add(item2)
 
         item2 = New Point()
-        item2.Pt(0) = item1.Pts(0).Pt(0)
+        item2.Pt(0) = -Me.TopWidth / 2.0
         item2.Pt(1) = item1.Pts(8).Pt(1)
         item1.Pts.Add(item2)
 
         item2 = New Point()
-        item2.Pt(0) = item1.Pts(0).Pt(0)
+        item2.Pt(0) = item1.Pts(9).Pt(0)
         item2.Pt(1) = item1.Pts(6).Pt(1)
         item1.Pts.Add(item2)
 

@@ -11,6 +11,7 @@ Partial Public Class WangShape
         Dim _pl As New Pline
         Dim _h As Double = Height
         Dim _lw As Double = LowWidth
+        Dim _tw As Double = TopWidth
         Dim _mw As Double = MidWidth
         Dim _mh As Double = MidHeight
         ' The two webs take MidHeight each, and the three flanges share what is left, so 3 * dh +
@@ -30,10 +31,10 @@ Partial Public Class WangShape
         _hp = New Point : _hp.Pt(0) = _lw / 2 : _hp.Pt(1) = _dh / 2 + 0 : _pl.Pts.Add(_hp)
         _hp = New Point : _hp.Pt(0) = _mw / 2 : _hp.Pt(1) = _dh / 2 + 0 : _pl.Pts.Add(_hp)
         _hp = New Point : _hp.Pt(0) = _mw / 2 : _hp.Pt(1) = _h / 2 - _dh : _pl.Pts.Add(_hp)
-        _hp = New Point : _hp.Pt(0) = _lw / 2 : _hp.Pt(1) = _h / 2 - _dh : _pl.Pts.Add(_hp)
-        _hp = New Point : _hp.Pt(0) = _lw / 2 : _hp.Pt(1) = _h / 2 : _pl.Pts.Add(_hp)
-        _hp = New Point : _hp.Pt(0) = -_lw / 2 : _hp.Pt(1) = _h / 2 : _pl.Pts.Add(_hp)
-        _hp = New Point : _hp.Pt(0) = -_lw / 2 : _hp.Pt(1) = _h / 2 - _dh : _pl.Pts.Add(_hp)
+        _hp = New Point : _hp.Pt(0) = _tw / 2 : _hp.Pt(1) = _h / 2 - _dh : _pl.Pts.Add(_hp)
+        _hp = New Point : _hp.Pt(0) = _tw / 2 : _hp.Pt(1) = _h / 2 : _pl.Pts.Add(_hp)
+        _hp = New Point : _hp.Pt(0) = -_tw / 2 : _hp.Pt(1) = _h / 2 : _pl.Pts.Add(_hp)
+        _hp = New Point : _hp.Pt(0) = -_tw / 2 : _hp.Pt(1) = _h / 2 - _dh : _pl.Pts.Add(_hp)
         _hp = New Point : _hp.Pt(0) = -_mw / 2 : _hp.Pt(1) = _h / 2 - _dh : _pl.Pts.Add(_hp)
         _hp = New Point : _hp.Pt(0) = -_mw / 2 : _hp.Pt(1) = _dh / 2 - 0 : _pl.Pts.Add(_hp)
         _hp = New Point : _hp.Pt(0) = -_lw / 2 : _hp.Pt(1) = _dh / 2 - 0 : _pl.Pts.Add(_hp)
