@@ -118,7 +118,7 @@ Public Class PreStress
             If lngNum > lngCornerNum - 2 Then Exit Do
             Dim DtPtP As Double() = CType(Corner.Item(lngNum - 1).Pt.Clone, Double())
             Dim DtPtT As Double() = CType(Corner.Item(lngNum).Pt.Clone, Double())
-            Dim DtPtMain As Double() = CType(Corner.Item(lngNum - 1).Pt.Clone, Double())
+            Dim DtPtMain As Double() = CType(Corner.Item(lngNum + 1).Pt.Clone, Double())
             Dim DtPtTL As Double() = Corner.Item(lngNum).LeftTanPt
             Dim DtPtTR As Double() = Corner.Item(lngNum).RightTanPt
             Dim Radius As Double = Corner.Item(lngNum).Radius
@@ -131,15 +131,16 @@ Public Class PreStress
             ' Corners with a radius of 0.01 or less are treated as sharp and are never merged.
             If a > b And Radius > 0.01 Then
                 GetShorterLeftPt(lngNum, i)
-                lngCount += 1
+                If Corner.Count < lngCornerNum Then lngCount += 1
             End If
             a = Maths.Geometry.Distance(DtPtT, DtPtTR)
-            ' DtPtMain holds the previous corner, so the right tangent distance is also compared
-            ' with the distance to corner lngNum-1.
+            ' DtPtMain holds the next corner, so the right tangent distance is compared
+            ' with the distance to corner lngNum+1.
             b = Maths.Geometry.Distance(DtPtT, DtPtMain) + 0.001
             If a > b And Radius > 0.01 Then
+                lngCornerNum = Corner.Count
                 GetShorterRightPt(lngNum, i)
-                lngCount += 1
+                If Corner.Count < lngCornerNum Then lngCount += 1
             End If
             lngNum += 1
         Loop
