@@ -92,9 +92,9 @@ Public Class Region
             ' Segments where Bi + Ai is near zero are skipped, which keeps the Ymid division from
             ' blowing up. If every segment is skipped, Area stays 0 and the result is NaN.
             If Math.Abs(Bi + Ai) <= 0.00000001 Then Continue For
-            Area += (Bi + Ai) * dAi / 2
-            Ymid = (2 * Bi + Ai) / 3 / (Bi + Ai) * (Yj - Yi)
-            Y += Area * (Yi + Ymid)
+            Area += (Bi + Ai) * (Yj - Yi) / 2
+            Ymid = (Bi + 2 * Ai) / 3 / (Bi + Ai) * (Yj - Yi)
+            Y += (Bi + Ai) * (Yj - Yi) / 2 * (Yi + Ymid)
         Next
         GetX0 = Y / Area
     End Function
@@ -152,8 +152,8 @@ Public Class Region
             ' The guard here tests Xi + Xj, mirroring the guard in GetX0 with the axes swapped.
             If Math.Abs(Xi + Xj) <= 0.00000001 Then Continue For
             Area += (Xi + Xj) * dAi / 2
-            Xmid = (2 * Xi + Xj) / 3 / (Xi + Xj) * (Ai - Bi)
-            X += Area * (Bi + Xmid)
+            Xmid = (Xi + 2 * Xj) / 3 / (Xi + Xj) * (Ai - Bi)
+            X += (Xi + Xj) * dAi / 2 * (Bi + Xmid)
         Next
         GetY0 = X / Area
     End Function
