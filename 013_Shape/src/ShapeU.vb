@@ -119,7 +119,7 @@ Public Class ShapeU
     ''' width 10 + 10 × 0.75 = 17.5.
     ''' </summary>
     Private Shared Function interpolate(ByVal i As Double, ByVal j() As ShapeU, ByVal o() As ShapeU) As ShapeU()
-        If j Is Nothing Then Return Nothing
+        If j Is Nothing OrElse (o IsNot Nothing AndAlso UBound(o) < UBound(j)) Then Return Nothing
 
         Dim r As Double
         Dim W(UBound(j)) As ShapeU
