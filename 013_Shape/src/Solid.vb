@@ -149,9 +149,9 @@ Public Class Solid
     End Function
 
     Private Function GetCurveSolid(ByVal Unit As SolidUnit) As Acad3DSolid
-        ' With this in effect, any failing COM call is skipped and the function goes on, so it can
-        ' return Nothing or a partly cut solid.
-        On Error Resume Next
+        ' If any COM call fails, the function stops and returns Nothing, so the unit drops out of
+        ' the merge.
+        On Error GoTo BuildFailed
         Dim BoxCenter(2) As Double
         Dim iBoxCenter(), jBoxCenter() As Double
         Dim SolidData As List(Of SolidData)
@@ -255,7 +255,10 @@ Public Class Solid
 
         ' The result is the union of the positive pieces clipped to the union of the negative
         ' ones. If either list is empty, LinkSolids yields Nothing for it.
-        GetCurveSolid.Boolean(AcBooleanType.acIntersection, iHelpSolidLength)
+        If Not iHelpSolidLength Is Nothing Then GetCurveSolid.Boolean(AcBooleanType.acIntersection, iHelpSolidLength)
+        Exit Function
+BuildFailed:
+        GetCurveSolid = Nothing
 
 
     End Function
@@ -312,11 +315,18 @@ Public Class Solid
         Dim result As Acad3DSolid = Solids(0)
         For i As Integer = 1 To Solids.Count - 1
             If Not Solids(i) Is Nothing Then
-                ' A failed union is swallowed, so one bad piece is left out while the rest are
-                ' still merged into Solids(0).
+                ' A failed union removes the pieces from the drawing and is passed on to the
+                ' caller.
                 Try
                     result.Boolean(AcBooleanType.acUnion, Solids(i))
                 Catch ex As Exception
+                    For Each s As Acad3DSolid In Solids
+                        Try
+                            If Not s Is Nothing Then s.Delete()
+                        Catch
+                        End Try
+                    Next
+                    Throw
                 End Try
             End If
         Next
