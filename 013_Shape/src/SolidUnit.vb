@@ -288,8 +288,8 @@ Public Class SolidUnit
         If PLineI Is Nothing Or PLineJ Is Nothing Then Return Nothing
         For i = 0 To Math.Min(PLineI.PtNum, PLineJ.PtNum) - 1
             MidPt = New Entity.Point
-            MidPt.Pt(0) = Maths.Geometry.MidValue(Zi, PLineI.Pts(i).Pt(0), Zj, PLineJ.Pts(i).Pt(0), Zj)
-            MidPt.Pt(1) = Maths.Geometry.MidValue(Zi, PLineI.Pts(i).Pt(1), Zj, PLineJ.Pts(i).Pt(1), Zj)
+            MidPt.Pt(0) = Maths.Geometry.MidValue(Zi, PLineI.Pts(i).Pt(0), Zj, PLineJ.Pts(i).Pt(0), Zk)
+            MidPt.Pt(1) = Maths.Geometry.MidValue(Zi, PLineI.Pts(i).Pt(1), Zj, PLineJ.Pts(i).Pt(1), Zk)
             MidPt.Pt(2) = Zk
             MidPLine.Pts.Add(MidPt)
         Next
@@ -534,9 +534,9 @@ Public Class SolidUnit
             X2 = Pline.Pts(i).Pt(0)
             DX = X2 - X1
             If Math.Abs(X1 + X2) > 0.00000001 Then
-                Area += (X1 + X2) * DX / 2
-                Dim YC As Double = (2 * X1 + X2) / 3 / (X1 + X2) * (Y2 - Y1)
-                Moment += Area * (Y1 + YC)
+                Area += (X1 + X2) * (Y2 - Y1) / 2
+                Dim YC As Double = (X1 + 2 * X2) / 3 / (X1 + X2) * (Y2 - Y1)
+                Moment += (X1 + X2) * (Y2 - Y1) / 2 * (Y1 + YC)
             End If
         Next
         Dim X0 As Double
