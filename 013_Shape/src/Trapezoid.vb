@@ -278,7 +278,7 @@ Public Class Trapezoid
     End Function
     ''' <summary>
     ''' Takes the strip centroid from CentroidX0 and CentroidY0. Over the same three pieces it adds
-    ''' each piece's own vertical-axis moment and its area·(x offset)·(y offset) from that centroid.
+    ''' each triangle's own product of inertia and each piece's area·(x offset)·(y offset) from that centroid.
     ''' </summary>
     Private Function GetJx() As Double
         Dim St1 As Double, Area1 As Double, Cx1 As Double
@@ -332,9 +332,9 @@ Public Class Trapezoid
         TotArea = St1 + St2 + St3
 
         Dim TPI As Double
-        TPI = Iy1 + St1 * (XC - Cx1) * (YC - cy1) +
-              Iy2 + St2 * (XC - Cx2) * (YC - cy2) +
-              Iy3 + St3 * (XC - Cx3) * (YC - cy3)
+        TPI = St1 * (XC - Cx1) * (YC - cy1) + Math.Sign(TopLeftX - LowLeftX) * (h0 * Area1) ^ 2 / 72 +
+              St2 * (XC - Cx2) * (YC - cy2) +
+              St3 * (XC - Cx3) * (YC - cy3) + Math.Sign(TopRightX - LowRightX) * (h0 * Area3) ^ 2 / 72
         Return TPI
     End Function
 
@@ -464,6 +464,7 @@ Public Class Trapezoid
                     TR = Lns(I)
                     Lns(I) = Lns(J)
                     Lns(J) = TR
+                    Value1 = Value2
                 End If
             Next
         Next
@@ -537,6 +538,7 @@ Public Class Trapezoid
             Pt1 = SrcPline.Pts(I).Pt.Clone
             Pt2 = SrcPline.Pts(I + 1).Pt.Clone
             Dim Pt As New Point
+            Dim PtX As Point = Nothing
             Pt.Pt = Pt1.Clone
             ClearNegativePart.Pts.Add(Pt)
 
@@ -549,16 +551,21 @@ Public Class Trapezoid
                 Pt = New Point
                 Pt.Pt = PtC.Clone
                 ClearNegativePart.Pts.Add(Pt)
+                PtX = Pt
             End If
             If Pt1(1) > 0 And Pt2(1) < 0 Or _
                Pt1(1) < 0 And Pt2(1) > 0 Then
                 PtC(1) = 0
-                ' Both tests use the original end points, so an edge that crosses both axes gets
-                ' its x = 0 point before its y = 0 point, whatever their order along the edge.
+                ' Both tests use the original end points; when an edge crosses both axes, the two
+                ' inserted points are placed in their order along the edge.
                 PtC(0) = Pt1(0) + (Pt2(0) - Pt1(0)) / (Pt2(1) - Pt1(1) + 1.0E-20) * -Pt1(1)
 
                 Pt = New Point
                 Pt.Pt = PtC.Clone
+                If PtX IsNot Nothing AndAlso Math.Abs(Pt1(1) * (Pt2(0) - Pt1(0))) < Math.Abs(Pt1(0) * (Pt2(1) - Pt1(1))) Then
+                    Pt.Pt = PtX.Pt
+                    PtX.Pt = PtC.Clone
+                End If
                 ClearNegativePart.Pts.Add(Pt)
             End If
         Next
@@ -963,10 +970,14 @@ Public Class Trapezoid
         FileGetObject(3, WidthTop)
         FileGetObject(3, WidthLow)
         FileGetObject(3, Height)
-        FileGetObject(3, TopY0)
-        FileGetObject(3, TopLeftX)
-        FileGetObject(3, LowLeftX)
+        Dim Y0 As Double, X1 As Double, X2 As Double
+        FileGetObject(3, Y0)
+        FileGetObject(3, X1)
+        FileGetObject(3, X2)
         FileClose(3)
+        LowY0 = Y0 - Height
+        LowCenterX = X2 + WidthLow / 2
+        TopSideDX = X1 - X2
     End Sub
     ''' <summary>
     ''' Stores Negative, both widths, Height, TopY0 and the two left x values in turn under fixed
