@@ -16,7 +16,7 @@ Public Class DataHook
     ''' <summary>
     ''' Builds a new DataHook field by field. It is declared Shadows, not Overrides, so a call
     ''' through a Data-typed reference runs the base Copy instead of this one. MinSpace and
-    ''' MaxSpace are not set here, so they keep their defaults in the result.
+    ''' MaxSpace are copied as well.
     ''' </summary>
     Public Shadows Function Copy() As DataHook
         Copy = New DataHook
@@ -25,6 +25,8 @@ Public Class DataHook
         Copy.Index = Index
         Copy.AntiKnock = AntiKnock
         Copy.TheDouble = TheDouble
+        Copy.MinSpace = MinSpace
+        Copy.MaxSpace = MaxSpace
         Copy.SpaceX = SpaceX
         Copy.SpaceY = SpaceY
         Copy.StartXi = StartXi
@@ -94,10 +96,10 @@ Public Class DataHook
     End Function
     ''' <summary>
     ''' The web hooked-bar split takes its positions from WebHoopBarDivideX and its suffix
-    ''' numbers from WebSideXbarDivideTypeNum.
+    ''' numbers from WebHoopBarDivideTypeNum.
     ''' </summary>
     Public Overloads Shared Function GetWebZbarDivideBars(ByVal VXLine As VXLines, ByVal Datas() As DataHook) As DataHook()
-        GetWebZbarDivideBars = GetDivideXBar(Datas, VXLine.WebHoopBarDivideX, VXLine.WebSideXbarDivideTypeNum)
+        GetWebZbarDivideBars = GetDivideXBar(Datas, VXLine.WebHoopBarDivideX, VXLine.WebHoopBarDivideTypeNum)
     End Function
     ''' <summary>
     ''' Cuts each bar at consecutive division points DivideXi(ii) to DivideXi(ii+1). It emits
@@ -423,10 +425,9 @@ Public Class DataX
             If IncludeLongBar Then
                 Bars(k) = XBar(i).Copy
                 Bars(k).Index = XBar(i).Index
-                Bars(k).StartXi = 0
-                ' The full-length record's extent is always fixed at 0 to 1000, whatever the
-                ' source bar's StartXi and EndXi were.
-                Bars(k).EndXi = 1000
+                Bars(k).StartXi = XBar(i).StartXi
+                ' The full-length record keeps the source bar's own StartXi and EndXi.
+                Bars(k).EndXi = XBar(i).EndXi
                 k = k + 1
             End If
         Next
