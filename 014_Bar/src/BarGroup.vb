@@ -787,6 +787,7 @@ Public Class BarGroup
             ' Default pair near three quarters: UBound 10 gives 7.5, which rounds to 8, so the
             ' pair is 8 and 9.
             T1 = 3 * UBound(Plines) / 4
+            If T1 >= UBound(Plines) Then T1 = UBound(Plines) - 1
             T2 = T1 + 1
             GoTo 100
         ElseIf FI.Count >= SI.Count Then
