@@ -96,7 +96,7 @@ aaaa:
         ' has, and flag 1 marks one equal to at least one neighbour. Example: 5,5,6,7,7 gives
         ' 1,1,100,1,1.
         For i = 0 To UBound(L0)
-            If (i = 0 AndAlso Math.Abs(L0(i) - L0(i + 1)) > 0.001) Or (i = UBound(L0) AndAlso Math.Abs(L0(i) - L0(i - 1)) > 0.001) _
+            If (i = 0 AndAlso (UBound(L0) = 0 OrElse Math.Abs(L0(i) - L0(i + 1)) > 0.001)) Or (i = UBound(L0) AndAlso i > 0 AndAlso Math.Abs(L0(i) - L0(i - 1)) > 0.001) _
             Or (i > 0 And i < UBound(L0) AndAlso Math.Abs(L0(i) - L0(i + 1)) > 0.001 AndAlso Math.Abs(L0(i) - L0(i - 1)) > 0.001) Then
                 LIndex(i) = 100
                 n = n + 1
