@@ -197,8 +197,8 @@ Public Class BarLine
     '起始端钩头是(右或上)
     Private mStartHookDown As Boolean
     ''' <summary>
-    ''' Chooses the side of the head line that the hook bends to; every GetHook function reads
-    ''' this flag for both the start and the end hook.
+    ''' Chooses the side of the head line that the start hook bends to; EndHookDown does the
+    ''' same for the end hook.
     ''' </summary>
     Public Property StartHookDown() As Boolean
         Get
@@ -300,6 +300,7 @@ Public Class BarLine
 
     Public ReadOnly Property EndHookLength() As Double
         Get
+            If Me.Data.EndHookHead < -0.01 Then Return Me.GetNew_HookLength(False)
             Return Me.GetHookLength(Me.Data.EndHookHead)
         End Get
     End Property
@@ -440,9 +441,9 @@ Public Class BarLine
 
         '求钩头平行线
         Dim HookPline As Entity.Line
-        ' Offset side follows StartHookDown: True offsets to the right of the head line, False
+        ' Offset side follows this end's direction flag: True offsets to the right of the head line, False
         ' to the left.
-        If Me.StartHookDown = True Then
+        If If(StartHook, Me.StartHookDown, Me.EndHookDown) = True Then
             '弯钩在左或上
             HookPline = Entity.OffSet.OffsetAtRight(HeadLine, Radius + 0.0001) '为了防止重复计算点
         Else
@@ -536,9 +537,9 @@ Public Class BarLine
             CrossPline = L2
         End If
         Dim HookPline As Entity.Line
-        ' The parallel line lies R to the side chosen by StartHookDown; its end point paired
+        ' The parallel line lies R to the side chosen by this end's direction flag; its end point paired
         ' with the head line's end point gives the direction of the leg.
-        If Me.StartHookDown = True Then
+        If If(StartHook, Me.StartHookDown, Me.EndHookDown) = True Then
             HookPline = Entity.OffSet.OffsetAtRight(HeadLine, R)
         Else
             HookPline = Entity.OffSet.OffsetAtLeft(HeadLine, R)
@@ -630,11 +631,11 @@ Public Class BarLine
 
         '求钩头平行线
         Dim HookPline As Entity.Line
-        ' NewPt lies where this line, one radius to the StartHookDown side, meets the chosen
+        ' NewPt lies where this line, one radius to the side of this end's direction flag, meets the chosen
         ' cross-line offset; when the cross line is square to the head line, NewPt is Radius
         ' along and Radius across from InterSectionPt, which gives the 45-degree slope, for
         ' example (0.05, 0.05) away.
-        If Me.StartHookDown = True Then
+        If If(StartHook, Me.StartHookDown, Me.EndHookDown) = True Then
             '弯钩在左或上
             HookPline = Entity.OffSet.OffsetAtRight(HeadLine, Radius)
         Else
@@ -651,7 +652,7 @@ Public Class BarLine
         HookStartPline.Pt2 = NewPt.Clone
 
         Dim HookFirstPline As Entity.Line
-        ' The side of the diagonal's parallel line depends on both the end and StartHookDown:
+        ' The side of the diagonal's parallel line depends on both the end and its direction flag:
         ' for an end hook the sides are swapped relative to a start hook.
         If StartHook = True Then
             If StartHookDown = True Then
@@ -660,7 +661,7 @@ Public Class BarLine
                 HookFirstPline = Entity.OffSet.OffsetAtLeft(HookStartPline, Radius) '画弯起钩头的平行线
             End If
         Else
-            If StartHookDown = True Then
+            If EndHookDown = True Then
                 HookFirstPline = Entity.OffSet.OffsetAtLeft(HookStartPline, Radius) '画弯起钩头的平行线
             Else
                 HookFirstPline = Entity.OffSet.OffsetAtRight(HookStartPline, Radius) '画弯起钩头的平行线
@@ -812,9 +813,13 @@ Public Class BarLine
     ''' <returns></returns>
     ''' <remarks>标准弯钩长是从弯钩起点到到切线的总长</remarks>
     Public Function GetNew_HookLength() As Double
-        ' Measures a standard hook by drawing a start hook on a horizontal test line from (0,
-        ' 0) to (100, 0), using the start angle, the current HookStyle and StartHookDown, so
-        ' EndHookLength is measured the same way.
+        Return Me.GetNew_HookLength(True)
+    End Function
+
+    Private Function GetNew_HookLength(ByVal StartHook As Boolean) As Double
+        ' Measures a standard hook by drawing the start or end hook on a horizontal test line from (0,
+        ' 0) to (100, 0), using that end's angle, head length and direction flag and the
+        ' current HookStyle.
         Dim Line As New Entity.Line
         Dim Pt1(2) As Double
         Dim Pt2(2) As Double
@@ -822,15 +827,17 @@ Public Class BarLine
         Line.Pt1(1) = 0
         Line.Pt2(0) = 100
         Line.Pt2(1) = 0
-        Dim CrossLine As Entity.Line = Line.GetStartCrossLine
+        Dim CrossLine As Entity.Line = If(StartHook, Line.GetStartCrossLine, Line.GetEndCrossLine)
+        Dim Angle As Integer = If(StartHook, Me.StartHookAngle, Me.EndHookAngle)
         Dim Hook As Shape.Curve = Nothing
-        If Me.StartHookAngle = 45 Then
-            Hook = Me.GetHook45(CrossLine, Line, True)
-        ElseIf Me.StartHookAngle = 90 Then
-            Hook = Me.GetHook90(CrossLine, Line, True)
-        ElseIf Me.StartHookAngle = 180 Then
-            Hook = Me.GetHook180(CrossLine, Line, True)
+        If Angle = 45 Then
+            Hook = Me.GetHook45(CrossLine, Line, StartHook)
+        ElseIf Angle = 90 Then
+            Hook = Me.GetHook90(CrossLine, Line, StartHook)
+        ElseIf Angle = 180 Then
+            Hook = Me.GetHook180(CrossLine, Line, StartHook)
         End If
+        If Hook Is Nothing Then Return 0
         Dim Pline As Entity.Pline = Hook.GetPLine(0.1) '图形
         ' The hook's polyline length minus one hook radius is returned as the total standard
         ' hook length.

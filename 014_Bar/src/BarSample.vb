@@ -115,7 +115,7 @@ Public Class BarSample
     End Property
 
     ''' <summary>
-    ''' GetSumLength sets these hook lengths from Data's hook heads through BarLine.GetHookLength.
+    ''' GetSumLength sets these hook lengths from Data's hook heads through BarLine.
     ''' </summary>
     Private StartHook As Double
     Private EndHook As Double
@@ -282,7 +282,7 @@ Public Class BarSample
         tmpSumlength = tmpPLine.Length
         BarLine = New BarLine(Data)
         StartHookLength = BarLine.GetHookLength(Data.StartHookHead)
-        EndHookLength = BarLine.GetHookLength(Data.EndHookHead)
+        EndHookLength = BarLine.EndHookLength
 
 
         Return tmpSumlength + StartHookLength + EndHookLength
