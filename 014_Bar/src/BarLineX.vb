@@ -69,11 +69,11 @@ Public Class BarLineX
         ' Anchorage is shortened so the bar stops at the head clearance. For example, StartXi
         ' 300, clearance 100 and anchorage 500 gives 200.
         If (Data.StartXi - StartAnchorLength < Data.StartHeadToSide) Then
-            StartAnchorLength = Data.StartXi - Data.StartHeadToSide
+            StartAnchorLength = Max(0, Data.StartXi - Data.StartHeadToSide)
         End If
         ' For example, BeamLength 6000, clearance 100, EndXi 5500 and anchorage 600 gives 400.
         If (Data.EndXi + EndAnchorLength > Data.BeamLength - Data.EndHeadToSide) Then
-            EndAnchorLength = (Data.BeamLength - Data.EndHeadToSide) - Data.EndXi
+            EndAnchorLength = Max(0, (Data.BeamLength - Data.EndHeadToSide) - Data.EndXi)
         End If
 
         ' Both ends are extended only after trimming and offsetting.
