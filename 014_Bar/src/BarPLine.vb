@@ -309,10 +309,10 @@ Public Class BarPLine
         ' CrossPt is where the bar segment meets the cross line. It becomes the hook corner that
         ' MergeCurve lays over the bar's own end point.
         CrossPt = Entity.Cross.GetIntersection(HeadLine, CrossLine)
-        ' StartHookDown picks the offset side for this hook, right when true and left when false,
-        ' for start and end hooks alike. The extra 0.0001 keeps the offset line apart from
+        ' StartHookDown for a start hook, or EndHookDown for an end hook, picks the offset side,
+        ' right when true and left when false. The extra 0.0001 keeps the offset line apart from
         ' HeadLine even when HookDistance is 0.
-        If Me.StartHookDown Then
+        If HookDown(StartHook) Then
             DirectLine = Entity.OffSet.OffsetAtRight(HeadLine, HookDistance + 0.0001)
         Else
             DirectLine = Entity.OffSet.OffsetAtLeft(HeadLine, HookDistance + 0.0001)
@@ -395,7 +395,7 @@ Public Class BarPLine
             CrossLine1 = PtLine4
         End If
 
-        If Me.StartHookDown Then
+        If HookDown(StartHook) Then
             ' TmpLine is HeadLine moved sideways by Gap. Its point beside the hooked end gives the
             ' direction of the hook leg.
             TmpLine = Entity.OffSet.OffsetAtRight(HeadLine, Gap)
@@ -476,7 +476,7 @@ Public Class BarPLine
             CrossLine1 = OffsetLine2
         End If
 
-        If Me.StartHookDown Then
+        If HookDown(StartHook) Then
             DirectLine = Entity.OffSet.OffsetAtRight(HeadLine, HookRadius1)
         Else
             DirectLine = Entity.OffSet.OffsetAtLeft(HeadLine, HookRadius1)
@@ -497,7 +497,7 @@ Public Class BarPLine
                 line1 = Entity.OffSet.OffsetAtLeft(line1, HookRadius1)
             End If
         Else
-            If Me.StartHookDown Then
+            If Me.EndHookDown Then
                 line1 = Entity.OffSet.OffsetAtLeft(line1, HookRadius1)
             Else
                 line1 = Entity.OffSet.OffsetAtRight(line1, HookRadius1)
@@ -641,8 +641,7 @@ Public Class BarPLine
         ' 12.5*20/2000 = 0.125.
         If Me.Data.Grade = 1 Then
             Return 12.5 * Me.Data.Diameter / 2000
-        End If
-        If Me.Data.Grade = 2 Then
+        Else
             Return 8.5 * Me.Data.Diameter / 2000
         End If
     End Function
@@ -671,6 +670,7 @@ Public Class BarPLine
         ElseIf Me.StartHookAngle = 180 Then
             Hook = GetHook180(CrossLine, HeadLine, True)
         End If
+        If Hook Is Nothing Then Return 0
         Pline = Hook.GetPLine(0.1)
         Length = Pline.Length - Me.HookRadius
         Return Length
@@ -702,6 +702,11 @@ Public Class BarPLine
         End If
     End Sub
 
+
+    Private Function HookDown(ByVal StartHook As Boolean) As Boolean
+        If StartHook Then Return Me.StartHookDown
+        Return Me.EndHookDown
+    End Function
 
     '弯钩半径=倍数*级别*直径,Ⅰ级＝1.75ｄ，Ⅱ级＝2.5ｄ
     Public Function GetHookRadius() As Double
