@@ -70,8 +70,7 @@ Public Class BarSample
     End Function
 
     ''' <summary>
-    ''' Target point in drawing space. AddList maps the lower-left corner of the detail's bounds
-    ''' onto this point.
+    ''' Target point in drawing space, for a caller to pass to AddList as InserPt.
     ''' </summary>
     Public InsertPt() As Double
 
@@ -211,9 +210,9 @@ Public Class BarSample
     End Function
 
     ''' <summary>
-    ''' Places the detail at InsertPt. Bounds come from DetailLine, so it must be set or BoundMinPt
+    ''' Places the detail at InserPt. Bounds come from DetailLine, so it must be set or BoundMinPt
     ''' stays Nothing. Both drawing lines are scaled about the lower-left bound corner. MySys.BasePt
-    ''' is then set so that corner lands on InsertPt: InsertPt (100, 50) and corner (10, -5) give
+    ''' is then set so that corner lands on InserPt: InserPt (100, 50) and corner (10, -5) give
     ''' BasePt (90, 55). The caller's MySys is changed by this.
     ''' </summary>
     Sub AddList(ByVal MySys As SystemData.Datas, ByVal List As Entity.List, ByVal InserPt() As Double, ByVal ScaleKi As Double)
@@ -229,8 +228,8 @@ Public Class BarSample
         SampleDetailLine = SampleDetailLine.Scale(BoundMinPt.Pt, ScaleK)
 
 
-        MySys.BasePt(0) = InsertPt(0) - BoundMinPt.Pt(0)
-        MySys.BasePt(1) = InsertPt(1) - BoundMinPt.Pt(1)
+        MySys.BasePt(0) = InserPt(0) - BoundMinPt.Pt(0)
+        MySys.BasePt(1) = InserPt(1) - BoundMinPt.Pt(1)
         ' The lines are already scaled by ScaleKi, so later coordinate changes only translate.
         ' AddBarndQuing and GetLengthTextObj divide their offsets by this 1.
         MySys.ScaleK = 1
