@@ -291,6 +291,7 @@ Public Class BarX
             ' Each fallback web bar gets its source bar's index with a fixed suffix appended.
             WebLoopXBar = CType(OutWebXBar.Clone, DataX())
             For i = 0 To UBound(WebLoopXBar)
+                WebLoopXBar(i) = CopyBar(OutWebXBar(i))
                 WebLoopXBar(i).Index = OutWebXBar(i).Index + FeatureFlags.FeatureFlags.GetString(212)
             Next i
         End If
@@ -336,12 +337,20 @@ Public Class BarX
                     ' The child list is created on first use, so bars without children keep
                     ' Child as Nothing.
                     If i(o).Child Is Nothing Then i(o).Child = New System.Collections.Generic.List(Of Data)
-                    i(o).Child.Add(i(p))
+                    If Not i(o).Child.Contains(i(p)) Then i(o).Child.Add(i(p))
                     i(p).Parent = i(o)
                 End If
             Next p
         Next o
     End Sub
+
+    ''' <summary>
+    ''' Returns a separate member-wise copy of one bar.
+    ''' </summary>
+    Private Shared Function CopyBar(ByVal Source As DataX) As DataX
+        Return CType(GetType(Object).GetMethod("MemberwiseClone", System.Reflection.BindingFlags.NonPublic Or _
+                     System.Reflection.BindingFlags.Instance).Invoke(Source, Nothing), DataX)
+    End Function
 
     ''' <summary>
     ''' Gathers the indexes of all groups and removes repeats. It then calls CopyBar_Index once per
