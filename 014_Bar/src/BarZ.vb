@@ -127,7 +127,7 @@ Public Class BarZ
             Case _之上
                 Return BarLayer.之上
             Case _之下
-                Return BarLayer.之上
+                Return BarLayer.之下
             Case ""
                 Return BarLayer.独立无父系
         End Select
