@@ -208,7 +208,7 @@ Public Class DimRange
         M20 = 20 / Host.ScaleK : SW = False
         '小分割0-20mm
         Dim CC As Integer = UBound(InRangeXi)
-        If UBound(InRangeXi) < Int(20 * M20) Then
+        If UBound(InRangeXi) < Math.Max(Int(20 * M20), 6) Then
             ReDim XiRange(0)
             XiRange(0).Values = InRangeXi.Clone() : SW = True
         Else
@@ -286,8 +286,8 @@ Public Class DimRange
     End Sub
     ''' <summary>
     ''' Looks for each avoided X inside a window that strictly contains it. Each test reads the
-    ''' original Xe, so when two avoided Xs fall in one window, only the later one's result is kept
-    ''' in Xeb.
+    ''' windows as left by the previous avoided X, so when two avoided Xs fall in one window, both
+    ''' results are kept in Xeb.
     ''' </summary>
     Private Function DimNotStand(ByVal Xe() As XEabled, ByVal Xm() As Double) As XEabled()
         Dim i As Integer, j As Integer, k As Integer, m As Integer, Xeb() As XEabled, Xx As Double, AddX, SubX As Double
@@ -329,6 +329,7 @@ Public Class DimRange
                     End If
                 End If
             Next
+            Xe = Xeb.Clone
         Next
         DimNotStand = Xeb
     End Function
@@ -336,12 +337,12 @@ Public Class DimRange
     ''' 以XM为中心,截取SpaceMax距离的线段
     ''' </summary>
     Private Function NotAtXmSub(ByVal Xe As XEabled, ByVal Kx As Integer, ByVal Max As Double) As XEabled
-        ' j0 starts at 0, so the search looks for the first SideXi point more than Max beyond
-        ' Values(0). If none is found, j0 stays 0.
+        ' The search looks for the first SideXi point more than Max beyond Values(Kx). If none is
+        ' found, j0 stays 0.
         Dim k, j, j0 As Integer, rxc As XEabled, AC As Boolean
         rxc.Values = Xe.Values.Clone() : AC = False
         For k = 0 To UBound(SideXi)
-            If SideXi(k) - Xe.Values(j0) > Max Then
+            If SideXi(k) - Xe.Values(Kx) > Max Then
                 j0 = k : AC = True : Exit For
             End If
         Next
