@@ -291,7 +291,7 @@ Public Class DonutLine
         ' box's top middle Donut line is used instead, already offset and lengthened by 10.
         If dDX < 0.001 Or dDY < 0.001 Then
             Dim MidTopDonutLine = GetBoxMidTopDonutLine(BoxId, Bars, INLine)
-            LeftTopChamferDonutLine = MidTopDonutLine.ToPline
+            If MidTopDonutLine IsNot Nothing Then LeftTopChamferDonutLine = MidTopDonutLine.ToPline
         Else
             ' The chamfer line must exist for this BoxId whenever both legs are at least 0.001.
             Dim LeftTopChamferLine = INLine.LeftTopCharmferLine(BoxId).ToPline
@@ -335,7 +335,7 @@ Public Class DonutLine
         ' chamfer offset.
         If dDX < 0.001 Or dDY < 0.001 Then
             Dim MidTopDonutLine = GetBoxMidTopDonutLine(BoxId, Bars, INLine)
-            RightTopChamferDonutLine = MidTopDonutLine.ToPline
+            If MidTopDonutLine IsNot Nothing Then RightTopChamferDonutLine = MidTopDonutLine.ToPline
         Else
             Dim RightTopChamferLine = INLine.RightTopCharmferLine(BoxId).ToPline
             ' The right chamfer is offset to its right, mirroring the left chamfer's offset to the

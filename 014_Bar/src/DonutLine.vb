@@ -160,7 +160,7 @@ Public Class DonutLine
         ' That line has already been extended by 10 and gets a further 5 below.
         If DX < 0.001 Or DY < 0.001 Then
             Dim drawLine = GetBoxMidTopDonutLine(BoxId, Bars, INLine)
-            DL = drawLine.ToPline
+            If drawLine IsNot Nothing Then DL = drawLine.ToPline
         Else
             Dim Line As Pline = INLine.LeftTopCharmferLine(BoxId).ToPline
             DL = Entity.OffSet.OffsetAtLeft(Line, dist)
@@ -190,7 +190,7 @@ Public Class DonutLine
         Dim DL As Pline
         If DX < 0.001 Or DY < 0.001 Then
             Dim drawLine = GetBoxMidTopDonutLine(BoxId, Bars, INLine)
-            DL = drawLine.ToPline
+            If drawLine IsNot Nothing Then DL = drawLine.ToPline
         Else
             Dim Line As Pline = INLine.RightTopCharmferLine(BoxId).ToPline
             DL = Entity.OffSet.OffsetAtRight(Line, dist)
