@@ -212,6 +212,7 @@ Public Class EnableRange
         End If
         ' Reached only with a single base group. Its width (last point minus first point) becomes
         ' the yardstick for how large an end gap must be to receive extra points.
+        If IndexN = 0 Then Return Nothing
         MinIndexX = ReXi(IndexN - 1).Points(0) : MaxIndexX = ReXi(IndexN - 1).Points(UBound(ReXi(IndexN - 1).Points))
         ' For example, StartX 0 with one group 4..5 (width 1): the gap of 4 exceeds 1. Midx is
         ' then 2, and the NotAtXi values strictly inside (0, 2) form a new group.
@@ -219,7 +220,7 @@ Public Class EnableRange
             '-------------------------------------------------='面宽X1,X2之间放不下两个
             Dim Midx As Double = (StartX + MinIndexX) / 2
             ReXi(IndexN).Points = GetRangeNotAtNoXi(NotAtXi, StartX, Midx) : IndexN += 1
-            Dim Paras() As XEabled = GetDimSpaceInXa_Xb(InRangeXi, ReXi(IndexN - 2), ReXi(IndexN - 1))
+            Dim Paras() As XEabled = GetDimSpaceInXa_Xb(InRangeXi, ReXi(IndexN - 1), ReXi(0))
             If Paras IsNot Nothing Then
                 For i = 0 To UBound(Paras)
                     If Paras(i).Points Is Nothing Then Continue For
@@ -227,13 +228,13 @@ Public Class EnableRange
                 Next
             End If
         End If
-        If EndX - ReXi(IndexN - 1).Points(UBound(ReXi(IndexN - 1).Points)) > MaxIndexX - MinIndexX Then
+        If EndX - MaxIndexX > MaxIndexX - MinIndexX Then
             ' The new end window is at most half the gap and at most one group width. For example,
             ' EndX 10 with group 4..5 gives max(7.5, 9) = 9, so NotAtXi values in (9, 10.001) are
             ' taken.
             Dim Midx As Double = Math.Max((EndX + MaxIndexX) / 2, EndX - (MaxIndexX - MinIndexX))  '='面宽X1,X2之间放不下两个
             ReXi(IndexN).Points = GetRangeNotAtNoXi(NotAtXi, Midx, EndX + 0.001) : IndexN += 1
-            Dim Paras() As XEabled = GetDimSpaceInXa_Xb(InRangeXi, ReXi(IndexN - 2), ReXi(IndexN - 1))
+            Dim Paras() As XEabled = GetDimSpaceInXa_Xb(InRangeXi, ReXi(0), ReXi(IndexN - 1))
             If Paras IsNot Nothing Then
                 For i = 0 To UBound(Paras)
                     If Paras(i).Points Is Nothing Then Continue For
@@ -303,7 +304,7 @@ Public Class EnableRange
         If MinX > Int(ScaleK * 40) Then : ReDim Ranges(0) : Ranges(0).Points = GetMidBlank(InRangeXi, XA, XB)
             ' The left and right sub-ranges fill the space between the gap ends and the outer
             ' points of the middle range.
-            If MinX > ScaleK * 80 Then : ReDim Preserve Ranges(3)
+            If MinX > ScaleK * 80 AndAlso Ranges(0).Points IsNot Nothing Then : ReDim Preserve Ranges(3)
                 Ranges(1).Points = GetMidBlank(Me.InRangeXi, XA, Ranges(0).Points(0))
                 Ranges(2).Points = GetMidBlank(Me.InRangeXi, Ranges(0).Points(UBound(Ranges(0).Points)), XB)
                 ' Each of the four spaces left between the gap ends and ranges 1, 0 and 2 receives
