@@ -338,7 +338,11 @@ Public Class GetSpread
             DimSpace(Num) = FirstSpace
             TextReplace(Num) = ""
             If ForcedReplaceText Then
-                TextReplace(Num) = CTR.DimTextReplace(DimSpace(Num))
+                If ChangedScale = False Then
+                    TextReplace(Num) = CTR.DimTextReplace(DimSpace(Num))
+                Else
+                    TextReplace(Num) = CTR.DimTextReplace(DimSpace(Num) / CTR.ScaleK)
+                End If
             End If
             Num += 1
         End If

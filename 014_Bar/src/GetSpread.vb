@@ -150,7 +150,7 @@ L200:
         ' both flags zero, the same as Middle.
         XiFromSpace = GetSpreadXi(sSpaceI, sSpaceJ, IncludeI, IncludeJ, MinSpace)
 L100:
-        If EvenSpreadSpaceNum Then
+        If EvenSpreadSpaceNum AndAlso XiFromSpace IsNot Nothing Then
             'change SpacingNum.
             Dim n As Integer
             n = UBound(XiFromSpace)
@@ -338,6 +338,11 @@ L4:
         ' Edge and middle values that no branch set are still zero, and GetSpaceI skips zero
         ' values.
         SpaceX = GetSpaceI(N, SpreadSpace, Li, Lj, Ri, Rj, _S0, _S0i, _S0j)
+        If Etuple < Stuple AndAlso SpaceX IsNot Nothing Then
+            For N = 0 To UBound(SpaceX)
+                SpaceX(N) = -SpaceX(N)
+            Next
+        End If
         Return SpaceX
     End Function
     ''' <summary>
@@ -406,7 +411,11 @@ L4:
             DimSpace(M) = FirstSpace
             TextReplace(M) = ""
             If ForcedReplaceText Then
-                TextReplace(M) = CTR.DimTextReplace(DimSpace(M)) 'fm ch c g tr.
+                If Not ChangedScale Then
+                    TextReplace(M) = CTR.DimTextReplace(DimSpace(M)) 'fm ch c g tr.
+                Else
+                    TextReplace(M) = CTR.DimTextReplace(DimSpace(M) / CTR.ScaleK)
+                End If
             End If
             M += 1
         End If
