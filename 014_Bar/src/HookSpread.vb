@@ -141,24 +141,36 @@ Public Class HookSpread
 
         ' The left-arm diameter and spacing are used for both arms, because GetArmHookBar applies
         ' a single SpaceY to both.
-        ZBarHCover = Sys.SetBar.BeamNetCover + BeamBar.HooKBar.LeftArmHookBar(0).OutDiameter / 2000
-        If BeamBar.BarSet.ZBarAtGrid = False Then
-            LowTopZbarSpreadXi = GetOutGridXi(LowTopZbarSpreadXi, BeamBar.HooKBar.LeftArmHookBar(0).SpaceX, SideData.Grids)
+        If BeamBar.HooKBar.LeftArmHookBar Is Nothing = False Then
+            ZBarHCover = Sys.SetBar.BeamNetCover + BeamBar.HooKBar.LeftArmHookBar(0).OutDiameter / 2000
+            If BeamBar.BarSet.ZBarAtGrid = False Then
+                ArmBarXi = GetOutGridXi(ArmBarXi, BeamBar.HooKBar.LeftArmHookBar(0).SpaceX, SideData.Grids)
+            End If
+            ArmHookBar = GetArmHookBar(ArmBarXi, InLines, BeamBar.HooKBar.LeftArmHookBar(0).SpaceY, ZBarHCover)
+        Else
+            ArmHookBar = Nothing
         End If
-        ArmHookBar = GetArmHookBar(LowTopZbarSpreadXi, InLines, BeamBar.HooKBar.LeftArmHookBar(0).SpaceY, ZBarHCover)
 
 
-        ZBarHCover = Sys.SetBar.BeamNetCover + BeamBar.HooKBar.LowHookBar(0).OutDiameter / 2000
-        If BeamBar.BarSet.ZBarAtGrid = False Then
-            RightArmBarXi = GetOutGridXi(RightArmBarXi, BeamBar.HooKBar.LowHookBar(0).SpaceX, SideData.Grids)
+        If BeamBar.HooKBar.LowHookBar Is Nothing = False Then
+            ZBarHCover = Sys.SetBar.BeamNetCover + BeamBar.HooKBar.LowHookBar(0).OutDiameter / 2000
+            If BeamBar.BarSet.ZBarAtGrid = False Then
+                LowTopZbarSpreadXi = GetOutGridXi(LowTopZbarSpreadXi, BeamBar.HooKBar.LowHookBar(0).SpaceX, SideData.Grids)
+            End If
+            LowHookBar = GetLowTopHookBar(LowTopZbarSpreadXi, InLines, BeamBar.HooKBar.LowHookBar(0).SpaceY, ZBarHCover)
+        Else
+            LowHookBar = Nothing
         End If
-        LowHookBar = GetLowTopHookBar(RightArmBarXi, InLines, BeamBar.HooKBar.LowHookBar(0).SpaceY, ZBarHCover)
 
-        ZBarHCover = Sys.SetBar.BeamNetCover + BeamBar.HooKBar.WebHookBar(0).OutDiameter / 2000
-        If BeamBar.BarSet.ZBarAtGrid = False Then
-            WebBarSpreadXi = GetOutGridXi(WebBarSpreadXi, BeamBar.HooKBar.WebHookBar(0).SpaceX, SideData.Grids)
+        If BeamBar.HooKBar.WebHookBar Is Nothing = False Then
+            ZBarHCover = Sys.SetBar.BeamNetCover + BeamBar.HooKBar.WebHookBar(0).OutDiameter / 2000
+            If BeamBar.BarSet.ZBarAtGrid = False Then
+                WebBarSpreadXi = GetOutGridXi(WebBarSpreadXi, BeamBar.HooKBar.WebHookBar(0).SpaceX, SideData.Grids)
+            End If
+            WebHookBar = GetWebHookBar(WebBarSpreadXi, InLines, BeamBar.HooKBar.WebHookBar(0).SpaceY, ZBarHCover)
+        Else
+            WebHookBar = Nothing
         End If
-        WebHookBar = GetWebHookBar(WebBarSpreadXi, InLines, BeamBar.HooKBar.WebHookBar(0).SpaceY, ZBarHCover)
     End Sub
 
     ''' <summary>
@@ -184,10 +196,10 @@ Public Class HookSpread
 
             ' The nearest cross-section stands in for the section at this x.
             InLine = GetInLine(SpreadXi(i), InLines)
-            SectionLine = InLine.OutSec.TopLine
             HookBar(i).Spacings = Nothing
             HookBar(i).HookL0 = Nothing
             If InLine Is Nothing = False Then
+                SectionLine = InLine.OutSec.TopLine
                 ' When there are no boxes, Spacings and HookL0 stay Nothing for this position.
                 If InLine.BoxNum > 0 Then
                     For j = 0 To InLine.BoxNum - 1
@@ -234,10 +246,10 @@ Public Class HookSpread
             HookBar(i).StartOffset = SpreadXi(i)
 
             InLine = GetInLine(SpreadXi(i), InLines)
-            SectionLine = InLine.OutSec.BottomLine.Copy(False)
             HookBar(i).Spacings = Nothing
             HookBar(i).HookL0 = Nothing
             If InLine Is Nothing = False Then
+                SectionLine = InLine.OutSec.BottomLine.Copy(False)
                 If InLine.BoxNum > 0 Then
                     For j = 0 To InLine.BoxNum - 1
                         HoopLine = InLine.BoxLowPLine(j)
@@ -796,8 +808,8 @@ SpreadBarXi:
                 SpreadPLine.Pt2(0) = Xi + MoveDX / CTR.ScaleK
                 SpreadPLine.Pt2(1) = TopSide.GetMidYFromX(Xi)
                 Dim APline As Pline = SpreadPLine.ToPline
-                Dim DetailBar As BarLine = New BarLine(Bars(i))
-                DetailBar.HookStyle = Bars(i).BarSet.DrawingHook
+                Dim DetailBar As BarLine = New BarLine(BarGroup(i).Bar)
+                DetailBar.HookStyle = BarGroup(i).Bar.BarSet.DrawingHook
                 DetailBar.ScaleK = CTR.ScaleK
                 BarGroup(i).Plines(j) = DetailBar.GetDetail(APline)
             Next
