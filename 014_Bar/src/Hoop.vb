@@ -97,10 +97,10 @@ Public Class Hoop
         Instance.Pt1(0) = InsertPt(0) + FirstLineDistance
         Instance.Pt1(1) = InsertPt(1) + FirstLineDistance * SlopeX
 
-        ' Pt2 sits 100 above InsertPt itself, not above Pt1. It is shifted 100·SlopeY sideways
+        ' Pt2 sits 100 above Pt1. It is shifted 100·SlopeY sideways
         ' from Pt1, so the line leans by SlopeY per unit of height.
         Instance.Pt2(0) = Instance.Pt1(0) + 100 * SlopeY
-        Instance.Pt2(1) = InsertPt(1) + 100
+        Instance.Pt2(1) = Instance.Pt1(1) + 100
 
         Return Instance
     End Function
