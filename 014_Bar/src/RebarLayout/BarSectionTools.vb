@@ -133,6 +133,7 @@ Module BarSectionTools
         Next
         ' When no bar carries STR, D is left unchanged.
         If N0 > 0 Then
+            ReDim Preserve DList(N0 - 1)
             DDiff = Maths.Array.RejectSame(DList)
             For i1 = 0 To UBound(DDiff)
                 For i0 = 0 To UBound(Bars)
