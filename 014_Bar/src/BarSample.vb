@@ -890,7 +890,7 @@ Public Class BarSample
         ' its four keys swap together, so the key arrays stay aligned with Samples.
         For i = 0 To Count - 2
             For j = i + 1 To Count - 1
-                If HINDEX(j) < HINDEX(i) Or (HINDEX(j) = HINDEX(i) And TINDEX(j) < TINDEX(i)) Or (HINDEX(j) = HINDEX(i) And TINDEX(j) = TINDEX(i) And SINDEX(j) < SINDEX(i)) Or (HINDEX(j) = HINDEX(i) And VD(j) < VD(i)) Or (HINDEX(j) = HINDEX(i) And TINDEX(j) = TINDEX(i) And VD(j) < VD(i)) Or (HINDEX(j) = HINDEX(i) And TINDEX(j) = TINDEX(i) And SINDEX(j) = SINDEX(i) And VD(j) < VD(i)) Then
+                If HINDEX(j) < HINDEX(i) Or (HINDEX(j) = HINDEX(i) And TINDEX(j) < TINDEX(i)) Or (HINDEX(j) = HINDEX(i) And TINDEX(j) = TINDEX(i) And SINDEX(j) < SINDEX(i)) Or (HINDEX(j) = HINDEX(i) And TINDEX(j) = TINDEX(i) And VD(j) < VD(i)) Or (HINDEX(j) = HINDEX(i) And TINDEX(j) = TINDEX(i) And SINDEX(j) = SINDEX(i) And VD(j) < VD(i)) Then
                     Dim tmpBulkSample As BarSample
                     tmpBulkSample = Samples(i)
                     Dim tmpHINDEX As Integer

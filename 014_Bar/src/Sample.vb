@@ -679,10 +679,9 @@ Public Class Sample
 
 
                 ' A1 decides first. With equal A1, a smaller A2, a smaller A3 at equal A2, or
-                ' a smaller A4 at equal A1 moves the later item forward. A4 is tested with
-                ' only A1 equal, so an index without the backtick can move ahead of one with
-                ' it even when A2 differs.
-                If (InexA1(k) < InexA1(n)) Or (InexA1(k) = InexA1(n) And InexA2(k) < InexA2(n)) Or (InexA1(k) = InexA1(n) And InexA2(k) = InexA2(n) And InexA3(k) < InexA3(n)) Or (InexA1(k) = InexA1(n) And InexA4(k) < InexA4(n)) Or (InexA1(k) = InexA1(n) And InexA2(k) = InexA2(n) And InexA4(k) < InexA4(n)) Or (InexA1(k) = InexA1(n) And InexA2(k) = InexA2(n) And InexA3(k) = InexA3(n) And InexA4(k) < InexA4(n)) Then
+                ' a smaller A4 at equal A1 and A2 moves the later item forward. A4 is tested
+                ' only with A2 equal as well, so the backtick never overrides a different A2.
+                If (InexA1(k) < InexA1(n)) Or (InexA1(k) = InexA1(n) And InexA2(k) < InexA2(n)) Or (InexA1(k) = InexA1(n) And InexA2(k) = InexA2(n) And InexA3(k) < InexA3(n)) Or (InexA1(k) = InexA1(n) And InexA2(k) = InexA2(n) And InexA4(k) < InexA4(n)) Or (InexA1(k) = InexA1(n) And InexA2(k) = InexA2(n) And InexA3(k) = InexA3(n) And InexA4(k) < InexA4(n)) Then
 
 
                     bar0 = Samples(n)
