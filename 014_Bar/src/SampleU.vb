@@ -227,8 +227,8 @@ Public Class SampleU
         Me.TextHeight = Bar.TextHeight
     End Sub
     ''' <summary>
-    ''' Copies Length, DY0, LeftR0, RightR0 and the eight hook offsets into a parameterless
-    ''' instance. LeftR1, RightR1, the hook direction, the guide site and the bar and system
+    ''' Copies Length, DY0, the four bend radii and the eight hook offsets into a parameterless
+    ''' instance. The hook direction, the guide site and the bar and system
     ''' references are not carried over.
     ''' </summary>
     Public Function Copy() As SampleU
@@ -236,7 +236,9 @@ Public Class SampleU
         S_.Length = Length
         S_.DY0 = DY0
         S_.LeftR0 = LeftR0
+        S_.LeftR1 = LeftR1
         S_.RightR0 = RightR0
+        S_.RightR1 = RightR1
         S_.LeftDX1 = LeftDX1
         S_.LeftDY1 = LeftDY1
         S_.LeftDX2 = LeftDX2
@@ -480,10 +482,10 @@ Public Class SampleU
             X1_ = PtM.Pt(0) + (cp1.Pt(0) - PtM.Pt(0)) / 4
             dY = 2
         End If
-        ' After the loop, mCross_ holds the last centre line segment. An angle in (0.0001, pi/2)
+        ' TextSite_ holds the segment carrying the leader. An angle in (0.0001, pi/2)
         ' or (pi, 3pi/2), since Atan(1) = pi/4, flips the text to the left: dY becomes -3/ScaleK,
         ' or -2 when a quarter of the width is under 6/ScaleK.
-        Ang_ = mCross_.Angle
+        Ang_ = TextSite_.Angle
         If (Ang_ > 0.0001 And Ang_ < 2 * Atan(1)) _
             Or (Ang_ > 4 * Atan(1) And Ang_ < 6 * Atan(1)) Then
             dY = -3 / mSys.ScaleK
@@ -771,7 +773,7 @@ Public Class SampleU
     ''' <summary>
     ''' If one argument is Nothing, the result is a Copy of the other; if both are, it is Nothing.
     ''' Offsets take the larger magnitude with SA's sign, so -150 and 200 give -200, and a zero in
-    ''' SA gives zero whatever SB holds. Length and radii use a plain maximum, and no merge sets the
+    ''' SA takes SB's sign. Length and radii use a plain maximum, and no merge sets the
     ''' bar, system data or hook direction.
     ''' </summary>
     Public Shared Function AddMaxSample(ByVal SA As SampleU, ByVal SB As SampleU) As SampleU
@@ -783,21 +785,26 @@ Public Class SampleU
         ElseIf SA IsNot Nothing And SB IsNot Nothing Then
             AddedSample = New SampleU
             AddedSample.Length = Max(SA.Length, SB.Length)
-            AddedSample.DY0 = Sign(SA.DY0) * Max(Abs(SA.DY0), Abs(SB.DY0))
-            AddedSample.LeftDX1 = Sign(SA.LeftDX1) * Max(Abs(SA.LeftDX1), Abs(SB.LeftDX1))
-            AddedSample.LeftDY1 = Sign(SA.LeftDY1) * Max(Abs(SA.LeftDY1), Abs(SB.LeftDY1))
-            AddedSample.LeftDX2 = Sign(SA.LeftDX2) * Max(Abs(SA.LeftDX2), Abs(SB.LeftDX2))
-            AddedSample.LeftDY2 = Sign(SA.LeftDY2) * Max(Abs(SA.LeftDY2), Abs(SB.LeftDY2))
-            AddedSample.RightDX1 = Sign(SA.RightDX1) * Max(Abs(SA.RightDX1), Abs(SB.RightDX1))
-            AddedSample.RightDY1 = Sign(SA.RightDY1) * Max(Abs(SA.RightDY1), Abs(SB.RightDY1))
-            AddedSample.RightDX2 = Sign(SA.RightDX2) * Max(Abs(SA.RightDX2), Abs(SB.RightDX2))
-            AddedSample.RightDY2 = Sign(SA.RightDY2) * Max(Abs(SA.RightDY2), Abs(SB.RightDY2))
+            AddedSample.DY0 = SignOf(SA.DY0, SB.DY0) * Max(Abs(SA.DY0), Abs(SB.DY0))
+            AddedSample.LeftDX1 = SignOf(SA.LeftDX1, SB.LeftDX1) * Max(Abs(SA.LeftDX1), Abs(SB.LeftDX1))
+            AddedSample.LeftDY1 = SignOf(SA.LeftDY1, SB.LeftDY1) * Max(Abs(SA.LeftDY1), Abs(SB.LeftDY1))
+            AddedSample.LeftDX2 = SignOf(SA.LeftDX2, SB.LeftDX2) * Max(Abs(SA.LeftDX2), Abs(SB.LeftDX2))
+            AddedSample.LeftDY2 = SignOf(SA.LeftDY2, SB.LeftDY2) * Max(Abs(SA.LeftDY2), Abs(SB.LeftDY2))
+            AddedSample.RightDX1 = SignOf(SA.RightDX1, SB.RightDX1) * Max(Abs(SA.RightDX1), Abs(SB.RightDX1))
+            AddedSample.RightDY1 = SignOf(SA.RightDY1, SB.RightDY1) * Max(Abs(SA.RightDY1), Abs(SB.RightDY1))
+            AddedSample.RightDX2 = SignOf(SA.RightDX2, SB.RightDX2) * Max(Abs(SA.RightDX2), Abs(SB.RightDX2))
+            AddedSample.RightDY2 = SignOf(SA.RightDY2, SB.RightDY2) * Max(Abs(SA.RightDY2), Abs(SB.RightDY2))
             AddedSample.LeftR0 = Max(SA.LeftR0, SB.LeftR0)
             AddedSample.LeftR1 = Max(SA.LeftR1, SB.LeftR1)
             AddedSample.RightR0 = Max(SA.RightR0, SB.RightR0)
             AddedSample.RightR1 = Max(SA.RightR1, SB.RightR1)
         End If
         Return AddedSample
+    End Function
+
+    Private Shared Function SignOf(ByVal A As Double, ByVal B As Double) As Integer
+        If A <> 0 Then Return Sign(A)
+        Return Sign(B)
     End Function
 
     ''' <summary>
