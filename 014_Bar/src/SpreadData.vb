@@ -154,13 +154,13 @@ Public Class SpreadData
         _IsMiddleLayer = GetHCenter()
         _HaveHLayer = GetULayerBar()
 
-        ' When this bar or a child is a side-by-side pair, each end is moved inward by
-        ' OutDiameter/1000. BaseZi equals Zi at this point, so the first test reduces to
-        ' -OutDiameter/1000 < 0.5, which holds for any non-negative OutDiameter. Example:
+        ' When this bar or a child is a side-by-side pair, an end that lies within 0.5 of
+        ' StartX or EndX (after allowing OutDiameter/1000) is moved inward by
+        ' OutDiameter/1000. Example:
         ' OutDiameter 25 gives BaseZi = Zi + 0.025. With EndX 10 and Zj 9.8, 10 - 9.825 =
         ' 0.175 < 0.5, so BaseZj = 9.775.
         If (Bar.TheDouble = DoubleBarIndex.水平并列 Or _HaveHLayer) And GetDoubleSide Then
-            If Zi - Bar.OutDiameter / 1000 - BaseZi < 0.5 Then
+            If Zi - Bar.OutDiameter / 1000 - StartX < 0.5 Then
                 BaseZi = Zi + Bar.OutDiameter / 1000
             End If
             If EndX - (Zj + Bar.OutDiameter / 1000) < 0.5 Then
@@ -183,8 +183,11 @@ Public Class SpreadData
             Else
                 Spreader.SpreadSpace = Bar.SpreadSpace / 2
             End If
-            BaseSpreadZi = Spreader.GetSpreadXi(IncludeZi, IncludeZj, ConstantSpreadSpaceNum, MinSpace)
-            CSpreadZi = GetOddSpreadZi(BaseSpreadZi)
+            CSpreadZi = Spreader.GetSpreadXi(IncludeZi, IncludeZj, ConstantSpreadSpaceNum, MinSpace)
+            If CSpreadZi IsNot Nothing Then
+                BaseSpreadZi = CSpreadZi
+                CSpreadZi = GetOddSpreadZi(BaseSpreadZi)
+            End If
         ElseIf ParentSpreadXi IsNot Nothing And Parent IsNot Nothing Then
             If Bar.Layer = BarLayer.水平居中 Then
                 CSpreadZi = GetEvenSpreadZi(ParentSpreadXi)
