@@ -210,11 +210,11 @@ Public Class ZBarSpace
         For k = 0 To UBound(BarSP1)
             If BarSP1(k) Is Nothing OrElse BarSP1(k).Count <= 0 Then Continue For
             For i = 0 To BarSP1(k).Count - 1
-                If BarSP1(k) Is Nothing OrElse BarSP1(k)(i).SpreadZi Is Nothing Then Continue For
+                If BarSP1(k)(i) Is Nothing OrElse BarSP1(k)(i).SpreadZi Is Nothing Then Continue For
                 For l = 0 To UBound(BarSP2)
                     If BarSP2(l) Is Nothing OrElse BarSP2(l).Count <= 0 Then Continue For
                     For j = 0 To BarSP2(l).Count - 1
-                        If BarSP2(l) Is Nothing OrElse BarSP2(l)(j).SpreadZi Is Nothing Then Continue For
+                        If BarSP2(l)(j) Is Nothing OrElse BarSP2(l)(j).SpreadZi Is Nothing Then Continue For
                         SetOverLapBarSpace(BarSP1(k)(i), BarSP2(l)(j), OverlapType, ScaleK)
                     Next
                 Next
