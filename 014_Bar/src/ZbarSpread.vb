@@ -141,7 +141,7 @@ Public Class ZbarSpread
         TopCharmferZBar = GetZBarSpreads(_Bars.Zbar.TopInChamferZBar, CenterToSide, _Datas.Grids, OverType, ZbarAtGrid, _Edge.LeftSide.SideEdge0, CType(_Edge.RightSide, BeamData.SideLeftLine).SideEdge0)
         ' The bottom chamfer offset uses the outer diameter of the first LowInChamferZBar bar
         ' itself, not a layer-wide diameter.
-        CenterToSide = _Bars.Zbar.LowInChamferZBar(0).OutDiameter / 2000 + _Bars.XBar.LowTopXBars(0).OutDiameter / 1000 + _Bars.BarSet.BeamNetCover
+        If _Bars.Zbar.LowInChamferZBar IsNot Nothing Then CenterToSide = _Bars.Zbar.LowInChamferZBar(0).OutDiameter / 2000 + _Bars.XBar.LowTopXBars(0).OutDiameter / 1000 + _Bars.BarSet.BeamNetCover
         LowCharmferZBar = GetZBarSpreads(_Bars.Zbar.LowInChamferZBar, CenterToSide, _Datas.Grids, OverType, ZbarAtGrid, _Edge.LeftSide.BeamBottomWebSide0, CType(_Edge.RightSide, BeamData.SideLeftLine).BeamBottomWebSide0)
     End Sub
 
@@ -409,6 +409,7 @@ finish:
             RaX = GetOutSideX(LeftSide, RightSide, _Edge, SameIndexBars(ii).EndXi)
             LeaderX = Math.Max(StartX, LeaderX)
             RaX = Math.Min(EndX, RaX)
+            BarMinSpreadSpace = SameIndexBars(ii).MinSpreadSpace
             ' Bars wholly outside the range, or left with too short a span after clamping, are
             ' dropped.
             If (LeaderX > EndX) Or (RaX < StartX) Or ((RaX - LeaderX) <= BarMinSpreadSpace) Then Continue For
