@@ -61,6 +61,7 @@ Public Class Main
             If System.IO.Directory.Exists(fm.WorkDir) = False Then
                 MsgBox("用户绑定的工作路径已经不存在", MsgBoxStyle.OkOnly, "注意")
                 fm.ShowDialog()
+                UserPath = Http.InitUserPath.UserPath
             Else
                 UserPath = fm.WorkDir & "\BringHtml" & Http.HttpTool.keyname
                 Http.InitUserPath.UserPath = fm.WorkDir & "\BringHtml" & Http.HttpTool.keyname
@@ -282,11 +283,11 @@ Public Class Main
 
 
         Dim Tover As Date = Now
-        ' Only the clock times are compared, not the dates. For example, a load at 09:15:30 and a
+        ' The full dates and times are compared. For example, a load at 09:15:30 and a
         ' logout at 11:20:45 give 2:05:15.
         Dim ts As TimeSpan = New TimeSpan(Hour(Me.LoadTime), Minute(Me.LoadTime), Second(Me.LoadTime))
         Dim tsOver As New TimeSpan(Hour(Tover), Minute(Tover), Second(Tover))
-        Dim ts1 As TimeSpan = tsOver.Subtract(ts)
+        Dim ts1 As TimeSpan = Tover.Subtract(Me.LoadTime)
 
         ' Rereads the record from disk rather than using the copy loaded at startup.
         fMsg = New UserMsg(UserPath)
@@ -299,7 +300,7 @@ Public Class Main
         fMsg.LastLeaveDate = Tover
 
 
-        Dim hr As Integer = ts1.Hours + fMsg.OnlineHours
+        Dim hr As Integer = ts1.Days * 24 + ts1.Hours + fMsg.OnlineHours
         Dim mi As Integer = ts1.Minutes + fMsg.OnlineMinutes
         Dim se As Integer = ts1.Seconds + fMsg.OnlineSeconds
 
@@ -308,7 +309,7 @@ Public Class Main
         ' session of 0:20:30 gives New TimeSpan(1, 70, 70), which is 2:11:10.
         ts1 = New TimeSpan(hr, mi, se)
 
-        fMsg.OnlineHours = ts1.Hours
+        fMsg.OnlineHours = ts1.Days * 24 + ts1.Hours
         fMsg.OnlineMinutes = ts1.Minutes
         fMsg.OnlineSeconds = ts1.Seconds
 
@@ -322,7 +323,7 @@ Public Class Main
 
         FormSet.FormMethod.KillExcel()
         FormSet.FormMethod.Clear(Me.SplitContainerV0.Panel2)
-        If Me.Text.StartsWith("BRM临时用户") Then
+        If Me.UserID = Http.HttpTool.testuser Then
 
             Application.Exit()
             Exit Sub
@@ -432,7 +433,7 @@ Public Class Main
             Exit Sub
         Else
 
-            Me.Logout()
+            Me.Close()
         End If
 
     End Sub
