@@ -116,7 +116,7 @@ Public Class 用户登录
 
             Dim serverurl As String
             Dim mystring As String
-            mystring = InitHttpTool.PostSend(ServerRouteUrl, "ClientName=" & "获取登录线路" & "&UserID=" & path_user & "&Password=" & path_pwd & "&BossID=" & path_line.ToString() & "")
+            mystring = InitHttpTool.PostSend(ServerRouteUrl, "ClientName=" & "获取登录线路" & "&UserID=" & Uri.EscapeDataString(path_user) & "&Password=" & Uri.EscapeDataString(path_pwd) & "&BossID=" & path_line.ToString() & "")
             If mystring.StartsWith("0") Then
                 MsgBox(mystring.Split("|")(1).ToString)
             Else
