@@ -129,8 +129,7 @@ Public Class Altitude
             If TextString = "" Then
                 Dim i As Double
                 i = Me.m_BasePoint(1)
-                i = FormatNumber(i, 3)
-                TextString = i
+                TextString = FormatNumber(i, 3, , , TriState.False)
             End If
         End Get
         Set(ByVal Value As String)
