@@ -277,11 +277,11 @@ Public Class DimChamfer
         ' swapped, so TextAtLine starts from the other end.
         DeltaAngle = Angle(Pt1, Pt2)
         If DeltaAngle > 2.0# * Atan(1.0#) + 0.001 And DeltaAngle < 6.0# * Atan(1.0#) + 0.001 Then
-            dLine.Pt1 = Pt1
-            dLine.Pt2 = Pt2
-        Else
             dLine.Pt1 = Pt2
             dLine.Pt2 = Pt1
+        Else
+            dLine.Pt1 = Pt1
+            dLine.Pt2 = Pt2
         End If
         ' The visible text comes from TextAtLine; TextA is filled above but is not added to List
         ' in this method.
@@ -317,6 +317,7 @@ Public Class DimChamfer
                 Exit For
             End If
         Next
+        If N = 0 Then Exit Sub
         DX = Left(TXT, N - 1)
         ' When DX parses to 0, DY keeps its previous value.
         If DX = 0 Then Exit Sub
