@@ -54,6 +54,7 @@ Public Class 图框文字编辑
         Border = New Entity.Border(UserID, BlockFileID)
         Call Border.Input(EntityList)
         If EntityList.Texts.Count = 0 Then
+            DataGridView1.Rows.Clear()
             Exit Sub
         End If
         Dim N As Integer
@@ -68,9 +69,8 @@ Public Class 图框文字编辑
     End Sub
 
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
-        ' With this, any failing step is skipped and the remaining steps, including both writes,
-        ' still run.
-        On Error Resume Next
+        ' Any failing step stops the steps after it, writes included, and the error is shown.
+        Try
         Dim i As Integer
         Dim TextCount As Integer = EntityList.Texts.Count
         Dim RowCount As Integer = SystemData.EditDataGridView.GetDataRowCount(DataGridView1, 0)
@@ -86,6 +86,9 @@ Public Class 图框文字编辑
         Next
         Call Border.WriteEntity(EntityList)
         Call Border.WriteTextFontStyle(EntityList)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click

@@ -231,8 +231,11 @@ Public Class 设置图框
         ' Texts fails.
         myBorder.Input(markPline)
         Dim mRowCount As Integer
-        ' With no texts, any rows already in the grid are left as they were.
-        If markPline.Texts.Count = 0 Then Exit Sub
+        ' With no texts, the grid is emptied so no rows of an earlier frame remain.
+        If markPline.Texts.Count = 0 Then
+            Me.DataGridView1.Rows.Clear()
+            Exit Sub
+        End If
         mRowCount = markPline.Texts.Count
         Me.DataGridView1.RowCount = mRowCount
         Dim i As Integer
@@ -244,7 +247,8 @@ Public Class 设置图框
     End Sub
 
     Private Sub WriteTextValue()
-        On Error Resume Next
+        ' Any failing step stops the steps after it, writes included, and the error is shown.
+        Try
         Dim markPline As Entity.List = Nothing
         Dim myBorder As Entity.Border = New Entity.Border(UserID, BlockID)
         myBorder.Input(markPline)
@@ -265,6 +269,9 @@ Public Class 设置图框
         Next
         myBorder.WriteEntity(markPline)
         myBorder.WriteTextFontStyle(markPline)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub ButtonEdit_Click(sender As Object, e As EventArgs) Handles ButtonEdit.Click
