@@ -761,14 +761,15 @@ Public Class GuidePoints
         AddTextLine = True
     End Sub
     ''' <summary>
-    ''' Same as GetTopLeftLine(k1), built from the last guide segment's Pt1 and Pt2.
+    ''' Mirror of GetTopLeftLine(k1) at the guide end: from the last vertex to a point k1 beyond it,
+    ''' continuing the last guide segment outward.
     ''' </summary>
     Private Sub GetTopRightLine(ByVal k1 As Double)
         If m_GuideLine Is Nothing Then Exit Sub
         Dim ptGuideLine2 As Line = m_GuideLine.GetEndLine()
         IndexLine = New Line()
-        IndexLine.Pt1 = PointAtLine(-k1, ptGuideLine2.Pt1, ptGuideLine2.Pt2)
-        IndexLine.Pt2 = ptGuideLine2.Pt1.Clone()
+        IndexLine.Pt1 = ptGuideLine2.Pt2.Clone()
+        IndexLine.Pt2 = PointAtLine(-k1, ptGuideLine2.Pt2, ptGuideLine2.Pt1)
         AddTextLine = True
     End Sub
 
