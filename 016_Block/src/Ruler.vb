@@ -42,8 +42,8 @@ Public Class Ruler
     End Sub
 
     Public Sub GetRuler()
-        ' Slot 0 holds the outline and top label and each stripe takes one more slot, so at most
-        ' 1000 stripes fit; the arrays are trimmed after the loop.
+        ' Slot 0 holds the outline and top label and each stripe takes one more slot; the arrays
+        ' are resized once the stripe count is known and trimmed after the loop.
         ReDim PLine(1000)
         ReDim Text(1000)
         PLine(0) = New Pline
@@ -53,6 +53,8 @@ Public Class Ruler
         ' fraction is 0.6 or more. Example: start 0 and step 2 with end 10.5 gives 5.25 + 0.4, cut
         ' to 5, so 10; end 11.3 gives 6.05, cut to 6, so 12.
         MyEndHeight = MyStartHeight + Int((MyEndHeight - MyStartHeight) / HeightStep + 0.4) * HeightStep
+        ReDim Preserve PLine(Math.Max(0, CInt((MyEndHeight - MyStartHeight) / HeightStep)))
+        ReDim Preserve Text(Math.Max(0, CInt((MyEndHeight - MyStartHeight) / HeightStep)))
 
         Dim i, k As Integer
         Dim P As Entity.Point
@@ -90,7 +92,7 @@ Public Class Ruler
         Dim Tmpx As Double
         ' k counts stripes from 1; stripe k spans start + (k−1)·step to start + k·step, so
         ' positions come from k, not from i.
-        For i = MyStartHeight To MyEndHeight - HeightStep Step HeightStep
+        For i = 1 To CInt((MyEndHeight - MyStartHeight) / HeightStep)
             PLine(k) = New Pline
             ' A centre at ±Width/4 with ConstantWidth Width/2 makes each stripe fill exactly one
             ' half of the bar, and the half switches with the parity of k.

@@ -449,8 +449,8 @@ Public Class Ruler
     ''' </summary>
     Public Sub GetRuler()
 
-        ' The fixed capacity is 1001 entries, so (Hj-Hi)/HeightStep must not exceed 1000. The
-        ' arrays are trimmed once the loop ends.
+        ' Entry 0 holds the outline and top label and each stripe one more entry; the arrays are
+        ' resized once the stripe count is known and trimmed once the loop ends.
         ReDim PLine(1000)
         ReDim Text(1000)
 
@@ -465,6 +465,8 @@ Public Class Ruler
         ' Recomputes Hj as Hi plus a whole number of steps, so the top edge lines up exactly
         ' with the stripe boundaries.
         Hj = Hi + Int((Hj - Hi) / HeightStep) * HeightStep
+        ReDim Preserve PLine(Math.Max(0, CInt((Hj - Hi) / HeightStep)))
+        ReDim Preserve Text(Math.Max(0, CInt((Hj - Hi) / HeightStep)))
 
         Pt = New Entity.Point
         Pt.Pt(0) = CenterX - Width / 2
@@ -508,7 +510,7 @@ Public Class Ruler
         i = 1
         ' Stripe positions come from the counter i rather than H. Stripe i spans from
         ' Hi+(i-1)*step up to one step higher.
-        For H = Hi To Hj - HeightStep Step HeightStep
+        For H = 1 To CInt((Hj - Hi) / HeightStep)
 
             PLine(i) = New Entity.Pline
 
