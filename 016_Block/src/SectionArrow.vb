@@ -151,8 +151,10 @@ Public Class SectionArrow
         Lst.Texts.Add(RightText)
         Lst.PLines.Add(LeftWideLine)
         Lst.PLines.Add(RightWideLine)
-        Lst.Arrows.Add(LeftArrow)
-        Lst.Arrows.Add(RightArrow)
+        If Direction <> ArrowDir.Middle Then
+            Lst.Arrows.Add(LeftArrow)
+            Lst.Arrows.Add(RightArrow)
+        End If
     End Sub
 
 End Class
