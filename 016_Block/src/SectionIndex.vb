@@ -39,7 +39,7 @@ Public Class SectionIndex
         Dim Yi() As Double = Nothing
         TopLine.GetBoundingBox(Xi, Yi)
         Dim Y As Double = Yi(1)
-        Dim NewDimXi() As Double = DimXi.Clone
+        Dim NewDimXi() As Double = If(DimXi IsNot Nothing, DimXi.Clone, Nothing)
 
         If NewDimXi IsNot Nothing Then
             Dim Left As Double = NewDimXi(0) - TopLine.Pt1(0)
