@@ -85,8 +85,12 @@ Public Class 设置图框
     ''' <remarks></remarks>
     Private Sub WriteXData()
         If SystemData.Zone.NTD Then
-            ' From here on, a failing statement is skipped and the next one runs, so text that
-            ' cannot be converted leaves that property unset while the later writes still happen.
+            If Not (IsNumeric(OutLength.Text) AndAlso IsNumeric(OutHeight.Text) AndAlso IsNumeric(LeftSide.Text) AndAlso IsNumeric(TopSide.Text)) Then
+                MessageBox.Show("图框尺寸必须为数字,参数未保存。")
+                Exit Sub
+            End If
+            ' From here on, a failing statement is skipped and the next one runs; non-numeric
+            ' sizes have already stopped the write above.
             On Error Resume Next
             Dim B As New Entity.Border(UserID, BlockID)
             With B

@@ -119,8 +119,12 @@ Public Class 设置图框
 
     '保存当前设置
     Private Sub SaveSetting()
-        ' A failing assignment or write is skipped and the remaining steps still run, with no
-        ' error shown.
+        If Not (IsNumeric(OutLength.Text) AndAlso IsNumeric(OutHeight.Text) AndAlso IsNumeric(LeftSide.Text) AndAlso IsNumeric(TopSide.Text)) Then
+            MessageBox.Show("图框尺寸必须为数字,参数未保存。")
+            Exit Sub
+        End If
+        ' From here on, a failing assignment or write is skipped and the remaining steps still run;
+        ' non-numeric sizes have already stopped the save above.
         On Error Resume Next
         Dim mBorder As New Entity.Border(UserID, BlockID)
         With mBorder
