@@ -178,7 +178,7 @@ Public Class Anchor
     ''' </summary>
     ReadOnly Property JointSide() As Boolean
         Get
-            ' Matches the same eight flat-anchor names that GetPipeCircle, GetPipePLine and
+            ' Matches eight of the flat-anchor names that GetPipeCircle, GetPipePLine and
             ' GetOutLine use to choose the rectangular shapes, so a type marked here is always
             ' drawn as a rectangle.
             Select Case Type
@@ -231,7 +231,7 @@ Public Class Anchor
         ' The flat types have no round pipe; every other type, including an unrecognised one, gets
         ' a circle.
         Select Case Type
-            Case "张拉端扁锚A", "张拉端扁锚B1", "张拉端扁锚B2", "张拉端扁锚C1", "张拉端扁锚C2", "张拉端扁锚D1", "张拉端扁锚D2", "张拉端扁锚E"
+            Case "张拉端扁锚A", "张拉端扁锚B1", "张拉端扁锚B2", "张拉端扁锚C1", "张拉端扁锚C2", "张拉端扁锚D1", "张拉端扁锚D2", "张拉端扁锚E", "张拉端扁锚G1"
                 ' Returning here skips the centre and the extents below, so PipeCrossLX and
                 ' PipeCrossHY are left for GetPipePLine to set.
                 Return Nothing
@@ -264,7 +264,7 @@ Public Class Anchor
         ' Only the flat types get a top view of the pipe; for all others the Select matches
         ' nothing and the function ends at the final Return Nothing.
         Select Case Type
-            Case "张拉端扁锚A", "张拉端扁锚B1", "张拉端扁锚B2", "张拉端扁锚C1", "张拉端扁锚C2", "张拉端扁锚D1", "张拉端扁锚D2", "张拉端扁锚E"
+            Case "张拉端扁锚A", "张拉端扁锚B1", "张拉端扁锚B2", "张拉端扁锚C1", "张拉端扁锚C2", "张拉端扁锚D1", "张拉端扁锚D2", "张拉端扁锚E", "张拉端扁锚G1"
 
                 ' A fresh fillet rectangle on every call, so nothing carries over from an earlier
                 ' drawing.
@@ -310,7 +310,7 @@ Public Class Anchor
         ' types whose GetData branch never assigns AnchorWidth, falls to the square built from
         ' AnchorWidth.
         Select Case Type
-            Case "张拉端扁锚A", "张拉端扁锚B1", "张拉端扁锚B2", "张拉端扁锚C1", "张拉端扁锚C2", "张拉端扁锚D1", "张拉端扁锚D2", "张拉端扁锚E"
+            Case "张拉端扁锚A", "张拉端扁锚B1", "张拉端扁锚B2", "张拉端扁锚C1", "张拉端扁锚C2", "张拉端扁锚D1", "张拉端扁锚D2", "张拉端扁锚E", "张拉端扁锚G1"
                 ' Delegates to GetRectOutLine, which also writes AnchorCrossLX and AnchorCrossHY
                 ' from AnchorWidth and AnchorHeight.
                 Return GetRectOutLine(Location)
@@ -1526,8 +1526,8 @@ Public Class Anchor
 
 
             ' Each G1 row sets both the flat plate (AnchorWidth by AnchorHeight) and the flat pipe
-            ' (PipeDiameter by 19). The type text is not in the flat lists used by the outline
-            ' builders, though, so these fields are drawn as a square plate and a round pipe.
+            ' (PipeDiameter by 19). The type text is in the flat lists used by the outline
+            ' builders, so these fields are drawn as a rectangular plate and a flat pipe.
             Case "张拉端扁锚G1"
                 Select Case Count
                     Case 2
