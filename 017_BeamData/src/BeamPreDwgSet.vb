@@ -164,7 +164,7 @@ Public Class BeamPreDwgSet
 
 
     Public Sub Write()
-        On Error Resume Next
+        On Error GoTo WriteFailed
         Dim i As Integer
         Dim Num As Integer
         Dim tSecData As SecSite
@@ -198,6 +198,11 @@ Public Class BeamPreDwgSet
             Next i
         End If
         FileClose(2)
+        Exit Sub
+WriteFailed:
+        Dim ex As Exception = Err.GetException()
+        FileClose(2)
+        Throw ex
     End Sub
 
     ''' <summary>
