@@ -354,13 +354,13 @@ Public Class BindPlane
             WebLine.Pt1(0) = Yi
             WebLine.Pt1(1) = -100
             WebLine.Pt2(0) = Yi
-            WebLine.Pt2(1) = -100
+            WebLine.Pt2(1) = 100
         Else
             WebLine = New Entity.Line
             WebLine.Pt1(0) = 0
             WebLine.Pt1(1) = -100
             WebLine.Pt2(0) = 0
-            WebLine.Pt2(1) = -100
+            WebLine.Pt2(1) = 100
         End If
         Return WebLine
     End Function
