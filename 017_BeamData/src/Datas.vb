@@ -171,7 +171,7 @@ Public Class Datas
         RBWeb.GetAbsolutX(SizeData)
         Web = New Web(SizeData, RBWeb.MidWebNum, RBWeb.Datas)
         Webs = Web.Webs
-        If Webs IsNot Nothing Then
+        If Webs IsNot Nothing AndAlso Grids IsNot Nothing Then
             ' Only interior webs (not the first or last) and interior diaphragms (not the
             ' first or last) are checked. VB's And binds tighter than Or, so each test reads
             ' "strictly inside the diaphragm, or within 0.02 of its face".
@@ -225,6 +225,7 @@ Public Class Datas
     Public Sub CheckData(Msg As FormSet.ShowMsg)
         FatalError = False
         SizeData.CheckData(Msg)
+        If Msg.DataFatalErr Then FatalError = True
         Dim L As Double = SizeData.SumL
         ' This reset means a fatal result from SizeData.CheckData does not block the
         ' out-section success message.
@@ -506,8 +507,8 @@ Public Class Datas
             n(i).LimitedXj = Xj
             ' A group touching the beam's start or end zone gets the open limit −1000 or 1000
             ' instead of its real edge.
-            If n(i).LimitedXi < Grids(0).X0 + Grids(0).Thickness / 4 Then n(i).LimitedXi = -1000
-            If n(i).LimitedXj > SizeData.SumL - Grids(Grids.Count - 1).Thickness / 4 Then n(i).LimitedXj = 1000
+            If Grids IsNot Nothing AndAlso Grids.Count > 0 AndAlso n(i).LimitedXi < Grids(0).X0 + Grids(0).Thickness / 4 Then n(i).LimitedXi = -1000
+            If Grids IsNot Nothing AndAlso Grids.Count > 0 AndAlso n(i).LimitedXj > SizeData.SumL - Grids(Grids.Count - 1).Thickness / 4 Then n(i).LimitedXj = 1000
             ' Only webs with two or more sections in the range are kept, packed to the front.
             ' The index in n(i).Webs therefore no longer equals the web's index in Webs.
             Dim w2(UBound(w)) As List(Of WebSec)
@@ -535,7 +536,7 @@ Public Class Datas
     ''' </summary>
     Private Function GetCenterX(Xk As Double) As Double
         Dim d As Double = Xk
-        If Grids Is Nothing Then Return d
+        If Grids Is Nothing OrElse Grids.Count = 0 Then Return d
         If Xk < Grids(0).X0 + Grids(0).Thickness / 4 Then
             d = 0
         ElseIf Xk >= SizeData.SumL - Grids(Grids.Count - 1).Thickness / 4 Then
@@ -652,7 +653,7 @@ Public Class Datas
         dou2 = Web.GetWebSecXi(Web.Webs(0))
         dou = Maths.Array.AddArray(dou, dou2)
         dou = Maths.Array.AddArray(dou, GapX)
-        Maths.Array.RejectSame(dou, 0.001)
+        dou = Maths.Array.RejectSame(dou, 0.001)
         Maths.Array.MintoMax(dou)
         Return dou
     End Function
