@@ -88,8 +88,8 @@ Public Class DrawingRangeV
         End If
     End Function
     ''' <summary>
-    ''' The result has the same length as Xk, with the kept values packed at the front. The array is
-    ''' never shrunk, so the slots after the last kept value stay at their default of 0.
+    ''' The result holds only the kept values, in their original order. When none are kept, the
+    ''' result is an empty array.
     ''' </summary>
     Public Function InRange(Xk() As Double) As Double()
         Dim Xvs(0) As Double
@@ -103,6 +103,7 @@ Public Class DrawingRangeV
                 Num = Num + 1
             End If
         Next
+        ReDim Preserve Xvs(Num - 1)
         Return Xvs
     End Function
     Public ReadOnly Property StartSide As Boolean
