@@ -390,11 +390,11 @@ ErrRtn:
     WebCenterLine = WebCenterLine.Extend(10, 10)
 
     Dim Dy As Double
-    ' The top depth for the right web side includes TopSec.Hy in both branches.
+    ' The top depth for the right web side includes TopSec.Hy only for the last cell.
     If Num = Web.Count - 2 Then
       Dy = -(TopSec.H + TopSec.SideDY + TopSec.Hy)
     Else
-      Dy = -(TopSec.H + TopSec.MidDY + TopSec.Hy)
+      Dy = -(TopSec.H + TopSec.MidDY)
     End If
 
     Dim ExpandLine As Pline = OutSec.TopLine.MoveY(Dy)
