@@ -135,9 +135,9 @@ Public Class ForOutLine
 
             Pt = New Entity.Point
             Pt.Pt(0) = OutSec.RightWidth
-            ' The chamfer case measures the bottom depth from the top line's first vertex. The
+            ' The chamfer case measures the bottom depth from the top line at RightWidth. The
             ' notch case below measures it from the last vertex (PtNum - 1).
-            Pt.Pt(1) = PL0.Pts(0).Pt(1) - OutSec.RightH1
+            Pt.Pt(1) = PL0.GetMidYFromX(Pt.Pt(0)) - OutSec.RightH1
             PL.Pts.Add(Pt)
         ElseIf OutSec.RightsideDx < 0 Then
             Pt = New Entity.Point
@@ -307,9 +307,9 @@ Public Class ForOutLine
         Return PL2
     End Function
     Public Shared Function GetRightLastArmSide(ByVal OutSec As DataIO.DataOutSec) As Entity.Line
-        ' Returns Nothing when RightArmLength is below 0.001. The line's x is taken from
+        ' Returns Nothing when RightLastLength is below 0.001. The line's x is taken from
         ' RightLastLength.
-        If OutSec.RightArmLength < 0.001 Then Return Nothing
+        If OutSec.RightLastLength < 0.001 Then Return Nothing
         Dim X, DX As Double
         Dim PL1 As Entity.Pline = OutSec.TopPLine
         DX = OutSec.RightLastLength
@@ -362,9 +362,9 @@ Public Class ForOutLine
     Public Shared Function GetRightArmMidPt(ByVal OutSec As DataIO.DataOutSec) As Double()
         Dim Pt As Double() = Nothing
         Dim PL0 As Entity.Pline
-        ' The test here is D2 > 0.001, while GetRightArmLowPts tests 0.01. A RightD2 between those
-        ' values therefore adds the mid point to GetRightArmLowPLine but not to the curve.
-        If OutSec.RightD2 > 0.001 And OutSec.RightD1 - OutSec.RightD2 > 0.001 Then
+        ' The test here is D2 > 0.01, the same as in GetRightArmLowPts, so GetRightArmLowPLine
+        ' and the curve agree on whether the mid point is present.
+        If OutSec.RightD2 > 0.01 And OutSec.RightD1 - OutSec.RightD2 > 0.001 Then
             PL0 = OutSec.TopPLine
             ReDim Pt(2)
             Pt(0) = OutSec.RightWidth - OutSec.RightD2
