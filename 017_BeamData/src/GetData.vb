@@ -176,7 +176,7 @@ Public Class GetData
         ShapeMirror.pBasePts = PlaneMirror(Si.pBasePts, VectorX)
 
         '平面定位，变换起止点，直线变换
-        ShapeMirror.pSite = Si.pSite
+        If Si.pSite IsNot Nothing Then ShapeMirror.pSite = pSiteMirror(Si.pSite)
         Return ShapeMirror
     End Function
 
