@@ -510,10 +510,6 @@ Public Class GridLine
                 MyCP.Pt(0) = GH.HoleCenterX - GH.HoleWidth / 2
                 MyCP.Pt(1) = _HoleBaseY + GH.HoleLowDy
                 MyCurve.Corner.Add(MyCP)
-                MyCP = New Shape.CornerPt
-                MyCP.Pt(0) = GH.HoleCenterX - GH.HoleWidth / 2
-                MyCP.Pt(1) = _HoleBaseY + GH.HoleHeight - GH.HoleLowDy
-                MyCurve.Corner.Add(MyCP)
 
             ElseIf Math.Abs(GH.HoleLowDx) < 0.001 And GH.HoleLowDy < 0.001 Then
                 ' Plain square bottom corners with radius 0, right one first.
