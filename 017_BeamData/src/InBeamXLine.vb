@@ -4,8 +4,8 @@
 ''' each slot a start cut (the beam's start side, or the right trimmer of the previous grid)
 ''' pairs with an end cut (the left trimmer of the next grid, or the beam's end side).
 ''' GetMidLine0 cuts along the trimmer-0 arrays. GetMidLine1 cuts along the arrays that switch
-''' to trimmer 1 where a grid has a chamfer. When GridLine is Nothing or empty, the arrays are
-''' left unassigned.
+''' to trimmer 1 where a grid has a chamfer. When GridLine is Nothing or empty, the arrays hold
+''' a single slot from StartSide to EndSide.
 ''' </summary>
 Public Class InBeamXLine
     Private mStartSide0 As Entity.Pline                                                                         '开始辅助边线
@@ -20,7 +20,17 @@ Public Class InBeamXLine
     End Sub
     Private Sub InSet(ByVal GridLine As VGridLinePlaneTop(), ByVal StartSide As Entity.Pline, ByVal EndSide As Entity.Pline)
         '将同一跨度上内分分割跨度边线
-        If GridLine Is Nothing OrElse GridLine.Length = 0 Then Return
+        If GridLine Is Nothing OrElse GridLine.Length = 0 Then
+            ReDim StrartToEnd0(0)
+            ReDim EndToStart1(0)
+            ReDim Beams0(0)
+            ReDim Beams1(0)
+            StrartToEnd0(0) = StartSide
+            EndToStart1(0) = StartSide
+            Beams0(0) = EndSide
+            Beams1(0) = EndSide
+            Return
+        End If
         ' Example with two grids, giving three slots: slot 0 runs from StartSide to grid 0's
         ' left trimmer, slot 1 from grid 0's right to grid 1's left, and slot 2 from grid 1's
         ' right to EndSide.
