@@ -484,7 +484,7 @@ Public Class Web
         If XK > Datas(Datas.Count - 1).CenterX Then XK = Datas(Datas.Count - 1).CenterX
 
         Dim LeftEdge, RightEdge As Double
-        Dim RstD() As Double = Nothing
+        Dim RstD(0) As Double
         For I = 0 To Datas.Count - 2
 
             Dim Xi, Xj As Double
@@ -574,6 +574,7 @@ Public Class Web
         If Wk Is Nothing Then Return Nothing
 
         Dim DatasA As List(Of WebSec) = GetMidWeb(Edge, Xk)
+        If DatasA Is Nothing Then Return 0
 
         ' The first and last entries are skipped, so only middle slots can match.
         For I = 1 To DatasA.Count - 2
