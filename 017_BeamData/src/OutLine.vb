@@ -114,9 +114,13 @@ Public Class OutLine
 
             Pt.Pt = PL.Pts(i).Pt.Clone
 
-            ' Every bottom point gets LeftLowFilletR here, while the half outlines give a radius
-            ' only to their own outer bottom corner.
-            Pt.Radius = LeftLowFilletR
+            ' Only the two web corners at the ends of the bottom line are rounded, each with its
+            ' own side's radius, as in the half outlines.
+            If i = 0 Then
+                Pt.Radius = LeftLowFilletR
+            ElseIf i = PL.Pts.Count - 1 Then
+                Pt.Radius = RightLowFilletR
+            End If
             CornerPt.Corner.Add(Pt)
         Next
 
