@@ -289,9 +289,9 @@ Public Class Anchor
                     PipeCrossLX = 2 * PipeDiameter / 1000
                     PipeCrossHY = 2 * PipeWidth / 1000
                 End If
-                ' The corner radius is always half the scaled PipeDiameter, whichever way the
-                ' rectangle is turned; with PipeDiameter 60 it is 0.03.
-                fillet.Radius = PipeDiameter / 2000
+                ' The corner radius is half the shorter scaled side, whichever way the rectangle
+                ' is turned; with PipeDiameter 60 and PipeWidth 19 it is 0.0095.
+                fillet.Radius = Math.Min(PipeDiameter, PipeWidth) / 2000
                 ' Only the outline polyline is returned. The extents have already been written to
                 ' the shared fields before the return.
                 Return fillet.GetOutLine()

@@ -148,7 +148,7 @@ Public Class Pipe
                 PipeCrossLX = 2 * Diameter / 1000
                 PipeCrossHY = 2 * Depth / 1000
             End If
-            pRectangle.Radius = Diameter / 2000
+            pRectangle.Radius = Math.Min(Diameter, Depth) / 2000
             PipePLine = pRectangle.GetOutLine()
         Else
             ' The circle is rebuilt here, so round ducts do not need GetPipeCircle to have
