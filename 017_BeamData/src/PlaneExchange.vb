@@ -98,9 +98,9 @@ Public Class PlaneExchange
         mTempLine2.Pt2 = Maths.Geometry.RightPoint(StartLine.Pt1, StartLine.Pt2, 100)
 
         ' mTemSumY1 is the larger distance from mTempLine2 to the two first vertices.
-        ' mTemSumY2 is the same for the two last vertices.
+        ' mTemSumY2 is the larger distance from mTempLine1 to the two last vertices.
         mTemSumY1 = System.Math.Max(mTempLine2.Distance(mStartPt), mTempLine2.Distance(mEndPt))
-        mTemSumY2 = System.Math.Max(mTempLine2.Distance(mStartPt2), mTempLine2.Distance(mEndPt2))
+        mTemSumY2 = System.Math.Max(mTempLine1.Distance(mStartPt2), mTempLine1.Distance(mEndPt2))
         Dim mEXchangeX As New Entity.Line
         ' The exchange axis lies on StartLine with its ends placed at those two distances. Its
         ' Pt1 becomes the rotation origin and its length becomes PlaneBoundWith.
