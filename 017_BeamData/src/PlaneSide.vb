@@ -302,7 +302,7 @@ Public Class PlaneSide
         ' line below is trimmed against the shifted line, not the end line itself.
         If StartZ_Extend IsNot Nothing Then
 
-            For I As Integer = 0 To StartZ_Extend.Pts.Count - 1
+            For I As Integer = 0 To If(StartSidePL Is Nothing OrElse StartSidePL.Pts Is Nothing, -1, StartSidePL.Pts.Count - 1)
                 Dim x00 As Double = BeamSite.RouteData.GetMileageFormPoint(StartSidePL.Pts(I).Pt, True) - Datas.BeamStartSideX
 
                 LimitedStartX = Math.Min(x00, LimitedStartX)
@@ -318,7 +318,7 @@ Public Class PlaneSide
 
         If EndZ_Extend IsNot Nothing AndAlso EndZ_Extend.Pts IsNot Nothing Then
 
-            For I As Integer = 0 To EndZ_Extend.Pts.Count - 1
+            For I As Integer = 0 To If(EndSidePL Is Nothing OrElse EndSidePL.Pts Is Nothing, -1, EndSidePL.Pts.Count - 1)
                 Dim x11 As Double = BeamSite.RouteData.GetMileageFormPoint(EndSidePL.Pts(I).Pt, True) - Datas.BeamStartSideX
                 LimitedEndX = Math.Max(x11, LimitedEndX)
 
