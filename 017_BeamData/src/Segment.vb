@@ -113,9 +113,9 @@ Public Class Segment
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub GetUnit()
-        ' A runtime error in any later step is skipped and execution goes on with the next
-        ' statement, so the arrays can be left partly filled.
-        On Error Resume Next
+        ' A runtime error in any later step is passed on to the caller instead of being
+        ' skipped, so partly filled arrays are not used without notice.
+        On Error GoTo 0
         Dim i, j As Integer
         '存入划分节点数组
         DivideDate = DivideData.Dates
@@ -209,6 +209,8 @@ Public Class Segment
             '检验划分单元数组是否有节点左边界与右边界相等（例如出现对称点，同为右边界时，虽然施工次序相反，但无需梯间末端铰，此时
             '将施工次序后者的那个单元（左边界）设置为前者阶段号，只是左端设置为连续，便可以消去这个多余的铰），现在暂时基于所有阶段为对称的情况下简单起
             ReDim Units(UBound(DivideXi))
+            ' A beam of length 0 (no sizes entered yet) has a single node and so no units.
+            If Units.Length = 0 Then Exit Sub
             For i = 0 To UBound(Units)
                 Units(i) = New OneUnit
                 '简单赋值
