@@ -246,8 +246,9 @@ Public Class SideLeftLine
     End Sub
     ''' <summary>
     ''' Emits one station at the beam start, one at each section's X0 and one 20 past the span
-    ''' end. Each offset is the side offset interpolated at that mile plus the first section's
-    ''' LeftD1; for example, −6.0 + 0.5 = −5.5. LineType is set to 1 for line beams.
+    ''' end. Each offset is the side offset interpolated at that mile plus that section's
+    ''' LeftD1 (the first section's at the start, the last section's past the end); for
+    ''' example, −6.0 + 0.5 = −5.5. LineType is set to 1 for line beams.
     ''' </summary>
     Friend Overridable Function BuildTopWebOffsets(ByVal SideOFF As List(Of OffsetData)) As List(Of OffsetData)
         Dim RouteS As Double = Me.BeamDatas.BeamStartSideX
@@ -267,7 +268,7 @@ Public Class SideLeftLine
         For i As Integer = 0 To Me.BeamDatas.OutSec.Count - 1
             OffV = New OffsetData
             OffV.MileX = RouteS + Me.BeamDatas.OutSec(i).X0
-            OffV.OffsetD = OffsetData.GetMidOffset(SideOFF, OffV.MileX) + Me.BeamDatas.OutSec(0).LeftD1
+            OffV.OffsetD = OffsetData.GetMidOffset(SideOFF, OffV.MileX) + Me.BeamDatas.OutSec(i).LeftD1
 
             If Me.BeamSite.LineBeam Then
                 OffV.LineType = 1
@@ -277,7 +278,7 @@ Public Class SideLeftLine
         Next
         OffV = New OffsetData
         OffV.MileX = RouteS + Me.BeamDatas.SizeData.SumL + 20
-        OffV.OffsetD = OffsetData.GetMidOffset(SideOFF, OffV.MileX) + Me.BeamDatas.OutSec(0).LeftD1
+        OffV.OffsetD = OffsetData.GetMidOffset(SideOFF, OffV.MileX) + Me.BeamDatas.OutSec(Me.BeamDatas.OutSec.Count - 1).LeftD1
         If Me.BeamSite.LineBeam Then
             OffV.LineType = 1
         End If

@@ -116,7 +116,8 @@ Public Class SideRightLine
     ''' One point is placed 10 before the girder start, one at BasePt+X0 for each section, and
     ''' one 10 past SumL. With BasePt 100, X0 values of 0, 20 and 40, and SumL 40, the mileages
     ''' are 90, 100, 120, 140 and 150. Each offset is SideOFF interpolated at that mileage minus
-    ''' the first section's RightD1, for every point.
+    ''' that section's RightD1 (the first section's before the start, the last section's past
+    ''' the end).
     ''' </summary>
     Friend Overrides Function BuildTopWebOffsets(ByVal SideOFF As List(Of DataIO.OffsetData)) As List(Of DataIO.OffsetData)
 #If Flag <= 1 Then
@@ -136,13 +137,13 @@ Public Class SideRightLine
         For I = 0 To BeamDatas.OutSec.Count - 1
             P1 = New DataIO.OffsetData
             P1.MileX = BasePt + BeamDatas.OutSec(I).X0
-            P1.OffsetD = DataIO.OffsetData.GetMidOffset(SideOFF, P1.MileX) - BeamDatas.OutSec(0).RightD1
+            P1.OffsetD = DataIO.OffsetData.GetMidOffset(SideOFF, P1.MileX) - BeamDatas.OutSec(I).RightD1
             If Me.BeamSite.LineBeam = True Then P1.LineType = CurveTypeID.Line
             P.Add(P1)
         Next
         P1 = New DataIO.OffsetData
         P1.MileX = BasePt + BeamDatas.SizeData.SumL + 10
-        P1.OffsetD = DataIO.OffsetData.GetMidOffset(SideOFF, P1.MileX) - BeamDatas.OutSec(0).RightD1
+        P1.OffsetD = DataIO.OffsetData.GetMidOffset(SideOFF, P1.MileX) - BeamDatas.OutSec(BeamDatas.OutSec.Count - 1).RightD1
         If Me.BeamSite.LineBeam = True Then P1.LineType = CurveTypeID.Line
         P.Add(P1)
         Return P
