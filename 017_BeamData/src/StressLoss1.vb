@@ -119,9 +119,9 @@ Public Class StressLoss1
 
     Public Sub GetElongations(ByRef LeftDX As Double, ByRef RightDX As Double)
         If PLine3D Is Nothing Then Exit Sub
-        ' The balance point is computed even when one end is anchored, and GetLoss splits the
-        ' loss there in every case.
-        Dim X0 As Double = GetMidX0(PLine3D, Mat)
+        ' The loss splits at the anchored end when one end is anchored (LeftAnchor wins when
+        ' both are set), otherwise at the balance point.
+        Dim X0 As Double = GetX0(PLine3D, Mat, LeftAnchor, RightAnchor And Not LeftAnchor)
 
         GetLoss(X0)
 
