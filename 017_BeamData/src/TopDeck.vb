@@ -100,7 +100,7 @@ Public Class TopDeck
     ''' list also returns 0, because the loop never runs.
     ''' </summary>
     Public Function GetDeckThickness(ByVal XK As Double) As Double
-        If Me.Datas Is Nothing Then Return 0.0
+        If Me.Datas Is Nothing OrElse Me.Datas.Count = 0 Then Return 0.0
         If XK < 0.0 Then XK = 0.0
         If XK > Me.Datas(Me.Datas.Count - 1).X0 Then XK = Me.Datas(Me.Datas.Count - 1).X0
         Dim Xi, Xj, hi, hj As Double
@@ -162,7 +162,7 @@ Public Class TopDeck
     ''' and DY 4 give 5 at a section, so halfway to a section of length 0 the result is 2.5.
     ''' </summary>
     Public Function GetSideChamferLength(ByVal Xk As Double) As Double
-        If Me.Datas Is Nothing Then Exit Function
+        If Me.Datas Is Nothing OrElse Me.Datas.Count = 0 Then Exit Function
         If Xk < 0.0 Then Xk = 0.0
         If Xk > Me.Datas(Me.Datas.Count - 1).X0 Then Xk = Me.Datas(Me.Datas.Count - 1).X0
         Dim Xi, Xj As Double
@@ -182,7 +182,7 @@ Public Class TopDeck
     ''' Same scheme as GetSideChamferLength, using MidDX and MidDY.
     ''' </summary>
     Public Function GetMidChamferLength(ByVal Xk As Double) As Double
-        If Me.Datas Is Nothing Then Exit Function
+        If Me.Datas Is Nothing OrElse Me.Datas.Count = 0 Then Exit Function
         If Xk < 0.0 Then Xk = 0.0
         If Xk > Me.Datas(Me.Datas.Count - 1).X0 Then Xk = Me.Datas(Me.Datas.Count - 1).X0
         Dim Xi, Xj As Double
@@ -203,7 +203,7 @@ Public Class TopDeck
     ''' segment brackets the clamped Xk.
     ''' </summary>
     Public Function GetSideChamferDX(ByVal Xk As Double) As Double
-        If Me.Datas Is Nothing Then Exit Function
+        If Me.Datas Is Nothing OrElse Me.Datas.Count = 0 Then Exit Function
         If Xk < 0.0 Then Xk = 0.0
         If Xk > Me.Datas(Me.Datas.Count - 1).X0 Then Xk = Me.Datas(Me.Datas.Count - 1).X0
         Dim Xi, Xj As Double
@@ -224,7 +224,7 @@ Public Class TopDeck
     ''' Same lookup as GetSideChamferDX, interpolating MidDX.
     ''' </summary>
     Public Function GetMidChamferDX(ByVal Xk As Double) As Double
-        If Me.Datas Is Nothing Then Exit Function
+        If Me.Datas Is Nothing OrElse Me.Datas.Count = 0 Then Exit Function
         If Xk < 0.0 Then Xk = 0.0
         If Xk > Me.Datas(Me.Datas.Count - 1).X0 Then Xk = Me.Datas(Me.Datas.Count - 1).X0
         Dim Xi, Xj As Double
