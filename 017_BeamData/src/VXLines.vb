@@ -140,15 +140,15 @@ Public Class VXLines
         Next
         ' The last span always ends at the last web point. In the example, Xj(1) = 6.
         WebSideXbarLapDivideXj(Num) = OriWebPnts(OriWebPnts.Count - 1).X0
-        ' After trimming, Xi and Xj hold Num + 1 spans, but Lines are built only for the first Num
-        ' of them. TypeNum therefore has Num entries, and the final span, ending at the last web
-        ' point, gets no type.
+        ' After trimming, Xi and Xj hold Num + 1 spans, and a Line is built for each of them.
+        ' TypeNum therefore has Num + 1 entries, including the final span ending at the last web
+        ' point.
         ReDim Preserve WebSideXbarLapDivideXi(Num)
         ReDim Preserve WebSideXbarLapDivideXj(Num)
 
-        ' With Num = 0 this gives an empty array, and the typing function returns Nothing.
-        ReDim LY(Num - 1)
-        For I = 0 To Num - 1
+        ' With Num = 0 this gives a single span covering the whole web.
+        ReDim LY(Num)
+        For I = 0 To Num
             Dim DelXmax As Double = -10000
             Dim DelXmin As Double = 10000
 
