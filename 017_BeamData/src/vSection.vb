@@ -208,7 +208,7 @@ Public Class vSection
         Unit.GetUnit()
         If StartX < 0.0 Then StartX = 0.0
         If EndX > Size.SumL Then EndX = Size.SumL
-        Dim GapX() As Double = Unit.GetGapX()
+        Dim GapX() As Double = Unit.GetGapX() : If GapX Is Nothing Then GapX = New Double() {}
         Dim X(1 + UBound(GapX) + 1) As Double
         X(0) = 0.0
         Dim TmpJ As Integer = 1
@@ -253,12 +253,12 @@ Public Class vSection
                 aLine.Pt1(0) = WellXs
                 ' The line starts below the girder bottom and ends above the top. Both offsets are
                 ' divided by the scale so they keep a fixed drawn size.
-                aLine.Pt1(1) = -H - 2.5 * MySys.DimSpace / MySys.ScaleK
+                aLine.Pt1(1) = -H - 2.5 * MySys.DimSpace / ScaleK
                 aLine.Pt2(0) = WellXs
-                aLine.Pt2(1) = (6.0 + TopD) / MySys.ScaleK
+                aLine.Pt2(1) = (6.0 + TopD) / ScaleK
                 aLine = Entity.Line.ChangeCoordinates(aLine, MySys.ScaleK, MySys.BasePt)
                 aLine.Layer = ""
-                aLine.LineTypeScale = MySys.ScaleK / 20.0
+                aLine.LineTypeScale = ScaleK / 20.0
                 List.Lines.Add(aLine)
                 ' Subtracting 2·atan(1), a quarter turn, from the line's angle gives the label's
                 ' text angle.
@@ -266,7 +266,7 @@ Public Class vSection
                 Pts(0) = WellXs
                 ' The circle centre sits one text height above the top end of the line, and that
                 ' text height is also the radius.
-                Pts(1) = (6.0 + TopD) / MySys.ScaleK + XdimDis / MySys.ScaleK
+                Pts(1) = (6.0 + TopD) / ScaleK + XdimDis / ScaleK
                 Pts = Entity.Point.ChangeCoordinates(Pts, MySys.ScaleK, MySys.BasePt)
                 TextInCircleIt = New Entity.TextInCircle
                 TextInCircleIt.Center = Pts : TextInCircleIt.Radius = XdimDis : TextInCircleIt.TextString = PIRS(I)
