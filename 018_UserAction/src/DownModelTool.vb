@@ -18,9 +18,9 @@ Public Class DownModelTool
         If Not CheckGlobleUserData.CheckFunValid(15) Then
             Exit Sub
         End If
-        ' From here any runtime error moves on to the next statement, so every later step runs and
-        ' the success message appears even if one of them failed.
-        On Error Resume Next
+        ' From here any runtime error stops the remaining steps and is reported to the user instead
+        ' of the success message.
+        On Error GoTo DownFailed
         ' This method has no existence check or prompt, so the download begins as soon as the gate
         ' passes.
         Dim userPathDir As String = DataIO.BeamMain.GetModelPath(Me.UserID, Me.RailWay)
@@ -37,6 +37,9 @@ Public Class DownModelTool
         '???????
         System.IO.File.Delete(strfilename)
         MsgBox("download file success", MsgBoxStyle.OkOnly, "Sucess")
+        Exit Sub
+DownFailed:
+        MsgBox("download file failed: " & Err.Description, MsgBoxStyle.OkOnly, "Error")
 
     End Sub
 
