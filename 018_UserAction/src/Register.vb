@@ -1,7 +1,7 @@
 Public Class Register
 
     Private Sub Register_OK_Click(ByVal o As Object, ByVal e As EventArgs) Handles Button1.Click
-        On Error Resume Next
+        On Error GoTo RegisterFailed
         If nickname.Text = "" Or nickname.Text = Nothing Then
             MsgBox("登录帐号不能为空", , "lansavan")
             Exit Sub
@@ -47,7 +47,7 @@ Public Class Register
             Exit Sub
         End If
         Dim vp(6) As String
-        On Error Resume Next
+        On Error GoTo RegisterFailed
         Dim sex As String
         If Me.Sex.Checked = True Then
             sex = "男"
@@ -66,7 +66,7 @@ Public Class Register
         End If
         If getstr.StartsWith("NICKNAME_USER_EXIST") Then
             MsgBox("用户已经存在!请重新输入用户名", , "lansavan")
-            TextBox3.Text = ""
+            nickname.Text = ""
         End If
 
         If getstr.StartsWith("IDCARD_EXIST") Then
@@ -77,6 +77,9 @@ Public Class Register
         If getstr.StartsWith("EMAIL_EXIST") Then
             MsgBox("Email已经存在，请重新输入,或直接登录", , "lansavan")
         End If
+        Exit Sub
+RegisterFailed:
+        MsgBox("注册失败，请检查网络后重试", , "lansavan")
     End Sub
 
     Private Sub Register_Reload(ByVal o As Object, ByVal e As EventArgs) Handles Me.Load
@@ -88,12 +91,15 @@ Public Class Register
             MsgBox("请输入真实信息", , "lansavan")
             Me.Close()
         End If
-        Dim wmiQuery = New System.Management.ManagementObjectSearcher("Select * From Win32_NetworkAdapterConfiguration")
-        For Each mo As System.Management.ManagementObject In wmiQuery.Get()
-            If CBool(mo("IPEnabled")) Then
-                TextBox1.Text = mo("MacAddress")
-            End If
-        Next
+        Using wmiQuery = New System.Management.ManagementObjectSearcher("Select * From Win32_NetworkAdapterConfiguration"), wmiResults = wmiQuery.Get()
+            For Each mo As System.Management.ManagementObject In wmiResults
+                Using mo
+                    If CBool(mo("IPEnabled")) Then
+                        TextBox1.Text = mo("MacAddress")
+                    End If
+                End Using
+            Next
+        End Using
         Birth.Text = "1986/06/16"
         Sex.Checked = True
     End Sub
