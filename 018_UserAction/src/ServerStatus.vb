@@ -81,8 +81,12 @@ Public Class ServerStatus
     End Sub
 
     Public Overridable Sub UploadDataCallback(ByVal sender As Object, ByVal e As System.Net.UploadDataCompletedEventArgs)
-        ' Reading e.Result raises an exception when the upload failed or was cancelled, so ShowMsg
-        ' only receives completed replies.
+        ' Reading e.Result raises an exception when the upload failed or was cancelled, so such
+        ' uploads are shown as [error] and only completed replies are read.
+        If e.Error IsNot Nothing OrElse e.Cancelled Then
+            ShowMsg("[error]")
+            Return
+        End If
         Dim webPageContents As String = System.Text.Encoding.UTF8.GetString(e.Result)
         ShowMsg(webPageContents)
     End Sub
