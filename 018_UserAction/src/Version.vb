@@ -8,6 +8,7 @@ Public Class Version
     Private forcibly As String
     Private downSavePath As String
     Private bool As Boolean = False '判断文件是否下载完毕
+    Private downClient As WebClient '正在进行的下载
 
     ''' <summary>
     ''' 用户登录.CheckVersion passes fields 1, 2 and 4 of the version reply, then field 3, the forced flag
@@ -48,6 +49,7 @@ Public Class Version
 
     '关闭按钮
     Private Sub Version_closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        If downClient IsNot Nothing Then downClient.CancelAsync()
         If forcibly = "true" Then
             Application.Exit()
         End If
@@ -66,6 +68,8 @@ Public Class Version
         '用webclient.downloadfile(address,savedir)会假死
         '用DownloadFileAsync会后台异步下载
         AddHandler webclient.DownloadProgressChanged, AddressOf DownloadProgressCallback '后台异步下载进度归还函数
+        AddHandler webclient.DownloadFileCompleted, AddressOf DownloadFileCompletedCallback '下载完成归还函数
+        downClient = webclient
         Dim uri As New System.Uri(address)
         webclient.DownloadFileAsync(uri, savedir) '异步下载
     End Sub
@@ -76,7 +80,22 @@ Public Class Version
         Label7.Text = "下载进度: " & FormatNumber(e.BytesReceived / 1024 / 1024, 2) & " / " & FormatNumber(e.TotalBytesToReceive / 1024 / 1024, 2) & " MB"
         Label4.Text = e.ProgressPercentage & "%"
         ProgressBar1.Value = e.ProgressPercentage
-        If e.ProgressPercentage = 100 And bool = False Then
+    End Sub
+
+    '下载完成
+    Private Sub DownloadFileCompletedCallback(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+        Dim webclient As WebClient = CType(sender, WebClient)
+        RemoveHandler webclient.DownloadProgressChanged, AddressOf DownloadProgressCallback
+        RemoveHandler webclient.DownloadFileCompleted, AddressOf DownloadFileCompletedCallback
+        webclient.Dispose()
+        downClient = Nothing
+        If e.Cancelled Then Return
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+            Button1.Enabled = True
+            Return
+        End If
+        If bool = False Then
             bool = True
             Shell("msiexec.exe /i """ & downSavePath & """", AppWinStyle.MaximizedFocus)
             Me.Close()
