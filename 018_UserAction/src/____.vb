@@ -313,7 +313,7 @@ Partial Public Class 文件管理
                 ' pierKey without being the category node itself.
                 If SelectedNode.Tag.EndsWith(pierKey) And SelectedNode.Tag.ToString <> pierKey Then
 
-                    Dim thdsEBfd As String
+                    Dim thdsEBfd As String = ""
                     ' The leaf's Tag chooses the storage selector sent as RailWay: pierSubKeyB
                     ' sends local and pierSubKeyA sends personal. The leaf's Name supplies the
                     ' Filepath field.
@@ -388,7 +388,7 @@ Partial Public Class 文件管理
 
                             ' This local String hides the form's Boolean RailWay field for the
                             ' rest of the block, so the field is left unchanged here.
-                            Dim RailWay As String
+                            Dim RailWay As String = ""
                             If (SelectedNode.Tag = abutmentSubKeyB) Then
                                 RailWay = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=台帽&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=" & "rail" & "")
                             ElseIf SelectedNode.Tag = abutmentSubKeyA Then
@@ -676,10 +676,10 @@ Partial Public Class 文件管理
     ''' </summary>
     Sub ContextMenu_Click(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs)
 
-        ' Any runtime error, such as SelectedItems(0) with no row selected, is ignored and
-        ' execution resumes at the next statement. An error inside ContextMenu_ClickA, which has
-        ' no handler of its own, returns here and resumes after that call.
-        On Error Resume Next
+        ' Any runtime error, such as SelectedItems(0) with no row selected, stops the download and
+        ' is shown in a message box. An error inside ContextMenu_ClickA, which has no handler of
+        ' its own, returns here and is shown the same way.
+        On Error GoTo DownloadFailed
         Dim pagetype As String = SelectedNode.Tag
         Dim RailWay_local As Boolean
 
@@ -799,6 +799,9 @@ Partial Public Class 文件管理
             ContextMenu_ClickA()
         End If
 
+        Exit Sub
+DownloadFailed:
+        MsgBox(Err.Description)
     End Sub
     ''' <summary>
     ''' Second-root counterpart of getSelectedListView. The RailWayM root rebuilds the tree,
@@ -845,7 +848,7 @@ Partial Public Class 文件管理
                 ' For a drain leaf, sub key B sends rail and A sends local, with the leaf's Name
                 ' as Filepath. An error, empty or "[]" reply shows a box.
                 If SelectedNode.Tag.EndsWith(drainKey) And SelectedNode.Tag.ToString <> drainKey Then
-                    Dim thdsEBfd As String
+                    Dim thdsEBfd As String = ""
                     If SelectedNode.Tag = drainSubKeyB Then
                         thdsEBfd = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
                     ElseIf SelectedNode.Tag = drainSubKeyA Then
@@ -905,7 +908,7 @@ Partial Public Class 文件管理
                         ' A drawing leaf queries SelectBuildModelPath with its own key type, not
                         ' SingleFileSelect. B sends rail and A sends local.
                         If (SelectedNode.Tag.ToString.EndsWith(drawingKey) = True) And (SelectedNode.Tag.ToString <> drawingKey) Then
-                            Dim ret As String
+                            Dim ret As String = ""
                             If (SelectedNode.Tag = drawingSubKeyB) Then
                                 ret = HttpTool.PostSend(HttpTool.ServerUrl & "/datamanager/SelectBuildModelPath", "主keyType=建模路径&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
 
@@ -1060,7 +1063,7 @@ Partial Public Class 文件管理
     End Sub
     ''' <summary>
     ''' Download dispatcher for second-root nodes. It is called only from ContextMenu_Click, so it
-    ''' runs under that method's On Error Resume Next. It chooses a helper by Tag like the
+    ''' runs under that method's error handler. It chooses a helper by Tag like the
     ''' first-root dispatcher but calls the Me-prefixed methods.
     ''' </summary>
     Sub ContextMenu_ClickA()
@@ -1071,9 +1074,9 @@ Partial Public Class 文件管理
             ' path.
             Dim path As String = Me.ListViewA.SelectedItems(0).Text
 
-            ' RailWay becomes True only when the row's Tag equals pierSubKeyA. The value is stored
+            ' RailWay becomes True only when the row's Tag equals drainSubKeyA. The value is stored
             ' in the form's field, not a local, and getTreeView later sends it.
-            If Me.ListViewA.SelectedItems(0).Tag = pierSubKeyA Then
+            If Me.ListViewA.SelectedItems(0).Tag = drainSubKeyA Then
                 RailWay = True
 
             Else
@@ -1124,12 +1127,12 @@ Partial Public Class 文件管理
                         End If
                         DownItemTool1.DownMeBeamFile()
                     Else
-                        ' For the display category, the row Tag is compared with pierBodySubKeyA,
+                        ' For the display category, the row Tag is compared with displaySubKeyA,
                         ' the result is stored in RailWay, and DownPierTool's Me directory method
                         ' is called.
                         If (SelectedNode.Tag = displayKey) Then
                             Dim path As String = Me.ListViewA.SelectedItems(0).Text
-                            If Me.ListViewA.SelectedItems(0).Tag = pierBodySubKeyA Then
+                            If Me.ListViewA.SelectedItems(0).Tag = displaySubKeyA Then
                                 RailWay = True
 
                             Else
