@@ -100,31 +100,36 @@ Public Class AbutmentPlane
             Exit Sub
         End If
 
-        ' From here on, any read error moves on to the next statement. A short or damaged file
-        ' therefore leaves a partly filled list instead of raising.
-        On Error Resume Next
-        Me.Datas = New List(Of RegionU)
+        ' A read error is raised to the caller. Datas and DataCount are only replaced once every
+        ' record has been read.
+        Dim NewDatas As New List(Of RegionU)
+        Dim NewCount As Integer
 
         FileOpen(1, SizeFileID, OpenMode.Binary)
-        ' Binary file positions are 1-based, so reading starts at the first byte.
-        Seek(1, 1)
+        Try
+            ' Binary file positions are 1-based, so reading starts at the first byte.
+            Seek(1, 1)
 
-        FileGetObject(1, DataCount)
+            FileGetObject(1, NewCount)
 
-        If DataCount > 0 Then
-            For Cnt = 0 To DataCount - 1
-                Data = New RegionU
-                FileGetObject(1, Data.Zn)
-                FileGetObject(1, Data.MidWidthN)
-                FileGetObject(1, Data.LeftWallWidthN0)
-                FileGetObject(1, Data.LeftWallWidthN1)
-                FileGetObject(1, Data.RightWallWidthN0)
-                FileGetObject(1, Data.RightWallWidthN1)
-                Me.Datas.Add(Data)
-            Next
-        End If
-        FileGetObject(1, ConcreteID)
-        FileClose(1)
+            If NewCount > 0 Then
+                For Cnt = 0 To NewCount - 1
+                    Data = New RegionU
+                    FileGetObject(1, Data.Zn)
+                    FileGetObject(1, Data.MidWidthN)
+                    FileGetObject(1, Data.LeftWallWidthN0)
+                    FileGetObject(1, Data.LeftWallWidthN1)
+                    FileGetObject(1, Data.RightWallWidthN0)
+                    FileGetObject(1, Data.RightWallWidthN1)
+                    NewDatas.Add(Data)
+                Next
+            End If
+            FileGetObject(1, ConcreteID)
+        Finally
+            FileClose(1)
+        End Try
+        Me.Datas = NewDatas
+        DataCount = NewCount
     End Sub
 
     Public Sub WriteSize()
