@@ -337,7 +337,7 @@ Public Class AbutmentSec
         Pt = New Point
         Pt.Pt(0) = XRight
         ' On the right side, the bottom width applies at X = XRight and the top width at X =
-        ' -|MidWidth|; the left side uses its top width at both X values.
+        ' -|MidWidth|, and the left side does the same.
         Pt.Pt(1) = Y - RightBottomWidth
         Pt.Pt(2) = Yi
         RtnValue.Pts.Add(Pt)
@@ -354,7 +354,7 @@ Public Class AbutmentSec
         RtnValue.Pts.Add(Pt)
         Pt = New Point
         Pt.Pt(0) = XRight
-        Pt.Pt(1) = YDn + LeftTopWidth
+        Pt.Pt(1) = YDn + LeftBottomWidth
         Pt.Pt(2) = Yi
         RtnValue.Pts.Add(Pt)
         Pt = New Point
@@ -430,7 +430,7 @@ Public Class AbutmentSec
         RtnValue.Pts.Add(Pt)
         Pt = New Point
         Pt.Pt(0) = XRight
-        Pt.Pt(1) = YDn + LeftTopWidth
+        Pt.Pt(1) = YDn + LeftBottomWidth
         Pt.Pt(2) = Yi
         RtnValue.Pts.Add(Pt)
         Pt = New Point
