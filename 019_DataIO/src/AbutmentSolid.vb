@@ -274,7 +274,7 @@ Public Class AbutmentSolid
         Next
         OutLines = New List(Of Line)
         For i = 0 To LineX.Count - 1
-            If LineX(i).Enabled Then
+            If Not LineX(i) Is Nothing AndAlso LineX(i).Enabled Then
                 ' Every enabled edge is trimmed against the pier-height line, and a Nothing result
                 ' is skipped. Vertical polylines get no corner check; they are only trimmed.
                 Dim L As Line = GetTrim.TrimRight(LineX(i), L1, False)
