@@ -156,6 +156,8 @@ Public Class PlaneSide
     End Sub
     Private Function GetCenterSpanLine()
         '获取中心跨及中心线信息
+        ' A beam without outer sections (none entered yet) has no plan to build.
+        If Datas.OutSec Is Nothing OrElse Datas.OutSec.Count = 0 Then Return False
         PlaneCenter = New CenterLine(Datas, BeamSite)
 
         ' Uses the larger absolute skew of the two sides, e.g. left -12 and right 8 give 12; the

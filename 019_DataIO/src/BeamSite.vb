@@ -9,7 +9,7 @@ Imports System.IO
 Public Class BeamSite
     ''' <summary>
     ''' Together with RouteID, selects the route that Input loads through RouteMain; GetData
-    ''' requires both to be non-empty when LineBeam is set.
+    ''' requires both to be non-empty when LineBeam is not set.
     ''' </summary>
     Public ItemDir As String
 
@@ -28,7 +28,7 @@ Public Class BeamSite
     ''' </summary>
     Public CenterOffsetEqual As Boolean
     ''' <summary>
-    ''' When True and LineBeam is set, GetData reloads the left and right outline files and checks
+    ''' When True and LineBeam is not set, GetData reloads the left and right outline files and checks
     ''' their mileage range against the beam ends.
     ''' </summary>
     Public BeamSideFromRouteSide As Boolean
@@ -362,7 +362,7 @@ Public Class BeamSite
         If Me.EndSideID <> BeamStartEndID.梁端折线 Then
             ' For example, a pier centre of 150 with SumL 30 and gaps of 0.05 gives 180.1 for both
             ' end chainages.
-            Me.EndLeftSideK = CDbl(Me.StartPierCenterK) + Me(Size)
+            Me.EndLeftSideK = RouteMain.GetMileX(Me.StartPierCenterK) + Me(Size)
             Me.EndRightSideK = Me.EndLeftSideK
         End If
 
@@ -433,7 +433,7 @@ Public Class BeamSite
         Dim d2 As Double = Math.Max(Math.Abs(EndLeftSideAngle), Math.Abs(EndRightSideAngle))
 
 
-        If LineBeam Then
+        If Not LineBeam Then
             If ItemDir = "" Or RouteID = "" Then
                 MsgBox("线路形梁时，线路方向、线路编号不能为空")
                 b = False
