@@ -526,6 +526,7 @@ Public Class BeamSize
             Me.BeamLength = GetLowCurveString(LowCurve)
         End If
 
+        Err.Clear()
         FileOpen(3, FileName, OpenMode.Binary)
         Dim n As Integer
         Seek(3, 1)
@@ -571,6 +572,10 @@ Public Class BeamSize
 
         FilePutObject(3, TopMaterial)
         FileClose(3)
+        Dim WriteErr As Exception = Nothing
+        If Err.Number <> 0 Then WriteErr = Err.GetException()
+        On Error GoTo 0
+        If WriteErr IsNot Nothing Then Throw WriteErr
     End Sub
     ''' <summary>
     ''' 梁碎段，联段，梁的数据写入
@@ -595,6 +600,7 @@ Public Class BeamSize
         Dim L() As Double = Nothing
 
         SumL = 0
+        MaxSpansL = 0
         If DataID = 0 Then
             ' When the text yields no numbers, SpanNum becomes 0 and the method ends before any
             ' positions are built, so the position arrays keep earlier contents.
