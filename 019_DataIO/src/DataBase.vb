@@ -172,8 +172,8 @@ Public Class DataBase
         FileGetObject(1, PileDiameter)
         FileGetObject(1, PileIn)
         FileGetObject(1, PileNum)
-        ' The pile arrays are resized only when PileNum is positive. With zero piles they keep
-        ' whatever they held before.
+        ' The pile arrays are resized to PileNum when it is positive. With zero piles they are
+        ' emptied and the row and column counts are 0.
         If PileNum > 0 Then
             ReDim PileCenter(3, PileNum - 1)
             ReDim PileRowX(PileNum - 1)
@@ -190,6 +190,13 @@ Public Class DataBase
                 PileRowX(i) = PileCenter(0, i)
                 PileColumnY(i) = PileCenter(1, i)
             Next
+        Else
+            ReDim PileCenter(3, -1)
+            ReDim PileRowX(-1)
+            ReDim PileColumnY(-1)
+            ReDim PileRowXNum(-1)
+            ReDim PileColumnYNum(-1)
+            PileRowNum = 0 : PileColumnNum = 0
         End If
         FileGetObject(1, ShapeID)
         FileGetObject(1, BaseType)
@@ -264,7 +271,7 @@ Public Class DataBase
         Dim xfile As String
         Dim i As Integer
         xfile = SizeFileID
-        On Error Resume Next
+        On Error GoTo WriteFailed
         ' Writes begin at the start of the file in exactly the order InputSize reads. A field
         ' added here must be added to InputSize at the same position.
         FileOpen(11, xfile, OpenMode.Binary)
@@ -312,12 +319,17 @@ Public Class DataBase
         FilePutObject(11, Ez)
         FilePutObject(11, RoteteAngle)
         FileClose(11)
+        Exit Sub
+WriteFailed:
+        Dim WriteError As Exception = Err.GetException()
+        FileClose(11)
+        Throw WriteError
     End Sub
     Public Sub WriteBar()
         Dim xfile As String
         Dim i As Integer, j As Integer
         xfile = BarFileID
-        On Error Resume Next
+        On Error GoTo WriteFailed
         FileOpen(12, xfile, OpenMode.Binary)
         ' Writes 66 strings row by row, the order InputBar expects.
         For i = 0 To 10
@@ -326,6 +338,11 @@ Public Class DataBase
             Next
         Next
         FileClose(12)
+        Exit Sub
+WriteFailed:
+        Dim WriteError As Exception = Err.GetException()
+        FileClose(12)
+        Throw WriteError
     End Sub
     Public Sub GetPlaneRightHalfOutLine()
         ' BasePlaneOutLine must already be filled; UBound of an unset array throws.
