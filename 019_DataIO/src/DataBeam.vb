@@ -49,9 +49,9 @@ Public Class DataBeam
             Exit Sub
         End If
         '读入梁数据
-        On Error Resume Next
         If Not System.IO.File.Exists(FileName) Then Exit Sub
         FileOpen(1, FileName, OpenMode.Binary)
+        Try
         ' VB file positions start at 1, so this is the first byte.
         Seek(1, 1) 'Reset to Start of File
         FileGetObject(1, SecCount)
@@ -75,7 +75,9 @@ Public Class DataBeam
         FileGetObject(1, ConcreteID)
         FileGetObject(1, Ex)
         FileGetObject(1, Ez)
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
     End Sub
     Public Sub Write()
         If SystemConst.InputWriteData Then
