@@ -101,7 +101,7 @@ Public Class DataCross
     ''' Write's order, and Xi is recomputed from Ki because it is not stored.
     ''' </summary>
     Public Sub Input()
-        On Error Resume Next
+        On Error GoTo ReadFailed
         If Not System.IO.File.Exists(FileName) Then
             _InitStandardData()
             Exit Sub
@@ -132,6 +132,11 @@ Public Class DataCross
         End If
 
         FileClose(20)
+        Exit Sub
+ReadFailed:
+        Dim ReadError As Exception = Err.GetException()
+        FileClose(20)
+        Throw ReadError
     End Sub
     Public Sub Write()
         Dim i As Integer
