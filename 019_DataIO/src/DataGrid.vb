@@ -220,9 +220,9 @@ Public Class DataGrid
         ' with no placements, while the scalar fields keep their previous values.
         Data.Location = Nothing
         Data.Holes = Nothing
-        ' Any failing open or read is skipped silently. Fields read before a failure keep
-        ' their values, and later reads may still run against a shifted position.
-        On Error Resume Next
+        ' A failing open or read closes the file and raises the error to the caller. Fields
+        ' read before a failure keep their values.
+        On Error GoTo ReadFailed
         If Not File.Exists(FileName) Then Exit Sub
         ' File numbers 3 here and 4 in WriteData are fixed. Seek to 1 starts the read at the
         ' first byte.
@@ -283,6 +283,13 @@ Public Class DataGrid
             If .wDy < 0.001 And .wDx > 0.001 Then .wDy = .wDx
         End With
         FileClose(3)
+        Exit Sub
+ReadFailed:
+        Dim ReadError As Exception = Err.GetException()
+        On Error Resume Next
+        FileClose(3)
+        On Error GoTo 0
+        Throw ReadError
     End Sub
 
     Public Overrides Sub Write()
@@ -294,9 +301,8 @@ Public Class DataGrid
     ''' Nothing is written as a count of 0 with no records following.
     ''' </summary>
     Public Shared Sub WriteData(ByVal Data As DataGrid, ByVal FileName As String)
-        ' Errors, such as an unwritable path, are skipped, and the file is then closed as
-        ' usual.
-        On Error Resume Next
+        ' Errors, such as an unwritable path, close the file and are raised to the caller.
+        On Error GoTo WriteFailed
         ' Binary mode writes over the existing bytes from position 1 onward.
         FileOpen(4, FileName, OpenMode.Binary)
         Seek(4, 1)
@@ -347,6 +353,13 @@ Public Class DataGrid
             FilePutObject(4, .CharmferOff)
         End With
         FileClose(4)
+        Exit Sub
+WriteFailed:
+        Dim WriteError As Exception = Err.GetException()
+        On Error Resume Next
+        FileClose(4)
+        On Error GoTo 0
+        Throw WriteError
     End Sub
 
 
