@@ -35,6 +35,7 @@ Public Class DataGround
     Private Function _GroundPLine() As Pline
         Dim I As Integer, P As Pline, Pt As Point
         Call Input()
+        If PointNum > 0 AndAlso (Xi Is Nothing OrElse Xi.Length < PointNum) Then Xi = RouteMain.GetMileX(Ki)
         P = New Pline
         For I = 0 To PointNum - 1
             Pt = New Point
