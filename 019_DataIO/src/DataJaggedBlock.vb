@@ -70,14 +70,16 @@ Public Class DataJaggedBlock
     ''' Stores the six values in the same order that Input reads them back.
     ''' </summary>
     Public Sub Write()
-        On Error Resume Next
         FileOpen(2, Me.FileName, OpenMode.Binary)
-        FilePutObject(2, H)
-        FilePutObject(2, L)
-        FilePutObject(2, B0)
-        FilePutObject(2, B1)
-        FilePutObject(2, DB)
-        FilePutObject(2, DC)
-        FileClose(2)
+        Try
+            FilePutObject(2, H)
+            FilePutObject(2, L)
+            FilePutObject(2, B0)
+            FilePutObject(2, B1)
+            FilePutObject(2, DB)
+            FilePutObject(2, DC)
+        Finally
+            FileClose(2)
+        End Try
     End Sub
 End Class
