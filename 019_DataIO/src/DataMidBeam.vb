@@ -18,9 +18,9 @@ Public Class DataMidBeam
             Exit Sub
         End If
         '读入梁数据
-        On Error Resume Next
         If Not System.IO.File.Exists(FileIndex) Then Exit Sub
         FileOpen(1, FileIndex, OpenMode.Binary)
+        Try
         Seek(1, 1) 'Reset to Start of File
         ' The count comes first, then nine values per beam in the same order Write uses;
         ' changing either order breaks existing files.
@@ -42,7 +42,9 @@ Public Class DataMidBeam
                 Datas.Add(MidBeamData)
             Next
         End If
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
     End Sub
     '写断面数据
     Public Sub Write()
@@ -53,6 +55,7 @@ Public Class DataMidBeam
             ' the count stored in the file.
             BeamCount = Datas.Count
             FileOpen(2, FileIndex, OpenMode.Binary)
+            Try
             FilePutObject(2, Datas.Count)
             For i As Integer = 0 To Datas.Count - 1
                 Dim MidBeamData As MidBeamData = Datas(i)
@@ -66,7 +69,9 @@ Public Class DataMidBeam
                 FilePutObject(2, MidBeamData.EndSideDz)
                 FilePutObject(2, MidBeamData.EndSideDx)
             Next
-            FileClose(2)
+            Finally
+                FileClose(2)
+            End Try
         End If
     End Sub
 End Class
