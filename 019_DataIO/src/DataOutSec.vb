@@ -460,13 +460,13 @@ Public Class DataOutSec
     End Property
 
     ''' <summary>
-    ''' Returns the Topi value of the interval (topXi(i-1), topXi(i)) that strictly contains Xi; the
-    ''' value of segment i is taken from Topi(i).
+    ''' Returns the Topi value of the first interval [topXi(i-1), topXi(i)] that contains Xi, ends
+    ''' included; the value of segment i is taken from Topi(i).
     ''' </summary>
     Public Function GetMidTopi(Topi() As Double, topXi() As Double, _
                                Xi As Double) As Double
         For i As Integer = 1 To UBound(topXi)
-            If (Xi > topXi(i - 1)) And (Xi < topXi(i)) Then
+            If (Xi >= topXi(i - 1)) And (Xi <= topXi(i)) Then
                 Dim midTopi As Double = Topi(i)
                 Return midTopi
             End If
@@ -499,10 +499,13 @@ Public Class DataOutSec
             Count = Count + 1
         Next
         For i = 0 To UBound(topXiB)
-            Xis(Count) = topXiB(i) / topXiA(UBound(topXiB))
+            Xis(Count) = topXiB(i) / topXiB(UBound(topXiB))
             Count = Count + 1
         Next
-        RejectSame(Xis, 0.001)
+        Xis = RejectSame(Xis, 0.001)
+        Count = UBound(Xis) + 1
+        ReDim Midi(Count - 1)
+        ReDim MidXi(Count - 1)
 
         For i = 0 To Count - 1
             iA = Xis(i) * topXiA(UBound(topXiA))
