@@ -160,7 +160,7 @@ Public Class DataPile
 	Public Function GetScrewBarNormalRange() As Object
 		Dim Tmp As Double
 		' Takes the dense range and at least 0.2 m of bottom off the main bar length.
-		Tmp = MainBarLength - ScrewBarDenseRange - Math.Max(MainBarLowDY, 0.2)
+		Tmp = MainBarMinLength - ScrewBarDenseRange - Math.Max(MainBarLowDY, 0.2)
 		' Snaps the length to a whole number of spaces, rounding up once the remainder passes
 		' about 0.05 of a space. Example: 16.9 / 0.3 = 56.33, plus 0.45 gives 56.78, rounded to 57
 		' spaces = 17.1. A zero ScrewBarSpace makes CInt overflow.
