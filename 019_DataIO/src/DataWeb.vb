@@ -105,10 +105,10 @@ Public Class DataWeb
                 Web.MidWebH = ""
                 Web.MidWebZi = ""
                 Web.MidWebAlignMode = ""
-                ' When there are middle webs, all 34 cells must be present. Each group of 10
+                ' When there are 1 to 10 middle webs, all 34 cells must be present. Each group of 10
                 ' cells is joined with a trailing comma, so "5", "6" and eight empty cells
-                ' become "5,6,,,,,,,,,". With no middle webs the three strings stay empty.
-                If MidWebNum > 0 Then
+                ' become "5,6,,,,,,,,,". Otherwise the three strings stay empty.
+                If MidWebNum > 0 And MidWebNum <= 10 Then
                     For J As Integer = 4 To 13
                         Web.MidWebH += ArrayA(I)(J) + ","
                     Next
@@ -133,10 +133,10 @@ Public Class DataWeb
         If IO.File.Exists(FileName) = False Then
             Return
         End If
-        On Error Resume Next
         Datas = New List(Of WebData)
         FileOpen(3, FileName, OpenMode.Binary)
-        Seek(3, 2)
+        Try
+        Seek(3, 1)
         Dim Num As Integer
         ' The file holds the middle web count, the row count, six fields per row, and the
         ' middle web count again, which overwrites the first value read.
@@ -157,7 +157,9 @@ Public Class DataWeb
             Next
         End If
         FileGetObject(3, MidWebNum)
-        FileClose(3)
+        Finally
+            FileClose(3)
+        End Try
 #End If
     End Sub
 
@@ -183,9 +185,9 @@ Public Class DataWeb
         ' An empty or missing list writes nothing, so any existing file is kept. The output
         ' order matches Input.
         If Datas Is Nothing OrElse Datas.Count = 0 Then Return
-        On Error Resume Next
         Dim Num As Integer = Datas.Count
         FileOpen(4, FileName, OpenMode.Binary)
+        Try
         FilePutObject(4, MidWebNum)
         FilePutObject(4, Num)
         If Num > 0 Then
@@ -201,7 +203,9 @@ Public Class DataWeb
             Next
         End If
         FilePutObject(4, MidWebNum)
-        FileClose(4)
+        Finally
+            FileClose(4)
+        End Try
 #End If
     End Sub
 
