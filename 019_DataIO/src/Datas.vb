@@ -317,18 +317,18 @@ Loca1:
         ReDim XX(K0 + 100)
         XX(K) = Xi
         K += 1
-        ' Xiq is an Integer, so the product is rounded and can land above Xi. In that case it
-        ' becomes the first mark; otherwise the next DX mark after it does.
-        Dim Xiq As Integer = DX * Int(Xi / DX)
+        ' Xiq is the DX mark at or below Xi, unless floating rounding lands it above Xi. In that
+        ' case it becomes the first mark; otherwise the next DX mark after it does.
+        Dim Xiq As Double = DX * Int(Xi / DX)
         If Xiq > Xi Then
             XX(K) = Xiq : K = K + 1
         Else
             XX(K) = Xiq + DX : K = K + 1
         End If
-        Do
+        Do Until XX(K - 1) + DX > Xj - DX / 2
             XX(K) = XX(K - 1) + DX
             K += 1
-        Loop Until XX(K - 1) + DX > Xj - DX / 2
+        Loop
         XX(K) = Xj
         ReDim Preserve XX(K)
 Loca1:
@@ -402,9 +402,9 @@ Loca1:
             Dim Dir As Line = GetCrossLine(Dec)
             Dec0 = System.Convert.ToDouble(Dir.Distance(Point))
             If PointDir.AtRight(Point, Dir) Then
-                Dec = Max(M0, Dec + Dec0)
+                Dec = Min(Dec + Dec0, M1)
             Else
-                Dec = Min(Dec - Dec0, M1)
+                Dec = Max(M0, Dec - Dec0)
             End If
             K += 1
         Loop Until Dec0 < 0.0001 Or K > 50
