@@ -84,7 +84,7 @@ Public Class DivideData
         MinOrder = Integer.MaxValue
         If IO.File.Exists(FileName) = True Then
             FileOpen(3, FileName, OpenMode.Binary)
-            Seek(3, 2)
+            Seek(3, 1)
             ' The file holds Num and then Length, Dates and Order for each span, in the same
             ' order that Write puts them.
             FileGetObject(3, Num)
