@@ -82,9 +82,10 @@ Public Class DataTopDeck : Inherits BeamSize
         ' A missing file leaves Datas untouched.
         If Not System.IO.File.Exists(Me.FileName) Then Exit Sub
 
-        ' From here any failed read or open skips to the next statement, so a short or damaged
-        ' file can yield partly filled records instead of an error.
-        On Error Resume Next
+        ' From here any failed read or open closes the file, restores the previous sections and
+        ' raises the error to the caller.
+        Dim OldDatas As List(Of DeckSecData) = Me.Datas
+        On Error GoTo InputFailed
         FileOpen(17, Me.FileName, OpenMode.Binary)
         ' Reading starts at byte 1: first the section count, then the fields of each record. The
         ' field order must match Write exactly.
@@ -112,6 +113,12 @@ Public Class DataTopDeck : Inherits BeamSize
             Next
         End If
         FileClose(17)
+        Exit Sub
+InputFailed:
+        Dim InputEx As Exception = Err.GetException()
+        FileClose(17)
+        Me.Datas = OldDatas
+        Throw InputEx
 
     End Sub
 
@@ -135,13 +142,14 @@ Public Class DataTopDeck : Inherits BeamSize
     End Sub
 
     Public Overloads Overrides Sub Write()
-        On Error Resume Next
+        On Error GoTo WriteFailed
         Dim I As Integer
         Dim N As Integer = 0
 
         FileOpen(17, FileName, OpenMode.Binary)
-        ' With no sections nothing is written, not even a count.
+        ' With no sections only a count of 0 is written.
         If Me.Datas Is Nothing OrElse Me.Datas.Count <= 0 Then
+            FilePutObject(17, N)
         Else
             N = Me.Datas.Count
             FilePutObject(17, N)
@@ -164,6 +172,11 @@ Public Class DataTopDeck : Inherits BeamSize
             End If
         End If
         FileClose(17)
+        Exit Sub
+WriteFailed:
+        Dim WriteEx As Exception = Err.GetException()
+        FileClose(17)
+        Throw WriteEx
 
     End Sub
 
