@@ -70,6 +70,7 @@ Public Class ModelAbutment
         ' Requires Xi, Yi and Zi to hold at least seven entries, so call Input or size them before
         ' writing; errors here are not suppressed.
         FileOpen(6, Me.FileName, OpenMode.Binary)
+        Try
         For i As Integer = 0 To 6
             FilePutObject(6, Me.Xi(i))
             FilePutObject(6, Me.Yi(i))
@@ -79,7 +80,9 @@ Public Class ModelAbutment
         FilePutObject(6, Me.Dxy)
         FilePutObject(6, Me.Dz)
         FilePutObject(6, Me.Dzy)
+        Finally
         FileClose(6)
+        End Try
     End Sub
     Public Shared Function GetFrontLeftOutLine(ByVal MyModel As ModelAbutment) As Shape.Curve
         Dim Ctr As New Shape.Curve
