@@ -275,10 +275,10 @@ Public Class ModelColumn
                 GetPierSec.Zi(1) = 0
                 GetPierSec.Zi(2) = +SpaceZ
             Case 4
-                GetPierSec.Zi(0) = -1.5 * SpaceZ / 2
+                GetPierSec.Zi(0) = -1.5 * SpaceZ
                 GetPierSec.Zi(1) = -SpaceZ / 2
                 GetPierSec.Zi(2) = +SpaceZ / 2
-                GetPierSec.Zi(3) = 1.5 * SpaceZ / 2
+                GetPierSec.Zi(3) = 1.5 * SpaceZ
             Case 5
                 GetPierSec.Zi(0) = -2 * SpaceZ
                 GetPierSec.Zi(1) = -SpaceZ
@@ -286,12 +286,12 @@ Public Class ModelColumn
                 GetPierSec.Zi(3) = SpaceZ
                 GetPierSec.Zi(4) = 2 * SpaceZ
             Case 6
-                GetPierSec.Zi(0) = -2.5 * SpaceZ / 2
-                GetPierSec.Zi(1) = -1.5 * SpaceZ / 2
+                GetPierSec.Zi(0) = -2.5 * SpaceZ
+                GetPierSec.Zi(1) = -1.5 * SpaceZ
                 GetPierSec.Zi(2) = -SpaceZ / 2
                 GetPierSec.Zi(3) = SpaceZ / 2
-                GetPierSec.Zi(4) = 1.5 * SpaceZ / 2
-                GetPierSec.Zi(5) = 2.5 * SpaceZ / 2
+                GetPierSec.Zi(4) = 1.5 * SpaceZ
+                GetPierSec.Zi(5) = 2.5 * SpaceZ
             Case 7
                 GetPierSec.Zi(0) = -3 * SpaceZ
                 GetPierSec.Zi(1) = -2 * SpaceZ
@@ -301,14 +301,14 @@ Public Class ModelColumn
                 GetPierSec.Zi(5) = 2 * SpaceZ
                 GetPierSec.Zi(6) = 3 * SpaceZ
             Case 8
-                GetPierSec.Zi(0) = -3.5 * SpaceZ / 2
-                GetPierSec.Zi(1) = -2.5 * SpaceZ / 2
-                GetPierSec.Zi(2) = -1.5 * SpaceZ / 2
+                GetPierSec.Zi(0) = -3.5 * SpaceZ
+                GetPierSec.Zi(1) = -2.5 * SpaceZ
+                GetPierSec.Zi(2) = -1.5 * SpaceZ
                 GetPierSec.Zi(3) = -SpaceZ / 2
                 GetPierSec.Zi(4) = SpaceZ / 2
-                GetPierSec.Zi(5) = 1.5 * SpaceZ / 2
-                GetPierSec.Zi(6) = 2.5 * SpaceZ / 2
-                GetPierSec.Zi(7) = 3.5 * SpaceZ / 2
+                GetPierSec.Zi(5) = 1.5 * SpaceZ
+                GetPierSec.Zi(6) = 2.5 * SpaceZ
+                GetPierSec.Zi(7) = 3.5 * SpaceZ
             Case 9
                 GetPierSec.Zi(0) = -4 * SpaceZ
                 GetPierSec.Zi(1) = -3 * SpaceZ
@@ -320,16 +320,16 @@ Public Class ModelColumn
                 GetPierSec.Zi(7) = 3 * SpaceZ
                 GetPierSec.Zi(8) = 4 * SpaceZ
             Case 10
-                GetPierSec.Zi(0) = -4.5 * SpaceZ / 2
-                GetPierSec.Zi(1) = -3.5 * SpaceZ / 2
-                GetPierSec.Zi(2) = -2.5 * SpaceZ / 2
-                GetPierSec.Zi(3) = -1.5 * SpaceZ / 2
+                GetPierSec.Zi(0) = -4.5 * SpaceZ
+                GetPierSec.Zi(1) = -3.5 * SpaceZ
+                GetPierSec.Zi(2) = -2.5 * SpaceZ
+                GetPierSec.Zi(3) = -1.5 * SpaceZ
                 GetPierSec.Zi(4) = -SpaceZ / 2
                 GetPierSec.Zi(5) = SpaceZ / 2
-                GetPierSec.Zi(6) = 1.5 * SpaceZ / 2
-                GetPierSec.Zi(7) = 2.5 * SpaceZ / 2
-                GetPierSec.Zi(8) = 3.5 * SpaceZ / 2
-                GetPierSec.Zi(9) = 4.5 * SpaceZ / 2
+                GetPierSec.Zi(6) = 1.5 * SpaceZ
+                GetPierSec.Zi(7) = 2.5 * SpaceZ
+                GetPierSec.Zi(8) = 3.5 * SpaceZ
+                GetPierSec.Zi(9) = 4.5 * SpaceZ
         End Select
 
     End Function
