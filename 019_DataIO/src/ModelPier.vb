@@ -398,14 +398,14 @@ Public Class ModelPier
                 Sec.Zi(6) = 3 * SpaceZ
 
             Case 8
-                Sec.Zi(0) = -3.5 * SpaceZ / 2
-                Sec.Zi(1) = -2.5 * SpaceZ / 2
-                Sec.Zi(2) = -1.5 * SpaceZ / 2
+                Sec.Zi(0) = -7 * SpaceZ / 2
+                Sec.Zi(1) = -5 * SpaceZ / 2
+                Sec.Zi(2) = -3 * SpaceZ / 2
                 Sec.Zi(3) = -SpaceZ / 2
                 Sec.Zi(4) = SpaceZ / 2
-                Sec.Zi(5) = 1.5 * SpaceZ / 2
-                Sec.Zi(6) = 2.5 * SpaceZ / 2
-                Sec.Zi(7) = 3.5 * SpaceZ / 2
+                Sec.Zi(5) = 3 * SpaceZ / 2
+                Sec.Zi(6) = 5 * SpaceZ / 2
+                Sec.Zi(7) = 7 * SpaceZ / 2
             Case 9
                 Sec.Zi(0) = -4 * SpaceZ
                 Sec.Zi(1) = -3 * SpaceZ
@@ -417,16 +417,16 @@ Public Class ModelPier
                 Sec.Zi(7) = 3 * SpaceZ
                 Sec.Zi(8) = 4 * SpaceZ
             Case 10
-                Sec.Zi(0) = -4.5 * SpaceZ / 2
-                Sec.Zi(1) = -3.5 * SpaceZ / 2
-                Sec.Zi(2) = -2.5 * SpaceZ / 2
-                Sec.Zi(3) = -1.5 * SpaceZ / 2
+                Sec.Zi(0) = -9 * SpaceZ / 2
+                Sec.Zi(1) = -7 * SpaceZ / 2
+                Sec.Zi(2) = -5 * SpaceZ / 2
+                Sec.Zi(3) = -3 * SpaceZ / 2
                 Sec.Zi(4) = -1 * SpaceZ / 2
                 Sec.Zi(5) = 1 * SpaceZ / 2
-                Sec.Zi(6) = 1.5 * SpaceZ / 2
-                Sec.Zi(7) = 2.5 * SpaceZ / 2
-                Sec.Zi(8) = 3.5 * SpaceZ / 2
-                Sec.Zi(9) = 4.5 * SpaceZ / 2
+                Sec.Zi(6) = 3 * SpaceZ / 2
+                Sec.Zi(7) = 5 * SpaceZ / 2
+                Sec.Zi(8) = 7 * SpaceZ / 2
+                Sec.Zi(9) = 9 * SpaceZ / 2
             Case 1
                 Sec.Zi(0) = 0
             Case 2
@@ -437,10 +437,10 @@ Public Class ModelPier
                 Sec.Zi(1) = 0
                 Sec.Zi(2) = SpaceZ
             Case 4
-                Sec.Zi(0) = -1.5 * SpaceZ / 2
+                Sec.Zi(0) = -3 * SpaceZ / 2
                 Sec.Zi(1) = -SpaceZ / 2
                 Sec.Zi(2) = SpaceZ / 2
-                Sec.Zi(3) = 1.5 * SpaceZ / 2
+                Sec.Zi(3) = 3 * SpaceZ / 2
             Case 5
                 Sec.Zi(0) = -2 * SpaceZ
                 Sec.Zi(1) = -SpaceZ
@@ -448,12 +448,12 @@ Public Class ModelPier
                 Sec.Zi(3) = SpaceZ
                 Sec.Zi(4) = 2 * SpaceZ
             Case 6
-                Sec.Zi(0) = -2.5 * SpaceZ / 2
-                Sec.Zi(1) = -1.5 * SpaceZ / 2
+                Sec.Zi(0) = -5 * SpaceZ / 2
+                Sec.Zi(1) = -3 * SpaceZ / 2
                 Sec.Zi(2) = -1 * SpaceZ / 2
                 Sec.Zi(3) = 1 * SpaceZ / 2
-                Sec.Zi(4) = 1.5 * SpaceZ / 2
-                Sec.Zi(5) = 2.5 * SpaceZ / 2
+                Sec.Zi(4) = 3 * SpaceZ / 2
+                Sec.Zi(5) = 5 * SpaceZ / 2
         End Select
 
         ' The result holds the column count, the positions and, when chamfering is on, the two
