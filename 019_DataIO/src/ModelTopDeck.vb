@@ -130,7 +130,7 @@ Public Class ModelTopDeck
     End Sub
 
     Public Overrides Sub Write()
-        On Error Resume Next
+        On Error GoTo WriteFailed
 
         FileOpen(6, FileName, OpenMode.Binary)
         FilePutObject(6, Ha)
@@ -149,6 +149,11 @@ Public Class ModelTopDeck
         FilePutObject(6, Hy1)
         FilePutObject(6, H0)
         FileClose(6)
+        Exit Sub
+WriteFailed:
+        Dim WriteError As Exception = Err.GetException()
+        FileClose(6)
+        Throw WriteError
     End Sub
 
     ''' <summary>
