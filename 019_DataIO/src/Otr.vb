@@ -222,9 +222,9 @@ Public Class ModelGrid
     End Sub
     Public Sub GetMidSpanDataGrid(ByVal MySize As BeamSize, ByRef Arr0 As List(Of String), ByRef ArrA() As List(Of String), ByRef ArrB() As List(Of String))
         Arr0 = Nothing : ArrA = Nothing : ArrB = Nothing
-        ' The check uses SideData's thickness, not MidSpanData's, to decide whether the mid-span
+        ' The check uses MidSpanData's own thickness to decide whether the mid-span
         ' arrays are returned.
-        If SideData.Thickness < 0.01 Then Return
+        If MidSpanData.Thickness < 0.01 Then Return
         MidSpanData.GetArray(Arr0, ArrA, ArrB)
     End Sub
 
