@@ -124,6 +124,8 @@ Public Class Pad
                         FilePutObject(2, PD.SupportID)
                     Next
                 End If
+            Else
+                FilePutObject(2, 0)
             End If
             ' Uses the same exactly-2 test as Input, so the two methods agree on when row B is
             ' stored.
@@ -141,6 +143,8 @@ Public Class Pad
                             FilePutObject(2, PD.SupportID)
                         Next
                     End If
+                Else
+                    FilePutObject(2, 0)
                 End If
             End If
         End If
