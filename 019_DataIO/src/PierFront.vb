@@ -134,7 +134,8 @@ Public Class PierFront
 	End Property
 
        ''' <summary>
-       ''' This value and the four below are set by callers and read only by GetOutLine.
+       ''' This value is set by callers and not read in this class; the four below are set by
+       ''' callers and read only by GetOutLine.
        ''' </summary>
        Private mTopCenterY As Double
        Public Property TopCenterY() As Double
@@ -195,9 +196,9 @@ Public Class PierFront
            Dim LeftPline = LeftSideLine
            Dim RightPline = RightSideLine
 
-           ' The step is added only when the centre top differs from the left top by more than
+           ' The step is added only when the left top differs from the right top by more than
            ' 0.01.
-           If Math.Abs(TopCenterY - TopLeftY) > 0.01 Then
+           If Math.Abs(TopLeftY - TopRightY) > 0.01 Then
                Dim Line As New Line
                Line.Pt1(0) = -100
                ' The trim line is horizontal at minus the height difference; for TopLeftY = 2 and
