@@ -57,7 +57,7 @@ Public Class PierMain
     End Sub
 
     Public Sub Write()
-        On Error Resume Next
+        On Error GoTo WriteFailed
 
         ' Write uses file number 11 and Input uses 1, both hard-coded.
         FileOpen(11, FileIndex, OpenMode.Binary)
@@ -68,6 +68,11 @@ Public Class PierMain
         FilePutObject(11, ShapeID)
 
         FileClose(11)
+        Exit Sub
+WriteFailed:
+        Dim WriteError As Exception = Err.GetException()
+        FileClose(11)
+        Throw WriteError
     End Sub
 
 
