@@ -189,7 +189,7 @@ Public Class PierPlane
         ' level with Zi 0 and Mirror False.
         If CountZ = 0 Then
             CountZ = 1
-            ReDim Zi(0), Mirror(0)
+            ReDim Zi(0), DY(0), Mirror(0)
         End If
         FileClose(3)
 
@@ -205,6 +205,7 @@ Public Class PierPlane
         Dim C As SecCorner
         Dim U As ShapeU
         FileOpen(4, FileIndex, OpenMode.Binary)
+        Try
         ' Writes from byte 1 in the exact order Input reads, so every record lines up when the
         ' file is loaded again.
         Seek(4, 1)
@@ -269,6 +270,8 @@ Public Class PierPlane
         '----------------------------------------------------------------------
 
         FilePutObject(4, ConcreteID)
+        Finally
         FileClose(4)
+        End Try
     End Sub
 End Class
