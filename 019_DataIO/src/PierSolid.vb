@@ -165,8 +165,8 @@ Public Class PierSolid
         Dim Vec As Double()
         ReDim Vec(2)
 
-        ReDim MinPt(2)
-        ReDim MaxPt(2)
+        MinPt = New Double() {Double.MaxValue, Double.MaxValue, Double.MaxValue}
+        MaxPt = New Double() {Double.MinValue, Double.MinValue, Double.MinValue}
 
         For i = 0 To SecData.CountZ - 1
 
@@ -249,14 +249,14 @@ Public Class PierSolid
             ReDim Preserve maxP(2)
             ReDim Preserve maxP1(2)
 
-            ' MinPt and MaxPt take the smaller and larger corner of the two outlines' boxes for
-            ' this position.
-            MinPt(0) = Math.Min(minP(0), minP1(0))
-            MinPt(1) = Math.Min(minP(1), minP1(1))
-            MinPt(2) = Math.Min(minP(2), minP1(2))
-            MaxPt(0) = Math.Max(maxP(0), maxP1(0))
-            MaxPt(1) = Math.Max(maxP(1), maxP1(1))
-            MaxPt(2) = Math.Max(maxP(2), maxP1(2))
+            ' MinPt and MaxPt grow to the smaller and larger corner of the two outlines' boxes
+            ' over all positions.
+            MinPt(0) = Math.Min(MinPt(0), Math.Min(minP(0), minP1(0)))
+            MinPt(1) = Math.Min(MinPt(1), Math.Min(minP(1), minP1(1)))
+            MinPt(2) = Math.Min(MinPt(2), Math.Min(minP(2), minP1(2)))
+            MaxPt(0) = Math.Max(MaxPt(0), Math.Max(maxP(0), maxP1(0)))
+            MaxPt(1) = Math.Max(MaxPt(1), Math.Max(maxP(1), maxP1(1)))
+            MaxPt(2) = Math.Max(MaxPt(2), Math.Max(maxP(2), maxP1(2)))
 
         Next
 
@@ -295,6 +295,8 @@ Public Class PierSolid
 
             Lines(i) = New List(Of Entity.Line)
             PLines(i) = New List(Of Entity.Pline)
+            NewLs.Clear()
+            NewPLs.Clear()
             ' The lateral drawing lays the piers out along x, so Vec shifts x by Zi and the mirror
             ' line is vertical, unlike the plan view that shifts y.
             Vec(0) = SecData.Zi(i)
