@@ -227,12 +227,12 @@ Public Class PlaneCenter
     End Sub
 
     ''' <summary>
-    ''' Writes the same layout Input reads, with errors ignored as in Input. Radii below the
+    ''' Writes the same layout Input reads. A write error closes the file and goes to the caller. Radii below the
     ''' thresholds are replaced by 999999 in memory as well as in the file, so callers see the
     ''' replaced values afterwards.
     ''' </summary>
     Public Sub Write()
-        On Error Resume Next
+        On Error GoTo WriteFailed
         FileOpen(15, FileName, OpenMode.Binary)
         FilePut(15, DataType)
         FilePut(15, StartK)
@@ -279,6 +279,11 @@ Public Class PlaneCenter
             Dat = CurveMain(PlaneDataV1V2)
         End If
         FileClose(15) : Dat.Write()
+        Exit Sub
+WriteFailed:
+        Dim WriteError As Exception = Err.GetException()
+        FileClose(15)
+        Throw WriteError
     End Sub
     ''' <summary>
     ''' Chains end chainages: each segment ends at the previous end, or at StartK for the first,
@@ -425,9 +430,9 @@ Public Class PlaneCenter
         XDir(0) = 100
         XDir(1) = 0
         With Dat
-            ' Room for 1001 segments, trimmed at the end. Each interior point adds up to four
-            ' segments and the end adds one more.
-            ReDim .SEG(1000)
+            ' Room for four segments per point, trimmed at the end. Each interior point adds up
+            ' to four segments and the end adds one more.
+            ReDim .SEG(4 * Data.JdNum)
             ' CurPt is where the next straight begins, starting at the first point.
             CurPt = Data.JDPt(0).Pt.Clone()
             MileX = DataIO.RouteMain.GetMileX(StartK)
