@@ -19,7 +19,7 @@ Public Class PreShape
     ''' </summary>
     Public pBasePts As Curve
     ''' <summary>
-    ''' Input sets this only to -1 (stored value 1) or 0 (any other stored value). It is written
+    ''' Input sets this only to -1 (stored value 1 or -1) or 0 (any other stored value). It is written
     ''' back as the sixth main field.
     ''' </summary>
     Public AlignWeb As Integer
@@ -289,8 +289,8 @@ Public Class PreShape
         FileGetObject(1, Location)
         Dim tt As Integer
         FileGetObject(1, tt)
-        ' Only a stored 1 gives AlignWeb = -1; any other value, including a missing one, gives 0.
-        If tt = 1 Then AlignWeb = -1 Else AlignWeb = 0
+        ' Only a stored 1 or -1 gives AlignWeb = -1; any other value, including a missing one, gives 0.
+        If tt = 1 OrElse tt = -1 Then AlignWeb = -1 Else AlignWeb = 0
         vPts = New Curve
         Dim Count As Integer = 0
         FileGetObject(1, Count)
@@ -415,7 +415,7 @@ Public Class PreShape
     ''' </summary>
     Public Shadows Sub Writedata(ByVal Arr0 As List(Of String), ByVal ArrA() As List(Of String), ByVal ArrB() As List(Of String))
 
-        On Error Resume Next
+        Try
 
         FileOpen(2, FileName, OpenMode.Binary)
         Dim i As Integer
@@ -441,7 +441,9 @@ Public Class PreShape
             Next
         End If
 
-        FileClose(2)
+        Finally
+            FileClose(2)
+        End Try
     End Sub
 
     Public Sub WritePSite(ByVal ArrC() As List(Of String))
@@ -615,6 +617,7 @@ Public Class PreShape
                 p.pSite.Add(p1)
             Next
         End If
+        If Not vSite Is Nothing Then p.vSite = New List(Of VerticalSite)(vSite)
         p.Location = Location
         p.StartAnchorIndex = StartAnchorIndex
         p.EndAnchorIndex = EndAnchorIndex
