@@ -60,10 +60,9 @@ Public Class RouteDrawing
 
     Public Sub GetList(ByVal List As Entity.List, ByRef MinPt() As Double, ByRef MaxPt() As Double)
         EntitiesOutput(List, MinPt, MaxPt)
-        ' The key-point window is StartMile+1 to LastMile-1. With StartMile 0, a segment
-        ' starting at mile 0 fails K > 0.999 and gets no label. The end-point test LastMile <
-        ' EndK + 0.001 also fails, so this call never labels the route end.
-        AddCurvePtsText(Data.StartMile + 1, Data.LastMile - 1, Data, TextHeight, CurveTextDir, List)
+        ' The key-point window is StartMile to LastMile, so the route start and the route end
+        ' are both labelled.
+        AddCurvePtsText(Data.StartMile, Data.LastMile, Data, TextHeight, CurveTextDir, List)
         ' Stations are requested at 20-unit spacing over the full mileage range.
         AddDivideText(Data.StartMile, Data.LastMile, Data, 20, TextHeight, List)
     End Sub
@@ -153,9 +152,9 @@ Public Class RouteDrawing
                     List.PLines.Add(Pline)
                 Else
                     ' Any other segment is sampled at N+1 points spaced Length/N apart, with N
-                    ' the whole part of the length. For Length 35.6, N is 35 and the step is
+                    ' the whole part of the length, at least 1. For Length 35.6, N is 35 and the step is
                     ' about 1.017, so the last point falls exactly at 35.6.
-                    N = CInt(Int(R))
+                    N = Max(1, CInt(Int(R)))
                     Pline = New Pline
                     Dim I As Integer
                     For I = 0 To N
@@ -176,7 +175,8 @@ Public Class RouteDrawing
             ' left at 0.
             If K = 0 Then
                 StartPt = Data.SEG(K).StartPt.Clone
-            ElseIf K = Data.SegNum - 1 Then
+            End If
+            If K = Data.SegNum - 1 Then
                 OldEndPt = EndStake.Clone
             End If
         Next K
