@@ -59,14 +59,12 @@ Public Class RouteMain
 
     '****************************************************************************************************************************************
     Public Sub Input()
-        ' Any read error moves on to the next statement, so fields that fail to read keep their
-        ' earlier values.
-        On Error Resume Next
-
+        ' A read error is passed on to the caller after the file is closed.
         If File.Exists(FileName) = False Then Exit Sub
 
         FileOpen(20, FileName, OpenMode.Binary)
 
+        Try
         ' Position 1 is the first byte of a Binary-mode file.
         Seek(20, 1)
 
@@ -80,7 +78,9 @@ Public Class RouteMain
 
         FileGetObject(20, NameB)
 
-        FileClose(20)
+        Finally
+            FileClose(20)
+        End Try
     End Sub
 
     '****************************************************************************************************************************************
@@ -88,6 +88,7 @@ Public Class RouteMain
         ' Input uses file number 20 and Write uses 31, so the two numbers do not clash.
         FileOpen(31, FileName, OpenMode.Binary)
 
+        Try
         FilePutObject(31, Prefix)
 
         FilePutObject(31, Type)
@@ -96,7 +97,9 @@ Public Class RouteMain
 
         FilePutObject(31, NameB)
 
-        FileClose(31)
+        Finally
+            FileClose(31)
+        End Try
     End Sub
 
     '****************************************************************************************************************************************
@@ -238,6 +241,7 @@ Public Class RouteMain
             If Asc(C) >= 48 And Asc(C) <= 57 Then Str = Str & C
         Next
 
+        If Str = "" Then Return 0
         Return Str
     End Function
 
@@ -306,7 +310,7 @@ Public Class RouteMain
             If Asc(C) >= 48 And Asc(C) <= 57 Or Asc(C) = 46 Then Str = Str & C
         Next
 
-        A = Str
+        A = Val(Str)
         ' The value is rounded to 3 decimals, which is millimetre precision.
         A = FormatNumber(A, 3)  '将里程格式化为米数
 
