@@ -245,6 +245,7 @@ Public Class RouteSection
     ''' </summary>
     Public Sub Write()
         FileOpen(31, FileName, OpenMode.Binary)
+        Try
         FilePutObject(31, Type)
         FilePutObject(31, Num)
         If Num > 0 Then
@@ -279,6 +280,8 @@ Public Class RouteSection
                 End With
             Next
         End If
+        Finally
         FileClose(31)
+        End Try
     End Sub
 End Class
