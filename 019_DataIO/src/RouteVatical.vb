@@ -122,22 +122,23 @@ Public Class RouteVatical
         Mile = RouteMain.GetMileX(Ki)
     End Sub
     Public Sub Write()
-        On Error Resume Next
 
         Dim i As Integer
         FileOpen(4, FileName, OpenMode.Binary)
-        ' Writes from the start of the file in the same record order that Input reads back.
-        FilePutObject(4, Num)
+        Try
+            ' Writes from the start of the file in the same record order that Input reads back.
+            FilePutObject(4, Num)
 
-        If Num > 0 Then
-            For i = 0 To Num - 1
-                FilePutObject(4, Ki(i))
-                FilePutObject(4, H(i))
-                FilePutObject(4, R(i))
-            Next
-        End If
-
-        FileClose(4)
+            If Num > 0 Then
+                For i = 0 To Num - 1
+                    FilePutObject(4, Ki(i))
+                    FilePutObject(4, H(i))
+                    FilePutObject(4, R(i))
+                Next
+            End If
+        Finally
+            FileClose(4)
+        End Try
     End Sub
 
     '求纵断面曲线
@@ -222,7 +223,7 @@ Public Class RouteVatical
         Dim xn() As Double                          '区间平面坐标
 
         xn = GetLineDivideX(DivideXi)               '获得整标准段的平面数组
-        Dim rx() As Double = New Double(UBound(xn)) {}      '生成新的数组
+        Dim rx() As Double = New Double(UBound(xn) + 2) {}      '生成新的数组
         ' StartX is always placed first and EndX last, with only stations strictly between
         ' them kept. For example, StartX 105, EndX 118 and stations 100, 110 and 120 give 105,
         ' 110 and 118.
@@ -284,17 +285,17 @@ Public Class RouteVatical
         ls = New Line
         le = New Line
 
-        ' Two cutting lines at StartX and EndX, spanning -1000 to +1000 in Pt index 2, are
+        ' Two cutting lines at StartX and EndX, spanning -1000 to +1000 in Pt index 1, are
         ' passed to GetTrim, which trims the left side first and then the right.
         ls.Pt1(0) = StartX
-        ls.Pt1(2) = -1000
+        ls.Pt1(1) = -1000
         ls.Pt2(0) = StartX
-        ls.Pt2(2) = +1000
+        ls.Pt2(1) = +1000
 
         le.Pt1(0) = EndX
-        le.Pt1(2) = -1000
+        le.Pt1(1) = -1000
         le.Pt2(0) = EndX
-        le.Pt2(2) = +1000
+        le.Pt2(1) = +1000
 
         GetRangePLine = GetTrim.TrimLeft(GetRangePLine, ls, False)
         GetRangePLine = GetTrim.TrimRight(GetRangePLine, le, False)
