@@ -425,8 +425,9 @@ Public Class SideAnchorBlock
 
         On Error Resume Next
 
-        ' Writes the layout that Input reads. The count and the point pairs are written only when
-        ' at least one point exists.
+        ' Writes the layout that Input reads. The count is always written, and the point pairs
+        ' only when at least one point exists.
+        ReDim Preserve Pt0(2)
         FileOpen(2, FileName, OpenMode.Binary)
 
         FilePutObject(2, Pt0(0))
@@ -440,6 +441,8 @@ Public Class SideAnchorBlock
                 FilePutObject(2, Pts(FileNO).Pt(0))
                 FilePutObject(2, Pts(FileNO).Pt(1))
             Next
+        Else
+            FilePutObject(2, m)
         End If
         FileClose(2)
     End Sub
