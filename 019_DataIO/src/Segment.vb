@@ -110,7 +110,7 @@ Public Class Segment
 
         ' Circular arc. The central angle Beta is L/R, the run along the tangent is R·sinβ and
         ' the offset is R(1−cosβ). With R=100 and L=50: β=0.5, Xi≈47.94, Yi≈12.24.
-        If Abs(RiTmp - RjTmp) < 0.0001 Then '圆曲线
+        If Abs(RiTmp - RjTmp) <= 1.0 Then '圆曲线
             Beta = (LengthToStart / RiTmp)
             Xi = RiTmp * Sin(Beta)
             Yi = RiTmp - (RiTmp * Cos(Beta))
@@ -225,8 +225,8 @@ Public Class Segment
             Angle = Alpha1 + Beta
             If TurnLeft = False Then Angle = Alpha1 - Beta
         End If
-' When the radii differ by more than 0.0001 but at most 1, no branch runs. The result is then the
-' zero-filled array from the start of the method, and Angle keeps whatever value it came in with.
+' Radii that differ by at most 1 are handled as an arc above, so one of the branches always sets
+' the result and Angle before this point.
 EndPoint:
         Return curvePt
     End Function
@@ -299,13 +299,13 @@ EndPoint:
         ElseIf Math.Abs(Ri) > 99999 And Math.Abs(Rj) > 99999 Then
             Radius = 1.0E+20
         ElseIf Math.Abs(Rj) > Math.Abs(Ri) Then
-            ' The radius grows toward the end as Ri·Length/(Length−Xi). With Ri=200,
-            ' Length=100 and Xi=50 the result is 400.
-            Radius = Ri * Length / (Length - Xi + 1.0E-20)
+            ' The radius grows from Ri at Xi=0 to Rj at Xi=Length, following the same law as
+            ' GetCurvePt. With Ri=200, Rj=400, Length=100 and Xi=50 the result is about 266.7.
+            Radius = Ri * Rj * Length / (Rj * Length - (Rj - Ri) * Xi + 1.0E-20)
         ElseIf Math.Abs(Ri) > Math.Abs(Rj) Then
-            ' The radius shrinks as Rj·Length/Xi, reaching Rj at Xi=Length. Near Xi=0 the
-            ' 1.0E-20 gives a huge value instead of a division error.
-            Radius = Rj * Length / (Xi + 1.0E-20)
+            ' The radius shrinks from Ri at Xi=0 to Rj at Xi=Length, following the same law
+            ' as GetCurvePt. The 1.0E-20 gives a huge value instead of a division error.
+            Radius = Ri * Rj * Length / (Rj * Length + (Ri - Rj) * Xi + 1.0E-20)
         End If
         ' If no branch matched, for example when both radii are exactly 99999, Radius stays 0.
         Return Math.Abs(Radius)
