@@ -77,6 +77,7 @@ Public Class SideBlock
         ' Unlike Input, there is no On Error Resume Next here, so a failure while opening or
         ' writing reaches the caller as an exception.
         FileOpen(2, FileName, OpenMode.Binary)
+        Try
         With LeftTopSide
             FilePutObject(2, .SideZ)
             FilePutObject(2, .LengthX)
@@ -99,7 +100,9 @@ Public Class SideBlock
         End With
         ' Written after both sides, matching the last read in Input.
         FilePutObject(2, SideBlolckMirror)
+        Finally
         FileClose(2)
+        End Try
 #End If
     End Sub
 End Class
