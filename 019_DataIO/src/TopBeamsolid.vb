@@ -376,19 +376,19 @@ Public Class TopBeamSolid
             tPt = New Shape.CornerPt
             tPt.Pt(0) = Sec.Width0 / 2 + Sec.X0
             tPt.Pt(1) = -Sec.Height0 / 2 + Sec.Z0
-            tPt.Radius = Sec.Z0
+            tPt.Radius = Sec.Dz0
             tCurve.Corner.Add(tPt)
 
             tPt = New Shape.CornerPt
             tPt.Pt(0) = Sec.Width0 / 2 + Sec.X0
             tPt.Pt(1) = Sec.Height0 / 2 + Sec.Z0
-            tPt.Radius = Sec.Z0
+            tPt.Radius = Sec.Dz0
             tCurve.Corner.Add(tPt)
 
             tPt = New Shape.CornerPt
             tPt.Pt(0) = -Sec.Width0 / 2 + Sec.X0
             tPt.Pt(1) = Sec.Height0 / 2 + Sec.Z0
-            tPt.Radius = Sec.Z0
+            tPt.Radius = Sec.Dz0
             tCurve.Corner.Add(tPt)
             tCurve.Closed = True
         End If
