@@ -41,7 +41,7 @@ Public Class EditDataGridView
     ''' </summary>
     ReadOnly Property Table As DataTable
         Get
-            Dim dataTable1 As DataTable = CType(DataGridViewA.DataSource, DataTable)
+            Dim dataTable1 As DataTable = TryCast(DataGridViewA.DataSource, DataTable)
             Return dataTable1
         End Get
     End Property
@@ -88,8 +88,12 @@ Public Class EditDataGridView
         ElseIf ContextMenu.Items(6).Selected Then
             ' Cut copies the data rows and then clears the whole grid or table, not just the
             ' selected cells.
-            DataGridViewCopy(False)
-            Clear(DataGridViewA, Table)
+            Try
+                Clipboard.SetDataObject(EditDataGridView.GetString(DataGridViewA))
+                Clear(DataGridViewA, Table)
+            Catch ex As System.Exception
+                MessageBox.Show(ex.Message)
+            End Try
         ElseIf ContextMenu.Items(8).Selected Then
             ClearThisColumn()
         ElseIf ContextMenu.Items(9).Selected Then
@@ -235,13 +239,14 @@ Public Class EditDataGridView
     End Sub
     ''' <summary>
     ''' Puts GetString's text on the clipboard; any exception from the clipboard call is caught and
-    ''' ignored.
+    ''' its message shown.
     ''' </summary>
     Public Sub DataGridViewCopy(copyTitle As Boolean)
         Dim s As String = EditDataGridView.GetString(DataGridViewA)
         Try
             Clipboard.SetDataObject(s)
         Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -275,7 +280,7 @@ Public Class EditDataGridView
     End Function
 
     ''' <summary>
-    ''' Splits the text into lines on a space character, then splits each line into fields on tab,
+    ''' Splits the text into lines on a line feed character, then splits each line into fields on tab,
     ''' CR or LF, storing them in arr and returning the line count in rowNum and a column count in
     ''' colNum.
     ''' </summary>
@@ -294,7 +299,7 @@ Public Class EditDataGridView
                 arr(iRow, iCol) = ""
             Next
         Next
-        rtStr = Split(pasteText, " ")   '找出每行
+        rtStr = Split(pasteText, vbLf)   '找出每行
 
         rowNum = UBound(rtStr) + 1
         For iRow = 0 To rowNum - 1
@@ -356,7 +361,7 @@ Public Class EditDataGridView
         Dim TempArray() As String
         Dim arr(,) As String
 
-        TempArray = Split(pasteText, Chr(13))
+        TempArray = Split(Replace(pasteText, vbCrLf, vbCr), Chr(13))
         Dim iRow As Integer, iCol As Integer, Temp As String
         Temp = ""
 
@@ -475,7 +480,11 @@ Public Class EditDataGridView
         Dim lngLargPha2 As Integer
         Dim i As Integer, jj As Integer, mm As Integer
         Dim m(,) As String
-        ReDim m(UBound(d, 1) - UBound(k) - 1, UBound(d, 2))
+        Dim nDel As Integer
+        For i = 0 To UBound(k)
+            If k(i) >= 0 And k(i) <= UBound(d) Then nDel = nDel + 1
+        Next
+        ReDim m(UBound(d, 1) - nDel, UBound(d, 2))
         Dim Del(UBound(d)) As Boolean
         For lngLargPha2 = 0 To UBound(d)
             Del(lngLargPha2) = False

@@ -46,11 +46,11 @@ Public Class CopyDataGridView
         If Me.ContextMenu.Items.Item(0).Selected Then
             Dim str As String = CopyDataGridView.GetString(DataGridViewA, True)
             Try
-                ' Clipboard failures, such as the clipboard being held by another process, are
-                ' swallowed and nothing is copied.
+                ' Clipboard failures, such as the clipboard being held by another process, copy
+                ' nothing and show their message.
                 Clipboard.SetDataObject(str)
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
