@@ -1027,8 +1027,7 @@ KeepLine:
                 ' With no earlier replacement, the original length is converted by
                 ' SystemData.Datas.DimTextReplace for the drawing unit, and the halving label is
                 ' appended.
-                Dist = SystemData.Datas.DimTextReplace(Dist, DrawingUnit)
-                DimReplace = Dist & " 平分"
+                DimReplace = SystemData.Datas.DimTextReplace(Dist, DrawingUnit) & " 平分"
             Else
 
                 ' An earlier replacement in Num/Space or Num/Space+Sum form is rewritten: Num and

@@ -137,9 +137,9 @@ Public Class DimChamfer
             DY = Abs(Point1(1) - Point2(1))
             ' The legs are divided by ScaleK before DimTextReplace; a leg of 20 with ScaleK 2
             ' gives 10.
+            TextString = MySys.DimTextReplace(DX / MySys.ScaleK) & StringTable.GetString(8) & MySys.DimTextReplace(DY / MySys.ScaleK)
             DX = MySys.DimTextReplace(DX / MySys.ScaleK)
             DY = MySys.DimTextReplace(DY / MySys.ScaleK)
-            TextString = DX & StringTable.GetString(8) & DY
         Else
             ParseDeltas(TextString, DX, DY)
         End If

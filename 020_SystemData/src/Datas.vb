@@ -264,27 +264,27 @@ Public Class Datas
 
     '尺寸转换
     Public Function DimTextReplace(ByVal d As Double) As String
-        Dim Idx As Double
+        Dim Idx As String = "0"
         If Not Varibles_Pub(8) Then
             d = Math.Abs(d)
             ' The metre branch below sits outside the Varibles_Pub(8) test, so it applies whatever
-            ' that flag holds. FormatNumber's text is stored in a Double and then returned as a
-            ' String. For example, cm and -0.4567 give 45.67, formatted to 45.7.
-            If Unit = DrawingUnit.mm Then Idx = FormatNumber(d * 1000, 0)
-            If Unit = DrawingUnit.cm Then Idx = FormatNumber(d * 100, 1)
+            ' that flag holds. FormatNumber's text is returned as it is, without digit grouping.
+            ' For example, cm and -0.4567 give 45.67, formatted to 45.7.
+            If Unit = DrawingUnit.mm Then Idx = FormatNumber(d * 1000, 0, GroupDigits:=TriState.False)
+            If Unit = DrawingUnit.cm Then Idx = FormatNumber(d * 100, 1, GroupDigits:=TriState.False)
         End If
-        If Unit = DrawingUnit.m Then Idx = FormatNumber(d, 3)
+        If Unit = DrawingUnit.m Then Idx = FormatNumber(d, 3, GroupDigits:=TriState.False)
         Return Idx
     End Function
 
     Public Shared Function DimTextReplace(ByVal d As Double, ByVal Unit As DrawingUnit) As String
-        Dim Idx As Double
+        Dim Idx As String = "0"
         ' The sign is dropped before formatting. For example, 0.25 with mm becomes 250, and 0.25
         ' with cm becomes 25.0.
         d = Math.Abs(d)
-        If Unit = DrawingUnit.mm Then Idx = FormatNumber(d * 1000, 0)
-        If Unit = DrawingUnit.cm Then Idx = FormatNumber(d * 100, 1)
-        If Unit = DrawingUnit.m Then Idx = FormatNumber(d, 3)
+        If Unit = DrawingUnit.mm Then Idx = FormatNumber(d * 1000, 0, GroupDigits:=TriState.False)
+        If Unit = DrawingUnit.cm Then Idx = FormatNumber(d * 100, 1, GroupDigits:=TriState.False)
+        If Unit = DrawingUnit.m Then Idx = FormatNumber(d, 3, GroupDigits:=TriState.False)
         Return Idx
     End Function
 

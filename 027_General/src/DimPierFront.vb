@@ -35,7 +35,7 @@ Public Class DimPierFront
     Public Sub GuidePiles(ByVal MinMile As Double, ByVal MaxMile As Double, ByVal Site As PierAltitude())
         Dim Ln As New Entity.Line
         Dim txt As New Entity.Text
-        Dim LineY(2), Temp(), PileDiameter As Double
+        Dim LineY(2), Temp() As Double, PileDiameter As String
         For i = 0 To UBound(Site)
             With Site(i)
                 ' Sites with a pile length of 0.001 or less, or with no piles, get nothing.
@@ -91,8 +91,8 @@ Public Class DimPierFront
                     ' above the line's end point, read after any mirroring.
                     txt.InsertPt(0) = .CenterX + Temp(UBound(Temp)) + .BaseSize.PileDiameter / 2 + 0.3 * Scale
                     txt.InsertPt(1) = Ln.Pt2(1) + 0.6 * DimDefaultDis
-                    ' The diameter goes through MySys.DimTextReplace for display and is held in a
-                    ' Double.
+                    ' The diameter goes through MySys.DimTextReplace for display and is held as
+                    ' its text.
                     PileDiameter = MySys.DimTextReplace(.BaseSize.PileDiameter)
                     txt.TextString = ResourceStrings.ResourceLookup.IuJDkKVwYA(0) & .BaseSize.PileNum & ResourceStrings.ResourceLookup.IuJDkKVwYA(10) & PileDiameter
                     txt.TextStyle = ResourceStrings.ResourceLookup.IuJDkKVwYA(16)
