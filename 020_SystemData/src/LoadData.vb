@@ -169,7 +169,7 @@ Public Class LoadData
         Dim DatPath$ = DataIndex(UserLoadID)
         ' A missing file leaves all fields unchanged.
         If Not IO.File.Exists(DatPath) Then Exit Sub
-        On Error Resume Next
+        On Error GoTo ReadFailed
         FileOpen(2, DatPath, OpenMode.Binary)
         Seek(2, 1)
         Dim I%
@@ -195,12 +195,17 @@ Public Class LoadData
             Next I
         End If
         FileClose(2)
+        Exit Sub
 
+ReadFailed:
+        Dim ReadError As Exception = Err.GetException()
+        FileClose(2)
+        Throw ReadError
     End Sub
 
     Public Sub Write(ByVal UserLoadID As String)
         If Not Varibles_Pub(40) Then Exit Sub
-        On Error Resume Next
+        On Error GoTo WriteFailed
         Dim DATPath$ = DataIndex(UserLoadID)
         FileOpen(3, DATPath, OpenMode.Binary)
         Dim I%
@@ -223,6 +228,12 @@ Public Class LoadData
             Next I
         End If
         FileClose(3)
+        Exit Sub
+
+WriteFailed:
+        Dim WriteError As Exception = Err.GetException()
+        FileClose(3)
+        Throw WriteError
     End Sub
 
 End Class
