@@ -112,10 +112,10 @@ Public Class Prestress
     End Sub
 
     Public Sub Write()
-        On Error Resume Next
         ' MatID is overwritten with the index, so the stored ID matches the file name.
         MatID = _Index_
         FileOpen(4, FileName, OpenMode.Binary)
+        Try
         FilePutObject(4, Classify)
         FilePutObject(4, SerialID)
         FilePutObject(4, Count)
@@ -138,7 +138,9 @@ Public Class Prestress
         FilePutObject(4, LowLoss)
         FilePutObject(4, OutPreStress)
 
-        FileClose(4)
+        Finally
+            FileClose(4)
+        End Try
 
     End Sub
     ''' <summary>
