@@ -30,7 +30,7 @@ Public Class Properties '材料属性
     ''' <summary>
     ''' The six allowable stresses are recomputed from the strength fields on every read, so they
     ''' follow any later change to those fields. For highway C30, StressCC = 0.5 × 13.8 = 6.9,
-    ''' StressCt = 0.5 × 20.1 = 10.05 and StressCP = 0.6 × 20.1 = 12.06.
+    ''' StressCt = 0.5 × 2.01 = 1.005 and StressCP = 0.6 × 20.1 = 12.06.
     ''' </summary>
     Readonly Property StressCC As Double '短期容许压应力
         Get
@@ -40,7 +40,7 @@ Public Class Properties '材料属性
 
     Readonly Property StressCt As Double '短期容许拉应力
         Get
-            Return 0.5 * fck_fc
+            Return 0.5 * ftk_fct
         End Get
     End Property
 
@@ -80,7 +80,7 @@ Public Class Properties '材料属性
     ''' </summary>
     Readonly Property fcuk As Double
         Get
-            If Left(MatID, 1) = "拱" Or Left(MatID, 1) = "桥" Then
+            If Left(MatID, 1) = "C" Or Left(MatID, 1) = "砌" Then
                 Return CDbl(Right(MatID, 2))
             Else
                 Return 0.0#
@@ -202,9 +202,8 @@ Public Class Properties '材料属性
                 ftk_fct = 3.5
                 na = 8
         End Select
-        ' Railway design values are copied from the characteristic ones, so StressCC and StressCt
-        ' coincide here; for C40, fcd_fs = 37 and both give 18.5. When no case matches, both
-        ' copies are 0.
+        ' Railway design values are copied from the characteristic ones; for C40, fcd_fs = 37, so
+        ' StressCC gives 18.5. When no case matches, both copies are 0.
         fcd_fs = fck_fc
         ftd_fs_ = ftk_fct
     End Sub
