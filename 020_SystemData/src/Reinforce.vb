@@ -28,11 +28,11 @@ Public Class Reinforce '描述钢筋的材料特性
         设置力学属性(MatID)
     End Sub
     Private Sub 默认物理力学参数()
-        ' The split is at 12: a diameter of 10 gives R235, while 12 or more gives HRB335.
+        ' The split is at 12: a diameter of 10 gives the lower grade of the code's table, while 12 or more gives the higher one.
         If Diameter < 12 Then
-            MatID = "R235"
+            If Railway Then MatID = "IV级" Else MatID = "I级"
         Else
-            MatID = "HRB335"
+            If Railway Then MatID = "V级" Else MatID = "II级"
         End If
         设置力学属性(MatID)
     End Sub
