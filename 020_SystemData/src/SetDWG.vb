@@ -134,6 +134,9 @@ Public Class SetDWG
             TitleHeight = tmp(19)
             DimLineOutExtend = tmp(20)
             DimTextGap = tmp(21)
+            NumberKX = 0.7
+            SymbleKX = 0.7
+            HzKX = 0.7
 
         End If
 
@@ -193,6 +196,7 @@ Public Class SetDWG
     ''' block name and arrowhead id.
     ''' </summary>
     Private Sub MakeSureDWGConfigValuesValid()
+        On Error Resume Next
         Dim converter As New ColorIndex()
         WideLineRGB = converter.GetColorRGB(CInt(WideLineIndex))
         ThinLineRGB = converter.GetColorRGB(CInt(ThinLineIndex))
