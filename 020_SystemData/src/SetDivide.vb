@@ -79,17 +79,18 @@ Public Class SetDivide
     ''' Writes the eight fields in the order Input reads them.
     ''' </summary>
     Public Sub Write()
-        On Error Resume Next
-
         FileOpen(11, FileName, OpenMode.Binary)
-        FilePutObject(11, PierHDivide)
-        FilePutObject(11, PileLDivide)
-        FilePutObject(11, BaseCoverH)
-        FilePutObject(11, AltitudeDivide)
-        FilePutObject(11, BeamBottomDivide)
-        FilePutObject(11, SolidDivide)
-        FilePutObject(11, PlaneCurveDivide)
-        FilePutObject(11, PrestressDivide)
-        FileClose(11)
+        Try
+            FilePutObject(11, PierHDivide)
+            FilePutObject(11, PileLDivide)
+            FilePutObject(11, BaseCoverH)
+            FilePutObject(11, AltitudeDivide)
+            FilePutObject(11, BeamBottomDivide)
+            FilePutObject(11, SolidDivide)
+            FilePutObject(11, PlaneCurveDivide)
+            FilePutObject(11, PrestressDivide)
+        Finally
+            FileClose(11)
+        End Try
     End Sub
 End Class
