@@ -1125,8 +1125,8 @@ Public Class SupportData4
         sVa.WidthX = 400
         sVa.LengthZ = 650
         sVa.HeightY = 69
-        ' 400 by 650 is the longest 400-wide footprint, and its three heights all share Rck 2490.
-        sVa.Rck = 2490
+        ' 400 by 650 is the longest 400-wide footprint, and its three heights all share Rck 2496.
+        sVa.Rck = 2496
         sl.Add(sVa)
 
         sVa = New SpData
@@ -1134,7 +1134,7 @@ Public Class SupportData4
         sVa.WidthX = 400
         sVa.LengthZ = 650
         sVa.HeightY = 84
-        sVa.Rck = 2490
+        sVa.Rck = 2496
         sl.Add(sVa)
 
         sVa = New SpData
@@ -1142,7 +1142,7 @@ Public Class SupportData4
         sVa.WidthX = 400
         sVa.LengthZ = 650
         sVa.HeightY = 99
-        sVa.Rck = 2490
+        sVa.Rck = 2496
         sl.Add(sVa)
 
 
@@ -1458,19 +1458,19 @@ Public Class SupportData4
         sVa.ID = 6744
         sVa.WidthX = 500
         sVa.LengthZ = 700
-        sVa.HeightY = 70
+        sVa.HeightY = 130
         sVa.Rck = 3381
         sl.Add(sVa)
 
 
-        ' The 550-wide rows start here: the square 550 footprint has Rck 2961, 550 by 600 has 3186
+        ' The 550-wide rows start here: the square 550 footprint has Rck 2916, 550 by 600 has 3186
         ' and 550 by 650 has 3456. Each footprint lists four rows with HeightY between 90 and 150.
         sVa = New SpData
         sVa.ID = 6776
         sVa.WidthX = 550
         sVa.LengthZ = 550
         sVa.HeightY = 90
-        sVa.Rck = 2961
+        sVa.Rck = 2916
         sl.Add(sVa)
 
         sVa = New SpData
@@ -1478,7 +1478,7 @@ Public Class SupportData4
         sVa.WidthX = 550
         sVa.LengthZ = 550
         sVa.HeightY = 110
-        sVa.Rck = 2961
+        sVa.Rck = 2916
         sl.Add(sVa)
 
         sVa = New SpData
@@ -1486,7 +1486,7 @@ Public Class SupportData4
         sVa.WidthX = 550
         sVa.LengthZ = 550
         sVa.HeightY = 130
-        sVa.Rck = 2961
+        sVa.Rck = 2916
         sl.Add(sVa)
 
         sVa = New SpData
@@ -1494,7 +1494,7 @@ Public Class SupportData4
         sVa.WidthX = 550
         sVa.LengthZ = 550
         sVa.HeightY = 150
-        sVa.Rck = 2961
+        sVa.Rck = 2916
         sl.Add(sVa)
 
 
@@ -1510,7 +1510,7 @@ Public Class SupportData4
         sVa.ID = 6932
         sVa.WidthX = 550
         sVa.LengthZ = 600
-        sVa.HeightY = 90
+        sVa.HeightY = 110
         sVa.Rck = 3186
         sl.Add(sVa)
 
@@ -1543,7 +1543,7 @@ Public Class SupportData4
         sVa.ID = 7058
         sVa.WidthX = 550
         sVa.LengthZ = 650
-        sVa.HeightY = 90
+        sVa.HeightY = 110
         sVa.Rck = 3456
         sl.Add(sVa)
 
