@@ -57,7 +57,7 @@ Public Class ValidWidth
 
         Ps = New GraphTable()
         FileGetObject(2, Ps.Count)
-        If (Pf.Count > 0) Then
+        If (Ps.Count > 0) Then
             ReDim Ps.bi_Li(Ps.Count - 1)
             ReDim Ps.P(Ps.Count - 1)
             For I = 0 To Ps.Count - 1
@@ -92,7 +92,7 @@ Public Class ValidWidth
         End If
 
         FilePutObject(3, Ps.Count)
-        If (Pf.Count > 0) Then
+        If (Ps.Count > 0) Then
 
             For I = 0 To Ps.Count - 1
                 FilePutObject(3, Ps.bi_Li(I))
