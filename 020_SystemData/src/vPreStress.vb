@@ -47,9 +47,11 @@ Public Class vPreStress
     End Sub
 
     Public Sub Write()
-        On Error Resume Next
+        Dim opened As Boolean = False
+        On Error GoTo WriteFailed
         ' Opening in Binary mode creates the file if it is missing.
         FileOpen(4, FileName, OpenMode.Binary)
+        opened = True
 
         FilePutObject(4, MatID)
         FilePutObject(4, fpk)
@@ -58,6 +60,11 @@ Public Class vPreStress
         FilePutObject(4, Ep)
         FilePutObject(4, Stress)
         FileClose(4)
+        Exit Sub
+WriteFailed:
+        Dim writeError As Exception = Err.GetException()
+        If opened Then FileClose(4)
+        Throw writeError
     End Sub
 
     Public Sub AutoData()
