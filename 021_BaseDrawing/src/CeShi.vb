@@ -25,8 +25,12 @@ Partial Public Class 绘承台钢筋图
         Dim MyDrawing As New DrawingBase(V, MyPanel)
 
         ' The group box caption gives the bar scale as 100*K, so this value is the multiplier K,
-        ' and the text is converted to Double implicitly.
-        Dim K As Double = Me.TextBoxScaleK.Text
+        ' and text that is not a number is rejected.
+        Dim K As Double
+        If Not Double.TryParse(Me.TextBoxScaleK.Text, K) Then
+            MsgBox("单筋比例必须为数字")
+            Exit Sub
+        End If
 
         ' A zero K is rejected and the dialog stays open so the value can be corrected; negative
         ' values are not checked here.
