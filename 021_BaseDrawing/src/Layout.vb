@@ -173,7 +173,7 @@ Public Class Layout
             ' Walks down from the bottom edge of the lateral view past its lower dimension space,
             ' the title and its gap, one GapDY and the plan's top dimension space, then half the
             ' length.
-            PlaneREC.Center(1) = Me.LateralREC.Center(1) - Me.LateralREC.Height / 2 - Me.FrontTopDimSpace - Me.TitleHeight - Me.TitleGapDY - GapDY - Me.PlaneTopDimSpace - pLength / 2
+            PlaneREC.Center(1) = Me.LateralREC.Center(1) - Me.LateralREC.Height / 2 - Me.FrontLowDimSpace - Me.TitleHeight - Me.TitleGapDY - GapDY - Me.PlaneTopDimSpace - pLength / 2
         End If
     End Sub
     ''' <summary>
