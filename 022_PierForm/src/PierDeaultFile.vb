@@ -19,8 +19,9 @@ Public Class PierDeaultFile
         cFile = "Pier" + HttpTool.keyname + ".dat"
     End Sub
     Public Sub New(ByVal UserID As String)
-        ' This constructor sets only the file name, so the fields stay Nothing until Input fills
-        ' them.
+        ' This constructor sets only the user ID and the file name, so the other fields stay
+        ' Nothing until Input fills them.
+        Me.UserID = UserID
         cFile = "Pier" + HttpTool.keyname + ".dat"
     End Sub
     Public Sub Write()
