@@ -104,6 +104,8 @@ Partial Public Class 桩基输入
         NetCoverSetBox.Text = ""
         UltrasonicPipeTypeBox.Text = ""
         UltrasonicPipeDiameterBox.Text = ""
+        UltrasonicPipeThicknessBox.Text = ""
+        Me.ConcreteTypeBox.SelectedIndex = 2
     End Sub
     ''' <summary>
     ''' Copies every DataPile property into its control, turning values into text, and the two
@@ -201,8 +203,9 @@ Partial Public Class 桩基输入
                 .NetCoverSet = My.Resources.str26
             End If
         End With
-        ' Write still runs after skipped fields, and an error it raises is swallowed too, because
-        ' the resume-next handler stays active.
+        ' Write still runs after skipped fields; the resume-next handler is switched off first so
+        ' that an error it raises reaches the caller.
+        On Error GoTo 0
         Dp.Write()
     End Sub
     ''' <summary>
@@ -223,9 +226,32 @@ Partial Public Class 桩基输入
     ''' taken from the form.
     ''' </summary>
     Private Sub SaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
+        Dim BadBox As Control = FindBadNumberBox()
+        If BadBox IsNot Nothing Then
+            MessageBox.Show("数值格式不正确")
+            BadBox.Focus()
+            Exit Sub
+        End If
         Dim NewDp As DataIO.DataPile = New DataIO.DataPile(DataM)
-        FormToData(NewDp)
+        Try
+            FormToData(NewDp)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
     End Sub
+
+    Private Function FindBadNumberBox() As Control
+        For Each Box As Control In New Control() {HeadInBox, DiameterBox, HoleDiameterBox, CutTopHBox, _
+                MainBarDiameterBox, MainBarCountBox, MainBarLengthBox, MainBarHookLengthBox, _
+                SecondBarDiameterBox, SecondBarCountBox, SecondBarLengthBox, SecondBarHookLengthBox, _
+                MainBarToPileTopBox, MainBarHeadAngleBox, MainBarLowDxBox, MainBarLowDyBox, _
+                HoopDiameterBox, HoopSpaceBox, HoopToPileTopBox, HoopHeadLengthBox, _
+                ScrewBarDiameterBox, ScrewBarSpaceBox, ScrewBarDenseRangeBox, ScrewBarDenseSpaceBox, _
+                UltrasonicPipeDiameterBox, UltrasonicPipeThicknessBox}
+            If Box.Text.Trim() <> "" AndAlso Not IsNumeric(Box.Text) Then Return Box
+        Next
+        Return Nothing
+    End Function
 
     ''' <summary>
     ''' Closing does not save; edits reach DataM only through SaveButton.
