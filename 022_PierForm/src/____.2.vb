@@ -91,6 +91,13 @@ Public Class 柱墩模板
     Private Sub ButtonSave_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
 
         Dim PierModel As DataIO.ModelColumn
+        For Each Box As Control In New Control() {TextBoxNum, TextBoxSpace, TextBoxB1, TextBoxB1A, TextBoxDX1, TextBoxDX2, TextBoxDY1, TextBoxDY2}
+            If Not Box.Text = "" AndAlso Not IsNumeric(Box.Text) Then
+                MessageBox.Show("请输入有效的数值。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Box.Focus()
+                Exit Sub
+            End If
+        Next
         ' Every field comes from the form at click time, so unsaved edits are included; the reload
         ' passes False so no selection change reloads the form from disk.
         PierModel = BuildColumnModel()
