@@ -301,16 +301,16 @@ Partial Public Class 承台尺寸
         ' generation, so the table is only rebuilt once both counts are given.
         If (AppResources.FeatureGate.EncryInt(108)) Then
             If (GetNameBox.Text <> "") Then
-                nNumX = CType(GetNameBox.Text, Double)
+                Double.TryParse(GetNameBox.Text, nNumX)
             End If
             If (GetDepthBox.Text <> "") Then
-                nNumY = CType(GetDepthBox.Text, Double)
+                Double.TryParse(GetDepthBox.Text, nNumY)
             End If
             If (GetHeightBox.Text <> "") Then
-                nDistX = CType(GetHeightBox.Text, Double)
+                Double.TryParse(GetHeightBox.Text, nDistX)
             End If
             If (txtNumPierDist_Y.Text <> "") Then
-                nDistY = CType(txtNumPierDist_Y.Text, Double)
+                Double.TryParse(txtNumPierDist_Y.Text, nDistY)
             End If
             If Not (nNumX = 0) And Not (nNumY = 0) Then
                 FillPileGrid(nNumX, nNumY, nDistX, nDistY)
@@ -326,14 +326,14 @@ Partial Public Class 承台尺寸
         If (AppResources.FeatureGate.EncryInt(112)) Then
             ' The grid is centred on the origin: for 3 by 2 piles at spacings 2 and 3, PileNum is
             ' 6, GridLineX is -(3-1)*2/2 = -2 and GridLineY is -(2-1)*3/2 = -1.5.
-            PileNum = CInt(nNumX * nNumY)
+            PileNum = CInt(nNumX) * CInt(nNumY)
             GridLineX = -(nNumX - 1) * nDistX / 2
             GridLineY = -(nNumY - 1) * nDistY / 2
             ReDim MyPoint(PileNum - 1)
             ' X is the outer loop, so piles are listed column by column; in the 3 by 2 example the
             ' points are (-2,-1.5), (-2,1.5), (0,-1.5), (0,1.5), (2,-1.5) and (2,1.5).
-            For i = 0 To nNumX - 1
-                For j = 0 To nNumY - 1
+            For i = 0 To CInt(nNumX) - 1
+                For j = 0 To CInt(nNumY) - 1
                     MyPoint(n) = New Entity.Point
                     MyPoint(n).Pt(0) = GridLineX + i * nDistX
                     MyPoint(n).Pt(1) = GridLineY + j * nDistY
