@@ -227,6 +227,10 @@ Public Class 支座垫石
         If Me.TextBoxDH.Text = "" Then
             Me.TextBoxDH.Text = 0
         End If
+        If Not IsNumeric(Me.TextBoxPH.Text) OrElse Not IsNumeric(Me.TextBoxDH.Text) Then
+            MessageBox.Show("高度必须为数字")
+            Exit Sub
+        End If
         Dim TempPad As Pad = New Pad(mDataMain)
         TempPad.ConcreteID = Me.ComboBoxConcrete.SelectedIndex
         TempPad.PadMirror = Me.CheckBoxPadMirror.Checked
@@ -461,8 +465,13 @@ Public Class 支座垫石
         Dim SetParaDirect As String
         Dim SetParaIndirect As String
 
-        ' These are the equal-spacing inputs; CInt and CDbl raise an exception here for text that
-        ' is not numeric.
+        ' These are the equal-spacing inputs; text that is not numeric is rejected before CInt and
+        ' CDbl run.
+        If Not IsNumeric(Me.TextBoxN.Text) OrElse Not IsNumeric(Me.TextBoxS.Text) OrElse _
+           Not IsNumeric(Me.TextBoxWx.Text) OrElse Not IsNumeric(Me.TextBoxLz.Text) Then
+            MessageBox.Show("布置参数必须为数字")
+            Exit Sub
+        End If
         Nx = CInt(Me.TextBoxN.Text)
         S = CDbl(Me.TextBoxS.Text)
         Wx = CDbl(Me.TextBoxWx.Text)
