@@ -563,6 +563,7 @@ Partial Public Class 桥墩结构
                 Me.ShowLoadsCheck.Checked = True
                 Call Me.ApplyModel(model)
             End If
+            Sub_Form.Dispose()
         Else
             Dim Sub_Form As New 墩身模板(Me._pierData, Me.SteelGradeCombo.SelectedIndex)
             Sub_Form.TopMost = True
@@ -573,6 +574,7 @@ Partial Public Class 桥墩结构
                 Me.ShowLoadsCheck.Checked = True
                 Call Me.ApplyModel(model)
             End If
+            Sub_Form.Dispose()
         End If
     End Sub
 

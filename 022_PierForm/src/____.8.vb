@@ -168,7 +168,7 @@ Public Class 桥台结构
     ''' buttons call this first, so each drawing reflects the current grid edits.
     ''' </summary>
     Private Sub CondB3()
-        On Error Resume Next
+        On Error GoTo SaveFailed
         Data.FrontMirror = FrontMirrorCheckBox.Checked
         Data.LateralMirror = LateralMirrorCheckBox.Checked
         Data.ShapeID = ShapeTypeComboBox.SelectedIndex
@@ -205,6 +205,9 @@ Public Class 桥台结构
         End If
         laterPier.WriteGeometry()
         WriteC()
+        Exit Sub
+SaveFailed:
+        MessageBox.Show(Err.Description)
     End Sub
     ''' <summary>
     ''' Counts the filled section rows with GetDataRowCount on column 0 and copies rows 0 to count−1
@@ -286,6 +289,7 @@ Public Class 桥台结构
             LateralMirrorCheckBox.Checked = True
             DisplayModelData(M)
         End If
+        TF.Dispose()
 
     End Sub
     ''' <summary>
