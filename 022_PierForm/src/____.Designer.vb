@@ -543,7 +543,7 @@ Partial Class 墩身模板
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(84, 19)
         Me.Label25.TabIndex = 314
-        Me.Label25.Text = "R1A (半径)"
+        Me.Label25.Text = "R2A (半径)"
         '
         'Label24
         '
@@ -582,7 +582,7 @@ Partial Class 墩身模板
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(84, 19)
         Me.Label22.TabIndex = 314
-        Me.Label22.Text = "R2A (半径)"
+        Me.Label22.Text = "R1A (半径)"
         '
         'Label21
         '
