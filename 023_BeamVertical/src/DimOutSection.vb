@@ -341,6 +341,7 @@ Public Class DimOutSection
                     TextReplace = rMySys.DimTextReplace(2 * (x2 - fx2)) & DSS.Chr(8)
                 End If
                 HVdim = Entity.DimHV.GetDimH(rMySys, fx2, x2, Y0, DimY, False)
+                If TextReplace <> "" Then HVdim.TextReplace = TextReplace
                 rEntityList.HVdims.Add(HVdim)
             End If
             If Not (fx3 > vj) And Not (x3 < vi) Then
@@ -426,11 +427,11 @@ Public Class DimOutSection
         Dim HVDim As Entity.DimAligned
         Dim StartX As Double = rDrawingRangeXY.StartX
         Dim EndX As Double = rDrawingRangeXY.EndX
-        ' At step i, X0 is the running end of span i. E.g. spans 5, 6, 7 give X0 = 11 at i=1 and
-        ' 18 at i=2.
-        Dim X0 As Double = rBeamSize.SpansL(0)
+        ' At step i, X0 is the running start of span i. E.g. spans 5, 6, 7 give X0 = 5 at i=1 and
+        ' 11 at i=2.
+        Dim X0 As Double = 0.0
         For i = 1 To rBeamSize.SpanNum - 1
-            X0 += rBeamSize.SpansL(i)
+            X0 += rBeamSize.SpansL(i - 1)
             If X0 > StartX And X0 < EndX Then
                 HVDim = New Entity.DimAligned(rMySys)
                 HVDim.BaseLine.Pt1(0) = X0 : HVDim.BaseLine.Pt1(1) = 0
@@ -439,10 +440,10 @@ Public Class DimOutSection
                 If Datas.Grids IsNot Nothing AndAlso Datas.Grids.Count > 0 Then
                     Dim j As Int32
                     For j = 0 To Datas.Grids.Count - 1
-                        ' When a grid lies within 0.3 of X0-SpansL(i), the line moves to that
+                        ' When a grid lies within 0.3 of X0, the line moves to that
                         ' grid's face (X0 - Thickness/2 - wDx), and the text distance becomes two
                         ' text heights in model units.
-                        If i > 0 And System.Math.Abs(Datas.Grids(j).X0 - X0 + rBeamSize.SpansL(i)) < 0.3 Then
+                        If i > 0 And System.Math.Abs(Datas.Grids(j).X0 - X0) < 0.3 Then
                             HVDim.BaseLine.Pt1(0) = Datas.Grids(j).X0 - Datas.Grids(j).Thickness / 2 - Datas.Grids(j).wDx
                             HVDim.TextDistance = -2 * rMySys.SetDWG.DimTextH / rMySys.ScaleK
                             Exit For
