@@ -459,8 +459,8 @@ Public Class ExcelMethod
         Dim t1 As String
         Dim t2 As String
         ' Counts consecutive rows from StartRow until the first empty row. Example: rows 4 and 5
-        ' hold data and row 6 is blank, so StartRow 4 gives 2. The loop stops at i = 3000, so at
-        ' most 3001 rows are counted.
+        ' hold data and row 6 is blank, so StartRow 4 gives 2. The loop stops once MaxRowCount
+        ' rows are counted.
         i = 0
         GetExlRowCount = 0
         Do
@@ -477,7 +477,7 @@ Public Class ExcelMethod
 
             GetExlRowCount = GetExlRowCount + 1
             i = i + 1
-        Loop While (i <= 3000)
+        Loop While (i < MaxRowCount)
     End Function
 
     '设置信息区域
