@@ -46,7 +46,7 @@ Public Class Form1
         Dim ScrollLines As Integer = SystemInformation.MouseWheelScrollLines
         Dim Scale As Double = WheelDelta * 5
         '放大比例
-        Dim Mag = (ImgOrgH + Scale) / ImgOrgH
+        Dim Mag = Math.Max(ImgOrgH + Scale, 50) / ImgOrgH
         '根据日志X0比例计算的当前图片变化后左边笔记
         X0 = MousePositionX + (X0 - MousePositionX) * Mag
         '根据日志y0比例计算的当前图片变化后上边距离
