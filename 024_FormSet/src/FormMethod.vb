@@ -17,7 +17,8 @@ Public Class FormMethod
     ''' Copies the given text to the clipboard, empties the panel, docks an Excel instance into it,
     ''' then opens the file as a new workbook through Workbooks.Add, which treats the file as a
     ''' template rather than opening it in place. If loading fails, every Excel process is ended and
-    ''' the whole sequence runs once more; a second failure only shows a message.
+    ''' the whole sequence runs once more; a second failure makes Excel visible again and shows a
+    ''' message with the error.
     ''' </summary>
     Public Shared Sub OpenExcelFile(ByVal UserPath As String, ByVal ExlFileName As String, ByVal ClipboardTxt As String, ByVal Panel As Panel)
         If TestMode = True Then Return
@@ -45,7 +46,14 @@ Public Class FormMethod
                 Exl.Visible = True
                 Exl.ScreenUpdating = True
             Catch ex2 As Exception
-                MsgBox("使用者終止該檔案!", MsgBoxStyle.OkOnly, Nothing)
+                Try
+                    If Exl IsNot Nothing Then
+                        Exl.ScreenUpdating = True
+                        Exl.Visible = True
+                    End If
+                Catch
+                End Try
+                MsgBox("使用者終止該檔案!" & vbCrLf & ex2.Message, MsgBoxStyle.OkOnly, Nothing)
             End Try
 
         End Try
@@ -211,6 +219,7 @@ Public Class FormMethod
                     Exl.Workbooks.Add()
                 Catch ex As Exception
                     KillExcel()
+                    Exl = CreateObject("Excel.application", "")
                     Exl.Workbooks.Add()
                 End Try
             End If
@@ -264,6 +273,7 @@ Public Class FormMethod
         If TestMode = True Then Return
         If KillExl = True Then KillExcel()
         If KillCAD = True Then KillACAD()
+        If KillWord = True Then FormMethod.KillWord()
 
         If PanelA Is Nothing = False Then PanelA.Dispose()
 
