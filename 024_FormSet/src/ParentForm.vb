@@ -45,7 +45,7 @@ Public Class ParentForm
     End Sub
 
     Public Shared Sub Hiden(ByVal hWnd As Long)
-        ShowWindow(hWnd, 2)
+        ShowWindow(hWnd, SW_HIDE)
     End Sub
     Public Shared Sub Show(ByVal hWnd As Long)
         ShowWindow(hWnd, SW_SHOWMAXIMIZED)
