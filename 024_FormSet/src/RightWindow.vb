@@ -44,11 +44,11 @@ Public Class RightWindow
     End Sub
 
     ''' <summary>
-    ''' Moving the splitter to 3000 gives nearly all the space to Panel1 before Panel2 is hidden.
+    ''' Moving the splitter as far as allowed gives nearly all the space to Panel1 before Panel2 is hidden.
     ''' MenuStrip1 lives in Panel2 (see LoadControl), so its Window and File menus disappear too.
     ''' </summary>
     Public Sub Hide()
-        SplitContainer1.SplitterDistance = 3000
+        SplitContainer1.SplitterDistance = If(SplitContainer1.Orientation = Orientation.Vertical, SplitContainer1.Width, SplitContainer1.Height) - SplitContainer1.SplitterWidth - SplitContainer1.Panel2MinSize
         SplitContainer1.Panel2.Hide()
         MenuStrip1.Visible = False
     End Sub
