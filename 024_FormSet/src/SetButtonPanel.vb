@@ -1,5 +1,6 @@
 Imports System.Windows.Forms
 Imports System.Drawing
+Imports System.Collections.Generic
 
 ''' <summary>
 ''' Builds a one-row, five-column table inside a host panel, with four gold buttons in columns 0–3
@@ -52,7 +53,7 @@ Public Class SetButtonPanel
         Button1.Text = ButtonText1
         ' Font size steps down by one point for each extra button: 12 for one button, 11 for two,
         ' 10 for three, 9 for four.
-        Button1.Font = New Font("宋体", 12, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
+        Button1.Font = GetButtonFont(12)
     End Sub
     Public Sub Get2Button(ByVal ButtonText1 As String, ByVal ButtonText2 As String, ByVal AddPicture As Boolean)
 
@@ -71,8 +72,8 @@ Public Class SetButtonPanel
         Button1.Text = ButtonText1
         Button2.Name = ButtonText2
         Button2.Text = ButtonText2
-        Button1.Font = New Font("宋体", 11, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
-        Button2.Font = New Font("宋体", 11, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
+        Button1.Font = GetButtonFont(11)
+        Button2.Font = GetButtonFont(11)
     End Sub
     Public Sub Get3Button(ByVal ButtonText1 As String, ByVal ButtonText2 As String, ByVal ButtonText3 As String, ByVal AddPicture As Boolean)
         ' The three percentages add up to 100 (33.5 + 33 + 33.5), so the middle column is half a
@@ -92,9 +93,9 @@ Public Class SetButtonPanel
         Button2.Text = ButtonText2
         Button3.Name = ButtonText3
         Button3.Text = ButtonText3
-        Button1.Font = New Font("宋体", 10, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
-        Button2.Font = New Font("宋体", 10, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
-        Button3.Font = New Font("宋体", 10, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
+        Button1.Font = GetButtonFont(10)
+        Button2.Font = GetButtonFont(10)
+        Button3.Font = GetButtonFont(10)
     End Sub
     Public Sub Get4Button(ByVal ButtonText1 As String, ByVal ButtonText2 As String, ByVal ButtonText3 As String, ByVal ButtonText4 As String, ByVal AddPicture As Boolean)
         ' All four percentage columns go back to the even 25 each that SetControl started with.
@@ -115,10 +116,10 @@ Public Class SetButtonPanel
         Button3.Text = ButtonText3
         Button4.Name = ButtonText4
         Button4.Text = ButtonText4
-        Button1.Font = New Font("宋体", 9, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
-        Button2.Font = New Font("宋体", 9, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
-        Button3.Font = New Font("宋体", 9, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
-        Button4.Font = New Font("宋体", 9, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
+        Button1.Font = GetButtonFont(9)
+        Button2.Font = GetButtonFont(9)
+        Button3.Font = GetButtonFont(9)
+        Button4.Font = GetButtonFont(9)
     End Sub
 
 #Region "设置控件"
@@ -219,6 +220,16 @@ Public Class SetButtonPanel
     End Sub
 
 #End Region
+
+    Private ButtonFonts As New Dictionary(Of Single, Font)
+    Private Function GetButtonFont(ByVal size As Single) As Font
+        Dim f As Font = Nothing
+        If Not ButtonFonts.TryGetValue(size, f) Then
+            f = New Font("宋体", size, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
+            ButtonFonts.Add(size, f)
+        End If
+        Return f
+    End Function
 
 #Region "添加一个按钮模板"
     ''' <summary>
