@@ -178,6 +178,8 @@ Public Class SetDirTree
             FileTreeViewAPathBox.ServerFilePath = PierMain.GetFilePath(Http.HttpTool.keyname, MyDir, RailWay)
         End If
 
+        RemoveHandler RouteTree.MouseClick, AddressOf FileTreeMouse
+        RemoveHandler RouteTree.MouseDown, AddressOf FileTreeMouse
         AddHandler RouteTree.MouseClick, AddressOf FileTreeMouse
         AddHandler RouteTree.MouseDown, AddressOf FileTreeMouse
     End Sub
