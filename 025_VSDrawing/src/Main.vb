@@ -56,6 +56,7 @@ Public Class Main
 
                 R = CInt(2 * Circles(I).Radius * PicScale)
                 Graph.DrawEllipse(PaintPen, X0, Y0, R, R)
+                PaintPen.Dispose()
             End If
         Next
     End Sub
@@ -204,6 +205,7 @@ Public Class Main
         Y1 = CInt(-Line.Pt2(1) * PicScale)
 
         Graph.DrawLine(PaintPen, X0, Y0, X1, Y1)
+        PaintPen.Dispose()
     End Sub
 
     ''' <summary>
@@ -223,9 +225,10 @@ Public Class Main
                     PaintPen.LineJoin = System.Drawing.Drawing2D.LineJoin.Miter
 
                     Dim GraphPts() As System.Drawing.Point = PolyPoint(PLines(I))
-                    If Not GraphPts Is Nothing Then
+                    If Not GraphPts Is Nothing AndAlso GraphPts.Length > 1 Then
                         Graph.DrawLines(PaintPen, GraphPts)
                     End If
+                    PaintPen.Dispose()
                 End If
             End If
         Next
@@ -302,6 +305,7 @@ Public Class Main
         ' shifts left by half the scaled height, and left alignment maps to Far instead of Near.
         If Math.Abs(Text.Angle) > 0.001 Then
             Angle = Text.Angle * 180 / (4 * Math.Atan(1))
+            MyForm.Dispose()
             MyForm = New System.Drawing.StringFormat
             If Text.Alignment = Entity.Text.acAlignment.Left Then
                 MyForm.Alignment = StringAlignment.Far
@@ -333,6 +337,9 @@ Public Class Main
                                                         Text.Height, CInt(myrect.Width / PicScale))
             Me.AddPLine(PolyLines, Graph)
         End If
+        WinFont.Dispose()
+        PaintPen.Dispose()
+        MyForm.Dispose()
     End Sub
 
     ''' <summary>
@@ -407,8 +414,11 @@ Public Class Main
         AddCircle(List.Circles, g)
         AddDimHV(Sys, List.HVdims, g)
         AddDimAlign(Sys, List.Adims, g)
-        ' The bitmap now belongs to the picture box, so only the Graphics object is disposed here.
+        ' The bitmap now belongs to the picture box; the image it replaces and the Graphics object
+        ' are disposed here.
+        Dim OldImage As Image = PictureBoxA.Image
         PictureBoxA.Image = bmp
+        If Not OldImage Is Nothing Then OldImage.Dispose()
         g.Dispose()
     End Sub
 
