@@ -93,9 +93,9 @@ Partial Public Class PictureForm
 	' line and the shorter side in proportion; for 400 by 300 and 3 lines, Ratio is 448/400 =
 	' 1.12.
 	If m_Height > m_Width Then
-    Ratio = (m_Height + change)/ m_Height
+    Ratio = Math.Max(m_Height + change, 10)/ m_Height
 	Else
-	Ratio = (m_Width + change)/ m_Width	
+	Ratio = Math.Max(m_Width + change, 10)/ m_Width	
 	end if
  	
         ' Moving the centre away from the cursor by the same ratio keeps the point under the
@@ -132,6 +132,8 @@ Partial Public Class PictureForm
 	        PictureBox1.Left = 0
 	        PictureBox1.Height = Height - 60
 	        PictureBox1.Width = Width - 15
+	        m_Height = PictureBox1.Height
+	        m_Width = PictureBox1.Width
 		    End Sub
 		
 
