@@ -109,6 +109,7 @@ Partial Public Class ActionsPaneA
             ComboBoxTA.Items.Add(k.Name)
             ComboBoxTB.Items.Add(k.Name)
         Next
+        MyFont.Dispose()
         ' Both events commit the combo's text to the current cell and hide it, so leaving the
         ' combo with the mouse also saves the choice.
         AddHandler FontsComboBoxEx1Form.TextChanged, AddressOf FontsComboBoxEx1Form_TextChanged

@@ -90,6 +90,7 @@ Partial Public Class ActionsPaneA
             Me.ComboBoxTA.Items.Add(aFont.Name)
             Me.ComboBoxTB.Items.Add(aFont.Name)
         Next
+        spFonts.Dispose()
         ' Both typing or picking a name and moving the mouse off the list commit through LoseFont,
         ' so one change closes the list.
         AddHandler Me.MListFontName.TextChanged, AddressOf OnListFontTextChanged
