@@ -162,10 +162,9 @@ Partial Public Class AddPart3
         '一期恒载工况内力
         Files = Method.GetFiles(Path, "UsageA-[0-9]+.OUT")
         ' Every later section, the live-load ones included, sits inside this block. Nothing is
-        ' written unless unit-load output is on, force files exist, Para.ForceID is set and
-        ' DwgForce is on. VB's And evaluates both sides, which is harmless here because no
-        ' operand dereferences anything.
-        If Para.OutUnitLoad And Files IsNot Nothing And Para.ForceID IsNot Nothing And Para.DwgForce Then
+        ' written unless unit-load or live-load output is on, and each section below applies
+        ' its own conditions.
+        If Para.OutUnitLoad Or Para.OutLiveLoad Then
             ' Chapter heading, inserted at title size with the last argument True. Every later
             ' heading in this method passes False and uses the text size.
             TitleArray(NowID) = "1.成桥铁路工况一期恒载工况内力"
@@ -282,7 +281,7 @@ Partial Public Class AddPart3
                             ' exists are inserted, and each one takes the next figure number.
                             For j As Integer = 0 To 5
                                 Title = "图" + CStr(DwgID1) + " " + Files(i) + PicFileNames(j) + "内力图"
-                                PicFileName = UsagLiveForcePicFile(Files(i), PicFileNames(j))
+                                PicFileName = UsagLiveForcePicFile(Files(i), IO.Path.GetFileNameWithoutExtension(PicFileNames(j)))
                                 If IO.File.Exists(PicFileName) Then
                                     WordMethod.InsertPicture(Msg, Title, PicFileName, Para.PageTextFont, Para.PageTextSize)
                                     DwgID1 += 1
