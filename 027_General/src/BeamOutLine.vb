@@ -275,7 +275,7 @@ Public Class BeamOutLine
             Xs(kJS) = X1
             Ys(kJS) = y1
             kJS = kJS + 1
-            For J = 0 To UBound(Xa)
+            For J = If(X2 < X1, UBound(Xa), 0) To If(X2 < X1, 0, UBound(Xa)) Step If(X2 < X1, -1, 1)
                 If (X2 > X1 And Xa(J) > X1 And Xa(J) < X2) Or (X2 < X1 And Xa(J) < X1 And Xa(J) > X2) Then
                     Xs(kJS) = Xa(J)
                     ' For example, X1 0, y1 2, X2 10, y2 4 and Xa 5 give y 3. The 1e-20 keeps the
