@@ -433,11 +433,11 @@ Public Class DrawVertical
                 DrawObj = New FrontAbutment(Me.CadData, Me.Piers(I), List)
                 Call DrawObj.GetPierFrontLines(Me.Piers(I), Me.Piers(I).Site.PierHeight, PLs, Lis)
             End If
-            ' An end abutment is mirrored about the vertical line X = PierEx, so it faces the
+            ' An end abutment is mirrored about the vertical line X = −PierEx, so it faces the
             ' opposite way to a start abutment.
             If Pier.PierType = PierTypeID.终点桥台 Then
-                Mirror(Pier.PierEx, PLs)
-                Mirror(Pier.PierEx, Lis)
+                Mirror(-Pier.PierEx, PLs)
+                Mirror(-Pier.PierEx, Lis)
             End If
             Call Entity.ChangeCoord.GetPlines(PLs, S0, E0, 0, 1, "", Nothing, List, False)
             Call Entity.ChangeCoord.Getlines(Lis, S0, E0, 0, 1, "", Nothing, List, False)
