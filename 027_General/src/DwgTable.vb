@@ -157,7 +157,7 @@ Public Class DwgTable
 
         ' Adds one row per distinct pad group collected across all piers. Within a row, each pier
         ' takes the top elevation of its first pad whose Index equals the last element ApartString
-        ' returns for the group string. A pier without such a pad adds no cell to that row.
+        ' returns for the group string. A pier without such a pad adds an empty cell to that row.
         Dim padsStr As String() = PadIndexStr()
         Dim IndexStr() As String
         If padsStr IsNot Nothing Then
@@ -166,6 +166,7 @@ Public Class DwgTable
                 RowText(Idx) = New List(Of String)
                 RowText(Idx).Add(padsStr(i) + "¸ß")
                 For j = 0 To UBound(myAltis)
+                    Dim cellCount As Integer = RowText(Idx).Count
                     If myAltis(j).Pad IsNot Nothing AndAlso myAltis(j).Pad.Pads IsNot Nothing AndAlso myAltis(j).Pad.Pads.Count > 0 Then
                         For k = 0 To myAltis(j).Pad.Pads.Count - 1
                             If myAltis(j).Pad.Pads(k).Index = IndexStr(UBound(IndexStr)) Then
@@ -174,6 +175,7 @@ Public Class DwgTable
                             End If
                         Next
                     End If
+                    If RowText(Idx).Count = cellCount Then RowText(Idx).Add("")
                 Next
                 Idx = Idx + 1
             Next
@@ -306,9 +308,9 @@ Public Class DwgTable
 
     ''' <summary>
     ''' Forms one string per distinct elevation returned by RejectSame with tolerance 0.001, joining
-    ''' the indices of every pad whose elevation matches it exactly. For example, indices {A,B,C}
+    ''' the indices of every pad whose elevation is nearest to it. For example, indices {A,B,C}
     ''' with elevations {5.0,5.0,4.2} give two groups: A and B joined, then C. All indices in a
-    ''' group share one elevation, so RowSet can read the value through any single member.
+    ''' group share one elevation within 0.001, so RowSet can read the value through any single member.
     ''' </summary>
     Private Function GroupValues(ByVal index() As String, ByVal toe() As Double) As List(Of String)
         Dim temp() As Double = Maths.Array.RejectSame(toe, 0.001)
@@ -317,7 +319,7 @@ Public Class DwgTable
         For i = 0 To UBound(temp)
             ValS = ""
             For j = 0 To UBound(toe)
-                If toe(j) = temp(i) Then
+                If NearestIndex(temp, toe(j)) = i Then
                     If ValS = "" Then
                         ValS = index(j)
                     Else
@@ -330,9 +332,17 @@ Public Class DwgTable
         Next
         Return ListStr
     End Function
+
+    Private Function NearestIndex(ByVal values() As Double, ByVal value As Double) As Integer
+        Dim best As Integer = 0
+        For i = 1 To UBound(values)
+            If Math.Abs(values(i) - value) < Math.Abs(values(best) - value) Then best = i
+        Next
+        Return best
+    End Function
     ''' <summary>
-    ''' Errors are suppressed for the whole function while it copies every pier's group strings into
-    ''' a 1001-slot buffer. The buffer is then trimmed to Idx filled slots and passed through
+    ''' Errors are suppressed for the whole function while it copies the group strings of every pier
+    ''' that has pads into a buffer that starts at 1001 slots and grows when full. The buffer is then trimmed to Idx filled slots and passed through
     ''' RejectSame, so a group shared by several piers yields one table row.
     ''' </summary>
     Private Function MergerListString(ByVal ListList() As List(Of String)) As String()
@@ -340,10 +350,13 @@ Public Class DwgTable
         Dim Idx As Integer
         Dim StrL(1000) As String
         For j = 0 To UBound(ListList)
-            For i = 0 To ListList(j).Count - 1
-                StrL(Idx) = ListList(j)(i)
-                Idx = Idx + 1
-            Next
+            If ListList(j) IsNot Nothing Then
+                For i = 0 To ListList(j).Count - 1
+                    If Idx > UBound(StrL) Then ReDim Preserve StrL(2 * StrL.Length - 1)
+                    StrL(Idx) = ListList(j)(i)
+                    Idx = Idx + 1
+                Next
+            End If
         Next
         ' If nothing was copied, Idx is 0 and this leaves an empty array.
         ReDim Preserve StrL(Idx - 1)
