@@ -138,6 +138,14 @@ Public Class BeamTests
         Assert.Equal({0.6, 30.0, 69.4}, Size.GetSupportCenterX())
     End Sub
 
+    ''' <summary>Variable-height beam: the haunch leaving a level run starts at that run's depth, not a circle's diameter above it.</summary>
+    <Fact>
+    Public Sub HaunchStartsAtLevelRunDepth()
+        Dim Size As New DataIO.BeamSize With {.SpanNum = 1, .SumL = 20.0, .LowCurve = {New DataIO.BeamLowCurve With {.A2 = 2, .A3 = 10, .A4 = 8, .H1 = 3, .H2 = 3, .H3 = 2, .CurveType = 1}}}
+        Dim Haunch As Shape.CurveUnit = BeamData.BeamLowLine.GetSpaneLowCurve(Size, 0)(1)
+        Assert.Equal(-3.0, Haunch.GetMidPt(2.0)(1), 6)
+    End Sub
+
 End Class
 
 ''' <summary>J27: 普通钢筋数量表 uploads the beam and asks the server (stand-in) for the force analysis.</summary>

@@ -30,4 +30,15 @@ Public Class ElementForceCheckMendTests
         Assert.Equal(1.0, ElementForce.ShrinkCreep.GetGama(Sec, Mat, 3650, 1000))
     End Sub
 
+    ''' <summary>A section outline that starts at its bottom-left corner: the bottom and top corner lines are its bottom and top edges.</summary>
+    <Fact>
+    Public Sub SectionFromBottomCornerGivesBottomAndTopEdges()
+        Dim Outline As New Shape.Curve
+        For Each P In {({2.0, 0.0, 0.0}), ({0.0, 10.0, 0.0}), ({12.0, 10.0, 0.0}), ({10.0, 0.0, 0.0})}
+            Outline.Corner.Add(New Shape.CornerPt With {.Pt = P})
+        Next
+        Dim Low = Shape.BeamSec.GetOutSectionLowCornerPt(Outline), Top = Shape.BeamSec.GetOutSectionTopCornerPt(Outline)
+        Assert.Equal({2.0, 0.0, 10.0, 0.0, 0.0, 10.0, 12.0, 10.0}, {Low.Pt1(0), Low.Pt1(1), Low.Pt2(0), Low.Pt2(1), Top.Pt1(0), Top.Pt1(1), Top.Pt2(0), Top.Pt2(1)})
+    End Sub
+
 End Class
