@@ -1,4 +1,4 @@
-''' <summary>上部 girder cross-section bars (001_BeamSectionBar).</summary>
+''' <summary>上部 girder cross-section bars (001_BeamSectionBar) and the spreads under them (014_Bar).</summary>
 Public Class BeamSectionBarMendTests
 
     ''' <summary>A guide over a single bar keeps the given mid point.</summary>
@@ -6,6 +6,13 @@ Public Class BeamSectionBarMendTests
     Public Sub MidPointOfOneBarIsTheGivenPoint()
         Dim Pts As New List(Of Entity.Point) From {New Entity.Point With {.Pt = {1.0, 2.0, 0.0}}}
         Assert.Equal({5.0, 6.0, 0.0}, BeamSectionBar.Method.GetMidPoint(Pts, {5.0, 6.0, 0.0}))
+    End Sub
+
+    ''' <summary>Bars spread from 6 back to 0 at spacing 2 stay on the span.</summary>
+    <Fact>
+    Public Sub SpanRunningBackwardKeepsItsBarsOnIt()
+        Dim Spread As New Bar.GetSpread(6, 0, Entity.Alignment.Left) With {.SpreadSpace = 2}
+        Assert.Equal({6.0, 4.0, 2.0, 0.0}, Spread.GetSpreadXi(True, True, 0, 0))
     End Sub
 
 End Class
