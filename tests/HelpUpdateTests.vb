@@ -51,4 +51,21 @@ Public Class HelpUpdateTests
         Assert.Equal("2.1 发现新版本，建议升级！", Shown)
     End Sub
 
+    ''' <summary>J02: an update download that fails is reported (the message is answered) and 立即更新 can be pressed again.</summary>
+    <Fact>
+    Public Sub FailedDownloadIsReportedAndCanBeRetried()
+        Using V As New UserAction.Version(Server.Url & "Home/DownFile?path=_update/none.msi", "2.1", "4k", "false"), Answer As New Timer With {.Interval = 200, .Enabled = True}
+            AddHandler Answer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
+            V.Show()
+            Dim Retry As Button = SysFormTests.Find(Of Button)(V, "Button1")
+            Retry.PerformClick()
+            For i As Integer = 1 To 100
+                Application.DoEvents()
+                If Retry.Enabled Then Exit For
+                Threading.Thread.Sleep(50)
+            Next
+            Assert.True(Retry.Enabled)
+        End Using
+    End Sub
+
 End Class
