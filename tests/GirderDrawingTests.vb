@@ -86,4 +86,12 @@ Public Class GirderDrawingTests
         Assert.Equal({400.0, -25.0}, Outline(Drawings(1)))
     End Sub
 
+    ''' <summary>A right flange with a chamfer under a one-way cross slope hangs RightH1 below the top line at its own tip.</summary>
+    <Fact>
+    Public Sub ChamferedRightFlangeHangsFromItsTip()
+        Dim Sec As New DataIO.DataOutSec With {.LeftL = 5, .RightL = 5, .LeftTopi = 0.02, .RightTopi = 0.02, .TopDxI = "0",
+            .RightD1 = 1, .RightH1 = 0.2, .RightsideDx = 0.05, .RightsideDy = 0.03}
+        Assert.Equal(0.1 - 0.2, BeamData.ForOutLine.GetRightArmSide(Sec).Pts(2).Pt(1), 6)
+    End Sub
+
 End Class
