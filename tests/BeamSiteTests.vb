@@ -17,4 +17,16 @@ Public Class BeamSiteTests
         End Using
     End Sub
 
+    ''' <summary>A beam sited as 箱梁定位 first offers it (线路左侧, no route picked) passes the siting check that the plan view runs.</summary>
+    <Fact>
+    Public Sub DefaultSitePassesCheck()
+        Dim Size As New DataIO.BeamSize(BeamTests.NewUserPath(), "G1", "B1", False) With {.DataID = "0", .BeamLength = "30", .LeftGap = 0.05, .RightGap = 0.05}
+        Size.GetData()
+        Dim Site As New DataIO.BeamSite(Size)
+        Site.Input()
+        Using BeamSlipTests.ModalCloser()
+            Assert.True(Site.GetData(Size, Site.RouteData, Nothing))
+        End Using
+    End Sub
+
 End Class

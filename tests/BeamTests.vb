@@ -146,6 +146,17 @@ Public Class BeamTests
         Assert.Equal(-3.0, Haunch.GetMidPt(2.0)(1), 6)
     End Sub
 
+    ''' <summary>The beam's construction segments (DataIO.DivideData) read back as they were saved.</summary>
+    <Fact>
+    Public Sub SegmentsReadBackAsSaved()
+        Dim UP As String = NewUserPath()
+        Dim Saved As New DataIO.DivideData(UP, "G1", "B1", False) With {.Num = 2, .Length = {10.0, 20.0}, .Dates = {7, 14}, .Order = {1, 2}}
+        Saved.Write()
+        Dim Back As New DataIO.DivideData(UP, "G1", "B1", False)
+        Back.Input()
+        Assert.Equal({10.0, 20.0}, Back.Length)
+    End Sub
+
 End Class
 
 ''' <summary>J27: 普通钢筋数量表 uploads the beam and asks the server (stand-in) for the force analysis.</summary>
