@@ -41,4 +41,12 @@ Public Class ElementForceCheckMendTests
         Assert.Equal({2.0, 0.0, 10.0, 0.0, 0.0, 10.0, 12.0, 10.0}, {Low.Pt1(0), Low.Pt1(1), Low.Pt2(0), Low.Pt2(1), Top.Pt1(0), Top.Pt1(1), Top.Pt2(0), Top.Pt2(1)})
     End Sub
 
+    ''' <summary>The creep coefficient takes the grade's cube strength (C30: 30), so a section of notional size 500 at 80% humidity loaded at 28 days reaches about 1.26 by day 600.</summary>
+    <Fact>
+    Public Sub CreepCoefficientUsesGradeStrength()
+        Dim Sec As New ElementForce.SecProperty With {.A = 1.0, .PerimeterU = 4.0}
+        Dim Mat As New SystemData.Properties(SystemData.MaterialType.混凝土, "C30", False) With {.RH = 80}
+        Assert.Equal(1.26, ElementForce.ShrinkCreep.GetShrinkCreep(Sec, Mat).GetFai(600, 28), 2)
+    End Sub
+
 End Class

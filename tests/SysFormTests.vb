@@ -113,6 +113,14 @@ Public Class SysFormTests
         End Using
     End Sub
 
+    ''' <summary>J18: a column pasted into a load grid (PasteToColumnClick) gives one row per line.</summary>
+    <Fact>
+    Public Sub PastedColumnFillsOneRowPerLine()
+        Dim Arr(10, 3) As String, Rows, Cols As Integer
+        SystemData.EditDataGridView.PasteData("1.5" & vbLf & "2.5" & vbLf & "3", Rows, Cols, Arr)
+        Assert.Equal({"1.5", "2.5", "3"}, {Arr(0, 0), Arr(1, 0), Arr(2, 0)})
+    End Sub
+
     ''' <summary>J19: the prestress material page saves the record through SystemData.Prestress.</summary>
     <Fact>
     Public Sub PrestressMaterialPageSavesFpk()
