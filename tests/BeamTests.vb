@@ -157,6 +157,17 @@ Public Class BeamTests
         Assert.Equal({10.0, 20.0}, Back.Length)
     End Sub
 
+    ''' <summary>J29: a tendon the templates align to the web (AlignWeb -1) is still aligned when read back.</summary>
+    <Fact>
+    Public Sub WebAlignedTendonReadsBackAligned()
+        Dim UP As String = NewUserPath()
+        Dim Tendon As New DataIO.PreShape(UP, "G1", "B1", False) With {.DataID = "D1", .AlignWeb = -1}
+        Tendon.Writedata()
+        Dim Back As New DataIO.PreShape(UP, "G1", "B1", False) With {.DataID = "D1"}
+        Back.Input()
+        Assert.Equal(-1, Back.AlignWeb)
+    End Sub
+
 End Class
 
 ''' <summary>J27: 普通钢筋数量表 uploads the beam and asks the server (stand-in) for the force analysis.</summary>

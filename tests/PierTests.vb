@@ -135,4 +135,13 @@ Public Class PierTests
         Assert.True(Asked)
     End Sub
 
+    ''' <summary>J40: the column and pier templates space four columns one SpaceZ apart.</summary>
+    <Fact>
+    Public Sub TemplatesSpaceFourColumnsEvenly()
+        Dim Column As New DataIO.ModelColumn("U", "F", False) With {.ColumnNum = 4, .SpaceZ = 2}
+        Dim Pier As New DataIO.ModelPier("U", "F", False) With {.ColumnNum = 4, .SpaceZ = 2}
+        Assert.Equal({-3.0, -1.0, 1.0, 3.0}, Column.GetPierSec().Zi)
+        Assert.Equal({-3.0, -1.0, 1.0, 3.0}, Pier.GetPierSec().Zi)
+    End Sub
+
 End Class
