@@ -144,4 +144,43 @@ Public Class PierTests
         Assert.Equal({-3.0, -1.0, 1.0, 3.0}, Pier.GetPierSec().Zi)
     End Sub
 
+    ''' <summary>J42: the footing size page rebuilds its pile grid while a spacing is being typed (".8").</summary>
+    <Fact>
+    Public Sub PileGridFollowsTypedSpacing()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Using Host As New Form
+            Dim Page As New PierForm.承台尺寸(Pier, SysFormTests.Pane(Host))
+            ' The row of pile counts and spacings (another box on the page is also named txtL2).
+            Dim Boxes As Control = SysFormTests.Find(Of TextBox)(Page, "txtWYl").Parent
+            Boxes.Controls("txtL2").Text = "2"
+            Boxes.Controls("txtWYl").Text = "2"
+            Boxes.Controls("txtZyl").Text = "3"
+            Boxes.Controls("txtWxl").Text = "."
+            Boxes.Controls("txtWxl").Text = ".8"
+            Assert.Equal(0.4, CDbl(SysFormTests.Find(Of DataGridView)(Page, "DataGridView2").Rows(1).Cells(2).Value), 9)
+        End Using
+    End Sub
+
+    ''' <summary>J44: a diameter typed with its unit ("1.8m") is refused on save, so the stored 1.5 stays.</summary>
+    <Fact>
+    Public Sub PilePageRefusesTextInNumberBox()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Using Host As New Form
+            Dim Page As New PierForm.桩基输入(Pier, SysFormTests.Pane(Host))
+            SysFormTests.Find(Of TextBox)(Page, "T_Diameter").Text = "1.5"
+            SysFormTests.Find(Of Button)(Page, "ButtonSave").PerformClick()
+            SysFormTests.Find(Of TextBox)(Page, "T_Diameter").Text = "1.8m"
+            ' The message is answered as a user would.
+            Using Answer As New Timer With {.Interval = 200, .Enabled = True}
+                AddHandler Answer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Modal).ToList().ForEach(Sub(F) F.Close())
+                SysFormTests.Find(Of Button)(Page, "ButtonSave").PerformClick()
+            End Using
+        End Using
+        Dim Back As New DataIO.DataPile(Pier)
+        Back.Input()
+        Assert.Equal(1.5, CDbl(Back.Diameter), 9)
+    End Sub
+
 End Class
