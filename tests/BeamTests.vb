@@ -138,6 +138,36 @@ Public Class BeamTests
         Assert.Equal({0.6, 30.0, 69.4}, Size.GetSupportCenterX())
     End Sub
 
+    ''' <summary>Variable-height beam: the haunch leaving a level run starts at that run's depth, not a circle's diameter above it.</summary>
+    <Fact>
+    Public Sub HaunchStartsAtLevelRunDepth()
+        Dim Size As New DataIO.BeamSize With {.SpanNum = 1, .SumL = 20.0, .LowCurve = {New DataIO.BeamLowCurve With {.A2 = 2, .A3 = 10, .A4 = 8, .H1 = 3, .H2 = 3, .H3 = 2, .CurveType = 1}}}
+        Dim Haunch As Shape.CurveUnit = BeamData.BeamLowLine.GetSpaneLowCurve(Size, 0)(1)
+        Assert.Equal(-3.0, Haunch.GetMidPt(2.0)(1), 6)
+    End Sub
+
+    ''' <summary>The beam's construction segments (DataIO.DivideData) read back as they were saved.</summary>
+    <Fact>
+    Public Sub SegmentsReadBackAsSaved()
+        Dim UP As String = NewUserPath()
+        Dim Saved As New DataIO.DivideData(UP, "G1", "B1", False) With {.Num = 2, .Length = {10.0, 20.0}, .Dates = {7, 14}, .Order = {1, 2}}
+        Saved.Write()
+        Dim Back As New DataIO.DivideData(UP, "G1", "B1", False)
+        Back.Input()
+        Assert.Equal({10.0, 20.0}, Back.Length)
+    End Sub
+
+    ''' <summary>J29: a tendon the templates align to the web (AlignWeb -1) is still aligned when read back.</summary>
+    <Fact>
+    Public Sub WebAlignedTendonReadsBackAligned()
+        Dim UP As String = NewUserPath()
+        Dim Tendon As New DataIO.PreShape(UP, "G1", "B1", False) With {.DataID = "D1", .AlignWeb = -1}
+        Tendon.Writedata()
+        Dim Back As New DataIO.PreShape(UP, "G1", "B1", False) With {.DataID = "D1"}
+        Back.Input()
+        Assert.Equal(-1, Back.AlignWeb)
+    End Sub
+
 End Class
 
 ''' <summary>J27: 普通钢筋数量表 uploads the beam and asks the server (stand-in) for the force analysis.</summary>
