@@ -69,7 +69,7 @@ Public Class DrawVertical
     ''' <summary>
     ''' Sets the fields Drawing reads. The mileage range and heights follow Main.DrawingVertical:
     ''' from the later of the setting's start minus 10 and the first pier minus 30 to the earlier of
-    ''' the setting's end minus 10 and the last pier plus 30, from the lowest pile bottom to the
+    ''' the setting's end plus 10 and the last pier plus 30, from the lowest pile bottom to the
     ''' highest design level. The boundary lines run upwards at StartX and EndX.
     ''' </summary>
     Public Sub New(ByVal Piers() As PierAltitude, ByVal CadData As SystemData.Datas, ByVal SetDwg As SetDwg)
@@ -80,7 +80,7 @@ Public Class DrawVertical
         Me.TextH = CadData.SetDWG.DimTextH
         Me.ColW = CadData.SetDWG.TextWidth
         StartX = System.Math.Max(CDbl(SetDwg.StartMileK) - 10, Piers(0).CenterX - 30)
-        EndX = System.Math.Min(CDbl(SetDwg.EndMileK) - 10, Piers(UBound(Piers)).CenterX + 30)
+        EndX = System.Math.Min(CDbl(SetDwg.EndMileK) + 10, Piers(UBound(Piers)).CenterX + 30)
         MinY = 1000000
         MaxY = -1000000
         For Each Pier As PierAltitude In Piers

@@ -103,7 +103,7 @@ Public Class Main
         ' e.g. setting 100 and first pier at 150 give max(90, 120) = 120; PierSites must hold
         ' at least one pier.
         StartMileK = System.Math.Max(CDbl(DrawingSetting.StartMileK) - 10, CDbl(PierSites(0).CenterX) - 30)
-        EndMileK = System.Math.Min(CDbl(DrawingSetting.EndMileK) - 10, CDbl(PierSites(UBound(PierSites)).CenterX) + 30)
+        EndMileK = System.Math.Min(CDbl(DrawingSetting.EndMileK) + 10, CDbl(PierSites(UBound(PierSites)).CenterX) + 30)
         Min = 1000000
         Max = -1000000
         ' Max becomes the highest design level over all piers and Min the lowest pile bottom;
