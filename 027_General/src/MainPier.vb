@@ -240,6 +240,8 @@ Public Class MainPier
         myPierSites(0).BaseSolid.GetBaseBoundBox(MinPt1, MaxPt1)
         MinPt(0) = Math.Min(MinPt(0), MinPt1(0))
         MinPt(2) = Math.Min(MinPt(2), MinPt1(2))
+        MaxPt(0) = Math.Max(MaxPt(0), MaxPt1(0))
+        MaxPt(2) = Math.Max(MaxPt(2), MaxPt1(2))
         MinPt(1) = Math.Min(MinPt(1), MinPt1(1))
         MinPt(1) = Math.Min(MinPt(1), myPierSites(0).Site.CenterZ)
         MaxPt(1) = Math.Max(MaxPt(1), MaxPt1(1))
