@@ -332,11 +332,11 @@ Public Class PierAltitude
             RightSupportX = Data.MileX + Me.RightSupportX
             .CenterDesignY = FormatNumber(vSec.GetH(Data.MileX), 3)
 
-            Dim MidData As CrossData = Cross.GetMidData(LeftSupportX)
+            Dim MidData As CrossData = Cross.GetMidData(Data.MileX)
 
             ' The center beam top is the profile level at the pier center plus the
             ' cross-section offset for the site elevation. That offset comes from the
-            ' cross-section found at the left support's mileage.
+            ' cross-section found at the pier center's mileage.
             .PierCenterBeamTopY = .CenterDesignY + Cross.GetCenterAltitudeDY(MidData, Me.Site.SiteElevation)
 
             .LeftSupportDesignY = FormatNumber(vSec.GetH(LeftSupportX), 3)
@@ -743,10 +743,10 @@ Public Class PierAltitude
             OutLine.Pt1(1) = DesignLine.Pt1(1) - PadHeight
             OutLine.Pt2(0) = DesignLine.Pt2(0)
             OutLine.Pt2(1) = OutLine.Pt1(1) + (DesignLine.Pt2(0) - DesignLine.Pt1(0)) * Slope
-            ' Both ends then drop by the smaller of the two end gaps. For example, points (-2,
-            ' 100.00) and (2, 100.10) with pad height 0.2 and slope 0 give ends at 99.80 and
-            ' gaps of 0.20 and 0.30, so both ends drop 0.20 to 99.60.
-            Dim HD As Double = Math.Min(DesignLine.Pt1(1) - OutLine.Pt1(1), DesignLine.Pt2(1) - OutLine.Pt2(1))
+            ' Both ends then shift so the smaller of the two end gaps equals the pad height.
+            ' For example, points (-2, 100.00) and (2, 100.10) with pad height 0.2 and slope 0
+            ' give ends at 99.80 and gaps of 0.20 and 0.30, so both ends stay at 99.80.
+            Dim HD As Double = Math.Min(DesignLine.Pt1(1) - OutLine.Pt1(1), DesignLine.Pt2(1) - OutLine.Pt2(1)) - PadHeight
             OutLine.Pt1(1) = OutLine.Pt1(1) - HD
             OutLine.Pt2(1) = OutLine.Pt2(1) - HD
         End If
@@ -795,7 +795,7 @@ Public Class PierAltitude
         Next
         For I = 0 To Ps.Count - 1
             Dim Data As PadData = Ps(I)
-            Data.Index = "B" & CStr(I + 1) & "左"
+            Data.Index = "B" & CStr(I + 1) & "右"
             Ps(I) = Data
         Next
     End Sub
