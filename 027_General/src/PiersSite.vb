@@ -71,9 +71,8 @@ Public Class PiersSite
         DataIO.Method.GetBeamDirID(ComposeDir_ID, FileDir, FileID)
     End Sub
     Public Sub Write()
-        ' Any write error is skipped silently, so the caller gets no signal that the file was not
-        ' saved.
-        On Error Resume Next
+        ' Any write error is passed on to the caller after the file is closed.
+        Try
         FileOpen(2, FileName, OpenMode.Binary)
         FilePut(2, Me.CenterK)
         FilePut(2, Me.SiteElevation)
@@ -84,7 +83,9 @@ Public Class PiersSite
 
         FilePut(2, Me.ComposeDir_ID) ' 组合梁Dir ID
 
-        FileClose(2)
+        Finally
+            FileClose(2)
+        End Try
     End Sub
     '------------------------------------------------------------
     Public Shared Function GetSiteArray(ByVal SiteAlt() As PierAltitude) As List(Of String)()
@@ -133,10 +134,10 @@ Public Class PiersSite
             result(i).CenterK = ArrA(i).Item(1)
 
             result(i).ComposeDir_ID = ArrA(i).Item(2)
-            result(i).SiteElevation = ArrA(i).Item(3)
-            result(i).Rotation = ArrA(i).Item(4)
-            result(i).PierHeight = ArrA(i).Item(5)
-            result(i).PileLength = ArrA(i).Item(6)
+            Double.TryParse(ArrA(i).Item(3), result(i).SiteElevation)
+            Double.TryParse(ArrA(i).Item(4), result(i).Rotation)
+            Double.TryParse(ArrA(i).Item(5), result(i).PierHeight)
+            Double.TryParse(ArrA(i).Item(6), result(i).PileLength)
             result(i).Write()
 
         Next
