@@ -121,7 +121,7 @@ Public Class SupportPlane
                 txt.TextString = mRouteMain.GetMileK(.CenterX)
                 txt.Height = mTextH
                 txt.Width = mSys.SetDWG.TextWidth
-                Entity.Text.GetTextCenterInsertPt(txt, line2, False)
+                Entity.Text.GetTextCenterInsertPt(txt, L, False)
                 List.Texts.Add(txt)
 
                 ' Both pad rows use the same pier box, so their leaders land on the same left
@@ -287,7 +287,7 @@ Public Class TablePile
         Table.RowCount = UBound(Sites) + 4
         Dim str As String
         Dim Union As Table.UnionCell
-        Dim X As Double, Y As Double
+        Dim X As String, Y As String
         For A = 0 To UBound(Pilecenter)
             If Col < Pilecenter(A).Count Then Col = Pilecenter(A).Count
         Next
