@@ -280,6 +280,7 @@ Public Class SelectedBeam
         ' Sorting is needed because spans from different beams were appended beam by beam, not in
         ' pier order.
         Call SortDatas(Datas1)
+        If Datas1.Count = 0 Then Return Nothing
         Datas = New List(Of SpanData)
         Str0 = ""
         Dim Suffix As String = ""
