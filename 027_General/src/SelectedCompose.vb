@@ -127,6 +127,7 @@ Public Class SelectedCompose
         ' always positive.
         If Count = 0 Then Exit Sub '数据为空
         FileOpen(10, FileName, OpenMode.Binary)
+        Try
         FilePutObject(10, Count) '若count=-1 则无数据
         If Count > 0 Then
             Dim PierStp As PierSupportIndex
@@ -138,7 +139,9 @@ Public Class SelectedCompose
                 FilePutObject(10, PierStp)
             Next
         End If
-        FileClose(10)
+        Finally
+            FileClose(10)
+        End Try
     End Sub
 #End Region
 
@@ -183,7 +186,7 @@ Public Class SelectedCompose
                 ' The first model whose PierNum list contains the pier number wins; for example,
                 ' with PierNum(0)={"1","2"} and PierNum(1)={"2"}, pier "2" gets FileDir_ID(0).
                 For j As Integer = 0 To Count - 1
-                    If Not PierNum(j) Is Nothing AndAlso PierNum(j).Count > 0 Then
+                    If Not PierNum Is Nothing AndAlso Not PierNum(j) Is Nothing AndAlso PierNum(j).Count > 0 Then
                         For k As Integer = 0 To PierNum(j).Count - 1
                             If SiteP.PiernumID = PierNum(j)(k) Then
                                 SiteP.ComposeDir_ID = FileDir_ID(j) : Exit For
@@ -222,8 +225,8 @@ Public Class SelectedCompose
         If SiteP.ComposeDir_ID = "" Then MsgBox(chr(3304) & SiteP.PiernumID & chr(3312)) : Exit Sub '桩号为%1，%2没有建立墩台模型！
 
         If RowA.PierType = PierTypeID.刚构墩 Then
-            Dim A As Integer = If(SiteP.Pad Is Nothing OrElse SiteP.Pad.PadDataA Is Nothing OrElse SiteP.Pad.PadDataA.Count <= 0, 0, 1)
-            Dim B As Integer = If(SiteP.Pad Is Nothing OrElse SiteP.Pad.PadDataA Is Nothing OrElse SiteP.Pad.PadDataA.Count <= 0, 0, 1)
+            Dim A As Integer = If(SiteP.Pad Is Nothing OrElse SiteP.Pad.PadDataA Is Nothing OrElse SiteP.Pad.PadDataA.Count <= 0, 1, 0)
+            Dim B As Integer = If(SiteP.Pad Is Nothing OrElse SiteP.Pad.PadDataB Is Nothing OrElse SiteP.Pad.PadDataB.Count <= 0, 1, 0)
             If (A Or B) Then
                 MsgBox(chr(3332) & SiteP.PiernumID & chr(3340) & SiteP.ComposeDir_ID & chr(3370)) '桩号为%1，%2的数据不完整,没有A和B块！
             End If
