@@ -207,7 +207,7 @@ Public Class AutoBeams
                         If k = Site.Datas(i).Size.SpanNum - 1 Then b = b + Site.Datas(i).Size.RightGap
                         Site.Datas(i + k).MileX = Site.Datas(i + k - 1).MileX + b
                     Next
-                    i = i + Site.Datas(i).Size.SpanNum
+                    i = i + System.Math.Max(Site.Datas(i).Size.SpanNum, 1)
                 Else
                     i = i + 1
                 End If

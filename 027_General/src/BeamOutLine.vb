@@ -71,7 +71,7 @@ Public Class BeamOutLine
                         JS = JS + 1
                     End If
                 Next
-                i = i + Datas(i).Size.SpanNum
+                i = i + System.Math.Max(Datas(i).Size.SpanNum, 1)
             Else
                 i = i + 1
             End If

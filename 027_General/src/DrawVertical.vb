@@ -381,7 +381,7 @@ Public Class DrawVertical
                         List.Adims.Add(Dim1)
                     End If
                 Next
-                I = I + AddBeam.Datas(I).Size.SpanNum
+                I = I + System.Math.Max(AddBeam.Datas(I).Size.SpanNum, 1)
             Else
                 I = I + 1
             End If

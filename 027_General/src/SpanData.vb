@@ -88,6 +88,7 @@ Public Class BeamsSite
                     .MileK = ArrA(i)(1)
                     .Distance = ArrA(i)(2)
                     .BeamDirFile = ArrA(i)(3)
+                    .MileX = DataIO.RouteMain.GetMileX(.MileK)
                 End With
             Next
         End If
@@ -276,18 +277,24 @@ Public Class BeamsSite
         ' count j afterwards.
         Dim Sizes(UBound(SameBeam) + 20) As DataIO.BeamSize
         Dim i, j As Integer
+        Dim FileDir, FileID As String
         Do
             If Datas(i).BeamDirFile <> "" Then
                 For t As Integer = 0 To UBound(SameBeam)
                     With Datas(i)
                         If .Size.BeamFileID = SameBeam(t).BeamFileID Then
-                            Sizes(j) = SameBeam(t)
+                            FileDir = ""
+                            FileID = ""
+                            DataIO.Method.GetBeamDirID(.BeamDirFile, FileDir, FileID)
+                            Sizes(j) = New DataIO.BeamSize(pMainID, FileDir, FileID, pRailWay)
+                            Sizes(j).Input()
+                            Sizes(j).GetData()
                             Sizes(j).StartPierMile = Datas(i - 1).MileX
                             j += 1
                         End If
                     End With
                 Next
-                i += Datas(i).Size.SpanNum
+                i += System.Math.Max(Datas(i).Size.SpanNum, 1)
             Else
                 i += 1
             End If
@@ -360,6 +367,7 @@ Public Class BeamsSite
         ' Datas(i + j - 1) would become Datas(-1) when j is 0.
         Datas(0).BeamDirFile = ""
         Dim j As Integer
+        Dim Stp As Integer
 
         Dim Dz As Boolean
         Dim DataDz() As Integer
@@ -410,7 +418,9 @@ Public Class BeamsSite
                     End With
 
                 Next
-                i += Datas(i).Size.SpanNum
+                Stp = 0
+                Stp = Datas(i).Size.SpanNum
+                i += System.Math.Max(Stp, 1)
             Else
                 i += 1
             End If
@@ -487,6 +497,7 @@ Public Class CheckData
         Me.RouteMain = RouteMain
         ' The route FileID is stored only for use in the message texts.
         pRouteID = RouteMain.FileID
+        GetData()
     End Sub
     Private Datas As DataIO.Datas
     Private RouteVatical As DataIO.RouteVatical
