@@ -348,6 +348,7 @@ Public Class vTable
             MyTable.TextStyle = ResourceStrings.ResourceLookup.GetString(1124)
             MyTable.Alignment = Entity.Text.acAlignment.acAlignmentLeft
             List.Texts.Add(MyTable)
+            If Not MyGround Is Nothing Then
             '设计高程
             MyTable = New Entity.Text
             ' The third row prints MyGround.GetH at the station, held in TH.
@@ -371,6 +372,7 @@ Public Class vTable
             MyTable.TextStyle = ResourceStrings.ResourceLookup.GetString(1144)
             MyTable.Alignment = Entity.Text.acAlignment.acAlignmentLeft
             List.Texts.Add(MyTable)
+            End If
         Next
 
         '左边界
