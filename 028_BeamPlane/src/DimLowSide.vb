@@ -153,8 +153,8 @@ Public Class DimLowSide : Inherits DimTopSide
     ''' <summary>
     ''' Returns base line segments for the section at Xk, clipped between the bottom web sides,
     ''' which are extended 10. The start outline is used at the start, the end outline at SumL, and
-    ''' the cross line at Xk otherwise. The list is empty when a start or end outline trims away to
-    ''' nothing.
+    ''' the cross line at Xk otherwise. The list is empty when the outline or cross line trims away
+    ''' to nothing.
     ''' </summary>
     Public Overrides Function GetSideDimBaseLine(ByVal Xk As Double) As System.Collections.Generic.List(Of Line)
         Dim SectionPosiMoveL As New System.Collections.Generic.List(Of Entity.Line)
@@ -178,7 +178,7 @@ Public Class DimLowSide : Inherits DimTopSide
             L0 = L0.Extend(10, 10)
             L0 = Entity.GetTrim.Trim(L0, CrossL1, CrossL2)
             L0 = Me.Range.GetHTrim(L0)
-            SectionPosiMoveL.Add(L0)
+            If L0 IsNot Nothing Then SectionPosiMoveL.Add(L0)
         End If
         Return SectionPosiMoveL
 

@@ -113,8 +113,8 @@ Public Class DimTopSide
     ''' <summary>
     ''' Returns the horizontal lines to dimension at station Xk. Below 0.0001 it uses the start Z
     ''' side, and within 0.0001 of SumL it uses the end Z side; each of these may split into several
-    ''' lines. Any other station gives a single cross line. Each line is extended, trimmed to the
-    ''' range, then cut between the left and right side edges.
+    ''' lines. Any other station gives one cross line, or none when it trims away. Each line is
+    ''' extended, trimmed to the range, then cut between the left and right side edges.
     ''' </summary>
     Public Overridable Function GetSideDimBaseLine(Xk As Double) As List(Of Entity.Line)
         Select Case 0
@@ -142,7 +142,7 @@ Public Class DimTopSide
                     CenterLine = CenterLine.Extend(10, 10)
                     CenterLine = Range.GetHTrim(CenterLine)
                     CenterLine = Entity.GetTrim.Trim(CenterLine, LeftEdge, RightEdge)
-                    CrossLine.Add(CenterLine)
+                    If CenterLine IsNot Nothing Then CrossLine.Add(CenterLine)
                 End If
                 Return CrossLine
         End Select
