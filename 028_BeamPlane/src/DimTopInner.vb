@@ -211,7 +211,7 @@ Public Class DimTopInner
                 If bottom(i).RightLine0 IsNot Nothing Then
                     For c As Integer = 0 To UBound(bottom(i).RightLine0)
                         If bottom(i).RightLine0(c) IsNot Nothing Then
-                            If bottom(i).RightLine0(c).PtNum > 2 AndAlso bottom(i).RightLine0(c).Pts(2) IsNot Nothing AndAlso bottom(i).RightLine0(c).Pts(3) IsNot Nothing Then
+                            If bottom(i).RightLine0(c).PtNum > 3 AndAlso bottom(i).RightLine0(c).Pts(2) IsNot Nothing AndAlso bottom(i).RightLine0(c).Pts(3) IsNot Nothing Then
                                 gLine = New Entity.Line
                                 gLine.Pt1 = bottom(i).RightLine0(c).Pts(3).Pt.Clone
                                 gLine.Pt2 = bottom(i).RightLine0(c).Pts(2).Pt.Clone
