@@ -360,7 +360,7 @@ Public Class DimTopSide
 
                 Base = Me.Range.Exchange.CoodinatesExchange(Base)
                 Base = Entity.Line.ChangeCoordinates(Base, Me.MySys.ScaleK, Me.MySys.BasePt)
-                BaseLine = BaseLineOffset(BaseLine, TextDistance)
+                Base = BaseLineOffset(Base, TextDistance)
                 Me.List.AddDimAlignGroup(Me.MySys, Base, TextDistance, XiD, Ki, True, False)
         End Select
     End Sub
