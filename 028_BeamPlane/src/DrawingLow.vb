@@ -188,7 +188,7 @@ Public Class DrawingLow
 
 		[OF] = New OffsetData
 		[OF].MileX = M2
-		[OF].OffsetD = -W2 + OffsetData.GetMidOffset(Me.Edge.PlaneCenter.CenterCurve.OffData, M1)
+		[OF].OffsetD = -W2 + OffsetData.GetMidOffset(Me.Edge.PlaneCenter.CenterCurve.OffData, M2)
 		DimOF.Add([OF])
 		' The two offset records become a polyline that follows the centre curve.
 		Pl = Me.Edge.PlaneCenter.CenterCurve.GetPLine(DimOF, Nothing)
@@ -228,7 +228,7 @@ Public Class DrawingLow
 
 		[OF] = New OffsetData
 		[OF].MileX = M2
-		[OF].OffsetD = W2 + OffsetData.GetMidOffset(Me.Edge.PlaneCenter.CenterCurve.OffData, M1)
+		[OF].OffsetD = W2 + OffsetData.GetMidOffset(Me.Edge.PlaneCenter.CenterCurve.OffData, M2)
 		DimOF.Add([OF])
 
 		Pl = Me.Edge.PlaneCenter.CenterCurve.GetPLine(DimOF, Nothing)
