@@ -23,9 +23,9 @@ Public Class GetDimXi
 		DimI = 0
 		DimXL(0) = Xi
 		DimI = DimI + 1
-		' Only the first web line, Webs(0), is searched, and its last record is not read by this
-		' loop.
-		For i As Integer = 0 To Beam.Web.Webs(0).Count - 2
+		' Only the first web line, Webs(0), is searched, and every one of its records is read by
+		' this loop.
+		For i As Integer = 0 To Beam.Web.Webs(0).Count - 1
 			If Beam.Web.Webs(0)(i).X0 > Xi And Beam.Web.Webs(0)(i).X0 < Xj Then
 				DimXL(DimI) = Beam.Web.Webs(0)(i).X0
 				DimI = DimI + 1
