@@ -289,12 +289,14 @@ Public Class WaterHole
                         ' the circle's edge touches the face rather than straddling it.
                         LeftTopH = Geometry.PointAtLine(Me.WDia / 2, LeftTopH, crossline.Pt1)
                         DrawWaterHoleCircle(LeftTopH, Me.WDia, List)
+                    Else
+                        LeftTopH = Nothing
                     End If
                 End If
-                ' When the position falls outside the next web's range, box is moved one
-                ' further, so the right-face check tests the web after it. This also shortens
-                ' the remaining passes of the loop.
-                If (locate < WebL.WebCenterPline(box + 1).StartX) Or (locate > WebL.WebCenterPline(box + 1).EndX) Then
+                ' When the position falls outside the next web's range and that web is not the
+                ' last, box is moved one further, so the right-face check tests the web after
+                ' it. This also shortens the remaining passes of the loop.
+                If box + 1 < UBound(WebL.WebCenterPline) AndAlso ((locate < WebL.WebCenterPline(box + 1).StartX) Or (locate > WebL.WebCenterPline(box + 1).EndX)) Then
                     box = box + 1
                 End If
                 RightTopH = Nothing
@@ -306,6 +308,8 @@ Public Class WaterHole
                         ' Pt2.
                         RightTopH = Geometry.PointAtLine(Me.WDia / 2, RightTopH, crossline.Pt2)
                         DrawWaterHoleCircle(RightTopH, Me.WDia, List)
+                    Else
+                        RightTopH = Nothing
                     End If
                 End If
 
@@ -672,7 +676,7 @@ Public Class GridLines
             VGrid.LeftTrimer1 = LeftLine0(0)
         End If
 
-        If LeftLine1 IsNot Nothing AndAlso LeftLine1.Length > 0 Then
+        If LeftLine1 IsNot Nothing AndAlso LeftLine1.Length > 0 AndAlso LeftLine1(0) IsNot Nothing Then
             VGrid.LeftTrimer1 = LeftLine1(0)
         End If
 
@@ -725,7 +729,7 @@ Public Class GridLines
             VGrid.RightTrimer0 = RightLine0(0)
             VGrid.RightTrimer1 = RightLine0(0)
         End If
-        If RightLine1 IsNot Nothing AndAlso RightLine0.Length > 0 Then
+        If RightLine1 IsNot Nothing AndAlso RightLine1.Length > 0 AndAlso RightLine1(0) IsNot Nothing Then
             VGrid.RightTrimer1 = RightLine1(0)
         End If
         For BoxIndex = 1 To RightLastBoxIndex - 1
