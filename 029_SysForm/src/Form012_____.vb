@@ -64,7 +64,7 @@ Public Class 车辆荷载
         SystemData.EditDataGridView.Clear(DataGridView1, Nothing)
         SystemData.EditDataGridView.Clear(DataGridView2, Nothing)
         Select Case LoadID
-            Case "汽车-超20级", "挂车-超20级", "公路-I级", "公路-II级"
+            Case "公路车辆荷载", "城市车辆--平板挂车或履带板车多车", "铁中圬工梁ZAJ", "纵向水平附加力--制动力、牵引力、断轨力"
                 ButtonOK.Visible = True
                 DataGridView1.Enabled = True : DataGridView2.Enabled = True
                 TextBoxKQp.Enabled = True
@@ -89,7 +89,7 @@ Public Class 车辆荷载
                     MD.GetLoadHeightWayI(SL)
                 Case "城市车辆--履带车辆"
                     MD.GetLoadHeightWayII(SL)
-                Case "汽车-超13级", "掛車-100"
+                Case "公路车辆荷载", "城市车辆--平板挂车或履带板车多车"
                     MD.Input(LoadID)
             End Select
         Else
@@ -138,7 +138,7 @@ Public Class 车辆荷载
         ' The loop carries on and Write still runs.
         On Error Resume Next
         Select Case LoadID
-            Case "履带-80-1,履带-100", "履带-50,履带-60,履带-70", "履带-120", "平板挂车-超600-1,平板挂车-600", "平板挂车-400,平板挂车-300"
+            Case "公路车辆荷载", "城市车辆--平板挂车或履带板车多车", "铁中圬工梁ZAJ", "纵向水平附加力--制动力、牵引力、断轨力"
                 Dim MD As New SystemData.LoadData(mID)
                 With MD
                     ' The row count from the grid sizes the arrays. Each array is redimensioned to
