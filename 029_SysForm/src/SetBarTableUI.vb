@@ -115,13 +115,15 @@ Partial Public Class 钢筋表设置
 
 
     ''' <summary>
-    ''' TextBoxT2 raises this handler as well as the shared one; whichever branch runs, the last
-    ''' line sets TextBoxT11 to the sum.
+    ''' TextBoxT2 raises this handler as well as the shared one, which leaves TextBoxT2 to this
+    ''' handler; a zero or empty sample width shows a warning, otherwise the last line sets
+    ''' TextBoxT11 to the sum.
     ''' </summary>
     Private Sub TextBoxChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TextBoxT2.LostFocus
         On Error Resume Next
         If TextBoxT2.Text = 0 Or TextBoxT2.Text = "" Then
             TextBoxT11.Text = "样本不允许为零"
+            Exit Sub
         Else
             Dim T10 As Double = Me.TextBoxT10.Text
             If T10 < 10 Then T10 = 10
@@ -132,8 +134,8 @@ Partial Public Class 钢筋表设置
 
     ''' <summary>
     ''' Builds a new SetBarTable for this user, copies every control into it and writes it; under On
-    ''' Error Resume Next, a value that fails to convert is skipped while the rest are still
-    ''' assigned and written.
+    ''' Error Resume Next, a value that fails to convert is skipped, and if any value failed the
+    ''' user is warned and nothing is written.
     ''' </summary>
     Private Sub ButtonSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonSave.Click
         On Error Resume Next
@@ -158,6 +160,10 @@ Partial Public Class 钢筋表设置
         pBarTable.WeightForDiameter = Me.CheckBox1.Checked
         pBarTable.AddPercent = Me.TextBoxAdd.Text
         pBarTable.ConcreteAmount = Me.ComboBoxC.SelectedIndex
+        If Err.Number <> 0 Then
+            MsgBox("输入的数值无效，设置未保存")
+            Exit Sub
+        End If
         pBarTable.Write()
     End Sub
 
@@ -166,6 +172,8 @@ Partial Public Class 钢筋表设置
     End Sub
 
     Private Sub TextBoxT1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' TextBoxChanged already handles TextBoxT2.
+        If sender Is Me.TextBoxT2 Then Exit Sub
         Me.TextBoxT11.Text = Me.GetSumWidth()
     End Sub
 
