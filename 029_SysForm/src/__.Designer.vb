@@ -282,7 +282,7 @@ Partial Class 钢筋
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(170, 19)
         Me.Label8.TabIndex = 160
-        Me.Label8.Text = "抗压强度设计值fsd(MPa)"
+        Me.Label8.Text = "抗拉强度设计值fsd(MPa)"
         '
         'Label9
         '
@@ -294,7 +294,7 @@ Partial Class 钢筋
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(174, 19)
         Me.Label9.TabIndex = 161
-        Me.Label9.Text = "抗拉强度设计值fsd'(MPa)"
+        Me.Label9.Text = "抗压强度设计值fsd'(MPa)"
         '
         '钢筋
         '

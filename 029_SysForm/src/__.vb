@@ -40,8 +40,8 @@ Public Class 钢筋
     '以下内容是添加的!!
     Public Overridable Sub StartForm()
         If RailwayDesign = True Then
-            Label8.Text = "抗压强度设计值fsd(MPa)" '铁路规范
-            Label9.Text = "抗拉强度设计值fsd'(MPa)" '铁路规范
+            Label8.Text = "抗拉强度设计值fsd(MPa)" '铁路规范
+            Label9.Text = "抗压强度设计值fsd'(MPa)" '铁路规范
         End If
         ComboBoxC1.Items.Clear()
         ComboBoxC1.Items.Add("HPB300")
