@@ -265,11 +265,18 @@ Partial Public Class 预应力材料
     End Sub
 
     ''' <summary>
-    ''' With On Error Resume Next, a text box whose text will not convert to the property's type
-    ''' leaves that property unset, and the remaining assignments and the Write still run.
+    ''' The numeric text boxes are checked first, and the save stops with a message if any of them
+    ''' is blank or not numeric (except the hidden TextBoxFAI in railway mode).
     ''' TextBoxFAI feeds both UltimateKc and Fai.
     ''' </summary>
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
+        For Each Box As TextBox In New TextBox() {Me.TextBoxCount, Me.TextBoxFAI, Me.TextBoxU, Me.TextBoxK, Me.TextBoxDL, Me.TextBoxFpk, Me.TextBoxFcon, Me.TextBoxFpd, Me.TextBoxFpdx, Me.TextBoxEp, Me.TextBoxKSi}
+            ' In railway mode TextBoxFAI is hidden, so a blank one is left to Prestress.Input (Fai 1).
+            If Not IsNumeric(Box.Text) And Not (RailWay And Box Is Me.TextBoxFAI) Then
+                MsgBox("请输入有效的数值", MsgBoxStyle.Exclamation, "警告!!!")
+                Exit Sub
+            End If
+        Next
         MatSerial = New Prestress(User, Me.FileID)
 
         On Error Resume Next
