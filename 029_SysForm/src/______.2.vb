@@ -218,9 +218,9 @@ Public Class 系统变量设置
         ' Array has slots 0 to 41, but only 0 to 21 are filled below; the rest stay Nothing when
         ' passed to Write.
         Dim PutDim(41) As String
-        ' Any failing statement is skipped and execution goes on to the next one, so Write is
-        ' still reached even if a conversion earlier in the method fails.
-        On Error Resume Next
+        ' Any failing statement jumps to SaveError, so Write is not reached if a conversion
+        ' earlier in the method fails.
+        On Error GoTo SaveError
         ' Blank arrow style, arrow size and text width are replaced with defaults in the controls
         ' themselves, so the defaults are both shown and saved.
         If Me.ArrowStyle.Text = "" Then Me.ArrowStyle.Text = "实心闭合"
@@ -240,6 +240,7 @@ Public Class 系统变量设置
 
         ' SelectedIndex is -1 when nothing is selected; GetSystemColor later reads the saved value
         ' back as an index into AngleUnit.Items.
+        If Me.AngleUnit.SelectedIndex < 0 Then Me.AngleUnit.SelectedIndex = 0
         AngleUnit = CType(Me.AngleUnit.SelectedIndex, AngleUnitEnum)
         PutDim(0) = CStr(ColorIndex(0))
         PutDim(1) = CStr(ColorIndex(1))
@@ -268,6 +269,9 @@ Public Class 系统变量设置
         ' A fresh SetDWG on the same sFileName receives the whole array in a single call.
         Dim Arg As New SetDWG(sFileName)
         Arg.Write(PutDim)
+        Exit Sub
+SaveError:
+        MsgBox(Err.Description)
 
 
     End Sub
