@@ -26,10 +26,13 @@ Public Class 有效宽度曲线
     End Sub
 
     Private Sub 有效宽度曲线_Load(sender As Object, e As EventArgs) Handles Me.Load
-        ' Any error raised by PutData is ignored and execution continues, so the context menu is
+        ' Any error raised by PutData is reported and execution continues, so the context menu is
         ' still attached.
-        On Error Resume Next
-        PutData()
+        Try
+            PutData()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
         Dim mCont As New ContextMenuStrip()
 
         DataGridView1.ContextMenuStrip = mCont
