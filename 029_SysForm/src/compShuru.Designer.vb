@@ -276,7 +276,7 @@ Partial Class 预应力图设置
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(135, 19)
         Me.Label2.TabIndex = 1
-        Me.Label2.Text = "梁型号后缀(S) ( m )"
+        Me.Label2.Text = "梁底宽度(D) ( m )"
         '
         'Label3
         '
@@ -300,7 +300,7 @@ Partial Class 预应力图设置
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(135, 19)
         Me.Label4.TabIndex = 3
-        Me.Label4.Text = "梁底宽度(D) ( m )"
+        Me.Label4.Text = "梁型号后缀(S) ( m )"
         '
         'Label5
         '
