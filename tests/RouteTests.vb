@@ -72,4 +72,36 @@ Public Class RouteTests
         Dim Rows = Route.EicadSection.GetData(File)
         Assert.Equal({"9", "0.02"}, {Rows(0)(15), Rows(0)(16)})
     End Sub
+
+    ''' <summary>J50: with the setting's end mileage between the piers, the elevation runs 10 past that end, not 10 short of it.</summary>
+    <Fact>
+    Public Sub ElevationRunsPastSettingEnd()
+        Dim RM As New DataIO.RouteMain(NewUserPath(), "P1", "R1", False)
+        Dim Piers = {"K0+100", "K0+200"}.Select(Function(K) New General.PierAltitude(New General.PiersSite(RM, "1") With {.CenterK = K})).ToArray()
+        Dim Sys As New SystemData.Datas(SysFormTests.NewUserPath())
+        Sys.GetData()
+        Dim Draw As New General.DrawVertical(Piers, Sys, New General.SetDwg(RM) With {.StartMileK = "0", .EndMileK = "150"})
+        Assert.Equal(160.0, CDbl(GetType(General.DrawVertical).GetField("EndX", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Draw)), 6)
+    End Sub
+
+    ''' <summary>J53: a bearing line rising across the pier leaves one pad height under its lower end, not two.</summary>
+    <Fact>
+    Public Sub PierTopLineSitsOnePadHeightUnderLowerBearing()
+        Dim Site As New General.PiersSite(New DataIO.RouteMain(NewUserPath(), "P1", "R1", False), "1") With {.CenterK = "K0+100", .Pad = New DataIO.Pad(Nothing)}
+        Dim Bearings As New Entity.Pline
+        Bearings.Pts.Add(New Entity.Point With {.Pt = {-2.0, 100.0, 0.0}})
+        Bearings.Pts.Add(New Entity.Point With {.Pt = {2.0, 100.1, 0.0}})
+        Dim Top As Entity.Line = GetType(General.PierAltitude).GetMethod("GetOutLine", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New General.PierAltitude(Site), {Bearings, 0.2, 0.0})
+        Assert.Equal({99.8, 99.8}, {Math.Round(Top.Pt1(1), 6), Math.Round(Top.Pt2(1), 6)})
+    End Sub
+
+    ''' <summary>J53: a pier row whose level cells are blank imports with zeros and is stored.</summary>
+    <Fact>
+    Public Sub SiteImportTakesBlankLevelsAsZero()
+        Dim RM As New DataIO.RouteMain(NewUserPath(), "P1", "R1", False)
+        IO.Directory.CreateDirectory(RM.GetDataPath())
+        Dim Sites = New General.PiersSite(RM, "").GetSiteData({New List(Of String) From {"1", "K0+100", "", "", "", "", ""}})
+        Assert.Equal(0.0, Sites(0).SiteElevation)
+        Assert.True(IO.File.Exists(Sites(0).FileName))
+    End Sub
 End Class
