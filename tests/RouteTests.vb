@@ -104,4 +104,15 @@ Public Class RouteTests
         Assert.Equal(0.0, Sites(0).SiteElevation)
         Assert.True(IO.File.Exists(Sites(0).FileName))
     End Sub
+
+    ''' <summary>J50: a span naming a beam that has no span lengths no longer hangs BeamsSite.GetPlusData.</summary>
+    <Fact>
+    Public Sub SpanWithoutBeamLengthsLetsPierDataFinish()
+        Dim Site As New General.BeamsSite(New DataIO.RouteMain(NewUserPath(), "P1", "R1", False))
+        Site.Datas = {New General.SpanData With {.LeftPierID = "0"}, New General.SpanData With {.LeftPierID = "1", .BeamDirFile = "D\B"}}
+        Site.Count = 2
+        Dim Run As New Threading.Thread(AddressOf Site.GetPlusData) With {.IsBackground = True}
+        Run.Start()
+        Assert.True(Run.Join(10000))
+    End Sub
 End Class
