@@ -174,7 +174,6 @@ Public Class 设置图框
         mySysData.GetData()
 
         Dim mBorder As New Entity.Border(UserID, BlockID)       '定义显示图幅
-        mBorder.Input(ITE)                                   '读取标准图框
         Dim mIte As New Entity.List
         mBorder.GetEntity(mIte, 1)                              '载入实体
         Dim mdrs As New Entity.Drawing(Nothing, mySysData, True, True)
