@@ -113,6 +113,46 @@ Public Class SysFormTests
         End Using
     End Sub
 
+    ''' <summary>J18: a road vehicle load typed into the grid is saved under the picked type.</summary>
+    <Fact>
+    Public Sub VehiclePageSavesRoadLoad()
+        Dim UP As String = NewUserPath()
+        Using Host As New Form
+            Dim Page As New SysForm.车辆荷载(UP, False, Pane(Host))
+            Dim Grid = Find(Of DataGridView)(Page, "DataGridView1")
+            Grid.RowCount = 2
+            Grid.Rows(0).Cells(0).Value = 1 : Grid.Rows(0).Cells(1).Value = 3.5 : Grid.Rows(0).Cells(2).Value = 140
+            Find(Of Button)(Page, "ButtonOK").PerformClick()
+        End Using
+        Dim Back As New SystemData.LoadData(UP)
+        Back.Input("公路车辆荷载")
+        Assert.Equal(1, Back.NumP)
+        Assert.Equal({3.5, 140.0}, {Back.XP(0), Back.P(0)})
+    End Sub
+
+    ''' <summary>J11: a frame read from the drawing is what Save stores, also when 出图 was pressed in between.</summary>
+    <Fact>
+    Public Sub FrameReadFromDrawingIsSavedAfterDrawing()
+        Dim UP As String = NewUserPath()
+        IO.Directory.CreateDirectory(IO.Path.Combine(UP, "System", "BlocksLibrary", "Border"))
+        IO.File.WriteAllText(IO.Path.Combine(UP, "System", "A3.dxf"), "0" & vbLf & "EOF" & vbLf)
+        Dim Stored As New Entity.List
+        Stored.Lines.Add(New Entity.Line With {.Pt1 = {0.0, 0.0, 0.0}, .Pt2 = {180.0, 0.0, 0.0}})
+        Call New Entity.Border(UP, "A3").WriteEntity(Stored)
+        Dim App As AcadApplication = CreateObject("AutoCAD.Application")
+        App.Documents.Add()
+        App.ActiveDocument.ModelSpace.AddLine(New Double() {0, 0, 0}, New Double() {50, 0, 0})
+        Using Host As New Form
+            Dim Page As New SysForm.设置图框(UP, False, Pane(Host))
+            Find(Of Button)(Page, "ButtonRead").PerformClick()
+            Find(Of Button)(Page, "ButtonDrawing").PerformClick()
+            Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Dim Back As Entity.List = Nothing
+        Call New Entity.Border(UP, "A3").Input(Back)
+        Assert.Equal({50.0}, Back.Lines.Select(Function(L) L.Pt2(0)))
+    End Sub
+
     ''' <summary>J18: a column pasted into a load grid (PasteToColumnClick) gives one row per line.</summary>
     <Fact>
     Public Sub PastedColumnFillsOneRowPerLine()
