@@ -33,6 +33,21 @@ Public Class SysFormTests
         Return New Panel With {.Parent = Host}
     End Function
 
+    ''' <summary>J10: saving with no angle unit picked must not store a unit that keeps the page from opening again.</summary>
+    <Fact>
+    Public Sub CadStylePageReopensAfterSaveWithNoAngleUnit()
+        Dim UP As String = NewUserPath()
+        Using Host As New Form
+            Dim Page As New SysForm.系统变量设置(UP, False, Pane(Host))
+            Find(Of ComboBox)(Page, "AngleUnit").SelectedIndex = -1
+            Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Using Host As New Form
+            Dim Page As New SysForm.系统变量设置(UP, False, Pane(Host))
+            Assert.Equal(0, Find(Of ComboBox)(Page, "AngleUnit").SelectedIndex)
+        End Using
+    End Sub
+
     ''' <summary>J12: the default-values page writes DivideParams.txt through SetDivide.</summary>
     <Fact>
     Public Sub DefaultsPageSavesPierDivide()
@@ -173,6 +188,30 @@ Public Class SysFormTests
         Dim Back As New SystemData.Prestress(UP, "5-7-12.7")
         Back.Input()
         Assert.Equal(1770.0, Back.fpk, 9)
+    End Sub
+
+    ''' <summary>J19: saving the prestress record with a blank box warns and keeps the stored record.</summary>
+    <Fact>
+    Public Sub PrestressMaterialPageKeepsRecordOnBlankBox()
+        Dim UP As String = NewUserPath()
+        Dim Warned As String = Nothing
+        Using Answer As New Timer With {.Interval = 200, .Enabled = True}
+            AddHandler Answer.Tick, Sub()
+                                        For Each F In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                            Warned = F.Text
+                                            F.Close()
+                                        Next
+                                    End Sub
+            Using Host As New Form
+                Dim Page As New SysForm.预应力材料(UP, False, Pane(Host))
+                Find(Of TextBox)(Page, "TextBoxFpk").Text = ""
+                Find(Of Button)(Page, "ButtonSave").PerformClick()
+            End Using
+        End Using
+        Dim Back As New SystemData.Prestress(UP, "5-7-12.7")
+        Back.Input()
+        Assert.Equal(1860.0, Back.fpk, 9)
+        Assert.Equal("警告!!!", Warned)
     End Sub
 
 End Class
