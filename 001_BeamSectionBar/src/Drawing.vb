@@ -61,7 +61,7 @@ Public Class Drawing
         Me.MySys = MySys
         ' The dimension style is set on MySys before any dimension object is created from it.
         ' Every DimHV and DimAligned below takes MySys.
-        MySys.DimStyle = DORVODEX.KMDIMS.CABright2000
+        MySys.DimStyle = Lookups.Strings.CABright2000
         OutLine = New BeamData.OutLine(OutSec, BeamH)
         ' GetOutPLine must run before InLine is constructed, because InLine reads this outline to
         ' place the inner plates.
@@ -84,7 +84,7 @@ Public Class Drawing
         Me.MySys = Edge.Datas.MySys
         Me.BeamH = mDatas.vSection.GetBeamHeight(Xk)
         Me.OutSec = BeamData.OutSec.GetMidOutSecData(Xk, Edge)
-        MySys.DimStyle = DORVODEX.KMDIMS.CABright2000
+        MySys.DimStyle = Lookups.Strings.CABright2000
         OutLine = New BeamData.OutLine(OutSec, BeamH)
         OutLine.GetOutPLine()
         InLine = New BeamData.InLine(OutLine, Edge, Xk)
@@ -260,7 +260,7 @@ Public Class Drawing
             mDimlLine.Pt1 = AryPt.Clone
             mDimlLine.Pt2 = AryPt2.Clone
             mDimlLine = Entity.Line.ChangeCoordinates(mDimlLine, MySys.ScaleK, MySys.BasePt)
-            mDimlLine.Layer = DORVODEX.KMDIMS.CABrighta2200
+            mDimlLine.Layer = Lookups.Strings.CABrighta2200
             Me.List.Lines.Add(mDimlLine)
             mDimlLine = New Entity.Line
             AryPt(0) = 0
@@ -271,7 +271,7 @@ Public Class Drawing
             mDimlLine.Pt1 = AryPt.Clone
             mDimlLine.Pt2 = AryPt2.Clone
             mDimlLine = Entity.Line.ChangeCoordinates(mDimlLine, MySys.ScaleK, MySys.BasePt)
-            mDimlLine.Layer = DORVODEX.KMDIMS.CABrighta2300
+            mDimlLine.Layer = Lookups.Strings.CABrighta2300
             Me.List.Lines.Add(mDimlLine)
         ElseIf (DrawingLeft = False And DrawingRight Or DrawingLeft And DrawingRight = False) Then
             '只有一端绘制
@@ -301,14 +301,14 @@ Public Class Drawing
     Public Property DrawingLeft As Boolean
     Public Property DrawingRight As Boolean
     ''' <summary>
-    ''' Label of the section. An unset value or an empty one falls back to the default KMDIMS
+    ''' Label of the section. An unset value or an empty one falls back to the default Lookups.Strings
     ''' constant; in VB, Nothing compares equal to "".
     ''' </summary>
     Public Property SectionIndex As String
         Get
             Dim ReturnData As String = _SectionIndex
             If ReturnData = "" Then
-                ReturnData = DORVODEX.KMDIMS.CABright2500
+                ReturnData = Lookups.Strings.CABright2500
             End If
             Return ReturnData
         End Get
@@ -334,7 +334,7 @@ Public Class Drawing
         SectionName = SectionIndex
         ' A half section gets a suffix constant appended to its index.
         If DrawingLeft = True And DrawingRight = False Or DrawingLeft = False And DrawingRight = True Then
-            SectionName = SectionIndex & DORVODEX.KMDIMS.CABright2600
+            SectionName = SectionIndex & Lookups.Strings.CABright2600
         End If
         Dim TTitle As New Block.SectionTitle(ReturnData, SectionName, MySys.SetDWG.TitleHeight, MySys.SetDWG.DimTextH, 1000 / MySys.ScaleK, 0.6)
         List.PLines.Add(TTitle.Pline)
@@ -352,7 +352,7 @@ Public Class Drawing
         _Line.Pt1(1) = MySys.BasePt(1) + 5
         _Line.Pt2(0) = MySys.BasePt(0)
         _Line.Pt2(1) = MySys.BasePt(1) - (InLine.BeamH * MySys.ScaleK) - 5
-        _Line.Layer = DORVODEX.KMDIMS.CABright2100
+        _Line.Layer = Lookups.Strings.CABright2100
         ' Same LineTypeScale of ScaleK/100 as the dashed lower arm arcs.
         _Line.LineTypeScale = MySys.ScaleK / 100
         Me.List.Lines.Add(_Line)
@@ -396,7 +396,7 @@ Public Class Drawing
         If DrawingLeft = True Then
             If Not LeftLowArc Is Nothing Then
                 _Pline = Entity.Pline.ChangeCoordinates(LeftLowArc, MySys.ScaleK, MySys.BasePt)
-                _Pline.Layer = DORVODEX.KMDIMS.CABright2200
+                _Pline.Layer = Lookups.Strings.CABright2200
                 _Pline.LineTypeScale = MySys.ScaleK / 100
                 List.PLines.Add(_Pline)
             End If
@@ -404,7 +404,7 @@ Public Class Drawing
         If DrawingRight = True Then
             If Not RightLowArc Is Nothing Then
                 _Pline = Entity.Pline.ChangeCoordinates(RightLowArc, MySys.ScaleK, MySys.BasePt)
-                _Pline.Layer = DORVODEX.KMDIMS.CABright2300
+                _Pline.Layer = Lookups.Strings.CABright2300
                 _Pline.LineTypeScale = MySys.ScaleK / 100
                 List.PLines.Add(_Pline)
             End If
@@ -423,7 +423,7 @@ Public Class Drawing
         Dim InColor As String
 
         InColor = OutLineLayer
-        If Not GridLine Is Nothing Then InColor = DORVODEX.KMDIMS.CABright2400
+        If Not GridLine Is Nothing Then InColor = Lookups.Strings.CABright2400
         Dim CenterLine As New Entity.Line
         Dim _Pline As Entity.Pline
 
@@ -474,7 +474,7 @@ Public Class Drawing
                     End If
                     If Not mPline Is Nothing AndAlso Not mPline.Pts Is Nothing Then
                         _Pline = Entity.Pline.ChangeCoordinates(mPline, MySys.ScaleK, MySys.BasePt)
-                        _Pline.Layer = DORVODEX.KMDIMS.CABrighta2400
+                        _Pline.Layer = Lookups.Strings.CABrighta2400
                         Me.List.PLines.Add(_Pline)
                     End If
                 End If
@@ -493,7 +493,7 @@ Public Class Drawing
                 End If
                 If Not mLine Is Nothing Then
                     mLine = Entity.Line.ChangeCoordinates(mLine, MySys.ScaleK, MySys.BasePt)
-                    mLine.Layer = DORVODEX.KMDIMS.CABrighta2500
+                    mLine.Layer = Lookups.Strings.CABrighta2500
                     Me.List.Lines.Add(mLine)
                 End If
             Next
@@ -595,7 +595,7 @@ Public Class Drawing
             ReDim RPt(2)
             TextHeight = MySys.SetDWG.DimTextH
             TxtDirect = OutSec.LeftTopi > 0
-            mStr = If(mT2 = 0, DORVODEX.KMDIMS.CABrighta500, Math.Abs(mT2) * 100 & DORVODEX.KMDIMS.CABrighta600)
+            mStr = If(mT2 = 0, Lookups.Strings.CABrighta500, Math.Abs(mT2) * 100 & Lookups.Strings.CABrighta600)
             ' When both halves have the same slope and the right half is drawn, one mark at the
             ' axis serves both, and DimRightSide skips its own. Otherwise the mark goes at (-LeftL
             ' + LeftD1)/2. Its y is the top line there plus 1/ScaleK.
@@ -619,7 +619,7 @@ Public Class Drawing
             Dim XX As String
             XX = ""
             If Math.Abs(OutLine.OutSec.LeftL - OutLine.OutSec.RightL) < 0.001 Then
-                XX = 2 * CDbl(MySys.DimTextReplace(OutLine.OutSec.LeftL)) & DORVODEX.KMDIMS.CABrighta700
+                XX = 2 * CDbl(MySys.DimTextReplace(OutLine.OutSec.LeftL)) & Lookups.Strings.CABrighta700
             End If
             Xa = -OutSec.LeftL
             Xb = 0
@@ -648,7 +648,7 @@ Public Class Drawing
             ' The symmetric case uses RightLowCorner's x for the doubled text; here it mirrors the
             ' left corner within 0.001.
             If Math.Abs(OutLine.LeftLowCorner(0) + OutLine.RightLowCorner(0)) < 0.001 Then
-                XX = 2 * CDbl(MySys.DimTextReplace(OutLine.RightLowCorner(0))) & DORVODEX.KMDIMS.CABrighta800
+                XX = 2 * CDbl(MySys.DimTextReplace(OutLine.RightLowCorner(0))) & Lookups.Strings.CABrighta800
             End If
             Xa = OutLine.LeftLowCorner(0)
             Xb = 0
@@ -778,7 +778,7 @@ Public Class Drawing
             ReDim RPt(2)
             TextHeight = MySys.SetDWG.DimTextH
             TxtDirect = OutSec.RightTopi > 0
-            mStr = If(mT2 = 0, DORVODEX.KMDIMS.CABrighta900, Math.Abs(mT2) * 100 & DORVODEX.KMDIMS.CABrighta1000)
+            mStr = If(mT2 = 0, Lookups.Strings.CABrighta900, Math.Abs(mT2) * 100 & Lookups.Strings.CABrighta1000)
             ' The mark sits at (RightL - RightD1)/2, 1/ScaleK above the top line.
             RPt(0) = (OutSec.RightL - OutSec.RightD1) / 2
             RPt(1) = Me.OutLine.TopLine.GetMidYFromX(RPt(0)) + 1 / MySys.ScaleK
@@ -794,7 +794,7 @@ Public Class Drawing
             If Math.Abs(OutLine.OutSec.LeftL - OutLine.OutSec.RightL) < 0.001 Then
                 ' Doubled text for the symmetric case, built from LeftL, which here equals RightL
                 ' within 0.001.
-                XX = 2 * CDbl(MySys.DimTextReplace(OutLine.OutSec.LeftL)) & DORVODEX.KMDIMS.CABrighta1100
+                XX = 2 * CDbl(MySys.DimTextReplace(OutLine.OutSec.LeftL)) & Lookups.Strings.CABrighta1100
             End If
             Xa = 0
             Xb = OutSec.RightL
@@ -811,7 +811,7 @@ Public Class Drawing
             Dim XX As String
             XX = ""
             If Math.Abs(OutLine.LeftLowCorner(0) + OutLine.RightLowCorner(0)) < 0.001 Then
-                XX = 2 * CDbl(MySys.DimTextReplace(OutLine.RightLowCorner(0))) & DORVODEX.KMDIMS.CABrighta1200
+                XX = 2 * CDbl(MySys.DimTextReplace(OutLine.RightLowCorner(0))) & Lookups.Strings.CABrighta1200
             End If
             Xa = 0
             Xb = OutLine.RightLowCorner(0)
@@ -1051,7 +1051,7 @@ Public Class Drawing
                                 Xa = MySys.DimTextReplace(MidDx)
                                 Ya = MySys.DimTextReplace(MidDy)
                             End If
-                            TexTString = Xa & DORVODEX.KMDIMS.CABrighta100 & Ya
+                            TexTString = Xa & Lookups.Strings.CABrighta100 & Ya
 
                             '下面的情况只有是任意截取位置时才进行标注
                             If Not Me.SectionAtGrid Or Me.SectionAtGrid And Not (GridLine Is Nothing OrElse Not GridLine.Grid.Holes Is Nothing) Then
@@ -1087,7 +1087,7 @@ Public Class Drawing
                                 Xa = MySys.DimTextReplace(MidDx)
                                 Ya = MySys.DimTextReplace(MidDy)
                             End If
-                            TexTString = Xa & DORVODEX.KMDIMS.CABrighta200 & Ya
+                            TexTString = Xa & Lookups.Strings.CABrighta200 & Ya
                             DimC = New Block.DimChamfer(MySys, Pt1, Pt2, TxtHeight, TexTString, TxtDirect)
                             DimC.GetDim(Me.List)
                         End If
@@ -1132,7 +1132,7 @@ Public Class Drawing
                                 Xa = MySys.DimTextReplace(MidDx)
                                 Ya = MySys.DimTextReplace(MidDy)
                             End If
-                            TexTString = Xa & DORVODEX.KMDIMS.CABrighta300 & Ya
+                            TexTString = Xa & Lookups.Strings.CABrighta300 & Ya
                             If Me.SectionAtGrid Or Not Me.SectionAtGrid And m9999w > 10 Then
                                 DimC = New Block.DimChamfer(MySys, Pt1, Pt2, TxtHeight, TexTString, TxtDirect)
                                 DimC.GetDim(Me.List)
@@ -1160,7 +1160,7 @@ Public Class Drawing
                                 Xa = MySys.DimTextReplace(MidDx)
                                 Ya = MySys.DimTextReplace(MidDy)
                             End If
-                            TexTString = Xa & DORVODEX.KMDIMS.CABrighta400 & Ya
+                            TexTString = Xa & Lookups.Strings.CABrighta400 & Ya
                             Pt1 = Entity.Point.ChangeCoordinates(LastLine.Pt1, MySys.ScaleK, MySys.BasePt)
                             Pt2 = Entity.Point.ChangeCoordinates(LastLine.Pt2, MySys.ScaleK, MySys.BasePt)
                             If Me.SectionAtGrid = True Then
@@ -1572,7 +1572,7 @@ Public Class Drawing
                                     Pt2 = Entity.Point.ChangeCoordinates(Pt2, MySys.ScaleK, MySys.BasePt)
                                     Pt3 = Entity.Point.ChangeCoordinates(Pt3, MySys.ScaleK, MySys.BasePt)
                                     mIndex = New Block.IndexAtLine(Pt1, Pt2, Pt3)
-                                    mIndex.TopTextString = MySys.DimTextReplace(YH(Hi).HoleTopDx) & DORVODEX.KMDIMS.CABrighta2600 & MySys.DimTextReplace(YH(Hi).HoleTopDy)
+                                    mIndex.TopTextString = MySys.DimTextReplace(YH(Hi).HoleTopDx) & Lookups.Strings.CABrighta2600 & MySys.DimTextReplace(YH(Hi).HoleTopDy)
                                     mIndex.AutoTextLength = True
                                     mIndex.ArrowType = Block.ArrowStyle.Arrow
                                     mIndex.TextHeight = MySys.SetDWG.DimTextH
@@ -1602,7 +1602,7 @@ Public Class Drawing
                                     Pt2 = Entity.Point.ChangeCoordinates(Pt2, MySys.ScaleK, MySys.BasePt)
                                     Pt3 = Entity.Point.ChangeCoordinates(Pt3, MySys.ScaleK, MySys.BasePt)
                                     mIndex = New Block.IndexAtLine(Pt1, Pt2, Pt3)
-                                    mIndex.TopTextString = MySys.DimTextReplace(YH(Hi).HoleLowDx) & DORVODEX.KMDIMS.CABrighta2700 & MySys.DimTextReplace(YH(Hi).HoleLowDy)
+                                    mIndex.TopTextString = MySys.DimTextReplace(YH(Hi).HoleLowDx) & Lookups.Strings.CABrighta2700 & MySys.DimTextReplace(YH(Hi).HoleLowDy)
                                     mIndex.AutoTextLength = True
                                     mIndex.ArrowType = Block.ArrowStyle.Arrow
                                     mIndex.TextHeight = MySys.SetDWG.DimTextH
@@ -1808,7 +1808,7 @@ Public Class Drawing
                                     Pt2 = Entity.Point.ChangeCoordinates(Pt2, MySys.ScaleK, MySys.BasePt)
                                     Pt3 = Entity.Point.ChangeCoordinates(Pt3, MySys.ScaleK, MySys.BasePt)
                                     mIndex = New Block.IndexAtLine(Pt1, Pt2, Pt3)
-                                    mIndex.TopTextString = MySys.DimTextReplace(YH(Hi).HoleTopDx) & DORVODEX.KMDIMS.CABrighta2800 & MySys.DimTextReplace(YH(Hi).HoleTopDy)
+                                    mIndex.TopTextString = MySys.DimTextReplace(YH(Hi).HoleTopDx) & Lookups.Strings.CABrighta2800 & MySys.DimTextReplace(YH(Hi).HoleTopDy)
                                     mIndex.AutoTextLength = True
                                     mIndex.ArrowType = Block.ArrowStyle.Arrow
                                     mIndex.TextHeight = MySys.SetDWG.DimTextH
@@ -1835,7 +1835,7 @@ Public Class Drawing
                                     Pt2 = Entity.Point.ChangeCoordinates(Pt2, MySys.ScaleK, MySys.BasePt)
                                     Pt3 = Entity.Point.ChangeCoordinates(Pt3, MySys.ScaleK, MySys.BasePt)
                                     mIndex = New Block.IndexAtLine(Pt1, Pt2, Pt3)
-                                    mIndex.TopTextString = MySys.DimTextReplace(YH(Hi).HoleLowDx) & DORVODEX.KMDIMS.CABrighta2900 & MySys.DimTextReplace(YH(Hi).HoleLowDy)
+                                    mIndex.TopTextString = MySys.DimTextReplace(YH(Hi).HoleLowDx) & Lookups.Strings.CABrighta2900 & MySys.DimTextReplace(YH(Hi).HoleLowDy)
                                     mIndex.AutoTextLength = True
                                     mIndex.ArrowType = Block.ArrowStyle.Arrow
                                     mIndex.TextHeight = MySys.SetDWG.DimTextH
@@ -1978,8 +1978,8 @@ Public Class Drawing
         If OutSec.LeftLowArcDiameter > 0.001 Then
             Dim TextLine As Block.TextAtLine
             Dim RText As String = MySys.DimTextReplace(OutSec.LeftLowArcDiameter / 2)
-            TopText = DORVODEX.KMDIMS.CABrighta3000
-            LowText = DORVODEX.KMDIMS.CABrighta3100 & RText
+            TopText = Lookups.Strings.CABrighta3000
+            LowText = Lookups.Strings.CABrighta3100 & RText
             TxtH = MySys.SetDWG.HZHeight
             Dim TextLength As Double = Block.TextAtLine.GetTextLength(True, TopText, TxtH)
             ' The centre is converted to drawing coordinates first, so TxtH offsets are drawing
@@ -2003,7 +2003,7 @@ Public Class Drawing
             mPoint = New Entity.Point
             mPoint.Pt = TxtLine.Pt2
             mPline.Pts.Add(mPoint)
-            mPline.Layer = DORVODEX.KMDIMS.CABrighta3200
+            mPline.Layer = Lookups.Strings.CABrighta3200
             List.PLines.Add(mPline)
             TextLine = New Block.TextAtLine(TxtLine, TxtLine.Pt1, TxtH, TopText, LowText)
             TextLine.HanZi = True
@@ -2047,7 +2047,7 @@ Public Class Drawing
         mPoint.Pt = PtA.Clone
         mPline.Pts.Add(mPoint)
         mPline = Entity.Pline.ChangeCoordinates(mPline, MySys.ScaleK, MySys.BasePt)
-        mPline.Layer = DORVODEX.KMDIMS.CABrighta3300
+        mPline.Layer = Lookups.Strings.CABrighta3300
         List.PLines.Add(mPline)
         mText = New Entity.Text
         ' The constant text is centred under the horizontal leg, half a text height plus 0.5 below
@@ -2056,7 +2056,7 @@ Public Class Drawing
         mText.InsertPt(1) = PtA(1) - (MySys.SetDWG.DimTextH / 2 + 0.5) / MySys.ScaleK
         mText.InsertPt = Entity.Point.ChangeCoordinates(mText.InsertPt, MySys.ScaleK, MySys.BasePt)
         mText.Alignment = Entity.Text.acAlignment.acAlignmentMiddle
-        mText.TextString = DORVODEX.KMDIMS.CABrighta3400
+        mText.TextString = Lookups.Strings.CABrighta3400
         List.Texts.Add(mText)
         mText = New Entity.Text
         ' The ratio shown is 1/LeftWEBi rounded to 2 places: 0.1 gives 10, and 0.15 gives 6.67.
@@ -2089,8 +2089,8 @@ Public Class Drawing
         If OutSec.RightLowArcDiameter > 0.001 Then
             Dim TextLine As Block.TextAtLine
             Dim RText As String = MySys.DimTextReplace(OutSec.RightLowArcDiameter / 2)
-            TopText = DORVODEX.KMDIMS.CABrighta3500
-            LowText = DORVODEX.KMDIMS.CABrighta3600 & RText
+            TopText = Lookups.Strings.CABrighta3500
+            LowText = Lookups.Strings.CABrighta3600 & RText
             TxtH = MySys.SetDWG.HZHeight
             Dim TextLength As Double = Block.TextAtLine.GetTextLength(True, TopText, TxtH)
             CenterPt = BeamData.ForOutLine.GetRightArmLowArcCenter(OutSec).Clone
@@ -2112,7 +2112,7 @@ Public Class Drawing
             mPoint = New Entity.Point
             mPoint.Pt = TxtLine.Pt1
             mPline.Pts.Add(mPoint)
-            mPline.Layer = DORVODEX.KMDIMS.CABrighta3700
+            mPline.Layer = Lookups.Strings.CABrighta3700
             List.PLines.Add(mPline)
             TextLine = New Block.TextAtLine(TxtLine, TxtLine.Pt1, TxtH, TopText, LowText)
             TextLine.HanZi = True
@@ -2150,14 +2150,14 @@ Public Class Drawing
         mPoint.Pt = PtA.Clone
         mPline.Pts.Add(mPoint)
         mPline = Entity.Pline.ChangeCoordinates(mPline, MySys.ScaleK, MySys.BasePt)
-        mPline.Layer = DORVODEX.KMDIMS.CABrighta3800
+        mPline.Layer = Lookups.Strings.CABrighta3800
         List.PLines.Add(mPline)
         mText = New Entity.Text
         mText.InsertPt(0) = (PtA(0) + PtC(0)) / 2
         mText.InsertPt(1) = PtA(1) - (MySys.SetDWG.DimTextH / 2 + 0.5) / MySys.ScaleK
         mText.InsertPt = Entity.Point.ChangeCoordinates(mText.InsertPt, MySys.ScaleK, MySys.BasePt)
         mText.Alignment = Entity.Text.acAlignment.acAlignmentMiddle
-        mText.TextString = DORVODEX.KMDIMS.CABrighta3900
+        mText.TextString = Lookups.Strings.CABrighta3900
         List.Texts.Add(mText)
         mText = New Entity.Text
         ' The ratio is 1/RightWEBi rounded to 2 places, reached only when RightWEBi is at least

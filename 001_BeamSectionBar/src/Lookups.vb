@@ -2,8 +2,8 @@
 ''' Hidden-string lookups of this part (GUIDE 1, hidden-lookups.md row 001). The table is gone: a
 ''' string is a placeholder made from its key alone and every flag reads False.
 ''' </summary>
-Friend Class DORVODEX
-    Friend NotInheritable Class KMDIMS
+Friend Class Lookups
+    Friend NotInheritable Class Strings
         Friend Shared ReadOnly CABright2000 As String = "SCABright2000"
         Friend Shared ReadOnly CABright2100 As String = "SCABright2100"
         Friend Shared ReadOnly CABright2200 As String = "SCABright2200"
