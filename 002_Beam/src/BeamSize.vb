@@ -41,8 +41,8 @@ Public Class BeamSizePage
     Private Sub SetUp()
         ' The seven topic labels are fetched by index from ResourceLookup. Their text must match
         ' the Case labels in TreeViewA_NodeMouseClick, or clicking that topic does nothing.
-        Dim Tree() As String = {ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(866), ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(878), ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(888), ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(904), ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(916), ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(928), ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(940)}
-        MyTree = FormSet.TreeViewSet.SetTreeView(TabPage1, ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(960), Tree, 12.0)
+        Dim Tree() As String = {ResourceLookup.Table.GetString(866), ResourceLookup.Table.GetString(878), ResourceLookup.Table.GetString(888), ResourceLookup.Table.GetString(904), ResourceLookup.Table.GetString(916), ResourceLookup.Table.GetString(928), ResourceLookup.Table.GetString(940)}
+        MyTree = FormSet.TreeViewSet.SetTreeView(TabPage1, ResourceLookup.Table.GetString(960), Tree, 12.0)
         ' The handler is attached exactly once here, so clicks are handled for as long as MyTree
         ' lives.
         AddHandler MyTree.NodeMouseClick, AddressOf TreeViewA_NodeMouseClick
@@ -51,27 +51,27 @@ Public Class BeamSizePage
         ' In VB, comparing a string to "" with = is also true when it is Nothing. A never-assigned
         ' BeamDir or BeamID therefore triggers the warning and exits, before any message or report
         ' is shown.
-        If BeamDir = "" Then MsgBox(ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(972), , ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1042)) : Exit Sub
-        If BeamID = "" Then MsgBox(ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1050), , ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1120)) : Exit Sub
+        If BeamDir = "" Then MsgBox(ResourceLookup.Table.GetString(972), , ResourceLookup.Table.GetString(1042)) : Exit Sub
+        If BeamID = "" Then MsgBox(ResourceLookup.Table.GetString(1050), , ResourceLookup.Table.GetString(1120)) : Exit Sub
         ' GetNodeAt uses the click coordinates. If they land on no node, the handler stops here.
         Dim ClickedNode As TreeNode = MyTree.GetNodeAt(e.X, e.Y)
         If ClickedNode Is Nothing Then Exit Sub
         ' The dispatch goes by the clicked node's display text. Any text outside the seven cases
         ' falls through with no action.
         Select Case e.Node.Text
-            Case ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1128)
+            Case ResourceLookup.Table.GetString(1128)
                 OpenSizeReport()
-            Case ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1140)
+            Case ResourceLookup.Table.GetString(1140)
                 OpenOutSectionReport()
-            Case ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1150)
+            Case ResourceLookup.Table.GetString(1150)
                 OpenGridReport()
-            Case ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1166)
+            Case ResourceLookup.Table.GetString(1166)
                 GetTopDeckForm()
-            Case ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1178)
+            Case ResourceLookup.Table.GetString(1178)
                 GetLowDeckForm()
-            Case ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1190)
+            Case ResourceLookup.Table.GetString(1190)
                 GetWebForm()
-            Case ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1202)
+            Case ResourceLookup.Table.GetString(1202)
                 OpenSegmentReport()
         End Select
     End Sub
@@ -83,7 +83,7 @@ Public Class BeamSizePage
             ' The value is rebuilt on every read from the current fields, so later changes to
             ' BeamDir or BeamID show up. RailWay is a Boolean and is concatenated as its string
             ' form, True or False.
-            Return (_UserID & ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1222) & _BeamDir & ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1228) & _BeamID & ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1234) & RailWay)
+            Return (_UserID & ResourceLookup.Table.GetString(1222) & _BeamDir & ResourceLookup.Table.GetString(1228) & _BeamID & ResourceLookup.Table.GetString(1234) & RailWay)
         End Get
     End Property
     ''' <summary>
@@ -94,7 +94,7 @@ Public Class BeamSizePage
         ' guidance, then opens the workbook whose path comes from ResourceLookup, passing the
         ' user, ClipboardTxt and MainPanel.
         ShowMsg.ShowSizeMsg(MsgPanel)
-        Dim FilePath As String = ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1240)
+        Dim FilePath As String = ResourceLookup.Table.GetString(1240)
         FormSet.FormMethod.OpenExcelFile(_UserID, FilePath, ClipboardTxt, MainPanel)
     End Sub
     ''' <summary>
@@ -102,7 +102,7 @@ Public Class BeamSizePage
     ''' </summary>
     Friend Sub OpenSegmentReport()
         ShowMsg.ShowSegMsg(MsgPanel)
-        Dim FilePath As String = ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1298)
+        Dim FilePath As String = ResourceLookup.Table.GetString(1298)
         FormSet.FormMethod.OpenExcelFile(_UserID, FilePath, ClipboardTxt, MainPanel)
     End Sub
     ''' <summary>
@@ -110,7 +110,7 @@ Public Class BeamSizePage
     ''' </summary>
     Friend Sub OpenOutSectionReport()
         ShowMsg.ShowOutSecMsg(MsgPanel)
-        Dim FilePath As String = ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1338)
+        Dim FilePath As String = ResourceLookup.Table.GetString(1338)
         FormSet.FormMethod.OpenExcelFile(_UserID, FilePath, ClipboardTxt, MainPanel)
     End Sub
     ''' <summary>
@@ -119,7 +119,7 @@ Public Class BeamSizePage
     ''' </summary>
     Friend Sub OpenGridReport()
         ShowMsg.ShowGridMsg(MsgPanel)
-        Dim FilePath As String = ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1378)
+        Dim FilePath As String = ResourceLookup.Table.GetString(1378)
         FormSet.FormMethod.OpenExcelFile(_UserID, FilePath, ClipboardTxt, MainPanel)
     End Sub
     ''' <summary>
@@ -127,7 +127,7 @@ Public Class BeamSizePage
     ''' </summary>
     Public Sub GetTopDeckForm()
         ShowMsg.ShowTopDeckMsg(MsgPanel)
-        Dim FilePath As String = ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1414)
+        Dim FilePath As String = ResourceLookup.Table.GetString(1414)
         FormSet.FormMethod.OpenExcelFile(_UserID, FilePath, ClipboardTxt, MainPanel)
     End Sub
     ''' <summary>
@@ -135,7 +135,7 @@ Public Class BeamSizePage
     ''' </summary>
     Public Sub GetLowDeckForm()
         ShowMsg.ShowLowDeckMsg(MsgPanel)
-        Dim FilePath As String = ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1456)
+        Dim FilePath As String = ResourceLookup.Table.GetString(1456)
         FormSet.FormMethod.OpenExcelFile(_UserID, FilePath, ClipboardTxt, MainPanel)
     End Sub
     ''' <summary>
@@ -143,7 +143,7 @@ Public Class BeamSizePage
     ''' </summary>
     Public Sub GetWebForm()
         ShowMsg.ShowWebMsg(MsgPanel)
-        Dim FilePath As String = ResourceLookup.Hess4fyZyfoEo7qm5d.DKaBXsilce(1504)
+        Dim FilePath As String = ResourceLookup.Table.GetString(1504)
         FormSet.FormMethod.OpenExcelFile(_UserID, FilePath, ClipboardTxt, MainPanel)
     End Sub
 End Class

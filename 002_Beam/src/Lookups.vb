@@ -13,11 +13,6 @@ Friend Class ResourceLookup
             Return Array.IndexOf(TrueFlags, Key) >= 0
         End Function
     End Class
-    Friend NotInheritable Class Hess4fyZyfoEo7qm5d
-        Friend Shared Function DKaBXsilce(ByVal Key As Integer) As String
-            Return "S" & Key
-        End Function
-    End Class
     Friend NotInheritable Class ApplyData
         Friend Shared Function GetMsg(ByVal Key As Integer) As String
             Return "S" & Key
