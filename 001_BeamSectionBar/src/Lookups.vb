@@ -1,6 +1,6 @@
 ''' <summary>
-''' Hidden-string lookups of this part (GUIDE 1, hidden-lookups.md row 001). The table is gone: a
-''' string is a placeholder made from its key alone and every flag reads False.
+''' Hidden-string lookups of this part, keyed by name. The table is gone: a string is a placeholder
+''' made from its key alone.
 ''' </summary>
 Friend Class Lookups
     Friend NotInheritable Class Strings
