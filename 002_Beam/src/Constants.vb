@@ -1,6 +1,6 @@
 ''' <summary>
-''' Names the part's code reads but nothing defined (gaps list 002): the help-text language, the
-''' plane-site mirror codes, the ID suffixes of split tendon records and the standard-code switch.
+''' Names the part's code reads but nothing defined: the help-text language, the plane-site
+''' mirror codes, the ID suffixes of split tendon records and the standard-code switch.
 ''' </summary>
 Public Enum UserLang
     Chinese

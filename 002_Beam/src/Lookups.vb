@@ -1,6 +1,6 @@
 ''' <summary>
-''' Hidden-string lookups of this part (GUIDE 1, hidden-lookups.md row 002). The table is gone: a
-''' string is a placeholder made from its key alone. A flag answers the side on which its caller does
+''' Hidden-string lookups of this part. The table is gone: a string is a placeholder made from its
+''' key alone. A flag answers the side on which its caller does
 ''' its work: True for the keys in TrueFlags, False for every other key.
 ''' </summary>
 Friend Class ResourceLookup

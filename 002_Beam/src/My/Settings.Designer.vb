@@ -1,7 +1,7 @@
 Namespace My
 
     ''' <summary>
-    ''' The part's user settings (GUIDE 3: My.Settings is the part's own file).
+    ''' The part's user settings (My.Settings is the part's own file).
     ''' </summary>
     Partial Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
