@@ -129,15 +129,15 @@ Partial Public Class 变高度梁模板
         PublicClass.GetAnchor(UserID, HeightSelector.Text, UnitSelector, Nothing)
     End Sub
 
-    Private Sub OnBorAnchorClick(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox01.SelectedIndexChanged
+    Private Sub GetAnchor2(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox01.SelectedIndexChanged
         PublicClass.GetAnchor(UserID, ComboBox01.Text, ComboBox02, Nothing)
     End Sub
 
-    Private Sub OnPwtAnchorClick(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox1.SelectedIndexChanged
+    Private Sub GetAnchor3(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox1.SelectedIndexChanged
         PublicClass.GetAnchor(UserID, ComboBox1.Text, ComboBox2, ComboBox3)
     End Sub
 
-    Private Sub OnJwlAnchorClick(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox4.SelectedIndexChanged
+    Private Sub GetAnchor4(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox4.SelectedIndexChanged
         PublicClass.GetAnchor(UserID, ComboBox4.Text, ComboBox6, ComboBox5)
     End Sub
 
