@@ -60,7 +60,7 @@ Public Class GetPreDataB4
                     ' With more than two webs, a suffix marks this record apart from the
                     ' inner-web copy, which keeps the bare number.
                     If WebIndex > 1 Then
-                        ID0 = ID0 & DKBCls.GetS(35436)
+                        ID0 = ID0 & ResourceLookup.Table.GetString(35436)
                     End If
                     PSH = New DataIO.PreShape(Web.UserID, Web.BeamDir, Web.BeamID, Web.RailWay)
                     PSH.DataID = ID0
@@ -120,7 +120,7 @@ Public Class GetPreDataB4
                     ' used for the base curve.
                     For k = 0 To UBound(p0)
                         Ps0 = New DataIO.PlaneSite
-                        Ps0.WebIDStr = DKBCls.GetS(35442)
+                        Ps0.WebIDStr = ResourceLookup.Table.GetString(35442)
                         ' FormatNumber rounds to three decimals as text before the value is
                         ' stored, so 0.12345 becomes 0.123.
                         Ps0.DZi = FormatNumber(p0(k), 3)

@@ -38,9 +38,3 @@ Friend Class Authority
         Return ResourceLookup.Table.IsSet(Key)
     End Function
 End Class
-
-Friend Class DKBCls
-    Friend Shared Function GetS(ByVal Key As Integer) As String
-        Return "S" & Key
-    End Function
-End Class
