@@ -52,7 +52,7 @@ Public Class DimFront
         mAlt = New Block.Altitude(2)
         mAlt.BasePoint = Pt1
         mAlt.Size = 3
-        mAlt.TextString = HstApp(298)
+        mAlt.TextString = LayoutStr(298)
         mAlt.TextMoveY = 1
         ' The triangle and its text are added to List as separate entities, and the text height is
         ' forced to 3 after GetText.
@@ -66,7 +66,7 @@ Public Class DimFront
         ' markers.
         mLine.Pt1 = CType(Pt.Clone, Double())
         mLine.Pt2 = CType(Pt2.Clone, Double())
-        mLine.Layer = HstApp(306)
+        mLine.Layer = LayoutStr(306)
         List.Lines.Add(mLine)
 
         ' The marker at BaseBottomY is placed 13 units left of the pile's left edge and gets no
@@ -76,7 +76,7 @@ Public Class DimFront
         mAlt = New Block.Altitude(2)
         mAlt.BasePoint = Pt1
         mAlt.Size = 3
-        mAlt.TextString = HstApp(326)
+        mAlt.TextString = LayoutStr(326)
         mAlt.TextMoveY = 1
         mText = mAlt.GetText()
         mText.Height = 3
@@ -94,7 +94,7 @@ Public Class DimFront
         mAlt = New Block.Altitude(2)
         mAlt.BasePoint = Pt1
         mAlt.Size = 3
-        mAlt.TextString = HstApp(336)
+        mAlt.TextString = LayoutStr(336)
         mAlt.TextMoveY = 1
         mText = mAlt.GetText()
         mText.Height = 3
@@ -103,7 +103,7 @@ Public Class DimFront
         mLine = New Entity.Line
         mLine.Pt1 = CType(Pt.Clone, Double())
         mLine.Pt2 = CType(Pt2.Clone, Double())
-        mLine.Layer = HstApp(344)
+        mLine.Layer = LayoutStr(344)
         List.Lines.Add(mLine)
 
     End Sub
@@ -133,14 +133,14 @@ Public Class DimFront
             ' line.
             PileLine.BaseLine = PileLineBase.Copy()
             ' For the full pile length, lengths equal within 0.001 give one value, as with 20 and
-            ' 20. A MinPileL near zero gives the fixed HstApp(364) text. Otherwise the text is
-            ' "min", then HstApp(372), then "max", as with 18 and 22.
+            ' 20. A MinPileL near zero gives the fixed LayoutStr(364) text. Otherwise the text is
+            ' "min", then LayoutStr(372), then "max", as with 18 and 22.
             If Math.Abs(pData.MaxPileL - pData.MinPileL) < 0.001 Then
                 PileLine.TextReplace = MySys.DimTextReplace(pData.MaxPileL)
             ElseIf pData.MinPileL < 0.001 Then
-                PileLine.TextReplace = HstApp(364)
+                PileLine.TextReplace = LayoutStr(364)
             Else
-                PileLine.TextReplace = MySys.DimTextReplace(pData.MinPileL) + HstApp(372) + MySys.DimTextReplace(pData.MaxPileL)
+                PileLine.TextReplace = MySys.DimTextReplace(pData.MinPileL) + LayoutStr(372) + MySys.DimTextReplace(pData.MaxPileL)
             End If
 
             PileLine.TextDistance = DimTextDistance
@@ -196,8 +196,8 @@ Public Class DimFront
         ' used unscaled.
         Dim VariableSectionY As Double = LayoutH.GetScrewHoopLastY()
         ' Num is the hoop count minus one, which is the number of spaces. Example: 11 hoops at 0.2
-        ' give Num 10 and LastSpace 2, and the text joins 10, 0.2 and 2 with HstApp(378) and
-        ' HstApp(384).
+        ' give Num 10 and LastSpace 2, and the text joins 10, 0.2 and 2 with LayoutStr(378) and
+        ' LayoutStr(384).
         Dim Num As Integer = HoopBar.GetHoopNum(pData) - 1
         Dim LastSpace As Double = Num * pData.HoopSpace
         Dim SpaceLast As String = MySys.DimTextReplace(LastSpace)
@@ -209,7 +209,7 @@ Public Class DimFront
         DimBaseLine.Pt2(1) = HoopBarBaseY
         DimHV = New Entity.DimHV(MySys)
         DimHV.BaseLine = DimBaseLine.Copy()
-        DimHV.TextReplace = Num & HstApp(378) & Space & HstApp(384) & SpaceLast
+        DimHV.TextReplace = Num & LayoutStr(378) & Space & LayoutStr(384) & SpaceLast
         DimHV.TextDistance = -6
         List.HVdims.Add(DimHV)
 

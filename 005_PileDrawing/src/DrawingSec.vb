@@ -75,7 +75,7 @@ Public Class DrawingSec
             Old.Center = CType(Center.Clone, Double())
             Old.Radius = PileData.Diameter * K / 2
             Hatch.OutPline.Add(Old.GetPline)
-            Hatch.PatternName = c1(632)
+            Hatch.PatternName = LayoutStr(632)
             Hatch.PatternScale = MySys.ScaleK / 500
             Hatch.PatternAngle = 0
             MyList.Hatchs.Add(Hatch)
@@ -96,7 +96,7 @@ Public Class DrawingSec
 
             If PileData.MainBarDouble = -1 Or _
                 (PileData.SecondBarCount > 0 And _
-                PileData.SecondBarSite = c1(650)) Then
+                PileData.SecondBarSite = LayoutStr(650)) Then
                 Ca = 0.4 / R0
             End If
 
@@ -130,7 +130,7 @@ Public Class DrawingSec
                 Dim L As New Entity.Line
                 L.Pt1 = CType(Pt1.Clone, Double())
                 L.Pt2 = CType(Pt0.Clone, Double())
-                L.Layer = c1(658)
+                L.Layer = LayoutStr(658)
                 MyList.Lines.Add(L)
 
                 ' For doubled main bars, a second dot is placed just clockwise of the first,
@@ -150,7 +150,7 @@ Public Class DrawingSec
                     L = New Entity.Line
                     L.Pt1 = CType(Pt1.Clone, Double())
                     L.Pt2 = CType(Pt0.Clone, Double())
-                    L.Layer = c1(680)
+                    L.Layer = LayoutStr(680)
                     MyList.Lines.Add(L)
                 End If
 
@@ -162,25 +162,25 @@ Public Class DrawingSec
             Dim C As New Entity.Circle
             C.Center = CType(Center.Clone, Double())
             C.Radius = Radius
-            C.Layer = c1(702)
+            C.Layer = LayoutStr(702)
             MyList.Circles.Add(C)
 
             C = New Entity.Circle
             C.Center = CType(Center.Clone, Double())
             C.Radius = Radius + 1.5
-            C.Layer = c1(722)
+            C.Layer = LayoutStr(722)
             MyList.Circles.Add(C)
 
             C = New Entity.Circle
             C.Center = CType(Center.Clone, Double())
             C.Radius = R0 + 0.2
-            C.Layer = c1(744)
+            C.Layer = LayoutStr(744)
             MyList.Circles.Add(C)
 
             C = New Entity.Circle
             C.Center = CType(Center.Clone, Double())
             C.Radius = R0 - 0.2
-            C.Layer = c1(764)
+            C.Layer = LayoutStr(764)
             MyList.Circles.Add(C)
 
             Dim Do0 As New Entity.Donut
@@ -194,12 +194,12 @@ Public Class DrawingSec
                 dPaiS = 8 * Math.Atan(1) / (PileData.SecondBarCount + 0.0000000001)
                 Dim h As Integer = 0
                 Dim SecX(1000) As Double
-                ' In the c1(784) case, PaiS moves on by half a main pitch and Ca is about one full
+                ' In the LayoutStr(784) case, PaiS moves on by half a main pitch and Ca is about one full
                 ' pitch, so the drawn bars start half a pitch before the main-bar start: with 12
                 ' main bars, -90°+15°-30° = -105°. Otherwise Ca = 0.4/R0 puts each secondary dot
                 ' an arc of 0.4, two dot radii, clockwise of its angle, against the neighbouring
                 ' main dot. The PaiS change stays in effect for the labels below.
-                If PileData.SecondBarSite = c1(784) Then
+                If PileData.SecondBarSite = LayoutStr(784) Then
                     PaiS += Paix / 2
                     Ca = BarArc / R0
                 Else
@@ -227,14 +227,14 @@ Public Class DrawingSec
                     Dim L As New Entity.Line
                     L.Pt1 = CType(Pt1.Clone, Double())
                     L.Pt2 = CType(Pt0.Clone, Double())
-                    L.Layer = c1(792)
+                    L.Layer = LayoutStr(792)
                     MyList.Lines.Add(L)
                 Next
 
                 C = New Entity.Circle
                 C.Center = CType(Center.Clone, Double())
                 C.Radius = Rs
-                C.Layer = c1(814)
+                C.Layer = LayoutStr(814)
                 MyList.Circles.Add(C)
             End If
 
@@ -254,7 +254,7 @@ Public Class DrawingSec
             Dr.Pt2(1) = Center(1) - 3
             DimH.BaseLine = Dr
             DimH.TextDistance = 6 + PileData.Diameter / 2 * K
-            DimH.TextReplace = c1(836) & MySys.DimTextReplace(PileData.Diameter)
+            DimH.TextReplace = LayoutStr(836) & MySys.DimTextReplace(PileData.Diameter)
             MyList.Adims.Add(DimH)
 
             Dim X As New Bar.Data(MySys.SetBar)
@@ -263,7 +263,7 @@ Public Class DrawingSec
             a = Paix
             If Not FootSec And _
                 PileData.SecondBarCount > 0 And PileData.SecondBarSite = _
-            c1(842) Then
+            LayoutStr(842) Then
                 PaiS += Paix / 2
             End If
 
@@ -287,10 +287,10 @@ Public Class DrawingSec
             Dim NL0 As New Entity.Line
             Rs = R0 + 0.2
             ' The ScrewBar label leader starts on the R0+0.2 circle, half a pitch past bar
-            ' Int(N/8), or a quarter pitch earlier in the c1(850) case. For 12 bars, Int(1.5) = 1,
+            ' Int(N/8), or a quarter pitch earlier in the LayoutStr(850) case. For 12 bars, Int(1.5) = 1,
             ' so Ang = PaiS plus 1.5 pitches, which is -45° when PaiS is still -90°.
             Ang = PaiS + (Int(PileData.MainBarCount / 8) + 0.5) * a
-            If PileData.SecondBarSite = c1(850) Then
+            If PileData.SecondBarSite = LayoutStr(850) Then
                 Ang -= Paix / 4
             End If
 
@@ -334,7 +334,7 @@ Public Class DrawingSec
             ' The hoop label starts on the R0-0.2 circle, Int(N/2)-Int(N/8)-0.5 pitches past PaiS,
             ' mirroring the first label. With 12 bars that is 4.5 pitches, 45° when PaiS is -90°.
             Ang = PaiS + (Int(PileData.MainBarCount / 2) - Int(PileData.MainBarCount / 8) - 0.5) * a
-            If PileData.SecondBarSite = c1(858) Then
+            If PileData.SecondBarSite = LayoutStr(858) Then
                 Ang -= Paix / 4
             End If
 
@@ -398,11 +398,11 @@ Public Class DrawingSec
             Aligner.AddList(MyList)
 
             ' The secondary-bar label starts on the Rs circle, its leader points 3 inward, and its
-            ' shoulder runs left. The angle is a half pitch earlier in the c1(866) case.
+            ' shoulder runs left. The angle is a half pitch earlier in the LayoutStr(866) case.
             If PileData.SecondBarCount > 0 And Not FootSec Then
                 Rs = R0 - 1.5
                 Ang = PaiS + (Int(PileData.MainBarCount / 8) + 0.5) * a
-                If PileData.SecondBarSite = c1(866) Then
+                If PileData.SecondBarSite = LayoutStr(866) Then
                     Ang -= Paix / 2
                 End If
 
@@ -460,7 +460,7 @@ Public Class DrawingSec
             PiC = New Entity.Circle
             PiC.Center = CType(PiPt.Clone, Double())
             PiC.Radius = PileData.UltrasonicPipeDiameter / 1000 / 2 * K
-            PiC.Layer = c1(874)
+            PiC.Layer = LayoutStr(874)
             MyList.Circles.Add(PiC)
 
             ' t is about pi/3, so the three tubes sit at 90°, 210° and 330°, 120° apart on the
@@ -471,7 +471,7 @@ Public Class DrawingSec
             PiC = New Entity.Circle
             PiC.Center = CType(PiPt.Clone, Double())
             PiC.Radius = PileData.UltrasonicPipeDiameter / 1000 / 2 * K
-            PiC.Layer = c1(894)
+            PiC.Layer = LayoutStr(894)
             MyList.Circles.Add(PiC)
 
             PiPt(0) = Center(0) + h * Math.Sin(t)
@@ -479,7 +479,7 @@ Public Class DrawingSec
             PiC = New Entity.Circle
             PiC.Center = CType(PiPt.Clone, Double())
             PiC.Radius = PileData.UltrasonicPipeDiameter / 1000 / 2 * K
-            PiC.Layer = c1(914)
+            PiC.Layer = LayoutStr(914)
             MyList.Circles.Add(PiC)
 
             ReDim Pt0(2)
@@ -497,7 +497,7 @@ Public Class DrawingSec
             Pt2(1) = Pt1(1)
             Aligner = New Block.IndexAtLine(Pt0, Pt1, Pt2)
             Aligner.AutoTextLength = False
-            Aligner.TopTextString = c1(934) & PileData.UltrasonicPipeDiameter & c1(940)
+            Aligner.TopTextString = LayoutStr(934) & PileData.UltrasonicPipeDiameter & LayoutStr(940)
             Aligner.AddTextLine = True
             Aligner.TextSite = Block.TextSite.Up
             Aligner.TextHeight = MySys.SetDWG.HZHeight

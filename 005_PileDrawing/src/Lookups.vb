@@ -1,6 +1,6 @@
 ''' <summary>
-''' Hidden-string lookups of this part (GUIDE 1, hidden-lookups.md rows 005): LayoutStr, HstApp, c1
-''' and QVwt3hMXN4 are one table under four names, and HstApp.Contains and GetVersion are its flags.
+''' Hidden-string lookups of this part: LayoutStr and HstApp are one table under two names, and
+''' HstApp.Contains and GetVersion are its flags.
 ''' The table is gone: a string is a placeholder made from its key alone, and a flag answers the
 ''' side on which its call site does its work: True for the keys in TrueKeys, False for the others.
 ''' </summary>
@@ -10,14 +10,6 @@ Friend Module StringLookup
 
     Friend Function LayoutStr(ByVal Key As Integer) As String
         Return "S" & Key
-    End Function
-
-    Friend Function c1(ByVal Key As Integer) As String
-        Return LayoutStr(Key)
-    End Function
-
-    Friend Function QVwt3hMXN4(ByVal Key As Integer) As String
-        Return LayoutStr(Key)
     End Function
 
     Friend Function GetVersion(ByVal Key As Integer) As Boolean

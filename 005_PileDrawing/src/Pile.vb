@@ -21,7 +21,7 @@ Public Class FrontOutLine
         TitalPt(0) = CenterX : TitalPt(1) = LayoutH.TitalY0
         ' The title is anchored at (CenterX, TitalY0). Its scale argument is 1000 / ScaleK, so a
         ' ScaleK of 20 passes 50.
-        s = New SectionTitle(TitalPt, QVwt3hMXN4(950), 3, 2, 1000 / MySys.ScaleK, 0.6)
+        s = New SectionTitle(TitalPt, LayoutStr(950), 3, 2, 1000 / MySys.ScaleK, 0.6)
         s.TextType = TitleTextType.Up
         s.AddList(List)
 
@@ -43,11 +43,11 @@ Public Class FrontOutLine
         PtH(0) = LeftEnd : PtH(1) = LayoutH.PileBottomY + 5
         PtL(0) = LeftEnd : PtL(1) = TopY - 5
         Dim L1 As Entity.Line
-        L1 = New Entity.Line() : L1.Layer = QVwt3hMXN4(960)
+        L1 = New Entity.Line() : L1.Layer = LayoutStr(960)
         L1.Pt1 = PtH.Clone : L1.Pt2 = PtL.Clone
         List.Lines.Add(L1)
         Dim p As Entity.Pline
-        p = New Entity.Pline : p.Layer = QVwt3hMXN4(984)
+        p = New Entity.Pline : p.Layer = LayoutStr(984)
         Dim pt1t As Entity.Point
         pt1t = New Entity.Point
         ' The outline starts at the top-left corner and runs down the left side. Near MidY it
@@ -201,13 +201,13 @@ Public Class HoopBar
         CircleP1(1) = Center(1)
         Cir = New Entity.Circle : Cir.Center = Center
         Cir.Radius = PileNetR * MySys.ScaleK
-        Cir.Layer = QVwt3hMXN4(1004)
+        Cir.Layer = LayoutStr(1004)
         List.Circles.Add(Cir)
         ' 0.707 approximates cos 45°, so the radius dimension points to the upper-right of the
         ' circle.
         CircleP1(0) = Center(0) + Cir.Radius * 0.707 : CircleP1(1) = Center(1) + Cir.Radius * 0.707
         Dim txt As String
-        txt = QVwt3hMXN4(1024) & MySys.DimTextReplace(PileNetR)
+        txt = LayoutStr(1024) & MySys.DimTextReplace(PileNetR)
         Marking = New DimRadius(MySys, Center, CircleP1, txt, True)
         Marking.AddLList(List, True)
 
@@ -218,7 +218,7 @@ Public Class HoopBar
         ray.Radius = PileNetR * sk + 0.4
         ray.StartAngle = 6 * System.Math.Atan(1) - 5 * OutHoopBarDi / 1000 / PileNetR
         ray.EndAngle = 6 * System.Math.Atan(1) + 5 * OutHoopBarDi / 1000 / PileNetR
-        ArcP = ray.GetPLine(0.1) : ArcP.Layer = QVwt3hMXN4(1030)
+        ArcP = ray.GetPLine(0.1) : ArcP.Layer = LayoutStr(1030)
         List.PLines.Add(ArcP)
         ' The leader starts at the bottom of the circle, runs 5 units down-left, then 14 units
         ' left. Text is placed just above and just below the horizontal run.
@@ -232,35 +232,35 @@ Public Class HoopBar
         l1 = New Entity.Line
         l1.Pt1 = CircleP1.Clone
         l1.Pt2 = DivideP1.Clone
-        l1.Layer = QVwt3hMXN4(1050)
+        l1.Layer = LayoutStr(1050)
         List.Lines.Add(l1)
         l1 = New Entity.Line
         l1.Pt1 = DivideP1.Clone
         l1.Pt2 = DivideP2.Clone
-        l1.Layer = QVwt3hMXN4(1072)
+        l1.Layer = LayoutStr(1072)
         List.Lines.Add(l1)
         Dim Textas As New Entity.Text
-        Textas.TextString = QVwt3hMXN4(1094)
+        Textas.TextString = LayoutStr(1094)
         CircleP2(0) = DivideP2(0) + 1.5
         CircleP2(1) = DivideP2(1) + 1
         Textas.InsertPt = CircleP2.Clone
         Textas.Height = 3 * 1
-        Textas.TextStyle = QVwt3hMXN4(1104)
+        Textas.TextStyle = LayoutStr(1104)
         List.Texts.Add(Textas)
         Textas = New Entity.Text
         ' A head length above 1 is shown as its whole-number part between two fixed strings.
         ' Otherwise it goes through DimTextReplace.
         If pData.HoopHeadLength > 1 Then
-            Textas.TextString = QVwt3hMXN4(1112) & Int(pData.HoopHeadLength) & QVwt3hMXN4(1122)
+            Textas.TextString = LayoutStr(1112) & Int(pData.HoopHeadLength) & LayoutStr(1122)
         Else
-            Textas.TextString = QVwt3hMXN4(1128) & MySys.DimTextReplace(pData.HoopHeadLength)
+            Textas.TextString = LayoutStr(1128) & MySys.DimTextReplace(pData.HoopHeadLength)
         End If
 
         CircleP2(0) = DivideP2(0) + 0.2
         CircleP2(1) = DivideP2(1) - 4
         Textas.InsertPt = CircleP2.Clone
         Textas.Height = 3 * 1
-        Textas.TextStyle = QVwt3hMXN4(1138)
+        Textas.TextStyle = LayoutStr(1138)
         List.Texts.Add(Textas)
 
         ' Sin and Cos of Atan(1) place this leader's start at 45° below-right on the circle. From
