@@ -29,9 +29,9 @@ Public Class DimFront
     End Sub
     '绘制桩型的高程标注
     Private Sub GeDimOfPileType(ByVal DrawingCenterX As Double, ByVal BaseBottomY As Double, ByVal PileBottomY As Double)
-        ' This group is skipped when HstApp contains 32, while GetDimOfPileL and GetDimOfMainBar
+        ' This group is skipped when GetVersion(32) is True, while GetDimOfPileL and GetDimOfMainBar
         ' draw only when their key is present.
-        If HstApp.Contains(32) Then
+        If GetVersion(32) Then
             Exit Sub
         End If
 
@@ -117,8 +117,8 @@ Public Class DimFront
     End Property
     '地坪上下头长度
     Private Sub GetDimOfPileL(ByVal LeftDimBaseX As Double, ByVal BaseBottomY As Double, ByVal PileBottomY As Double)
-        ' This group is drawn only when HstApp contains 36.
-        If HstApp.Contains(36) Then
+        ' This group is drawn only when GetVersion(36) is True.
+        If GetVersion(36) Then
             Dim PileLineBase As New Entity.Line
             ' All three dimensions share this negative text offset, which grows with
             ' MySys.DimSpace. For example, DimSpace 2 gives -8.
@@ -171,8 +171,8 @@ Public Class DimFront
         End If
     End Sub
     Private Sub GetDimOfHoopBarNum(ByVal DrawingCenterX As Double, ByVal LeftDimBaseX As Double, ByVal BaseBottomY As Double, ByVal PileBottomY As Double)
-        ' The stirrup group is skipped when HstApp contains 40.
-        If HstApp.Contains(40) Then
+        ' The stirrup group is skipped when GetVersion(40) is True.
+        If GetVersion(40) Then
             Exit Sub
         End If
 
@@ -256,8 +256,8 @@ Public Class DimFront
     End Sub
     '桩筋长度
     Private Sub GetDimOfMainBar(ByVal DrawingCenterX As Double, ByVal BaseBottomY As Double, ByVal MainBarBottomY As Double)
-        ' This group is drawn only when HstApp contains 44.
-        If HstApp.Contains(44) Then
+        ' This group is drawn only when GetVersion(44) is True.
+        If GetVersion(44) Then
             Dim DimLine As Entity.Line
             ' This local value comes from LayoutH heights, which are already in drawing units. It
             ' is separate from pData.MainBarToPileTop, which DimX uses scaled.

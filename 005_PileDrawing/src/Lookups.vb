@@ -1,12 +1,10 @@
 ''' <summary>
-''' Hidden-string lookups of this part: LayoutStr and HstApp are one table under two names, and
-''' HstApp.Contains and GetVersion are its flags.
+''' Hidden-string lookups of this part: LayoutStr is the string table and GetVersion its flags.
 ''' The table is gone: a string is a placeholder made from its key alone, and a flag answers the
 ''' side on which its call site does its work: True for the keys in TrueKeys, False for the others.
 ''' </summary>
 Friend Module StringLookup
     Private ReadOnly TrueKeys As Integer() = {36, 44, 112, 116}
-    Friend ReadOnly HstApp As New HstTable
 
     Friend Function LayoutStr(ByVal Key As Integer) As String
         Return "S" & Key
@@ -17,14 +15,3 @@ Friend Module StringLookup
     End Function
 End Module
 
-Friend NotInheritable Class HstTable
-    Default Friend ReadOnly Property Item(ByVal Key As Integer) As String
-        Get
-            Return LayoutStr(Key)
-        End Get
-    End Property
-
-    Friend Function Contains(ByVal Key As Integer) As Boolean
-        Return GetVersion(Key)
-    End Function
-End Class
