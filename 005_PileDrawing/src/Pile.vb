@@ -3,7 +3,6 @@ Imports DataIO
 Imports SystemData
 Imports Block
 Imports Shape
-Imports FBM2wJdZYC7Wn8O2ZP.PEcpe2BXTvvMvMG8xF
 ''' <summary>
 ''' Draws the front view of the base. It places a title above the view, a vertical line along the
 ''' centre, and one closed outline whose sides carry break marks at mid height and whose top edge
