@@ -23,12 +23,3 @@ Friend NotInheritable Class BeamDataBase
     Friend Const Top As String = "Top"
     Friend Const MiddleDistance As String = "MiddleDistance"
 End Class
-
-''' <summary>
-''' Atn of the VB6 runtime, which MainBar still calls: the arctangent in radians.
-''' </summary>
-Friend Module VB6Math
-    Friend Function Atn(ByVal Number As Double) As Double
-        Return Math.Atan(Number)
-    End Function
-End Module
