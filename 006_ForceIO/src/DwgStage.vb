@@ -141,7 +141,7 @@ Public Class DwgStage
         Dim NewBind As List(Of PreBind)
         Dim St As Block.SectionTitle
         ' The title sits 3 units above the sheet origin and is centred at OriginX + CenterX.
-        St = New Block.SectionTitle(New Double() {OriginX + CenterX, OriginY + 3, 0}, NoideB("u2XxuNDcj"), 1, 0, 0, 0.3)
+        St = New Block.SectionTitle(New Double() {OriginX + CenterX, OriginY + 3, 0}, GetString("u2XxuNDcj"), 1, 0, 0, 0.3)
         St.TextType = Block.TitleTextType.GiaiPhong
         St.AddList(nw)
         ' LastStage must not be Nothing, because its SupportDatas is read here directly.
@@ -167,7 +167,7 @@ Public Class DwgStage
         Dim LastBinds, NewBinds As List(Of PreBind)
 
         ' The title is the stage ID between two fixed text pieces.
-        Dim S As String = NoideB("1aJHNdJOp") & Stage.StageID & NoideB("2o3IJCgqp")
+        Dim S As String = GetString("1aJHNdJOp") & Stage.StageID & GetString("2o3IJCgqp")
         ' Unlike DrawingLastStage, the title's x here is CenterX alone; its y is 3 above OriginY.
         Drawing.DrawingTitle(New Double() {CenterX, OriginY + 3, 0}, S, AddGraph, nw)
 
@@ -317,7 +317,7 @@ Public Class DwgStage
         ' The axis joins the offset points of the first and last stations, forming the base line
         ' of the diagram.
         Axis.Pt1 = PtJ2(0).Pt.Clone : Axis.Pt2 = PtJ2(UBound(PtJ2)).Pt.Clone
-        Axis.Layer = NoideB("36naFhrdVY6shFvFmhrd")
+        Axis.Layer = GetString("36naFhrdVY6shFvFmhrd")
         nw.Lines.Add(Axis)
 
         Dim qi2(2) As Double, qj2(2) As Double
@@ -361,9 +361,9 @@ Public Class DwgStage
         ' End values within 0.1 of each other are shown as one value; otherwise the label shows Qi
         ' and Qj. Example: 10 and 10.05 gives a single value.
         If Math.Abs(Qi - Qj) < 0.1 Then
-            S = Qi & NoideB("1ar0W7pbou4")
+            S = Qi & GetString("1ar0W7pbou4")
         Else
-            S = Qi & NoideB("1arIx0xaE") & Qj
+            S = Qi & GetString("1arIx0xaE") & Qj
         End If
         Dim Txt As New Entity.Text
         Txt.InsertPt = TextPt
@@ -493,11 +493,11 @@ Public Class DwgStage
         End If
 
         Arrow = Entity.Arrow.GetArrowPLine(Pt1, Pt2, ArrowSizeP)
-        Arrow.Layer = NoideB("19uecAwFgjko")
+        Arrow.Layer = GetString("19uecAwFgjko")
         nw.PLines.Add(Arrow)
 
         Text.InsertPt = Pt3.Clone
-        Text.TextString = value & NoideB("1aidmc1d")
+        Text.TextString = value & GetString("1aidmc1d")
         Text.Height = TextHeight
         Text.Angle = 0
         nw.Texts.Add(Text)
@@ -519,7 +519,7 @@ Public Class DwgStage
         PtText(1) = Pt(1) + 0.2
 
         Text.InsertPt = PtText
-        Text.TextString = value & NoideB("1aidme")
+        Text.TextString = value & GetString("1aidme")
         Text.Height = TextHeight
         ' Atan(1) × 2 is π/2 radians, so the label runs vertically.
         Text.Angle = Math.Atan(1) * 2
@@ -567,7 +567,7 @@ Public Class DwgStage
         Line.Pt1 = Pt.Clone
         ' Example: Pt = (0, 0) gives a leader end at (2.5, 2.5), about 3.54 long.
         Line.Pt2(0) = Pt(0) + ArrowLineLengthP : Line.Pt2(1) = Pt(1) + ArrowLineLengthP
-        Line.Layer = NoideB("6jCDwrEfG33fncJh36naFh")
+        Line.Layer = GetString("6jCDwrEfG33fncJh36naFh")
         nw.Lines.Add(Line)
 
         Dim Arrow As Entity.Pline
@@ -588,11 +588,11 @@ Public Class DwgStage
         ' the leader.
         Pt3 = PointAtLine(-0.1, Pt2, Line.Pt2)
         Arrow = Entity.Arrow.GetArrowPLine(Line.Pt2, Pt2, ArrowSizeP)
-        Arrow.Layer = NoideB("4dwZ1exBCd")
+        Arrow.Layer = GetString("4dwZ1exBCd")
         nw.PLines.Add(Arrow)
 
         Text.InsertPt = Pt3.Clone
-        Text.TextString = value & NoideB("1aiUeJ1aU5g")
+        Text.TextString = value & GetString("1aiUeJ1aU5g")
         Text.Height = TextHeight
         ' -Atan(1) is -π/4 radians, so the label lies at -45°.
         Text.Angle = -Math.Atan(1)
@@ -693,19 +693,19 @@ Public Class DwgStage
         ' a link from x = 10.1 to 10.5, and ground at (10.6, -2.0).
         Pt1(0) = Pt(0) : Pt1(1) = Pt(1) - SupportRadius
         UtO.Center = Pt1 : UtO.Radius = SupportRadius
-        UtO.Layer = NoideB("19B1aAE6HLQyAjMWaU33a")
+        UtO.Layer = GetString("19B1aAE6HLQyAjMWaU33a")
         nw.Circles.Add(UtO)
 
         UtO = New Entity.Circle
         Pt2(0) = Pt(0) + SupportDL : Pt2(1) = Pt(1) - SupportRadius
         UtO.Center = Pt2 : UtO.Radius = SupportRadius
-        UtO.Layer = NoideB("68srCwncj6TfGw6jIN")
+        UtO.Layer = GetString("68srCwncj6TfGw6jIN")
         nw.Circles.Add(UtO)
 
         LajO = New Entity.Line
         LajO.Pt1(0) = Pt1(0) + SupportRadius : LajO.Pt1(1) = Pt1(1)
         LajO.Pt2(0) = Pt2(0) - SupportRadius : LajO.Pt2(1) = Pt1(1)
-        LajO.Layer = NoideB("69uu5g5HFdg36cgA2i42HC1ei6idBnM68s8AR0")
+        LajO.Layer = GetString("69uu5g5HFdg36cgA2i42HC1ei6idBnM68s8AR0")
         nw.Lines.Add(LajO)
 
         '-------------------------
@@ -732,19 +732,19 @@ Public Class DwgStage
         ' ground at -0.7.
         Pt1(0) = Pt(0) : Pt1(1) = Pt(1) - SupportRadius
         UtO.Center = Pt1.Clone : UtO.Radius = SupportRadius
-        UtO.Layer = NoideB("19B1aAE6HLQyAjMWaU33a")
+        UtO.Layer = GetString("19B1aAE6HLQyAjMWaU33a")
         nw.Circles.Add(UtO)
 
         UtO = New Entity.Circle
         Pt2(0) = Pt(0) : Pt2(1) = Pt(1) - SupportDL
         UtO.Center = Pt2.Clone : UtO.Radius = SupportRadius
-        UtO.Layer = NoideB("68srCwncj6TfGw6jIN")
+        UtO.Layer = GetString("68srCwncj6TfGw6jIN")
         nw.Circles.Add(UtO)
 
         Lajo = New Entity.Line
         Lajo.Pt1(0) = Pt1(0) : Lajo.Pt1(1) = Pt1(1) - SupportRadius
         Lajo.Pt2(0) = Pt2(0) : Lajo.Pt2(1) = Pt2(1) + SupportRadius
-        Lajo.Layer = NoideB("4dcja6GjxfE2ZmjlgB0")
+        Lajo.Layer = GetString("4dcja6GjxfE2ZmjlgB0")
         nw.Lines.Add(Lajo)
 
         PtC = New Double(2) {}
@@ -769,20 +769,20 @@ Public Class DwgStage
         PtI1(0) = Pt(0) : PtI1(1) = Pt(1) - SupportRadius
         UtO = New Entity.Circle
         UtO.Center = PtI1.Clone : UtO.Radius = SupportRadius
-        UtO.Layer = NoideB("3aFNwcGd5cJh36naFh")
+        UtO.Layer = GetString("3aFNwcGd5cJh36naFh")
         nw.Circles.Add(UtO)
 
         ' The lower circles sit at x ± 0.3 and 0.6 below the point for the current sizes.
         PtI2(0) = Pt(0) - SupportDL / 2 : PtI2(1) = Pt(1) - SupportDL
         UtO = New Entity.Circle
         UtO.Center = PtI2.Clone : UtO.Radius = SupportRadius
-        UtO.Layer = NoideB("68srCwncj6TfGw6jIN")
+        UtO.Layer = GetString("68srCwncj6TfGw6jIN")
         nw.Circles.Add(UtO)
 
         PtI3(0) = Pt(0) + SupportDL / 2 : PtI3(1) = Pt(1) - SupportDL
         UtO = New Entity.Circle
         UtO.Center = PtI3.Clone : UtO.Radius = SupportRadius
-        UtO.Layer = NoideB("6jedEKG8jmAaAaMWaU33a")
+        UtO.Layer = GetString("6jedEKG8jmAaAaMWaU33a")
         nw.Circles.Add(UtO)
 
         Lajo = New Entity.Line
@@ -791,14 +791,14 @@ Public Class DwgStage
         ' circle edges.
         Lajo.Pt1 = PointAtLine(SupportRadius, Lajo.Pt1, Lajo.Pt2)
         Lajo.Pt2 = PointAtLine(SupportRadius, Lajo.Pt2, Lajo.Pt1)
-        Lajo.Layer = NoideB("6aASmmjlg5G83ajKQB")
+        Lajo.Layer = GetString("6aASmmjlg5G83ajKQB")
         nw.Lines.Add(Lajo)
 
         Lajo = New Entity.Line
         Lajo.Pt1 = PtI1.Clone : Lajo.Pt2 = PtI3.Clone
         Lajo.Pt1 = PointAtLine(SupportRadius, Lajo.Pt1, Lajo.Pt2)
         Lajo.Pt2 = PointAtLine(SupportRadius, Lajo.Pt2, Lajo.Pt1)
-        Lajo.Layer = NoideB("6aASmmjlg5G83ctAB")
+        Lajo.Layer = GetString("6aASmmjlg5G83ctAB")
         nw.Lines.Add(Lajo)
 
         '----------------
@@ -825,7 +825,7 @@ Public Class DwgStage
         Pti.Pt(0) = Pt(0) + SupportDL / 2 + 0.1 : Pti.Pt(1) = Pt(1) - LineWidth / 2
         Pline.Pts.Add(Pti)
         Pline.ConstantWidth = LineWidth
-        Pline.Layer = NoideB("PADgxcJh36naFh")
+        Pline.Layer = GetString("PADgxcJh36naFh")
         nw.PLines.Add(Pline)
 
         Dim Li As Double
@@ -836,7 +836,7 @@ Public Class DwgStage
             Lajo = New Entity.Line
             Lajo.Pt1(0) = Li : Lajo.Pt1(1) = Pt(1) - LineWidth
             Lajo.Pt2(0) = Li - 0.25 * SupportDL : Lajo.Pt2(1) = Lajo.Pt1(1) - 0.4 * SupportDL
-            Lajo.Layer = NoideB("HCgR7x5aWdIcFRbj0hdTnRKDgAme")
+            Lajo.Layer = GetString("HCgR7x5aWdIcFRbj0hdTnRKDgAme")
             nw.Lines.Add(Lajo)
             Li += 0.375 * SupportDL
         Next
@@ -862,7 +862,7 @@ Public Class DwgStage
                 If LastBinds(i) IsNot Nothing Then
                     If LastBinds(i).vPline IsNot Nothing Then
                         nPline = LastBinds(i).vPline.Move(Pt2, Pt1)
-                        nPline.Layer = NoideB("5cihs5kCWNgH576j0HcbRU7rBh")
+                        nPline.Layer = GetString("5cihs5kCWNgH576j0HcbRU7rBh")
                         nw.PLines.Add(nPline)
                     End If
                 End If
@@ -873,7 +873,7 @@ Public Class DwgStage
                 If NewBinds(i) IsNot Nothing Then
                     If NewBinds(i).vPline IsNot Nothing Then
                         nPline = NewBinds(i).vPline.Move(Pt2, Pt1)
-                        nPline.Layer = NoideB("5cihs5kCWNgH576j0HcbRU7rBh2")
+                        nPline.Layer = GetString("5cihs5kCWNgH576j0HcbRU7rBh2")
                         nw.PLines.Add(nPline)
                     End If
                 End If
@@ -928,7 +928,7 @@ Public Class DwgStage
                 P0 = New Entity.Point : P0.Pt = LeftPoint(PtJ, PtI, BH / 2) : Pline.Pts.Add(P0)
                 Pline.Pts.Add(Pline.Pts(0))
             End If
-            Pline.Layer = NoideB("5cihs5kCWNgH576j0HcbRU7r4k34s2p0Tm")
+            Pline.Layer = GetString("5cihs5kCWNgH576j0HcbRU7r4k34s2p0Tm")
             nw.PLines.Add(Pline)
             ' The element number goes at the centre of the outline's bounding box, in a circle of
             ' radius 0.4.

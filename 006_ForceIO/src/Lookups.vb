@@ -1,9 +1,9 @@
 ''' <summary>
-''' The part's hidden-string lookups (hidden-lookups.md, rows 006). Nothing is decoded: each
-''' returns a placeholder made from its key.
+''' The part's hidden-string lookups: GetString takes text keys, Resources2.ResourceLookup.GetString
+''' number keys. Nothing is decoded: each returns a placeholder made from its key.
 ''' </summary>
-Friend Module NoideBLookup
-    Friend Function NoideB(ByVal Key As String) As String
+Friend Module StringLookup
+    Friend Function GetString(ByVal Key As String) As String
         Return "S" & Key
     End Function
 End Module
