@@ -226,7 +226,7 @@ Public Class WeiDiSection
 
 End Class
 ''' <summary>
-''' Fixed cells of the section rows that WeiDiSection.GetSection writes (gaps list 007). Their values
+''' Fixed cells of the section rows that WeiDiSection.GetSection writes. Their values
 ''' are gone, so every cell is 0.
 ''' </summary>
 Friend NotInheritable Class App
