@@ -59,10 +59,10 @@ Partial Public Class AddDxf
     ''' <summary>
     ''' Fills every section except the entities themselves: header from the extents, then line
     ''' types, text and dimension tables, blocks, the opening lines of the entity section, and
-    ''' objects. Does nothing when the aatBQZicd(4) check is True.
+    ''' objects. Does nothing when the GetFlag(4) check is True.
     ''' </summary>
     Private Sub AddEntitiesBetween(ByVal minPoint As Double(), ByVal maxPoint As Double())
-        If Resources.StringTable.aatBQZicd(4) = True Then Exit Sub
+        If Resources.StringTable.GetFlag(4) = True Then Exit Sub
 
         ' C is the midpoint of the extents in X and Y, and C(2) stays 0; for minPoint (0,0) and
         ' maxPoint (100,50), C is (50,25,0). Only the line type table receives it.
@@ -89,22 +89,22 @@ Partial Public Class AddDxf
     ''' unchanged.
     ''' </summary>
     Private Sub AddEntitiesHeader(ByVal lines As List(Of String))
-        lines.Add(Resources.StringTable.GgkeComUK(0))
-        lines.Add(Resources.StringTable.GgkeComUK(6))
-        lines.Add(Resources.StringTable.GgkeComUK(22))
-        lines.Add(Resources.StringTable.GgkeComUK(28))
-        lines.Add(Resources.StringTable.GgkeComUK(46))
-        lines.Add(Resources.StringTable.GgkeComUK(52))
+        lines.Add(Resources.StringTable.GetString(0))
+        lines.Add(Resources.StringTable.GetString(6))
+        lines.Add(Resources.StringTable.GetString(22))
+        lines.Add(Resources.StringTable.GetString(28))
+        lines.Add(Resources.StringTable.GetString(46))
+        lines.Add(Resources.StringTable.GetString(52))
     End Sub
 
     ''' <summary>
     ''' Appends every entity of the list to _entityLines by kind: lines, polylines, circles, text,
     ''' donuts, arrows, the three kinds of dimension, hatches and FAIs, in that order, with numbers
     ''' in the invariant culture as in New. Calling it again appends more entities after the earlier
-    ''' ones. Does nothing when the aatBQZicd(8) check is True.
+    ''' ones. Does nothing when the GetFlag(8) check is True.
     ''' </summary>
     Public Sub AddList(ByVal List As Entity.List)
-        If Resources.StringTable.aatBQZicd(8) = True Then Exit Sub
+        If Resources.StringTable.GetFlag(8) = True Then Exit Sub
         Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
         Try
@@ -139,10 +139,10 @@ Partial Public Class AddDxf
 
     ''' <summary>
     ''' Writes all buffered lines to the path in FileIndex and replaces any file already there.
-    ''' Returns without writing when the aatBQZicd(12) check is False.
+    ''' Returns without writing when the GetFlag(12) check is False.
     ''' </summary>
     Public Sub WriteFile(ByVal FileIndex As String)
-        If Resources.StringTable.aatBQZicd(12) = False Then Exit Sub
+        If Resources.StringTable.GetFlag(12) = False Then Exit Sub
         Dim a() As String
         ' The upper bound equals the total count, so the array has one slot more than needed; the
         ' trim below removes it.
@@ -184,14 +184,14 @@ Partial Public Class AddDxf
         Try
             ' The encoding is fetched by name from the string table, and an unknown name throws
             ' here as well, which also leads to the fallback.
-            System.IO.File.WriteAllLines(FileIndex, a, System.Text.Encoding.GetEncoding(Resources.StringTable.GgkeComUK(72)))
+            System.IO.File.WriteAllLines(FileIndex, a, System.Text.Encoding.GetEncoding(Resources.StringTable.GetString(72)))
 
         Catch exx As Exception
             ' Any failure, such as an IO error, is caught: the user sees the message with the
             ' path, then the same lines are written with the second encoding. A failure in that
             ' retry is not caught and reaches the caller.
-            MsgBox(Resources.StringTable.GgkeComUK(88) & FileIndex)
-            System.IO.File.WriteAllLines(FileIndex, a, System.Text.Encoding.GetEncoding(Resources.StringTable.GgkeComUK(142)))
+            MsgBox(Resources.StringTable.GetString(88) & FileIndex)
+            System.IO.File.WriteAllLines(FileIndex, a, System.Text.Encoding.GetEncoding(Resources.StringTable.GetString(142)))
         End Try
     End Sub
 
@@ -199,11 +199,11 @@ Partial Public Class AddDxf
     ''' <summary>
     ''' Chooses the block, style and height through the ByRef outputs. A block name matching none of
     ''' the cases keeps its own block and style, but resultHeight keeps the caller's value. Does
-    ''' nothing at all when the aatBQZicd(16) check is True.
+    ''' nothing at all when the GetFlag(16) check is True.
     ''' </summary>
     Private Sub ResolveLineStyle(ByVal blockName As String, ByVal styleName As String, ByVal textHeight As Double, ByRef resultBlock As String, ByRef resultStyle As String, ByRef resultHeight As Double)
 
-        If Resources.StringTable.aatBQZicd(16) = True Then Exit Sub
+        If Resources.StringTable.GetFlag(16) = True Then Exit Sub
         resultBlock = blockName
 
         ' A zero height defaults to ScaleK / 50, so ScaleK 100 gives 2. Only the first two cases
@@ -215,19 +215,19 @@ Partial Public Class AddDxf
         ' String cases compare exactly and case-sensitively under the default Option Compare
         ' Binary, and the first match wins.
         Select Case blockName
-            Case Resources.StringTable.GgkeComUK(158)
-                resultStyle = Resources.StringTable.GgkeComUK(182)
+            Case Resources.StringTable.GetString(158)
+                resultStyle = Resources.StringTable.GetString(182)
                 resultHeight = textHeight
 
-            Case Resources.StringTable.GgkeComUK(198)
-                resultStyle = Resources.StringTable.GgkeComUK(222)
+            Case Resources.StringTable.GetString(198)
+                resultStyle = Resources.StringTable.GetString(222)
                 resultHeight = textHeight
 
             Case ""
                 ' An empty block name is replaced by a fixed block and style, and its height is
                 ' always 1, whatever textHeight was.
-                resultBlock = Resources.StringTable.GgkeComUK(238)
-                resultStyle = Resources.StringTable.GgkeComUK(258)
+                resultBlock = Resources.StringTable.GetString(238)
+                resultStyle = Resources.StringTable.GetString(258)
                 resultHeight = 1
         End Select
 
@@ -235,87 +235,87 @@ Partial Public Class AddDxf
 
     'Returns the new handle as a hexadecimal string
     Private Sub GetArrowBlockName(ByVal lines As List(Of String), ByRef handle As String)
-        ' Does nothing, and leaves handle and the counter unchanged, when the aatBQZicd(20) check
+        ' Does nothing, and leaves handle and the counter unchanged, when the GetFlag(20) check
         ' is False.
-        If Resources.StringTable.aatBQZicd(20) = False Then Exit Sub
+        If Resources.StringTable.GetFlag(20) = False Then Exit Sub
         ' Increments before formatting, so the handle is never one already used; counter 15
         ' becomes 16 and handle "10".
         _handleCounter = _handleCounter + 1
         handle = Hex(_handleCounter)
-        lines.Add(Resources.StringTable.GgkeComUK(282))
-        lines.Add(Resources.StringTable.GgkeComUK(288))
-        lines.Add(Resources.StringTable.GgkeComUK(316))
+        lines.Add(Resources.StringTable.GetString(282))
+        lines.Add(Resources.StringTable.GetString(288))
+        lines.Add(Resources.StringTable.GetString(316))
         lines.Add(handle)
-        lines.Add(Resources.StringTable.GgkeComUK(322))
-        lines.Add(Resources.StringTable.GgkeComUK(332))
-        lines.Add(Resources.StringTable.GgkeComUK(338))
-        lines.Add(Resources.StringTable.GgkeComUK(348))
-        lines.Add(Resources.StringTable.GgkeComUK(394))
-        lines.Add(Resources.StringTable.GgkeComUK(404))
-        lines.Add(Resources.StringTable.GgkeComUK(448))
-        lines.Add(Resources.StringTable.GgkeComUK(454) & DimCount)
-        lines.Add(Resources.StringTable.GgkeComUK(462))
-        lines.Add(Resources.StringTable.GgkeComUK(472))
+        lines.Add(Resources.StringTable.GetString(322))
+        lines.Add(Resources.StringTable.GetString(332))
+        lines.Add(Resources.StringTable.GetString(338))
+        lines.Add(Resources.StringTable.GetString(348))
+        lines.Add(Resources.StringTable.GetString(394))
+        lines.Add(Resources.StringTable.GetString(404))
+        lines.Add(Resources.StringTable.GetString(448))
+        lines.Add(Resources.StringTable.GetString(454) & DimCount)
+        lines.Add(Resources.StringTable.GetString(462))
+        lines.Add(Resources.StringTable.GetString(472))
     End Sub
 
     ''' <summary>
     ''' Same handle rule as AddDimStyleRecord, followed by a fixed run of table strings. Exits
-    ''' without touching the counter when the aatBQZicd(24) check is False.
+    ''' without touching the counter when the GetFlag(24) check is False.
     ''' </summary>
     Private Sub AddBlockSection(ByVal lines As List(Of String), ByRef handle As String)
-        If Resources.StringTable.aatBQZicd(24) = False Then Exit Sub
+        If Resources.StringTable.GetFlag(24) = False Then Exit Sub
         _handleCounter = _handleCounter + 1
         handle = Hex(_handleCounter)
-        lines.Add(Resources.StringTable.GgkeComUK(478))
-        lines.Add(Resources.StringTable.GgkeComUK(484))
-        lines.Add(Resources.StringTable.GgkeComUK(512))
+        lines.Add(Resources.StringTable.GetString(478))
+        lines.Add(Resources.StringTable.GetString(484))
+        lines.Add(Resources.StringTable.GetString(512))
         lines.Add(handle)
-        lines.Add(Resources.StringTable.GgkeComUK(518))
-        lines.Add(Resources.StringTable.GgkeComUK(528))
-        lines.Add(Resources.StringTable.GgkeComUK(534))
-        lines.Add(Resources.StringTable.GgkeComUK(544))
-        lines.Add(Resources.StringTable.GgkeComUK(590))
-        lines.Add(Resources.StringTable.GgkeComUK(600))
-        lines.Add(Resources.StringTable.GgkeComUK(644))
-        lines.Add(Resources.StringTable.GgkeComUK(650))
-        lines.Add(Resources.StringTable.GgkeComUK(664))
-        lines.Add(Resources.StringTable.GgkeComUK(674))
-        lines.Add(Resources.StringTable.GgkeComUK(680))
-        lines.Add(Resources.StringTable.GgkeComUK(690))
-        lines.Add(Resources.StringTable.GgkeComUK(710))
-        lines.Add(Resources.StringTable.GgkeComUK(720))
-        lines.Add(Resources.StringTable.GgkeComUK(746))
-        lines.Add(Resources.StringTable.GgkeComUK(756))
-        lines.Add(Resources.StringTable.GgkeComUK(782))
-        lines.Add(Resources.StringTable.GgkeComUK(792))
-        lines.Add(Resources.StringTable.GgkeComUK(818))
-        lines.Add(Resources.StringTable.GgkeComUK(828))
-        lines.Add(Resources.StringTable.GgkeComUK(854))
-        lines.Add(Resources.StringTable.GgkeComUK(864))
-        lines.Add(Resources.StringTable.GgkeComUK(890))
-        lines.Add(Resources.StringTable.GgkeComUK(900))
-        lines.Add(Resources.StringTable.GgkeComUK(926))
-        lines.Add(Resources.StringTable.GgkeComUK(936))
-        lines.Add(Resources.StringTable.GgkeComUK(962))
-        lines.Add(Resources.StringTable.GgkeComUK(972))
-        lines.Add(Resources.StringTable.GgkeComUK(998))
-        lines.Add(Resources.StringTable.GgkeComUK(1008))
-        lines.Add(Resources.StringTable.GgkeComUK(1034))
-        lines.Add(Resources.StringTable.GgkeComUK(1044))
-        lines.Add(Resources.StringTable.GgkeComUK(1070))
-        lines.Add(Resources.StringTable.GgkeComUK(1080))
-        lines.Add(Resources.StringTable.GgkeComUK(1106))
-        lines.Add(Resources.StringTable.GgkeComUK(1116))
-        lines.Add(Resources.StringTable.GgkeComUK(1142))
-        lines.Add(Resources.StringTable.GgkeComUK(1152))
-        lines.Add(Resources.StringTable.GgkeComUK(1178))
-        lines.Add(Resources.StringTable.GgkeComUK(1188))
-        lines.Add(Resources.StringTable.GgkeComUK(1214))
-        lines.Add(Resources.StringTable.GgkeComUK(1224))
-        lines.Add(Resources.StringTable.GgkeComUK(1250))
-        lines.Add(Resources.StringTable.GgkeComUK(1260))
-        lines.Add(Resources.StringTable.GgkeComUK(1286))
-        lines.Add(Resources.StringTable.GgkeComUK(1296))
+        lines.Add(Resources.StringTable.GetString(518))
+        lines.Add(Resources.StringTable.GetString(528))
+        lines.Add(Resources.StringTable.GetString(534))
+        lines.Add(Resources.StringTable.GetString(544))
+        lines.Add(Resources.StringTable.GetString(590))
+        lines.Add(Resources.StringTable.GetString(600))
+        lines.Add(Resources.StringTable.GetString(644))
+        lines.Add(Resources.StringTable.GetString(650))
+        lines.Add(Resources.StringTable.GetString(664))
+        lines.Add(Resources.StringTable.GetString(674))
+        lines.Add(Resources.StringTable.GetString(680))
+        lines.Add(Resources.StringTable.GetString(690))
+        lines.Add(Resources.StringTable.GetString(710))
+        lines.Add(Resources.StringTable.GetString(720))
+        lines.Add(Resources.StringTable.GetString(746))
+        lines.Add(Resources.StringTable.GetString(756))
+        lines.Add(Resources.StringTable.GetString(782))
+        lines.Add(Resources.StringTable.GetString(792))
+        lines.Add(Resources.StringTable.GetString(818))
+        lines.Add(Resources.StringTable.GetString(828))
+        lines.Add(Resources.StringTable.GetString(854))
+        lines.Add(Resources.StringTable.GetString(864))
+        lines.Add(Resources.StringTable.GetString(890))
+        lines.Add(Resources.StringTable.GetString(900))
+        lines.Add(Resources.StringTable.GetString(926))
+        lines.Add(Resources.StringTable.GetString(936))
+        lines.Add(Resources.StringTable.GetString(962))
+        lines.Add(Resources.StringTable.GetString(972))
+        lines.Add(Resources.StringTable.GetString(998))
+        lines.Add(Resources.StringTable.GetString(1008))
+        lines.Add(Resources.StringTable.GetString(1034))
+        lines.Add(Resources.StringTable.GetString(1044))
+        lines.Add(Resources.StringTable.GetString(1070))
+        lines.Add(Resources.StringTable.GetString(1080))
+        lines.Add(Resources.StringTable.GetString(1106))
+        lines.Add(Resources.StringTable.GetString(1116))
+        lines.Add(Resources.StringTable.GetString(1142))
+        lines.Add(Resources.StringTable.GetString(1152))
+        lines.Add(Resources.StringTable.GetString(1178))
+        lines.Add(Resources.StringTable.GetString(1188))
+        lines.Add(Resources.StringTable.GetString(1214))
+        lines.Add(Resources.StringTable.GetString(1224))
+        lines.Add(Resources.StringTable.GetString(1250))
+        lines.Add(Resources.StringTable.GetString(1260))
+        lines.Add(Resources.StringTable.GetString(1286))
+        lines.Add(Resources.StringTable.GetString(1296))
     End Sub
 
     ''' <summary>
@@ -324,74 +324,74 @@ Partial Public Class AddDxf
     ''' name and ArrowSize for three values each.
     ''' </summary>
     Private Sub AddArrowEntities(ByVal ownerHandle As String, ByVal firstPoint() As Double, ByVal secondPoint() As Double, ByVal firstAngle As Double, ByVal secondAngle As Double, ByVal lines As List(Of String))
-        If Resources.StringTable.aatBQZicd(28) = False Then Exit Sub
-        lines.Add(Resources.StringTable.GgkeComUK(1302))
-        lines.Add(Resources.StringTable.GgkeComUK(1308))
-        lines.Add(Resources.StringTable.GgkeComUK(1324))
+        If Resources.StringTable.GetFlag(28) = False Then Exit Sub
+        lines.Add(Resources.StringTable.GetString(1302))
+        lines.Add(Resources.StringTable.GetString(1308))
+        lines.Add(Resources.StringTable.GetString(1324))
         ' Handles are taken as counter+1 and counter+2 without changing the counter until the end;
         ' with counter 9, the records get "A" and "B".
         lines.Add(Hex(_handleCounter + 1))
-        lines.Add(Resources.StringTable.GgkeComUK(1330))
+        lines.Add(Resources.StringTable.GetString(1330))
         lines.Add(ownerHandle)
-        lines.Add(Resources.StringTable.GgkeComUK(1340))
-        lines.Add(Resources.StringTable.GgkeComUK(1350))
-        lines.Add(Resources.StringTable.GgkeComUK(1374))
-        lines.Add(Resources.StringTable.GgkeComUK(1380))
-        lines.Add(Resources.StringTable.GgkeComUK(1402))
-        lines.Add(Resources.StringTable.GgkeComUK(1410))
-        lines.Add(Resources.StringTable.GgkeComUK(1416))
-        lines.Add(Resources.StringTable.GgkeComUK(1426))
-        lines.Add(Resources.StringTable.GgkeComUK(1434))
-        lines.Add(Resources.StringTable.GgkeComUK(1444))
-        lines.Add(Resources.StringTable.GgkeComUK(1484))
-        lines.Add(Resources.StringTable.GgkeComUK(1490) & DrawingData.SetDWG.ArrowBlock)
-        lines.Add(Resources.StringTable.GgkeComUK(1496))
+        lines.Add(Resources.StringTable.GetString(1340))
+        lines.Add(Resources.StringTable.GetString(1350))
+        lines.Add(Resources.StringTable.GetString(1374))
+        lines.Add(Resources.StringTable.GetString(1380))
+        lines.Add(Resources.StringTable.GetString(1402))
+        lines.Add(Resources.StringTable.GetString(1410))
+        lines.Add(Resources.StringTable.GetString(1416))
+        lines.Add(Resources.StringTable.GetString(1426))
+        lines.Add(Resources.StringTable.GetString(1434))
+        lines.Add(Resources.StringTable.GetString(1444))
+        lines.Add(Resources.StringTable.GetString(1484))
+        lines.Add(Resources.StringTable.GetString(1490) & DrawingData.SetDWG.ArrowBlock)
+        lines.Add(Resources.StringTable.GetString(1496))
         ' Numbers added to the List(Of String) are converted with the invariant culture's number
         ' format, so the decimal separator is always a dot.
         lines.Add(firstPoint(0).ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1504))
+        lines.Add(Resources.StringTable.GetString(1504))
         lines.Add(firstPoint(1).ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1512))
+        lines.Add(Resources.StringTable.GetString(1512))
         lines.Add(firstPoint(2).ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1520))
+        lines.Add(Resources.StringTable.GetString(1520))
         lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1528))
+        lines.Add(Resources.StringTable.GetString(1528))
         lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1536))
+        lines.Add(Resources.StringTable.GetString(1536))
         lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1544))
+        lines.Add(Resources.StringTable.GetString(1544))
         lines.Add(firstAngle.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1552))
-        lines.Add(Resources.StringTable.GgkeComUK(1558))
-        lines.Add(Resources.StringTable.GgkeComUK(1574))
+        lines.Add(Resources.StringTable.GetString(1552))
+        lines.Add(Resources.StringTable.GetString(1558))
+        lines.Add(Resources.StringTable.GetString(1574))
         lines.Add(Hex(_handleCounter + 2))
-        lines.Add(Resources.StringTable.GgkeComUK(1580))
+        lines.Add(Resources.StringTable.GetString(1580))
         lines.Add(ownerHandle)
-        lines.Add(Resources.StringTable.GgkeComUK(1590))
-        lines.Add(Resources.StringTable.GgkeComUK(1600))
-        lines.Add(Resources.StringTable.GgkeComUK(1624))
-        lines.Add(Resources.StringTable.GgkeComUK(1630))
-        lines.Add(Resources.StringTable.GgkeComUK(1652))
-        lines.Add(Resources.StringTable.GgkeComUK(1660))
-        lines.Add(Resources.StringTable.GgkeComUK(1666))
-        lines.Add(Resources.StringTable.GgkeComUK(1676))
-        lines.Add(Resources.StringTable.GgkeComUK(1684))
-        lines.Add(Resources.StringTable.GgkeComUK(1694))
-        lines.Add(Resources.StringTable.GgkeComUK(1734))
-        lines.Add(Resources.StringTable.GgkeComUK(1740) & DrawingData.SetDWG.ArrowBlock)
-        lines.Add(Resources.StringTable.GgkeComUK(1746))
+        lines.Add(Resources.StringTable.GetString(1590))
+        lines.Add(Resources.StringTable.GetString(1600))
+        lines.Add(Resources.StringTable.GetString(1624))
+        lines.Add(Resources.StringTable.GetString(1630))
+        lines.Add(Resources.StringTable.GetString(1652))
+        lines.Add(Resources.StringTable.GetString(1660))
+        lines.Add(Resources.StringTable.GetString(1666))
+        lines.Add(Resources.StringTable.GetString(1676))
+        lines.Add(Resources.StringTable.GetString(1684))
+        lines.Add(Resources.StringTable.GetString(1694))
+        lines.Add(Resources.StringTable.GetString(1734))
+        lines.Add(Resources.StringTable.GetString(1740) & DrawingData.SetDWG.ArrowBlock)
+        lines.Add(Resources.StringTable.GetString(1746))
         lines.Add(secondPoint(0).ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1754))
+        lines.Add(Resources.StringTable.GetString(1754))
         lines.Add(secondPoint(1).ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1762))
+        lines.Add(Resources.StringTable.GetString(1762))
         lines.Add(secondPoint(2).ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1770))
+        lines.Add(Resources.StringTable.GetString(1770))
         lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1778))
+        lines.Add(Resources.StringTable.GetString(1778))
         lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1786))
+        lines.Add(Resources.StringTable.GetString(1786))
         lines.Add(DrawingData.SetDWG.ArrowSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        lines.Add(Resources.StringTable.GgkeComUK(1794))
+        lines.Add(Resources.StringTable.GetString(1794))
         lines.Add(secondAngle.ToString(System.Globalization.CultureInfo.InvariantCulture))
         ' Advancing by two afterwards leaves the counter on the last handle written, so the next
         ' record writer starts after "B" in the example above.

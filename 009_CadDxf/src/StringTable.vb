@@ -35,16 +35,8 @@ Namespace Global.Resources
             Return "S" & key
         End Function
 
-        Public Shared Function GgkeComUK(ByVal key As Integer) As String
-            Return GetString(key)
-        End Function
-
         Public Shared Function GetFlag(ByVal key As Integer) As Boolean
             Return Array.IndexOf(TrueKeys, key) >= 0
-        End Function
-
-        Public Shared Function aatBQZicd(ByVal key As Integer) As Boolean
-            Return GetFlag(key)
         End Function
 
         Public Shared Function IsReady(ByVal key As Integer) As Boolean
