@@ -10,14 +10,6 @@ Friend Class Method
     End Function
 End Class
 
-Friend Class CRhTTfVKdQlXBE8fOD
-    Friend Class A3aCM9QDteFBOBJMCe
-        Friend Shared Function o6gnP5IFVs(ByVal Key As Integer) As String
-            Return "S" & Key
-        End Function
-    End Class
-End Class
-
 Namespace Global.FormSet
     Friend Class Language
         Friend Shared Function speTxt(ByVal Key As Integer) As String

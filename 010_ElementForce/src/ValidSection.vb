@@ -100,7 +100,7 @@ Public Class ValidSection
 
         Dim w As DataWidth
         w = New DataWidth(m_Size)
-        w.DataID = CRhTTfVKdQlXBE8fOD.A3aCM9QDteFBOBJMCe.o6gnP5IFVs(324)
+        w.DataID = FormSet.Language.speTxt(324)
         ' Count is one more than the number of openings, and each ReDim to m_Count gives exactly
         ' that many slots.
         w.Count = m_Count + 1
@@ -161,7 +161,7 @@ Public Class ValidSection
         Dim A2() As Double
 
         w = New DataWidth(m_Size)
-        w.DataID = CRhTTfVKdQlXBE8fOD.A3aCM9QDteFBOBJMCe.o6gnP5IFVs(332)
+        w.DataID = FormSet.Language.speTxt(332)
         w.Count = m_Count + 1
         ReDim w.TB0(m_Count)
         ReDim w.TBmL(m_Count)
