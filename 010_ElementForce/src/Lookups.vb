@@ -1,5 +1,5 @@
 ''' <summary>
-''' The part's hidden-string and flag lookups (hidden-lookups.md, rows 010). Nothing is decoded:
+''' The part's hidden-string and flag lookups. Nothing is decoded:
 ''' a string is a placeholder made from its key. A flag answers the side on which its caller does its
 ''' work: True for the keys in TrueFlags, False for every other key.
 ''' </summary>
