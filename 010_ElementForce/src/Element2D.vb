@@ -188,7 +188,7 @@ Public Class Element2D
         Me.Ke = ElementK.GetKe(Me.SectionI.SecM, Me.SectionJ.SecM, Me.SectionI.MainMat.E, Me.Length)
 
         '变换到整体坐标系下
-        Me.K0 = GetRT6Ko(Me.Ke)
+        Me.K0 = GetRTKR(Me.Ke)
 
         '获取ije节点刚度
         ElementK.GetKij(Me.Ke, Me.Kiie, Me.Kjje, Me.Kije, Me.Kjie)
@@ -222,7 +222,7 @@ Public Class Element2D
         Next i
 
         '变换到整体坐标系下
-        Me.KF0 = GetRT6Ko(Me.KFe)
+        Me.KF0 = GetRTKR(Me.KFe)
 
         '获取FKije节点刚度
         ElementK.GetKij(Me.KFe, KFiie, Me.KFjje, Me.KFije, Me.KFjie)
@@ -301,7 +301,7 @@ Public Class Element2D
     ''' <param name="Ke"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function GetRT6Ko(ByVal Ke As Double(,)) As Double(,)
+    Private Function GetRTKR(ByVal Ke As Double(,)) As Double(,)
         ' The product order RT·K·R matters: swapping the two rotations would apply the inverse
         ' transformation.
         Dim T, R6 As Double(,)

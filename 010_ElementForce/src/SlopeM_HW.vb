@@ -11,8 +11,8 @@ Partial Public Class SlopeM_HW
     Friend mBeamSize As DataIO.BeamSize
     Friend mSection As BeamData.vSection
     Friend mStageBinds As List(Of PreBind)
-    Private mFVYqbm1Mo As HoopBar
-    Private GMgYRagMVI As vPreStress
+    Private mHoopBar As HoopBar
+    Private mvPre As vPreStress
 
     ''' <summary>
     ''' Only stores the section, the staged tendon layouts, the hoop data and the vertical prestress
@@ -24,8 +24,8 @@ Partial Public Class SlopeM_HW
             ByVal vPreData As vPreStress)
         mSection = vSec
         mStageBinds = StageBinds
-        mFVYqbm1Mo = HoopBarData
-        GMgYRagMVI = vPreData
+        mHoopBar = HoopBarData
+        mvPre = vPreData
         mBeamSize = vSec.Size
     End Sub
     ''' <summary>
@@ -498,9 +498,9 @@ Partial Public Class SlopeM_HW
 
     Public Function GetVcs(ByVal Xi As Double, ByVal Xj As Double, ByVal SecHoop As List(Of SecHoop), ByVal SecX As Double) As Double
         Dim OneCountShear As Double
-        ' Counts the stirrups from mFVYqbm1Mo between Xi and Xj and uses only the first SecHoop
+        ' Counts the stirrups from mHoopBar between Xi and Xj and uses only the first SecHoop
         ' entry's diameter, so the list must be non-empty; GetForceV checks this before calling.
-        Dim Count As Integer = mFVYqbm1Mo.GetRangeCount(Xi, Xj)
+        Dim Count As Integer = mHoopBar.GetRangeCount(Xi, Xj)
         OneCountShear = Count * Math.Pow(SecHoop(0).Diameter, 2) * Math.PI / 4
         Dim fy As Double
         Dim reinEx As New SystemData.Reinforce(RailWay, SecHoop(0).Diameter)
@@ -511,9 +511,9 @@ Partial Public Class SlopeM_HW
     End Function
     Public Function GetVcs(ByVal Xi As Double, ByVal Xj As Double, ByVal vP As SecPreV, ByVal SecX As Double) As Double
         Dim OneCountShear As Double
-        ' Counts the vertical bars from GMgYRagMVI between Xi and Xj, passing Nothing for the two
+        ' Counts the vertical bars from mvPre between Xi and Xj, passing Nothing for the two
         ' remaining arguments.
-        Dim Count As Integer = GMgYRagMVI.GetRangeCount(Xi, Xj, Nothing, Nothing)
+        Dim Count As Integer = mvPre.GetRangeCount(Xi, Xj, Nothing, Nothing)
         ' A zero count, diameter or X_Space returns 0; apart from this check, X_Space plays no
         ' part in the result.
         If Count = 0 Or vP.Diameter = 0 Or vP.X_Space = 0 Then Return 0

@@ -10,14 +10,14 @@ Partial Public Class SlopeM_RW
     Sub New(ByVal vSec As vSection, ByVal StageBinds As List(Of PreBind), HoopBar As HoopBar, vPre As vPreStress)
         mSection = vSec
         mStageBinds = StageBinds
-        XyxYdyNclD = HoopBar
-        OrWYSy1kQq = vPre
+        mHoopBar = HoopBar
+        mvPre = vPre
     End Sub
 
     Friend mSection As vSection
     Friend mStageBinds As List(Of PreBind)
-    Private XyxYdyNclD As HoopBar
-    Private OrWYSy1kQq As vPreStress
+    Private mHoopBar As HoopBar
+    Private mvPre As vPreStress
 
     ''' <summary>
     ''' X and H0 are handed to the compression-depth routines and read right after, for the slope
