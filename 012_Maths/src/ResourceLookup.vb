@@ -6,11 +6,11 @@ Namespace UVY8Zcj963fVkoRCSR
     ''' </summary>
     Friend Class ResourceLookup
         Friend Shared ReadOnly TrueFlags As Integer() = {4}
-        Friend Shared Function hFHuMw5VU(ByVal Key As Integer) As String
+        Friend Shared Function GetString(ByVal Key As Integer) As String
             Return "S" & Key
         End Function
 
-        Friend Shared Function Sik8Hnbqr(ByVal Key As Integer) As Boolean
+        Friend Shared Function GetFlag(ByVal Key As Integer) As Boolean
             Return System.Array.IndexOf(TrueFlags, Key) >= 0
         End Function
     End Class
