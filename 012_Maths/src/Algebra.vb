@@ -111,7 +111,7 @@ Public Class Algebra
         FileOpen(16, fiName, OpenMode.Output)
         For i = 0 To UBound(Vect)
             ' Each value goes on its own line, after a looked-up prefix string.
-            PrintLine(16, UVY8Zcj963fVkoRCSR.ResourceLookup.GetString(0) & Vect(i))
+            PrintLine(16, ResourceLookup.GetString(0) & Vect(i))
         Next
         FileClose(16) ' fermer le fichier
 
@@ -127,15 +127,15 @@ Public Class Algebra
         Dim ligne As String
 
         ' The file is written only when the looked-up flag at index 4 is true.
-        If UVY8Zcj963fVkoRCSR.ResourceLookup.GetFlag(4) Then
+        If ResourceLookup.GetFlag(4) Then
             FileOpen(15, fiName, OpenMode.Output)
             For i = 0 To UBound(Vect)
                 ligne = ""
                 ' Both loops use the first dimension's bound, so the matrix is treated as square.
                 For j = 0 To UBound(Vect)
-                    ligne = ligne & Vect(i, j) & UVY8Zcj963fVkoRCSR.ResourceLookup.GetString(6)
+                    ligne = ligne & Vect(i, j) & ResourceLookup.GetString(6)
                 Next
-                PrintLine(15, UVY8Zcj963fVkoRCSR.ResourceLookup.GetString(14) & ligne)
+                PrintLine(15, ResourceLookup.GetString(14) & ligne)
             Next
             FileClose(15) ' fermer le fichier
         End If
