@@ -1,4 +1,3 @@
-Imports gSJSZZHikhZTSKA69o.C0bnG4R6L2H4ckPFNa
 ''' <summary>
 ''' Holds one model's default reinforcement layout. The layout is read from and written to a binary
 ''' record at FileName, and GetDataBar expands it into the bar tables.
