@@ -3,23 +3,23 @@
 ''' placeholder made from the key alone. GetSystemSetLayer and the Config names share its key space.
 ''' </summary>
 Friend Module StringLookup
-    Friend Function Tam1zR74n6(ByVal Key As Integer) As String
+    Friend Function GetString(ByVal Key As Integer) As String
         Return "S" & Key
     End Function
 
     Friend Function GetSystemSetLayer(ByVal Key As Integer) As String
-        Return Tam1zR74n6(Key)
+        Return GetString(Key)
     End Function
 
     Friend ReadOnly Property Config7032 As String
         Get
-            Return Tam1zR74n6(7032)
+            Return GetString(7032)
         End Get
     End Property
 
     Friend ReadOnly Property Config7070 As String
         Get
-            Return Tam1zR74n6(7070)
+            Return GetString(7070)
         End Get
     End Property
 End Module

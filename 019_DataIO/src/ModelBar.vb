@@ -81,7 +81,7 @@ Public Class ModelBar
         Get
             ' Computed afresh on each use, so changing ModelID or RailWay redirects both Input and
             ' Write to another file.
-            Return BeamMain.GetModelPath(UserID, RailWay) & Tam1zR74n6(7146) & ModelID & Tam1zR74n6(7152)
+            Return BeamMain.GetModelPath(UserID, RailWay) & GetString(7146) & ModelID & GetString(7152)
         End Get
     End Property
 
@@ -214,7 +214,7 @@ Public Class ModelBar
                 .Data1(i) = New List(Of String)
             Next
             ' Each Data1 and Data2 row holds 11 entries: an id, a diameter, 1, a spacing, -1, -1,
-            ' 0, 999, a label from Tam1zR74n6, and two empty strings.
+            ' 0, 999, a label from GetString, and two empty strings.
             .Data1(0).Add(1)
             .Data1(0).Add(XD1)
             .Data1(0).Add(1)
@@ -223,7 +223,7 @@ Public Class ModelBar
             .Data1(0).Add(-1)
             .Data1(0).Add(0)
             .Data1(0).Add(999)
-            .Data1(0).Add(Tam1zR74n6(7172))
+            .Data1(0).Add(GetString(7172))
             .Data1(0).Add("")
             .Data1(0).Add("")
             .Data1(1).Add(2)
@@ -234,7 +234,7 @@ Public Class ModelBar
             .Data1(1).Add(-1)
             .Data1(1).Add(0)
             .Data1(1).Add(999)
-            .Data1(1).Add(Tam1zR74n6(7182))
+            .Data1(1).Add(GetString(7182))
             .Data1(1).Add("")
             .Data1(1).Add("")
             .Data1(2).Add(3)
@@ -245,7 +245,7 @@ Public Class ModelBar
             .Data1(2).Add(-1)
             .Data1(2).Add(0)
             .Data1(2).Add(999)
-            .Data1(2).Add(Tam1zR74n6(7190))
+            .Data1(2).Add(GetString(7190))
             .Data1(2).Add("")
             .Data1(2).Add("")
             .Data1(4).Add(3)
@@ -256,7 +256,7 @@ Public Class ModelBar
             .Data1(4).Add(-1)
             .Data1(4).Add(0)
             .Data1(4).Add(999)
-            .Data1(4).Add(Tam1zR74n6(7196))
+            .Data1(4).Add(GetString(7196))
             .Data1(4).Add("")
             .Data1(4).Add("")
             .Data1(3).Add(4)
@@ -267,7 +267,7 @@ Public Class ModelBar
             .Data1(3).Add(-1)
             .Data1(3).Add(0)
             .Data1(3).Add(999)
-            .Data1(3).Add(Tam1zR74n6(7202))
+            .Data1(3).Add(GetString(7202))
             .Data1(3).Add("")
             .Data1(3).Add("")
             .Data1(5).Add(5)
@@ -278,7 +278,7 @@ Public Class ModelBar
             .Data1(5).Add(-1)
             .Data1(5).Add(0)
             .Data1(5).Add(999)
-            .Data1(5).Add(Tam1zR74n6(7210))
+            .Data1(5).Add(GetString(7210))
             .Data1(5).Add("")
             .Data1(5).Add("")
             ' Ids 6 to 12 continue the numbering after Data1. ZD1 and ZD2 feed one row each, ZD4
@@ -296,7 +296,7 @@ Public Class ModelBar
             .Data2(0).Add(-1)
             .Data2(0).Add(0)
             .Data2(0).Add(999)
-            .Data2(0).Add(Tam1zR74n6(7216))
+            .Data2(0).Add(GetString(7216))
             .Data2(0).Add("")
             .Data2(0).Add("")
             .Data2(1).Add(7)
@@ -307,7 +307,7 @@ Public Class ModelBar
             .Data2(1).Add(-1)
             .Data2(1).Add(0)
             .Data2(1).Add(999)
-            .Data2(1).Add(Tam1zR74n6(7222))
+            .Data2(1).Add(GetString(7222))
             .Data2(1).Add("")
             .Data2(1).Add("")
             .Data2(2).Add(8)
@@ -318,7 +318,7 @@ Public Class ModelBar
             .Data2(2).Add(-1)
             .Data2(2).Add(0)
             .Data2(2).Add(999)
-            .Data2(2).Add(Tam1zR74n6(7228))
+            .Data2(2).Add(GetString(7228))
             .Data2(2).Add("")
             .Data2(2).Add("")
             .Data2(3).Add(9)
@@ -329,7 +329,7 @@ Public Class ModelBar
             .Data2(3).Add(-1)
             .Data2(3).Add(0)
             .Data2(3).Add(999)
-            .Data2(3).Add(Tam1zR74n6(7236))
+            .Data2(3).Add(GetString(7236))
             .Data2(3).Add("")
             .Data2(3).Add("")
             .Data2(4).Add(10)
@@ -340,7 +340,7 @@ Public Class ModelBar
             .Data2(4).Add(-1)
             .Data2(4).Add(0)
             .Data2(4).Add(999)
-            .Data2(4).Add(Tam1zR74n6(7242))
+            .Data2(4).Add(GetString(7242))
             .Data2(4).Add("")
             .Data2(4).Add("")
             .Data2(5).Add(11)
@@ -351,7 +351,7 @@ Public Class ModelBar
             .Data2(5).Add(-1)
             .Data2(5).Add(0)
             .Data2(5).Add(999)
-            .Data2(5).Add(Tam1zR74n6(7248))
+            .Data2(5).Add(GetString(7248))
             .Data2(5).Add("")
             .Data2(5).Add("")
             .Data2(6).Add(12)
@@ -362,7 +362,7 @@ Public Class ModelBar
             .Data2(6).Add(-1)
             .Data2(6).Add(0)
             .Data2(6).Add(999)
-            .Data2(6).Add(Tam1zR74n6(7254))
+            .Data2(6).Add(GetString(7254))
             .Data2(6).Add("")
             .Data2(6).Add("")
             ' GetSpanBars sets N3 through ByRef to the number of rows it returns.
@@ -380,19 +380,19 @@ Public Class ModelBar
                 .Data4(0).Add(wSz)
                 .Data4(0).Add(wSz)
                 .Data4(0).Add(-1)
-                .Data4(0).Add(Tam1zR74n6(7260))
+                .Data4(0).Add(GetString(7260))
                 .Data4(1).Add(15)
                 .Data4(1).Add(wD)
                 .Data4(1).Add(wSz)
                 .Data4(1).Add(wSz)
                 .Data4(1).Add(-1)
-                .Data4(1).Add(Tam1zR74n6(7270))
+                .Data4(1).Add(GetString(7270))
                 .Data4(2).Add(16)
                 .Data4(2).Add(wD)
                 .Data4(2).Add(wSz)
                 .Data4(2).Add(wSz)
                 .Data4(2).Add(-1)
-                .Data4(2).Add(Tam1zR74n6(7276))
+                .Data4(2).Add(GetString(7276))
             End If
         End With
         Return v
@@ -404,9 +404,9 @@ Public Class ModelBar
     ''' </summary>
     Public Shared Function GetBarGrade(Diameter As Integer) As String
         If Diameter >= 12 Then
-            Return Tam1zR74n6(7282)
+            Return GetString(7282)
         Else
-            Return Tam1zR74n6(7288)
+            Return GetString(7288)
         End If
     End Function
 
@@ -451,9 +451,9 @@ Public Class ModelBar
             x(t).Add(Space2)
             x(t).Add(0)
             x(t).Add(-1)
-            x(t).Add(p & Tam1zR74n6(7294) & C03)
-            x(t).Add(p & Tam1zR74n6(7300) & C01)
-            x(t).Add(Tam1zR74n6(7306))
+            x(t).Add(p & GetString(7294) & C03)
+            x(t).Add(p & GetString(7300) & C01)
+            x(t).Add(GetString(7306))
             t += 1
         Next
         ' Both conditions must hold for any side rows to exist. With the defaults (Ls = 3,
@@ -472,9 +472,9 @@ Public Class ModelBar
                     x(t).Add(Space1Side)
                     x(t).Add(0)
                     x(t).Add(-1)
-                    x(t).Add(p & Tam1zR74n6(7312) & C03)
-                    x(t).Add(p & Tam1zR74n6(7318) & C01)
-                    x(t).Add(Tam1zR74n6(7324))
+                    x(t).Add(p & GetString(7312) & C03)
+                    x(t).Add(p & GetString(7318) & C01)
+                    x(t).Add(GetString(7324))
                     t += 1
 
                     C03 = LD1
@@ -486,9 +486,9 @@ Public Class ModelBar
                     x(t).Add(Space1Side)
                     x(t).Add(0)
                     x(t).Add(-1)
-                    x(t).Add(p & Tam1zR74n6(7330) & C03)
-                    x(t).Add(p & Tam1zR74n6(7336) & C01)
-                    x(t).Add(Tam1zR74n6(7342))
+                    x(t).Add(p & GetString(7330) & C03)
+                    x(t).Add(p & GetString(7336) & C01)
+                    x(t).Add(GetString(7342))
                     t += 1
                     Continue For
                 ElseIf p = 0 Then
@@ -505,9 +505,9 @@ Public Class ModelBar
                 x(t).Add(Space1Side)
                 x(t).Add(0)
                 x(t).Add(-1)
-                x(t).Add(p & Tam1zR74n6(7348) & C03)
-                x(t).Add(p & Tam1zR74n6(7354) & C01)
-                x(t).Add(Tam1zR74n6(7360))
+                x(t).Add(p & GetString(7348) & C03)
+                x(t).Add(p & GetString(7354) & C01)
+                x(t).Add(GetString(7360))
                 t += 1
             Next
         End If
@@ -527,10 +527,10 @@ Public Class ModelBar
             x(t).Add(Space1Mid)
             x(t).Add(0)
             x(t).Add(-1)
-            x(t).Add(p & Tam1zR74n6(7366) & C03)
+            x(t).Add(p & GetString(7366) & C03)
             ' Negated so the end offset is measured back from support p+1.
-            x(t).Add((p + 1) & Tam1zR74n6(7372) & -C01)
-            x(t).Add(Tam1zR74n6(7378))
+            x(t).Add((p + 1) & GetString(7372) & -C01)
+            x(t).Add(GetString(7378))
             t += 1
         Next
         ' Shrinks the 1001-slot array to the t rows actually filled, and reports that same count
