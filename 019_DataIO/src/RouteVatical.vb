@@ -33,21 +33,21 @@ Public Class RouteVatical
     ''' Stored exactly as set and clamped only when DivideX is read, so a value of 0.5 is kept
     ''' here but DivideX returns 1, while 5 returns 5.
     ''' </summary>
-    Private orx1vpYms0 As Double
+    Private mDivideX As Double
     '纵断面小子段分段长度 设置时判断>1否则=1
     '小于1时，线方案用10倍的数量求交点和求最小距离点成线 提高精度
     '大于1时，线方案用1倍的数量求交点和求最小距离点成线 提高效率
     '所以线方案有个DivideX变量需跟这个同步；老线方案没注意这点
     Public Property DivideX() As Double
         Get
-            If orx1vpYms0 < 1 Then
+            If mDivideX < 1 Then
                 DivideX = 1
             Else
-                DivideX = orx1vpYms0
+                DivideX = mDivideX
             End If
         End Get
         Set(ByVal value As Double)
-            orx1vpYms0 = value
+            mDivideX = value
         End Set
     End Property
 
