@@ -40,8 +40,8 @@ Friend Class LocationSet
 End Class
 
 ''' <summary>
-''' Suffixes of the model and data files. ModelGridFileID is an index lookup (hidden-lookups.md, row
-''' 019): a placeholder made from the index alone.
+''' Suffixes of the model and data files. ModelGridFileID is an index lookup: a placeholder made
+''' from the index alone.
 ''' </summary>
 Friend Class DataFileID
     Friend Const LowDeckFileID As String = "." & EXLowDeckModel

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Hidden-string lookup of this part (GUIDE 1): the table is gone, so every key gives a
+''' String lookup of this part: the table is gone, so every key gives a
 ''' placeholder made from the key alone. GetSystemSetLayer and the Config names share its key space.
 ''' </summary>
 Friend Module StringLookup
@@ -26,7 +26,7 @@ End Module
 
 Namespace Global.CadDxf
     ''' <summary>
-    ''' Layer-name lookup called as CadDxf.GVar from this part (hidden-lookups.md, row 019): index keys,
+    ''' Layer-name lookup called as CadDxf.GVar from this part: index keys,
     ''' placeholder made from the key alone.
     ''' </summary>
     Friend Class GVar
