@@ -1,5 +1,5 @@
 ''' <summary>
-''' Hidden flag lookup of this part (GUIDE 1, hidden-lookups.md row 021): the table is gone; a key
+''' Flag lookup of this part: the table is gone; a key
 ''' answers the side on which its call site does its work, True for the keys in TrueKeys and
 ''' False for the others.
 ''' </summary>
