@@ -18,14 +18,6 @@ Friend Module Lookups
     Friend Function Varibles_Ent(ByVal Key As Integer) As String
         Return "S" & Key
     End Function
-
-    Friend Function S4345325() As String
-        Return "S4345325"
-    End Function
-
-    Friend Function S4211324() As String
-        Return "S4211324"
-    End Function
 End Module
 
 ''' <summary>Program switch: the material tables are withheld when it is on; shipped off.</summary>

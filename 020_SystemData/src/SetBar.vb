@@ -67,12 +67,12 @@ Public Class SetBar
         m_UserID = UserID
     End Sub
     ''' <summary>
-    ''' Joins the user's data path with the text from S4345325, so Input and Write on the same
-    ''' object always use the same file.
+    ''' Joins the user's data path with the text from Varibles_Ent(4345325), so Input and Write on
+    ''' the same object always use the same file.
     ''' </summary>
     Public ReadOnly Property FileName As String
         Get
-            Return Main.DataPath(m_UserID) & S4345325()
+            Return Main.DataPath(m_UserID) & Varibles_Ent(4345325)
         End Get
     End Property
     ''' <summary>
@@ -259,9 +259,9 @@ Public Class SetBarTable
     End Sub
     Public ReadOnly Property FileName As String
         Get
-            ' Uses the same per-user data path as SetBar but a different suffix, from S4211324, so
-            ' the two settings files stay separate.
-            Return Main.DataPath(m_UserID) & S4211324()
+            ' Uses the same per-user data path as SetBar but a different suffix, from
+            ' Varibles_Ent(4211324), so the two settings files stay separate.
+            Return Main.DataPath(m_UserID) & Varibles_Ent(4211324)
         End Get
     End Property
 
