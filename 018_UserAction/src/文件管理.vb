@@ -313,22 +313,22 @@ Partial Public Class 文件管理
                 ' pierKey without being the category node itself.
                 If SelectedNode.Tag.EndsWith(pierKey) And SelectedNode.Tag.ToString <> pierKey Then
 
-                    Dim thdsEBfd As String = ""
+                    Dim ret As String = ""
                     ' The leaf's Tag chooses the storage selector sent as RailWay: pierSubKeyB
                     ' sends local and pierSubKeyA sends personal. The leaf's Name supplies the
                     ' Filepath field.
                     If SelectedNode.Tag = pierSubKeyB Then
-                        thdsEBfd = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=主墩&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
+                        ret = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=主墩&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
                     ElseIf SelectedNode.Tag = pierSubKeyA Then
-                        thdsEBfd = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=主墩&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=personal")
+                        ret = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=主墩&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=personal")
                     End If
                     ' An error, empty or "[]" reply shows a box and exits, skipping
                     ' getMeSelectedListView.
-                    If thdsEBfd.StartsWith("error") = True Or thdsEBfd = "" Or thdsEBfd = "[]" Then
-                        MsgBox(thdsEBfd)
+                    If ret.StartsWith("error") = True Or ret = "" Or ret = "[]" Then
+                        MsgBox(ret)
                         Exit Sub
                     Else
-                        Dim System As List(Of Hashtable) = HttpTool.JsonToList(thdsEBfd)
+                        Dim System As List(Of Hashtable) = HttpTool.JsonToList(ret)
                         If System Is Nothing Then
                             Exit Sub
                         End If
@@ -848,17 +848,17 @@ DownloadFailed:
                 ' For a drain leaf, sub key B sends rail and A sends local, with the leaf's Name
                 ' as Filepath. An error, empty or "[]" reply shows a box.
                 If SelectedNode.Tag.EndsWith(drainKey) And SelectedNode.Tag.ToString <> drainKey Then
-                    Dim thdsEBfd As String = ""
+                    Dim ret As String = ""
                     If SelectedNode.Tag = drainSubKeyB Then
-                        thdsEBfd = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
+                        ret = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
                     ElseIf SelectedNode.Tag = drainSubKeyA Then
-                        thdsEBfd = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
+                        ret = HttpTool.PostSend(HttpTool.ServerUrl & "/rectus/SingleFileSelect", "主keyType=原始资料&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=local")
                     End If
 
-                    If (thdsEBfd.StartsWith("error") = True Or thdsEBfd = "" Or thdsEBfd = "[]") Then
-                        MsgBox(thdsEBfd)
+                    If (ret.StartsWith("error") = True Or ret = "" Or ret = "[]") Then
+                        MsgBox(ret)
                     Else
-                        Dim System As List(Of Hashtable) = HttpTool.JsonToList(thdsEBfd)
+                        Dim System As List(Of Hashtable) = HttpTool.JsonToList(ret)
                         If System Is Nothing Then
                             Exit Sub
                         End If
