@@ -353,7 +353,7 @@ Public Class Main
         Me.InitializeComponent()
 
     End Sub
-    Private Sub math(sender As Object, e As System.EventArgs) Handles 设计资料ToolStripMenuItem1.Click
+    Private Sub 设计资料ToolStripMenuItem1_Click(sender As Object, e As System.EventArgs) Handles 设计资料ToolStripMenuItem1.Click
         On Error Resume Next
 
         ' Each module opener widens the left pane to 320 and hands the module the form's right
