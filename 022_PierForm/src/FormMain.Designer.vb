@@ -19,12 +19,12 @@ Partial Class FormMain
     '不要使用代码编辑器修改它。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim TreeNode1 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.hZV3os9FEH(33206))
-        Dim TreeNode2 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.hZV3os9FEH(33218))
-        Dim TreeNode3 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.hZV3os9FEH(33230))
-        Dim TreeNode4 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.hZV3os9FEH(33242))
-        Dim TreeNode5 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.hZV3os9FEH(33254))
-        Dim TreeNode6 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.hZV3os9FEH(33266))
+        Dim TreeNode1 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.Language(33206))
+        Dim TreeNode2 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.Language(33218))
+        Dim TreeNode3 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.Language(33230))
+        Dim TreeNode4 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.Language(33242))
+        Dim TreeNode5 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.Language(33254))
+        Dim TreeNode6 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode(AppResources.FeatureGate.Language(33266))
         Me.MainLayout = New System.Windows.Forms.TableLayoutPanel()
         Me.MainSplit = New System.Windows.Forms.SplitContainer()
         Me.MainTabControl = New System.Windows.Forms.TabControl()
@@ -74,7 +74,7 @@ Partial Class FormMain
         Me.MainLayout.Controls.Add(Me.CommandPanel, 0, 1)
         Me.MainLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainLayout.Location = New System.Drawing.Point(0, 0)
-        Me.MainLayout.Name = AppResources.FeatureGate.hZV3os9FEH(33278)
+        Me.MainLayout.Name = AppResources.FeatureGate.Language(33278)
         Me.MainLayout.RowCount = 3
         Me.MainLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 100.0!))
         Me.MainLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 40.0!))
@@ -87,7 +87,7 @@ Partial Class FormMain
         Me.MainSplit.BackColor = System.Drawing.Color.PowderBlue
         Me.MainSplit.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainSplit.Location = New System.Drawing.Point(3, 143)
-        Me.MainSplit.Name = AppResources.FeatureGate.hZV3os9FEH(33316)
+        Me.MainSplit.Name = AppResources.FeatureGate.Language(33316)
         Me.MainSplit.Orientation = System.Windows.Forms.Orientation.Horizontal
         '
         'MainSplit.Panel1
@@ -105,7 +105,7 @@ Partial Class FormMain
         Me.MainTabControl.Controls.Add(Me.TreeFiveTabPage)
         Me.MainTabControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainTabControl.Location = New System.Drawing.Point(0, 0)
-        Me.MainTabControl.Name = AppResources.FeatureGate.hZV3os9FEH(33350)
+        Me.MainTabControl.Name = AppResources.FeatureGate.Language(33350)
         Me.MainTabControl.SelectedIndex = 0
         Me.MainTabControl.Size = New System.Drawing.Size(379, 199)
         Me.MainTabControl.TabIndex = 0
@@ -115,24 +115,24 @@ Partial Class FormMain
         Me.TreeOneTabPage.BackColor = System.Drawing.Color.Silver
         Me.TreeOneTabPage.Controls.Add(Me.TreeOneView)
         Me.TreeOneTabPage.Location = New System.Drawing.Point(4, 22)
-        Me.TreeOneTabPage.Name = AppResources.FeatureGate.hZV3os9FEH(33376)
+        Me.TreeOneTabPage.Name = AppResources.FeatureGate.Language(33376)
         Me.TreeOneTabPage.Padding = New System.Windows.Forms.Padding(3)
         Me.TreeOneTabPage.Size = New System.Drawing.Size(371, 173)
         Me.TreeOneTabPage.TabIndex = 0
-        Me.TreeOneTabPage.Text = AppResources.FeatureGate.hZV3os9FEH(33396)
+        Me.TreeOneTabPage.Text = AppResources.FeatureGate.Language(33396)
         '
         'TreeOneView
         '
         Me.TreeOneView.BackColor = System.Drawing.Color.PowderBlue
         Me.TreeOneView.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.TreeOneView.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(33410), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TreeOneView.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(33410), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.TreeOneView.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TreeOneView.Location = New System.Drawing.Point(3, 3)
-        Me.TreeOneView.Name = AppResources.FeatureGate.hZV3os9FEH(33422)
-        TreeNode1.Name = AppResources.FeatureGate.hZV3os9FEH(33444)
-        TreeNode1.Text = AppResources.FeatureGate.hZV3os9FEH(33456)
-        TreeNode2.Name = AppResources.FeatureGate.hZV3os9FEH(33468)
-        TreeNode2.Text = AppResources.FeatureGate.hZV3os9FEH(33480)
+        Me.TreeOneView.Name = AppResources.FeatureGate.Language(33422)
+        TreeNode1.Name = AppResources.FeatureGate.Language(33444)
+        TreeNode1.Text = AppResources.FeatureGate.Language(33456)
+        TreeNode2.Name = AppResources.FeatureGate.Language(33468)
+        TreeNode2.Text = AppResources.FeatureGate.Language(33480)
         Me.TreeOneView.Nodes.AddRange(New System.Windows.Forms.TreeNode() {TreeNode1, TreeNode2})
         Me.TreeOneView.Size = New System.Drawing.Size(365, 167)
         Me.TreeOneView.TabIndex = 20
@@ -141,23 +141,23 @@ Partial Class FormMain
         '
         Me.TreeThreeTabPage.Controls.Add(Me.TreeThreeView)
         Me.TreeThreeTabPage.Location = New System.Drawing.Point(4, 22)
-        Me.TreeThreeTabPage.Name = AppResources.FeatureGate.hZV3os9FEH(33492)
+        Me.TreeThreeTabPage.Name = AppResources.FeatureGate.Language(33492)
         Me.TreeThreeTabPage.Padding = New System.Windows.Forms.Padding(3)
         Me.TreeThreeTabPage.Size = New System.Drawing.Size(371, 173)
         Me.TreeThreeTabPage.TabIndex = 3
-        Me.TreeThreeTabPage.Text = AppResources.FeatureGate.hZV3os9FEH(33512)
+        Me.TreeThreeTabPage.Text = AppResources.FeatureGate.Language(33512)
         Me.TreeThreeTabPage.UseVisualStyleBackColor = True
         '
         'TreeThreeView
         '
         Me.TreeThreeView.BackColor = System.Drawing.Color.PowderBlue
         Me.TreeThreeView.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.TreeThreeView.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(33522), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TreeThreeView.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(33522), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.TreeThreeView.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TreeThreeView.Location = New System.Drawing.Point(3, 3)
-        Me.TreeThreeView.Name = AppResources.FeatureGate.hZV3os9FEH(33534)
-        TreeNode3.Name = AppResources.FeatureGate.hZV3os9FEH(33556)
-        TreeNode3.Text = AppResources.FeatureGate.hZV3os9FEH(33568)
+        Me.TreeThreeView.Name = AppResources.FeatureGate.Language(33534)
+        TreeNode3.Name = AppResources.FeatureGate.Language(33556)
+        TreeNode3.Text = AppResources.FeatureGate.Language(33568)
         Me.TreeThreeView.Nodes.AddRange(New System.Windows.Forms.TreeNode() {TreeNode3})
         Me.TreeThreeView.Size = New System.Drawing.Size(365, 167)
         Me.TreeThreeView.TabIndex = 22
@@ -166,25 +166,25 @@ Partial Class FormMain
         '
         Me.TreeFourTabPage.Controls.Add(Me.TreeFourView)
         Me.TreeFourTabPage.Location = New System.Drawing.Point(4, 22)
-        Me.TreeFourTabPage.Name = AppResources.FeatureGate.hZV3os9FEH(33580)
+        Me.TreeFourTabPage.Name = AppResources.FeatureGate.Language(33580)
         Me.TreeFourTabPage.Padding = New System.Windows.Forms.Padding(3)
         Me.TreeFourTabPage.Size = New System.Drawing.Size(371, 173)
         Me.TreeFourTabPage.TabIndex = 4
-        Me.TreeFourTabPage.Text = AppResources.FeatureGate.hZV3os9FEH(33600)
+        Me.TreeFourTabPage.Text = AppResources.FeatureGate.Language(33600)
         Me.TreeFourTabPage.UseVisualStyleBackColor = True
         '
         'TreeFourView
         '
         Me.TreeFourView.BackColor = System.Drawing.Color.PowderBlue
         Me.TreeFourView.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.TreeFourView.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(33608), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TreeFourView.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(33608), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.TreeFourView.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TreeFourView.Location = New System.Drawing.Point(3, 3)
-        Me.TreeFourView.Name = AppResources.FeatureGate.hZV3os9FEH(33620)
-        TreeNode4.Name = AppResources.FeatureGate.hZV3os9FEH(33642)
-        TreeNode4.Text = AppResources.FeatureGate.hZV3os9FEH(33654)
-        TreeNode5.Name = AppResources.FeatureGate.hZV3os9FEH(33666)
-        TreeNode5.Text = AppResources.FeatureGate.hZV3os9FEH(33678)
+        Me.TreeFourView.Name = AppResources.FeatureGate.Language(33620)
+        TreeNode4.Name = AppResources.FeatureGate.Language(33642)
+        TreeNode4.Text = AppResources.FeatureGate.Language(33654)
+        TreeNode5.Name = AppResources.FeatureGate.Language(33666)
+        TreeNode5.Text = AppResources.FeatureGate.Language(33678)
         Me.TreeFourView.Nodes.AddRange(New System.Windows.Forms.TreeNode() {TreeNode4, TreeNode5})
         Me.TreeFourView.Size = New System.Drawing.Size(365, 167)
         Me.TreeFourView.TabIndex = 23
@@ -193,23 +193,23 @@ Partial Class FormMain
         '
         Me.TreeFiveTabPage.Controls.Add(Me.TreeFiveView)
         Me.TreeFiveTabPage.Location = New System.Drawing.Point(4, 22)
-        Me.TreeFiveTabPage.Name = AppResources.FeatureGate.hZV3os9FEH(33690)
+        Me.TreeFiveTabPage.Name = AppResources.FeatureGate.Language(33690)
         Me.TreeFiveTabPage.Padding = New System.Windows.Forms.Padding(3)
         Me.TreeFiveTabPage.Size = New System.Drawing.Size(371, 173)
         Me.TreeFiveTabPage.TabIndex = 5
-        Me.TreeFiveTabPage.Text = AppResources.FeatureGate.hZV3os9FEH(33710)
+        Me.TreeFiveTabPage.Text = AppResources.FeatureGate.Language(33710)
         Me.TreeFiveTabPage.UseVisualStyleBackColor = True
         '
         'TreeFiveView
         '
         Me.TreeFiveView.BackColor = System.Drawing.Color.PowderBlue
         Me.TreeFiveView.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.TreeFiveView.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(33718), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TreeFiveView.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(33718), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.TreeFiveView.ForeColor = System.Drawing.SystemColors.WindowText
         Me.TreeFiveView.Location = New System.Drawing.Point(3, 3)
-        Me.TreeFiveView.Name = AppResources.FeatureGate.hZV3os9FEH(33730)
-        TreeNode6.Name = AppResources.FeatureGate.hZV3os9FEH(33752)
-        TreeNode6.Text = AppResources.FeatureGate.hZV3os9FEH(33764)
+        Me.TreeFiveView.Name = AppResources.FeatureGate.Language(33730)
+        TreeNode6.Name = AppResources.FeatureGate.Language(33752)
+        TreeNode6.Text = AppResources.FeatureGate.Language(33764)
         Me.TreeFiveView.Nodes.AddRange(New System.Windows.Forms.TreeNode() {TreeNode6})
         Me.TreeFiveView.Size = New System.Drawing.Size(365, 167)
         Me.TreeFiveView.TabIndex = 24
@@ -224,7 +224,7 @@ Partial Class FormMain
         Me.TopLayout.Controls.Add(Me.TypeLayout, 0, 0)
         Me.TopLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TopLayout.Location = New System.Drawing.Point(3, 3)
-        Me.TopLayout.Name = AppResources.FeatureGate.hZV3os9FEH(33776)
+        Me.TopLayout.Name = AppResources.FeatureGate.Language(33776)
         Me.TopLayout.RowCount = 3
         Me.TopLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 33.4!))
         Me.TopLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 33.3!))
@@ -242,7 +242,7 @@ Partial Class FormMain
         Me.FilterLayout.Controls.Add(Me.FileIdComboBox, 1, 0)
         Me.FilterLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FilterLayout.Location = New System.Drawing.Point(3, 65)
-        Me.FilterLayout.Name = AppResources.FeatureGate.hZV3os9FEH(33814)
+        Me.FilterLayout.Name = AppResources.FeatureGate.Language(33814)
         Me.FilterLayout.RowCount = 1
         Me.FilterLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.FilterLayout.Size = New System.Drawing.Size(373, 26)
@@ -253,13 +253,13 @@ Partial Class FormMain
         Me.FileIdLabel.Anchor = System.Windows.Forms.AnchorStyles.Right
         Me.FileIdLabel.AutoSize = True
         Me.FileIdLabel.BackColor = System.Drawing.Color.Transparent
-        Me.FileIdLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(33852), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.FileIdLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(33852), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.FileIdLabel.ForeColor = System.Drawing.SystemColors.WindowText
         Me.FileIdLabel.Location = New System.Drawing.Point(11, 4)
-        Me.FileIdLabel.Name = AppResources.FeatureGate.hZV3os9FEH(33864)
+        Me.FileIdLabel.Name = AppResources.FeatureGate.Language(33864)
         Me.FileIdLabel.Size = New System.Drawing.Size(56, 17)
         Me.FileIdLabel.TabIndex = 1
-        Me.FileIdLabel.Text = AppResources.FeatureGate.hZV3os9FEH(33880)
+        Me.FileIdLabel.Text = AppResources.FeatureGate.Language(33880)
         '
         'FileIdComboBox
         '
@@ -267,7 +267,7 @@ Partial Class FormMain
         Me.FileIdComboBox.BackColor = System.Drawing.SystemColors.ButtonHighlight
         Me.FileIdComboBox.FormattingEnabled = True
         Me.FileIdComboBox.Location = New System.Drawing.Point(73, 3)
-        Me.FileIdComboBox.Name = AppResources.FeatureGate.hZV3os9FEH(33892)
+        Me.FileIdComboBox.Name = AppResources.FeatureGate.Language(33892)
         Me.FileIdComboBox.Size = New System.Drawing.Size(297, 20)
         Me.FileIdComboBox.TabIndex = 3
         '
@@ -281,7 +281,7 @@ Partial Class FormMain
         Me.DirLayout.Controls.Add(Me.DirComboBox, 1, 0)
         Me.DirLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.DirLayout.Location = New System.Drawing.Point(3, 34)
-        Me.DirLayout.Name = AppResources.FeatureGate.hZV3os9FEH(33914)
+        Me.DirLayout.Name = AppResources.FeatureGate.Language(33914)
         Me.DirLayout.RowCount = 1
         Me.DirLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.DirLayout.Size = New System.Drawing.Size(373, 25)
@@ -292,13 +292,13 @@ Partial Class FormMain
         Me.DirLabel.Anchor = System.Windows.Forms.AnchorStyles.Right
         Me.DirLabel.AutoSize = True
         Me.DirLabel.BackColor = System.Drawing.Color.Transparent
-        Me.DirLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(33948), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.DirLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(33948), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.DirLabel.ForeColor = System.Drawing.SystemColors.WindowText
         Me.DirLabel.Location = New System.Drawing.Point(11, 4)
-        Me.DirLabel.Name = AppResources.FeatureGate.hZV3os9FEH(33960)
+        Me.DirLabel.Name = AppResources.FeatureGate.Language(33960)
         Me.DirLabel.Size = New System.Drawing.Size(56, 17)
         Me.DirLabel.TabIndex = 0
-        Me.DirLabel.Text = AppResources.FeatureGate.hZV3os9FEH(33976)
+        Me.DirLabel.Text = AppResources.FeatureGate.Language(33976)
         '
         'DirComboBox
         '
@@ -306,7 +306,7 @@ Partial Class FormMain
         Me.DirComboBox.BackColor = System.Drawing.SystemColors.ButtonHighlight
         Me.DirComboBox.FormattingEnabled = True
         Me.DirComboBox.Location = New System.Drawing.Point(73, 3)
-        Me.DirComboBox.Name = AppResources.FeatureGate.hZV3os9FEH(33988)
+        Me.DirComboBox.Name = AppResources.FeatureGate.Language(33988)
         Me.DirComboBox.Size = New System.Drawing.Size(297, 20)
         Me.DirComboBox.TabIndex = 2
         '
@@ -324,7 +324,7 @@ Partial Class FormMain
         Me.TypeLayout.Controls.Add(Me.PierTypeLabel, 2, 0)
         Me.TypeLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TypeLayout.Location = New System.Drawing.Point(3, 3)
-        Me.TypeLayout.Name = AppResources.FeatureGate.hZV3os9FEH(34010)
+        Me.TypeLayout.Name = AppResources.FeatureGate.Language(34010)
         Me.TypeLayout.RowCount = 1
         Me.TypeLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TypeLayout.Size = New System.Drawing.Size(373, 25)
@@ -335,14 +335,14 @@ Partial Class FormMain
         Me.RailWayRadio.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.RailWayRadio.AutoSize = True
         Me.RailWayRadio.BackColor = System.Drawing.Color.Transparent
-        Me.RailWayRadio.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(34044), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.RailWayRadio.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(34044), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.RailWayRadio.ForeColor = System.Drawing.SystemColors.WindowText
         Me.RailWayRadio.Location = New System.Drawing.Point(113, 3)
-        Me.RailWayRadio.Name = AppResources.FeatureGate.hZV3os9FEH(34056)
+        Me.RailWayRadio.Name = AppResources.FeatureGate.Language(34056)
         Me.RailWayRadio.Size = New System.Drawing.Size(74, 19)
         Me.RailWayRadio.TabIndex = 1
         Me.RailWayRadio.TabStop = True
-        Me.RailWayRadio.Text = AppResources.FeatureGate.hZV3os9FEH(34084)
+        Me.RailWayRadio.Text = AppResources.FeatureGate.Language(34084)
         Me.RailWayRadio.UseVisualStyleBackColor = False
         '
         'HighwayRadio
@@ -350,14 +350,14 @@ Partial Class FormMain
         Me.HighwayRadio.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.HighwayRadio.AutoSize = True
         Me.HighwayRadio.BackColor = System.Drawing.Color.Transparent
-        Me.HighwayRadio.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(34096), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.HighwayRadio.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(34096), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.HighwayRadio.ForeColor = System.Drawing.SystemColors.WindowText
         Me.HighwayRadio.Location = New System.Drawing.Point(12, 3)
-        Me.HighwayRadio.Name = AppResources.FeatureGate.hZV3os9FEH(34108)
+        Me.HighwayRadio.Name = AppResources.FeatureGate.Language(34108)
         Me.HighwayRadio.Size = New System.Drawing.Size(74, 19)
         Me.HighwayRadio.TabIndex = 0
         Me.HighwayRadio.TabStop = True
-        Me.HighwayRadio.Text = AppResources.FeatureGate.hZV3os9FEH(34136)
+        Me.HighwayRadio.Text = AppResources.FeatureGate.Language(34136)
         Me.HighwayRadio.UseVisualStyleBackColor = False
         '
         'PierTypeComboBox
@@ -367,7 +367,7 @@ Partial Class FormMain
         Me.PierTypeComboBox.FormattingEnabled = True
         Me.PierTypeComboBox.Items.AddRange(New Object() {"桥台", "桥墩"})
         Me.PierTypeComboBox.Location = New System.Drawing.Point(282, 3)
-        Me.PierTypeComboBox.Name = AppResources.FeatureGate.hZV3os9FEH(34148)
+        Me.PierTypeComboBox.Name = AppResources.FeatureGate.Language(34148)
         Me.PierTypeComboBox.Size = New System.Drawing.Size(88, 20)
         Me.PierTypeComboBox.TabIndex = 3
         '
@@ -376,13 +376,13 @@ Partial Class FormMain
         Me.PierTypeLabel.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PierTypeLabel.AutoSize = True
         Me.PierTypeLabel.BackColor = System.Drawing.Color.Transparent
-        Me.PierTypeLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(34184), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.PierTypeLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(34184), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.PierTypeLabel.ForeColor = System.Drawing.SystemColors.WindowText
         Me.PierTypeLabel.Location = New System.Drawing.Point(205, 4)
-        Me.PierTypeLabel.Name = AppResources.FeatureGate.hZV3os9FEH(34196)
+        Me.PierTypeLabel.Name = AppResources.FeatureGate.Language(34196)
         Me.PierTypeLabel.Size = New System.Drawing.Size(71, 17)
         Me.PierTypeLabel.TabIndex = 4
-        Me.PierTypeLabel.Text = AppResources.FeatureGate.hZV3os9FEH(34212)
+        Me.PierTypeLabel.Text = AppResources.FeatureGate.Language(34212)
         Me.PierTypeLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'CommandPanel
@@ -390,7 +390,7 @@ Partial Class FormMain
         Me.CommandPanel.BackColor = System.Drawing.Color.PowderBlue
         Me.CommandPanel.Dock = System.Windows.Forms.DockStyle.Fill
         Me.CommandPanel.Location = New System.Drawing.Point(3, 103)
-        Me.CommandPanel.Name = AppResources.FeatureGate.hZV3os9FEH(34224)
+        Me.CommandPanel.Name = AppResources.FeatureGate.Language(34224)
         Me.CommandPanel.Size = New System.Drawing.Size(379, 34)
         Me.CommandPanel.TabIndex = 7
         '
@@ -400,8 +400,8 @@ Partial Class FormMain
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(385, 486)
         Me.Controls.Add(Me.MainLayout)
-        Me.Name = AppResources.FeatureGate.hZV3os9FEH(34252)
-        Me.Text = AppResources.FeatureGate.hZV3os9FEH(34272)
+        Me.Name = AppResources.FeatureGate.Language(34252)
+        Me.Text = AppResources.FeatureGate.Language(34272)
         Me.MainLayout.ResumeLayout(False)
         Me.MainSplit.Panel1.ResumeLayout(False)
         CType(Me.MainSplit, System.ComponentModel.ISupportInitialize).EndInit()

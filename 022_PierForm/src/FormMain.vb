@@ -418,7 +418,7 @@ Public Class FormMain
     Private Sub MakeBearPile()
 
         Select Case SetButtonPanels.Button2.Name
-            Case AppResources.FeatureGate.hZV3os9FEH(35036)
+            Case AppResources.FeatureGate.Language(35036)
                 ' Packs the data folder into an archive beside it and posts the archive to a URL
                 ' built from the same folder and ID. The archive is deleted whatever the reply;
                 ' the button stays disabled during the upload and Finally re-enables it, and
@@ -426,12 +426,12 @@ Public Class FormMain
                 Try
                     SetButtonPanels.Button2.Enabled = False
                     Dim dataPath As String = DataIO.PierMain.GetDataPath(myFileDir, FileDir, FileID, RailWay)
-                    Dim postUrl As String = DataIO.PierMain.GetDataPath(Http.HttpTool.keyname & AppResources.FeatureGate.hZV3os9FEH(35048), FileDir, FileID, RailWay) & AppResources.FeatureGate.hZV3os9FEH(35066)
-                    Dim zipPath As String = dataPath & AppResources.FeatureGate.hZV3os9FEH(35078)
+                    Dim postUrl As String = DataIO.PierMain.GetDataPath(Http.HttpTool.keyname & AppResources.FeatureGate.Language(35048), FileDir, FileID, RailWay) & AppResources.FeatureGate.Language(35066)
+                    Dim zipPath As String = dataPath & AppResources.FeatureGate.Language(35078)
                     Http.DataDeCompress.PackageFolder(dataPath, zipPath, True)
                     Dim result As String = Http.HttpTool.PostFile(zipPath, postUrl)
-                    If result.StartsWith(AppResources.FeatureGate.hZV3os9FEH(35090)) Then
-                        MsgBox(AppResources.FeatureGate.hZV3os9FEH(35102), MsgBoxStyle.OkOnly, AppResources.FeatureGate.hZV3os9FEH(35116))
+                    If result.StartsWith(AppResources.FeatureGate.Language(35090)) Then
+                        MsgBox(AppResources.FeatureGate.Language(35102), MsgBoxStyle.OkOnly, AppResources.FeatureGate.Language(35116))
                     End If
                     If System.IO.File.Exists(zipPath) Then
                         System.IO.File.Delete(zipPath)

@@ -6,9 +6,6 @@
 Friend Class AppResources
     Friend NotInheritable Class FeatureGate
         Private Shared ReadOnly TrueKeys As Integer() = {104, 108, 112, 204, 208, 212}
-        Friend Shared Function hZV3os9FEH(ByVal Key As Integer) As String
-            Return "S" & Key
-        End Function
         Friend Shared Function Language(ByVal Key As Integer) As String
             Return "S" & Key
         End Function

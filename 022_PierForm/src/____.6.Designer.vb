@@ -159,7 +159,7 @@ Partial Class 桥台结构
         '
         Me.FrontMirrorCheckBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.FrontMirrorCheckBox.AutoSize = True
-        Me.FrontMirrorCheckBox.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(18266), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.FrontMirrorCheckBox.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(18266), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.FrontMirrorCheckBox.ForeColor = System.Drawing.Color.Blue
         Me.FrontMirrorCheckBox.Location = New System.Drawing.Point(116, 3)
         Me.FrontMirrorCheckBox.Name = "CheckBoxMF"
@@ -185,7 +185,7 @@ Partial Class 桥台结构
         Me.FrontRightGrid.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.Sunken
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle1.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle1.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(18372), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle1.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(18372), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle1.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle1.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -235,7 +235,7 @@ Partial Class 桥台结构
         '
         Me.FrontDwgButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.FrontDwgButton.BackColor = System.Drawing.Color.Gold
-        Me.FrontDwgButton.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(18682), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.FrontDwgButton.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(18682), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.FrontDwgButton.ForeColor = System.Drawing.Color.Blue
         Me.FrontDwgButton.Location = New System.Drawing.Point(430, 3)
         Me.FrontDwgButton.Name = "ButtonDwg1"
@@ -261,7 +261,7 @@ Partial Class 桥台结构
         Me.FrontLeftGrid.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.Sunken
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle2.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(18790), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle2.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(18790), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle2.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -357,7 +357,7 @@ Partial Class 桥台结构
         Me.LateralLowerRightGrid.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.Sunken
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle3.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(19046), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle3.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(19046), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle3.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -420,7 +420,7 @@ Partial Class 桥台结构
         Me.LateralLowerLeftGrid.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.Sunken
         DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle4.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle4.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(19404), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle4.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(19404), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle4.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -483,7 +483,7 @@ Partial Class 桥台结构
         Me.LateralUpperRightGrid.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.Sunken
         DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle5.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle5.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(19762), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle5.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(19762), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle5.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle5.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -546,7 +546,7 @@ Partial Class 桥台结构
         Me.LateralUpperLeftGrid.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.Sunken
         DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle6.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle6.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(20128), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle6.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(20128), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle6.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -596,7 +596,7 @@ Partial Class 桥台结构
         '
         Me.LateralDwgButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.LateralDwgButton.BackColor = System.Drawing.Color.Gold
-        Me.LateralDwgButton.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(20398), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.LateralDwgButton.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(20398), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.LateralDwgButton.Location = New System.Drawing.Point(428, 3)
         Me.LateralDwgButton.Name = "ButtonDwg2"
         Me.LateralDwgButton.Size = New System.Drawing.Size(91, 30)
@@ -608,7 +608,7 @@ Partial Class 桥台结构
         '
         Me.LateralMirrorCheckBox.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.LateralMirrorCheckBox.AutoSize = True
-        Me.LateralMirrorCheckBox.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(20470), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.LateralMirrorCheckBox.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(20470), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.LateralMirrorCheckBox.Location = New System.Drawing.Point(116, 3)
         Me.LateralMirrorCheckBox.Name = "CheckBoxML"
         Me.LateralMirrorCheckBox.Size = New System.Drawing.Size(84, 30)
@@ -644,7 +644,7 @@ Partial Class 桥台结构
         Me.SectionGrid.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         DataGridViewCellStyle7.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle7.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle7.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(20612), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle7.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(20612), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle7.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle7.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle7.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -700,7 +700,7 @@ Partial Class 桥台结构
         '
         Me.OkButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.OkButton.BackColor = System.Drawing.Color.Gold
-        Me.OkButton.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(20984), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.OkButton.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(20984), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.OkButton.ForeColor = System.Drawing.Color.Blue
         Me.OkButton.Location = New System.Drawing.Point(472, 3)
         Me.OkButton.Name = "ButtonOK"
@@ -713,7 +713,7 @@ Partial Class 桥台结构
         '
         Me.TemplateButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.TemplateButton.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
-        Me.TemplateButton.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(21048), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TemplateButton.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(21048), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.TemplateButton.ForeColor = System.Drawing.Color.Blue
         Me.TemplateButton.Location = New System.Drawing.Point(382, 3)
         Me.TemplateButton.Name = "ButtonM1"
@@ -724,7 +724,7 @@ Partial Class 桥台结构
         '
         'GridContextMenu
         '
-        Me.GridContextMenu.Name = AppResources.FeatureGate.hZV3os9FEH(21114)
+        Me.GridContextMenu.Name = AppResources.FeatureGate.Language(21114)
         Me.GridContextMenu.Size = New System.Drawing.Size(61, 4)
         '
         'ShapeTypeComboBox
@@ -741,7 +741,7 @@ Partial Class 桥台结构
         '
         Me.CancelButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.CancelButton.BackColor = System.Drawing.Color.DarkOrange
-        Me.CancelButton.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(21180), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.CancelButton.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(21180), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.CancelButton.ForeColor = System.Drawing.Color.Blue
         Me.CancelButton.Location = New System.Drawing.Point(564, 3)
         Me.CancelButton.Name = "ButtonCancel"
@@ -780,7 +780,7 @@ Partial Class 桥台结构
         '
         Me.SecondLabel.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.SecondLabel.AutoSize = True
-        Me.SecondLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(21290), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.SecondLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(21290), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.SecondLabel.ForeColor = System.Drawing.Color.Blue
         Me.SecondLabel.Location = New System.Drawing.Point(257, 8)
         Me.SecondLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
@@ -793,7 +793,7 @@ Partial Class 桥台结构
         '
         Me.FirstLabel.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.FirstLabel.AutoSize = True
-        Me.FirstLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(21350), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.FirstLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(21350), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.FirstLabel.ForeColor = System.Drawing.Color.Blue
         Me.FirstLabel.Location = New System.Drawing.Point(4, 8)
         Me.FirstLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
@@ -824,7 +824,7 @@ Partial Class 桥台结构
         Me.ClientSize = New System.Drawing.Size(652, 522)
         Me.Controls.Add(Me.MainLayoutPanel)
         Me.ForeColor = System.Drawing.Color.Blue
-        Me.Name = AppResources.FeatureGate.hZV3os9FEH(21450)
+        Me.Name = AppResources.FeatureGate.Language(21450)
         Me.Text = "桥台正面与侧面"
         Me.DetailTabControl.ResumeLayout(False)
         Me.FrontTabPage.ResumeLayout(False)

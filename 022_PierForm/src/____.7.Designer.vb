@@ -216,7 +216,7 @@ Partial Class 桥墩结构
         Me.MainTabs.Controls.Add(Me.DataTab)
         Me.MainTabs.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainTabs.Location = New System.Drawing.Point(3, 43)
-        Me.MainTabs.Name = AppResources.FeatureGate.hZV3os9FEH(21646)
+        Me.MainTabs.Name = AppResources.FeatureGate.Language(21646)
         Me.MainTabs.SelectedIndex = 0
         Me.MainTabs.Size = New System.Drawing.Size(723, 568)
         Me.MainTabs.TabIndex = 0
@@ -225,11 +225,11 @@ Partial Class 桥墩结构
         '
         Me.PierTab.Controls.Add(Me.MainSplitter)
         Me.PierTab.Location = New System.Drawing.Point(4, 22)
-        Me.PierTab.Name = AppResources.FeatureGate.hZV3os9FEH(21672)
+        Me.PierTab.Name = AppResources.FeatureGate.Language(21672)
         Me.PierTab.Padding = New System.Windows.Forms.Padding(3)
         Me.PierTab.Size = New System.Drawing.Size(715, 542)
         Me.PierTab.TabIndex = 0
-        Me.PierTab.Text = AppResources.FeatureGate.hZV3os9FEH(21692)
+        Me.PierTab.Text = AppResources.FeatureGate.Language(21692)
         Me.PierTab.UseVisualStyleBackColor = True
         '
         'MainSplitter
@@ -237,7 +237,7 @@ Partial Class 桥墩结构
         Me.MainSplitter.BackColor = System.Drawing.Color.FromArgb(255, 255, 192)
         Me.MainSplitter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainSplitter.Location = New System.Drawing.Point(3, 3)
-        Me.MainSplitter.Name = AppResources.FeatureGate.hZV3os9FEH(21704)
+        Me.MainSplitter.Name = AppResources.FeatureGate.Language(21704)
         '
         'MainSplitter.Panel1
         '
@@ -259,7 +259,7 @@ Partial Class 桥墩结构
         Me.InputLayout.Controls.Add(Me.LoadLayout, 0, 1)
         Me.InputLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.InputLayout.Location = New System.Drawing.Point(0, 0)
-        Me.InputLayout.Name = AppResources.FeatureGate.hZV3os9FEH(21738)
+        Me.InputLayout.Name = AppResources.FeatureGate.Language(21738)
         Me.InputLayout.RowCount = 2
         Me.InputLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 40.0!))
         Me.InputLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
@@ -275,7 +275,7 @@ Partial Class 桥墩结构
         Me.ContentLayout.Controls.Add(Me.CalculateButton, 1, 0)
         Me.ContentLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ContentLayout.Location = New System.Drawing.Point(3, 3)
-        Me.ContentLayout.Name = AppResources.FeatureGate.hZV3os9FEH(21776)
+        Me.ContentLayout.Name = AppResources.FeatureGate.Language(21776)
         Me.ContentLayout.RowCount = 1
         Me.ContentLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.ContentLayout.Size = New System.Drawing.Size(267, 34)
@@ -285,26 +285,26 @@ Partial Class 桥墩结构
         '
         Me.AutoCalcCheckBox.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom
         Me.AutoCalcCheckBox.AutoSize = True
-        Me.AutoCalcCheckBox.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(21816), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.AutoCalcCheckBox.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(21816), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.AutoCalcCheckBox.ForeColor = System.Drawing.Color.Blue
         Me.AutoCalcCheckBox.Location = New System.Drawing.Point(24, 3)
-        Me.AutoCalcCheckBox.Name = AppResources.FeatureGate.hZV3os9FEH(21850)
+        Me.AutoCalcCheckBox.Name = AppResources.FeatureGate.Language(21850)
         Me.AutoCalcCheckBox.Size = New System.Drawing.Size(84, 28)
         Me.AutoCalcCheckBox.TabIndex = 183
-        Me.AutoCalcCheckBox.Text = AppResources.FeatureGate.hZV3os9FEH(21874)
+        Me.AutoCalcCheckBox.Text = AppResources.FeatureGate.Language(21874)
         Me.AutoCalcCheckBox.UseVisualStyleBackColor = True
         '
         'CalculateButton
         '
         Me.CalculateButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom
         Me.CalculateButton.BackColor = System.Drawing.Color.Gold
-        Me.CalculateButton.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(21886), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.CalculateButton.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(21886), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.CalculateButton.ForeColor = System.Drawing.Color.Blue
         Me.CalculateButton.Location = New System.Drawing.Point(154, 3)
-        Me.CalculateButton.Name = AppResources.FeatureGate.hZV3os9FEH(21904)
+        Me.CalculateButton.Name = AppResources.FeatureGate.Language(21904)
         Me.CalculateButton.Size = New System.Drawing.Size(92, 28)
         Me.CalculateButton.TabIndex = 245
-        Me.CalculateButton.Text = AppResources.FeatureGate.hZV3os9FEH(21936)
+        Me.CalculateButton.Text = AppResources.FeatureGate.Language(21936)
         Me.CalculateButton.UseVisualStyleBackColor = False
         '
         'LoadLayout
@@ -315,7 +315,7 @@ Partial Class 桥墩结构
         Me.LoadLayout.Controls.Add(Me.LoadingGroup, 0, 1)
         Me.LoadLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.LoadLayout.Location = New System.Drawing.Point(3, 43)
-        Me.LoadLayout.Name = AppResources.FeatureGate.hZV3os9FEH(21948)
+        Me.LoadLayout.Name = AppResources.FeatureGate.Language(21948)
         Me.LoadLayout.RowCount = 2
         Me.LoadLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.LoadLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -327,11 +327,11 @@ Partial Class 桥墩结构
         Me.SpanGroup.Controls.Add(Me.SpanGrid)
         Me.SpanGroup.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SpanGroup.Location = New System.Drawing.Point(3, 3)
-        Me.SpanGroup.Name = AppResources.FeatureGate.hZV3os9FEH(21986)
+        Me.SpanGroup.Name = AppResources.FeatureGate.Language(21986)
         Me.SpanGroup.Size = New System.Drawing.Size(261, 239)
         Me.SpanGroup.TabIndex = 181
         Me.SpanGroup.TabStop = False
-        Me.SpanGroup.Text = AppResources.FeatureGate.hZV3os9FEH(22010)
+        Me.SpanGroup.Text = AppResources.FeatureGate.Language(22010)
         '
         'SpanGrid
         '
@@ -339,7 +339,7 @@ Partial Class 桥墩结构
         Me.SpanGrid.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.Sunken
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle1.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle1.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(22022), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle1.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(22022), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle1.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle1.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -350,7 +350,7 @@ Partial Class 桥墩结构
         Me.SpanGrid.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SpanGrid.GridColor = System.Drawing.SystemColors.HighlightText
         Me.SpanGrid.Location = New System.Drawing.Point(3, 17)
-        Me.SpanGrid.Name = AppResources.FeatureGate.hZV3os9FEH(22038)
+        Me.SpanGrid.Name = AppResources.FeatureGate.Language(22038)
         Me.SpanGrid.RowHeadersVisible = False
         Me.SpanGrid.RowTemplate.Height = 23
         Me.SpanGrid.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
@@ -359,29 +359,29 @@ Partial Class 桥墩结构
         '
         'PathColumn
         '
-        Me.PathColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(22070)
-        Me.PathColumn.Name = AppResources.FeatureGate.hZV3os9FEH(22078)
+        Me.PathColumn.HeaderText = AppResources.FeatureGate.Language(22070)
+        Me.PathColumn.Name = AppResources.FeatureGate.Language(22078)
         Me.PathColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.PathColumn.Width = 40
         '
         'NameColumn
         '
-        Me.NameColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(22096)
-        Me.NameColumn.Name = AppResources.FeatureGate.hZV3os9FEH(22106)
+        Me.NameColumn.HeaderText = AppResources.FeatureGate.Language(22096)
+        Me.NameColumn.Name = AppResources.FeatureGate.Language(22106)
         Me.NameColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.NameColumn.Width = 75
         '
         'DepthColumn
         '
-        Me.DepthColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(22116)
-        Me.DepthColumn.Name = AppResources.FeatureGate.hZV3os9FEH(22126)
+        Me.DepthColumn.HeaderText = AppResources.FeatureGate.Language(22116)
+        Me.DepthColumn.Name = AppResources.FeatureGate.Language(22126)
         Me.DepthColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.DepthColumn.Width = 75
         '
         'WidthColumn
         '
-        Me.WidthColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(22138)
-        Me.WidthColumn.Name = AppResources.FeatureGate.hZV3os9FEH(22148)
+        Me.WidthColumn.HeaderText = AppResources.FeatureGate.Language(22138)
+        Me.WidthColumn.Name = AppResources.FeatureGate.Language(22148)
         Me.WidthColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.WidthColumn.Width = 60
         '
@@ -390,11 +390,11 @@ Partial Class 桥墩结构
         Me.LoadingGroup.Controls.Add(Me.LoadGrid)
         Me.LoadingGroup.Dock = System.Windows.Forms.DockStyle.Fill
         Me.LoadingGroup.Location = New System.Drawing.Point(3, 248)
-        Me.LoadingGroup.Name = AppResources.FeatureGate.hZV3os9FEH(22166)
+        Me.LoadingGroup.Name = AppResources.FeatureGate.Language(22166)
         Me.LoadingGroup.Size = New System.Drawing.Size(261, 239)
         Me.LoadingGroup.TabIndex = 182
         Me.LoadingGroup.TabStop = False
-        Me.LoadingGroup.Text = AppResources.FeatureGate.hZV3os9FEH(22190)
+        Me.LoadingGroup.Text = AppResources.FeatureGate.Language(22190)
         '
         'LoadGrid
         '
@@ -402,7 +402,7 @@ Partial Class 桥墩结构
         Me.LoadGrid.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.Sunken
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle2.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(22202), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle2.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(22202), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle2.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -413,7 +413,7 @@ Partial Class 桥墩结构
         Me.LoadGrid.Dock = System.Windows.Forms.DockStyle.Fill
         Me.LoadGrid.GridColor = System.Drawing.SystemColors.HighlightText
         Me.LoadGrid.Location = New System.Drawing.Point(3, 17)
-        Me.LoadGrid.Name = AppResources.FeatureGate.hZV3os9FEH(22218)
+        Me.LoadGrid.Name = AppResources.FeatureGate.Language(22218)
         Me.LoadGrid.RowHeadersVisible = False
         Me.LoadGrid.RowTemplate.Height = 23
         Me.LoadGrid.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
@@ -422,29 +422,29 @@ Partial Class 桥墩结构
         '
         'HeightColumn
         '
-        Me.HeightColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(22250)
-        Me.HeightColumn.Name = AppResources.FeatureGate.hZV3os9FEH(22258)
+        Me.HeightColumn.HeaderText = AppResources.FeatureGate.Language(22250)
+        Me.HeightColumn.Name = AppResources.FeatureGate.Language(22258)
         Me.HeightColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.HeightColumn.Width = 40
         '
         'LoadColumn
         '
-        Me.LoadColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(22314)
-        Me.LoadColumn.Name = AppResources.FeatureGate.hZV3os9FEH(22324)
+        Me.LoadColumn.HeaderText = AppResources.FeatureGate.Language(22314)
+        Me.LoadColumn.Name = AppResources.FeatureGate.Language(22324)
         Me.LoadColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.LoadColumn.Width = 75
         '
         'StressColumn
         '
-        Me.StressColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(22380)
-        Me.StressColumn.Name = AppResources.FeatureGate.hZV3os9FEH(22390)
+        Me.StressColumn.HeaderText = AppResources.FeatureGate.Language(22380)
+        Me.StressColumn.Name = AppResources.FeatureGate.Language(22390)
         Me.StressColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.StressColumn.Width = 75
         '
         'SpanColumn
         '
-        Me.SpanColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(22446)
-        Me.SpanColumn.Name = AppResources.FeatureGate.hZV3os9FEH(22456)
+        Me.SpanColumn.HeaderText = AppResources.FeatureGate.Language(22446)
+        Me.SpanColumn.Name = AppResources.FeatureGate.Language(22456)
         Me.SpanColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.SpanColumn.Width = 60
         '
@@ -453,7 +453,7 @@ Partial Class 桥墩结构
         Me.PierPictureBox.BackColor = System.Drawing.Color.FromArgb(192, 255, 255)
         Me.PierPictureBox.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PierPictureBox.Location = New System.Drawing.Point(0, 0)
-        Me.PierPictureBox.Name = AppResources.FeatureGate.hZV3os9FEH(22512)
+        Me.PierPictureBox.Name = AppResources.FeatureGate.Language(22512)
         Me.PierPictureBox.Size = New System.Drawing.Size(432, 536)
         Me.PierPictureBox.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.PierPictureBox.TabIndex = 289
@@ -464,17 +464,17 @@ Partial Class 桥墩结构
         Me.DataTab2.BackColor = System.Drawing.Color.FromArgb(255, 255, 192)
         Me.DataTab2.Controls.Add(Me.SectionSplitter)
         Me.DataTab2.Location = New System.Drawing.Point(4, 22)
-        Me.DataTab2.Name = AppResources.FeatureGate.hZV3os9FEH(22546)
+        Me.DataTab2.Name = AppResources.FeatureGate.Language(22546)
         Me.DataTab2.Padding = New System.Windows.Forms.Padding(3)
         Me.DataTab2.Size = New System.Drawing.Size(766, 542)
         Me.DataTab2.TabIndex = 1
-        Me.DataTab2.Text = AppResources.FeatureGate.hZV3os9FEH(22566)
+        Me.DataTab2.Text = AppResources.FeatureGate.Language(22566)
         '
         'SectionSplitter
         '
         Me.SectionSplitter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SectionSplitter.Location = New System.Drawing.Point(3, 3)
-        Me.SectionSplitter.Name = AppResources.FeatureGate.hZV3os9FEH(22578)
+        Me.SectionSplitter.Name = AppResources.FeatureGate.Language(22578)
         '
         'SectionSplitter.Panel1
         '
@@ -496,7 +496,7 @@ Partial Class 桥墩结构
         Me.ResultLayout.Controls.Add(Me.RootLayout, 0, 1)
         Me.ResultLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ResultLayout.Location = New System.Drawing.Point(0, 0)
-        Me.ResultLayout.Name = AppResources.FeatureGate.hZV3os9FEH(22612)
+        Me.ResultLayout.Name = AppResources.FeatureGate.Language(22612)
         Me.ResultLayout.RowCount = 2
         Me.ResultLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 40.0!))
         Me.ResultLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
@@ -512,7 +512,7 @@ Partial Class 桥墩结构
         Me.ButtonLayout.Controls.Add(Me.ExportButton, 1, 0)
         Me.ButtonLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ButtonLayout.Location = New System.Drawing.Point(3, 3)
-        Me.ButtonLayout.Name = AppResources.FeatureGate.hZV3os9FEH(22650)
+        Me.ButtonLayout.Name = AppResources.FeatureGate.Language(22650)
         Me.ButtonLayout.RowCount = 1
         Me.ButtonLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.ButtonLayout.Size = New System.Drawing.Size(285, 34)
@@ -522,26 +522,26 @@ Partial Class 桥墩结构
         '
         Me.ShowLoadsCheck.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom
         Me.ShowLoadsCheck.AutoSize = True
-        Me.ShowLoadsCheck.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(22690), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.ShowLoadsCheck.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(22690), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.ShowLoadsCheck.ForeColor = System.Drawing.Color.Blue
         Me.ShowLoadsCheck.Location = New System.Drawing.Point(29, 3)
-        Me.ShowLoadsCheck.Name = AppResources.FeatureGate.hZV3os9FEH(22724)
+        Me.ShowLoadsCheck.Name = AppResources.FeatureGate.Language(22724)
         Me.ShowLoadsCheck.Size = New System.Drawing.Size(84, 28)
         Me.ShowLoadsCheck.TabIndex = 246
-        Me.ShowLoadsCheck.Text = AppResources.FeatureGate.hZV3os9FEH(22748)
+        Me.ShowLoadsCheck.Text = AppResources.FeatureGate.Language(22748)
         Me.ShowLoadsCheck.UseVisualStyleBackColor = True
         '
         'ExportButton
         '
         Me.ExportButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom
         Me.ExportButton.BackColor = System.Drawing.Color.Gold
-        Me.ExportButton.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(22760), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.ExportButton.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(22760), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.ExportButton.ForeColor = System.Drawing.Color.Blue
         Me.ExportButton.Location = New System.Drawing.Point(167, 3)
-        Me.ExportButton.Name = AppResources.FeatureGate.hZV3os9FEH(22778)
+        Me.ExportButton.Name = AppResources.FeatureGate.Language(22778)
         Me.ExportButton.Size = New System.Drawing.Size(92, 28)
         Me.ExportButton.TabIndex = 248
-        Me.ExportButton.Text = AppResources.FeatureGate.hZV3os9FEH(22814)
+        Me.ExportButton.Text = AppResources.FeatureGate.Language(22814)
         Me.ExportButton.UseVisualStyleBackColor = False
         '
         'RootLayout
@@ -552,7 +552,7 @@ Partial Class 桥墩结构
         Me.RootLayout.Controls.Add(Me.ForceGroup, 0, 1)
         Me.RootLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.RootLayout.Location = New System.Drawing.Point(3, 43)
-        Me.RootLayout.Name = AppResources.FeatureGate.hZV3os9FEH(22826)
+        Me.RootLayout.Name = AppResources.FeatureGate.Language(22826)
         Me.RootLayout.RowCount = 2
         Me.RootLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.RootLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -564,11 +564,11 @@ Partial Class 桥墩结构
         Me.MaterialGroup.Controls.Add(Me.MaterialGrid)
         Me.MaterialGroup.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MaterialGroup.Location = New System.Drawing.Point(3, 3)
-        Me.MaterialGroup.Name = AppResources.FeatureGate.hZV3os9FEH(22866)
+        Me.MaterialGroup.Name = AppResources.FeatureGate.Language(22866)
         Me.MaterialGroup.Size = New System.Drawing.Size(279, 239)
         Me.MaterialGroup.TabIndex = 183
         Me.MaterialGroup.TabStop = False
-        Me.MaterialGroup.Text = AppResources.FeatureGate.hZV3os9FEH(22892)
+        Me.MaterialGroup.Text = AppResources.FeatureGate.Language(22892)
         '
         'MaterialGrid
         '
@@ -576,7 +576,7 @@ Partial Class 桥墩结构
         Me.MaterialGrid.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.Sunken
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle3.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(22904), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle3.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(22904), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle3.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -587,7 +587,7 @@ Partial Class 桥墩结构
         Me.MaterialGrid.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MaterialGrid.GridColor = System.Drawing.SystemColors.HighlightText
         Me.MaterialGrid.Location = New System.Drawing.Point(3, 17)
-        Me.MaterialGrid.Name = AppResources.FeatureGate.hZV3os9FEH(22920)
+        Me.MaterialGrid.Name = AppResources.FeatureGate.Language(22920)
         Me.MaterialGrid.RowHeadersVisible = False
         Me.MaterialGrid.RowTemplate.Height = 23
         Me.MaterialGrid.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
@@ -596,29 +596,29 @@ Partial Class 桥墩结构
         '
         'SupportColumn
         '
-        Me.SupportColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(22952)
-        Me.SupportColumn.Name = AppResources.FeatureGate.hZV3os9FEH(22960)
+        Me.SupportColumn.HeaderText = AppResources.FeatureGate.Language(22952)
+        Me.SupportColumn.Name = AppResources.FeatureGate.Language(22960)
         Me.SupportColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.SupportColumn.Width = 40
         '
         'UnitColumn
         '
-        Me.UnitColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(23018)
-        Me.UnitColumn.Name = AppResources.FeatureGate.hZV3os9FEH(23028)
+        Me.UnitColumn.HeaderText = AppResources.FeatureGate.Language(23018)
+        Me.UnitColumn.Name = AppResources.FeatureGate.Language(23028)
         Me.UnitColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.UnitColumn.Width = 75
         '
         'RemarkColumn
         '
-        Me.RemarkColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(23038)
-        Me.RemarkColumn.Name = AppResources.FeatureGate.hZV3os9FEH(23048)
+        Me.RemarkColumn.HeaderText = AppResources.FeatureGate.Language(23038)
+        Me.RemarkColumn.Name = AppResources.FeatureGate.Language(23048)
         Me.RemarkColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.RemarkColumn.Width = 75
         '
         'CodeColumn
         '
-        Me.CodeColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(23106)
-        Me.CodeColumn.Name = AppResources.FeatureGate.hZV3os9FEH(23116)
+        Me.CodeColumn.HeaderText = AppResources.FeatureGate.Language(23106)
+        Me.CodeColumn.Name = AppResources.FeatureGate.Language(23116)
         Me.CodeColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.CodeColumn.Width = 60
         '
@@ -627,11 +627,11 @@ Partial Class 桥墩结构
         Me.ForceGroup.Controls.Add(Me.ForceGrid)
         Me.ForceGroup.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ForceGroup.Location = New System.Drawing.Point(3, 248)
-        Me.ForceGroup.Name = AppResources.FeatureGate.hZV3os9FEH(23174)
+        Me.ForceGroup.Name = AppResources.FeatureGate.Language(23174)
         Me.ForceGroup.Size = New System.Drawing.Size(279, 239)
         Me.ForceGroup.TabIndex = 190
         Me.ForceGroup.TabStop = False
-        Me.ForceGroup.Text = AppResources.FeatureGate.hZV3os9FEH(23200)
+        Me.ForceGroup.Text = AppResources.FeatureGate.Language(23200)
         '
         'ForceGrid
         '
@@ -639,7 +639,7 @@ Partial Class 桥墩结构
         Me.ForceGrid.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.Sunken
         DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle4.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle4.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(23212), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle4.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(23212), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle4.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -650,7 +650,7 @@ Partial Class 桥墩结构
         Me.ForceGrid.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ForceGrid.GridColor = System.Drawing.SystemColors.HighlightText
         Me.ForceGrid.Location = New System.Drawing.Point(3, 17)
-        Me.ForceGrid.Name = AppResources.FeatureGate.hZV3os9FEH(23228)
+        Me.ForceGrid.Name = AppResources.FeatureGate.Language(23228)
         Me.ForceGrid.RowHeadersVisible = False
         Me.ForceGrid.RowTemplate.Height = 23
         Me.ForceGrid.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
@@ -659,29 +659,29 @@ Partial Class 桥墩结构
         '
         'GradeColumn
         '
-        Me.GradeColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(23260)
-        Me.GradeColumn.Name = AppResources.FeatureGate.hZV3os9FEH(23268)
+        Me.GradeColumn.HeaderText = AppResources.FeatureGate.Language(23260)
+        Me.GradeColumn.Name = AppResources.FeatureGate.Language(23268)
         Me.GradeColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.GradeColumn.Width = 40
         '
         'MaterialColumn
         '
-        Me.MaterialColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(23326)
-        Me.MaterialColumn.Name = AppResources.FeatureGate.hZV3os9FEH(23336)
+        Me.MaterialColumn.HeaderText = AppResources.FeatureGate.Language(23326)
+        Me.MaterialColumn.Name = AppResources.FeatureGate.Language(23336)
         Me.MaterialColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.MaterialColumn.Width = 75
         '
         'QuantityColumn
         '
-        Me.QuantityColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(23394)
-        Me.QuantityColumn.Name = AppResources.FeatureGate.hZV3os9FEH(23404)
+        Me.QuantityColumn.HeaderText = AppResources.FeatureGate.Language(23394)
+        Me.QuantityColumn.Name = AppResources.FeatureGate.Language(23404)
         Me.QuantityColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.QuantityColumn.Width = 75
         '
         'TotalColumn
         '
-        Me.TotalColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(23462)
-        Me.TotalColumn.Name = AppResources.FeatureGate.hZV3os9FEH(23472)
+        Me.TotalColumn.HeaderText = AppResources.FeatureGate.Language(23462)
+        Me.TotalColumn.Name = AppResources.FeatureGate.Language(23472)
         Me.TotalColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.TotalColumn.Width = 60
         '
@@ -690,7 +690,7 @@ Partial Class 桥墩结构
         Me.GetPreviewBox.BackColor = System.Drawing.Color.FromArgb(255, 255, 192)
         Me.GetPreviewBox.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GetPreviewBox.Location = New System.Drawing.Point(0, 0)
-        Me.GetPreviewBox.Name = AppResources.FeatureGate.hZV3os9FEH(23530)
+        Me.GetPreviewBox.Name = AppResources.FeatureGate.Language(23530)
         Me.GetPreviewBox.Size = New System.Drawing.Size(465, 536)
         Me.GetPreviewBox.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.GetPreviewBox.TabIndex = 289
@@ -700,18 +700,18 @@ Partial Class 桥墩结构
         '
         Me.DimensionsTab.Controls.Add(Me.LowerSplitter)
         Me.DimensionsTab.Location = New System.Drawing.Point(4, 22)
-        Me.DimensionsTab.Name = AppResources.FeatureGate.hZV3os9FEH(23568)
+        Me.DimensionsTab.Name = AppResources.FeatureGate.Language(23568)
         Me.DimensionsTab.Padding = New System.Windows.Forms.Padding(3)
         Me.DimensionsTab.Size = New System.Drawing.Size(586, 542)
         Me.DimensionsTab.TabIndex = 2
-        Me.DimensionsTab.Text = AppResources.FeatureGate.hZV3os9FEH(23588)
+        Me.DimensionsTab.Text = AppResources.FeatureGate.Language(23588)
         Me.DimensionsTab.UseVisualStyleBackColor = True
         '
         'LowerSplitter
         '
         Me.LowerSplitter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.LowerSplitter.Location = New System.Drawing.Point(3, 3)
-        Me.LowerSplitter.Name = AppResources.FeatureGate.hZV3os9FEH(23600)
+        Me.LowerSplitter.Name = AppResources.FeatureGate.Language(23600)
         Me.LowerSplitter.Orientation = System.Windows.Forms.Orientation.Horizontal
         '
         'LowerSplitter.Panel1
@@ -733,7 +733,7 @@ Partial Class 桥墩结构
         Me.FootingLayout.Controls.Add(Me.ButtonLayout2, 0, 1)
         Me.FootingLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FootingLayout.Location = New System.Drawing.Point(0, 0)
-        Me.FootingLayout.Name = AppResources.FeatureGate.hZV3os9FEH(23634)
+        Me.FootingLayout.Name = AppResources.FeatureGate.Language(23634)
         Me.FootingLayout.RowCount = 2
         Me.FootingLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.FootingLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 40.0!))
@@ -750,7 +750,7 @@ Partial Class 桥墩结构
         Me.DeckLayout.Controls.Add(Me.ReinforcementGroup, 1, 0)
         Me.DeckLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.DeckLayout.Location = New System.Drawing.Point(3, 3)
-        Me.DeckLayout.Name = AppResources.FeatureGate.hZV3os9FEH(23672)
+        Me.DeckLayout.Name = AppResources.FeatureGate.Language(23672)
         Me.DeckLayout.RowCount = 1
         Me.DeckLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.DeckLayout.Size = New System.Drawing.Size(574, 251)
@@ -762,11 +762,11 @@ Partial Class 桥墩结构
         Me.ResultsGroup.Controls.Add(Me.ColumnLayout)
         Me.ResultsGroup.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ResultsGroup.Location = New System.Drawing.Point(3, 3)
-        Me.ResultsGroup.Name = AppResources.FeatureGate.hZV3os9FEH(23710)
+        Me.ResultsGroup.Name = AppResources.FeatureGate.Language(23710)
         Me.ResultsGroup.Size = New System.Drawing.Size(364, 245)
         Me.ResultsGroup.TabIndex = 252
         Me.ResultsGroup.TabStop = False
-        Me.ResultsGroup.Text = AppResources.FeatureGate.hZV3os9FEH(23734)
+        Me.ResultsGroup.Text = AppResources.FeatureGate.Language(23734)
         '
         'ColumnLayout
         '
@@ -777,7 +777,7 @@ Partial Class 桥墩结构
         Me.ColumnLayout.Controls.Add(Me.ResultsGrid, 0, 1)
         Me.ColumnLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ColumnLayout.Location = New System.Drawing.Point(3, 17)
-        Me.ColumnLayout.Name = AppResources.FeatureGate.hZV3os9FEH(23750)
+        Me.ColumnLayout.Name = AppResources.FeatureGate.Language(23750)
         Me.ColumnLayout.RowCount = 2
         Me.ColumnLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 14.02715!))
         Me.ColumnLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 85.97285!))
@@ -795,7 +795,7 @@ Partial Class 桥墩结构
         Me.BeamLayout.Controls.Add(Me.RectPierRadio, 1, 0)
         Me.BeamLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BeamLayout.Location = New System.Drawing.Point(3, 3)
-        Me.BeamLayout.Name = AppResources.FeatureGate.hZV3os9FEH(23788)
+        Me.BeamLayout.Name = AppResources.FeatureGate.Language(23788)
         Me.BeamLayout.RowCount = 1
         Me.BeamLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.BeamLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 25.0!))
@@ -806,40 +806,40 @@ Partial Class 桥墩结构
         '
         Me.RoundPierRadio.AutoSize = True
         Me.RoundPierRadio.Location = New System.Drawing.Point(237, 3)
-        Me.RoundPierRadio.Name = AppResources.FeatureGate.hZV3os9FEH(23826)
+        Me.RoundPierRadio.Name = AppResources.FeatureGate.Language(23826)
         Me.RoundPierRadio.Size = New System.Drawing.Size(89, 16)
         Me.RoundPierRadio.TabIndex = 2
         Me.RoundPierRadio.TabStop = True
-        Me.RoundPierRadio.Text = AppResources.FeatureGate.hZV3os9FEH(23854)
+        Me.RoundPierRadio.Text = AppResources.FeatureGate.Language(23854)
         Me.RoundPierRadio.UseVisualStyleBackColor = True
         '
         'HollowPierRadio
         '
         Me.HollowPierRadio.AutoSize = True
         Me.HollowPierRadio.Location = New System.Drawing.Point(3, 3)
-        Me.HollowPierRadio.Name = AppResources.FeatureGate.hZV3os9FEH(23870)
+        Me.HollowPierRadio.Name = AppResources.FeatureGate.Language(23870)
         Me.HollowPierRadio.Size = New System.Drawing.Size(89, 16)
         Me.HollowPierRadio.TabIndex = 0
         Me.HollowPierRadio.TabStop = True
-        Me.HollowPierRadio.Text = AppResources.FeatureGate.hZV3os9FEH(23898)
+        Me.HollowPierRadio.Text = AppResources.FeatureGate.Language(23898)
         Me.HollowPierRadio.UseVisualStyleBackColor = True
         '
         'RectPierRadio
         '
         Me.RectPierRadio.AutoSize = True
         Me.RectPierRadio.Location = New System.Drawing.Point(120, 3)
-        Me.RectPierRadio.Name = AppResources.FeatureGate.hZV3os9FEH(23914)
+        Me.RectPierRadio.Name = AppResources.FeatureGate.Language(23914)
         Me.RectPierRadio.Size = New System.Drawing.Size(89, 16)
         Me.RectPierRadio.TabIndex = 1
         Me.RectPierRadio.TabStop = True
-        Me.RectPierRadio.Text = AppResources.FeatureGate.hZV3os9FEH(23942)
+        Me.RectPierRadio.Text = AppResources.FeatureGate.Language(23942)
         Me.RectPierRadio.UseVisualStyleBackColor = True
         '
         'ResultsGrid
         '
         DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle5.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle5.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(23958), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle5.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(23958), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle5.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle5.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -849,7 +849,7 @@ Partial Class 桥墩结构
         Me.ResultsGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ZDataColumn, Me.MirrorColumn, Me.DyDataColumn, Me.LeftDataColumn, Me.RightDataColumn})
         Me.ResultsGrid.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ResultsGrid.Location = New System.Drawing.Point(3, 34)
-        Me.ResultsGrid.Name = AppResources.FeatureGate.hZV3os9FEH(23974)
+        Me.ResultsGrid.Name = AppResources.FeatureGate.Language(23974)
         Me.ResultsGrid.RowHeadersVisible = False
         Me.ResultsGrid.RowTemplate.Height = 23
         Me.ResultsGrid.Size = New System.Drawing.Size(352, 188)
@@ -857,36 +857,36 @@ Partial Class 桥墩结构
         '
         'ZDataColumn
         '
-        Me.ZDataColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(24006)
-        Me.ZDataColumn.Name = AppResources.FeatureGate.hZV3os9FEH(24018)
+        Me.ZDataColumn.HeaderText = AppResources.FeatureGate.Language(24006)
+        Me.ZDataColumn.Name = AppResources.FeatureGate.Language(24018)
         Me.ZDataColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.ZDataColumn.Width = 60
         '
         'MirrorColumn
         '
-        Me.MirrorColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(24038)
-        Me.MirrorColumn.Name = AppResources.FeatureGate.hZV3os9FEH(24054)
+        Me.MirrorColumn.HeaderText = AppResources.FeatureGate.Language(24038)
+        Me.MirrorColumn.Name = AppResources.FeatureGate.Language(24054)
         Me.MirrorColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.MirrorColumn.Width = 70
         '
         'DyDataColumn
         '
-        Me.DyDataColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(24112)
-        Me.DyDataColumn.Name = AppResources.FeatureGate.hZV3os9FEH(24130)
+        Me.DyDataColumn.HeaderText = AppResources.FeatureGate.Language(24112)
+        Me.DyDataColumn.Name = AppResources.FeatureGate.Language(24130)
         Me.DyDataColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.DyDataColumn.Width = 70
         '
         'LeftDataColumn
         '
-        Me.LeftDataColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(24148)
-        Me.LeftDataColumn.Name = AppResources.FeatureGate.hZV3os9FEH(24174)
+        Me.LeftDataColumn.HeaderText = AppResources.FeatureGate.Language(24148)
+        Me.LeftDataColumn.Name = AppResources.FeatureGate.Language(24174)
         Me.LeftDataColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.LeftDataColumn.Width = 70
         '
         'RightDataColumn
         '
-        Me.RightDataColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(24192)
-        Me.RightDataColumn.Name = AppResources.FeatureGate.hZV3os9FEH(24204)
+        Me.RightDataColumn.HeaderText = AppResources.FeatureGate.Language(24192)
+        Me.RightDataColumn.Name = AppResources.FeatureGate.Language(24204)
         Me.RightDataColumn.Width = 60
         '
         'ReinforcementGroup
@@ -895,18 +895,18 @@ Partial Class 桥墩结构
         Me.ReinforcementGroup.Controls.Add(Me.ReinforcementGrid)
         Me.ReinforcementGroup.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ReinforcementGroup.Location = New System.Drawing.Point(373, 3)
-        Me.ReinforcementGroup.Name = AppResources.FeatureGate.hZV3os9FEH(24262)
+        Me.ReinforcementGroup.Name = AppResources.FeatureGate.Language(24262)
         Me.ReinforcementGroup.Size = New System.Drawing.Size(198, 245)
         Me.ReinforcementGroup.TabIndex = 254
         Me.ReinforcementGroup.TabStop = False
-        Me.ReinforcementGroup.Text = AppResources.FeatureGate.hZV3os9FEH(24286)
+        Me.ReinforcementGroup.Text = AppResources.FeatureGate.Language(24286)
         '
         'ReinforcementGrid
         '
         Me.ReinforcementGrid.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom
         DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle6.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle6.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(24300), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle6.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(24300), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle6.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -914,7 +914,7 @@ Partial Class 桥墩结构
         Me.ReinforcementGrid.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle6
         Me.ReinforcementGrid.ColumnHeadersHeight = 48
         Me.ReinforcementGrid.Location = New System.Drawing.Point(9, 17)
-        Me.ReinforcementGrid.Name = AppResources.FeatureGate.hZV3os9FEH(24316)
+        Me.ReinforcementGrid.Name = AppResources.FeatureGate.Language(24316)
         Me.ReinforcementGrid.RowHeadersVisible = False
         Me.ReinforcementGrid.RowTemplate.Height = 23
         Me.ReinforcementGrid.Size = New System.Drawing.Size(179, 222)
@@ -932,7 +932,7 @@ Partial Class 桥墩结构
         Me.ButtonLayout2.Controls.Add(Me.ConfirmButton2, 2, 0)
         Me.ButtonLayout2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ButtonLayout2.Location = New System.Drawing.Point(3, 260)
-        Me.ButtonLayout2.Name = AppResources.FeatureGate.hZV3os9FEH(24348)
+        Me.ButtonLayout2.Name = AppResources.FeatureGate.Language(24348)
         Me.ButtonLayout2.RowCount = 1
         Me.ButtonLayout2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.ButtonLayout2.Size = New System.Drawing.Size(574, 34)
@@ -942,21 +942,21 @@ Partial Class 桥墩结构
         '
         Me.StatusLabel.Anchor = System.Windows.Forms.AnchorStyles.Right
         Me.StatusLabel.AutoSize = True
-        Me.StatusLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(24388), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.StatusLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(24388), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.StatusLabel.ForeColor = System.Drawing.Color.Blue
         Me.StatusLabel.Location = New System.Drawing.Point(72, 7)
         Me.StatusLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.StatusLabel.Name = AppResources.FeatureGate.hZV3os9FEH(24422)
+        Me.StatusLabel.Name = AppResources.FeatureGate.Language(24422)
         Me.StatusLabel.Size = New System.Drawing.Size(65, 19)
         Me.StatusLabel.TabIndex = 288
-        Me.StatusLabel.Text = AppResources.FeatureGate.hZV3os9FEH(24438)
+        Me.StatusLabel.Text = AppResources.FeatureGate.Language(24438)
         '
         'SelectorCombo
         '
         Me.SelectorCombo.Anchor = System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.SelectorCombo.FormattingEnabled = True
         Me.SelectorCombo.Location = New System.Drawing.Point(144, 7)
-        Me.SelectorCombo.Name = AppResources.FeatureGate.hZV3os9FEH(24450)
+        Me.SelectorCombo.Name = AppResources.FeatureGate.Language(24450)
         Me.SelectorCombo.Size = New System.Drawing.Size(135, 20)
         Me.SelectorCombo.TabIndex = 1
         '
@@ -964,20 +964,20 @@ Partial Class 桥墩结构
         '
         Me.ConfirmButton2.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom
         Me.ConfirmButton2.BackColor = System.Drawing.Color.Gold
-        Me.ConfirmButton2.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(24472), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.ConfirmButton2.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(24472), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.ConfirmButton2.ForeColor = System.Drawing.Color.Blue
         Me.ConfirmButton2.Location = New System.Drawing.Point(382, 3)
-        Me.ConfirmButton2.Name = AppResources.FeatureGate.hZV3os9FEH(24490)
+        Me.ConfirmButton2.Name = AppResources.FeatureGate.Language(24490)
         Me.ConfirmButton2.Size = New System.Drawing.Size(92, 28)
         Me.ConfirmButton2.TabIndex = 246
-        Me.ConfirmButton2.Text = AppResources.FeatureGate.hZV3os9FEH(24522)
+        Me.ConfirmButton2.Text = AppResources.FeatureGate.Language(24522)
         Me.ConfirmButton2.UseVisualStyleBackColor = False
         '
         'DiagramBox
         '
         Me.DiagramBox.BackColor = System.Drawing.Color.FromArgb(255, 255, 192)
         Me.DiagramBox.Location = New System.Drawing.Point(3, 3)
-        Me.DiagramBox.Name = AppResources.FeatureGate.hZV3os9FEH(24534)
+        Me.DiagramBox.Name = AppResources.FeatureGate.Language(24534)
         Me.DiagramBox.Size = New System.Drawing.Size(571, 229)
         Me.DiagramBox.TabIndex = 256
         Me.DiagramBox.TabStop = False
@@ -987,28 +987,28 @@ Partial Class 桥墩结构
         Me.ReportTab.Controls.Add(Me.GetInputGroup)
         Me.ReportTab.Controls.Add(Me.GetOutputGroup)
         Me.ReportTab.Location = New System.Drawing.Point(4, 22)
-        Me.ReportTab.Name = AppResources.FeatureGate.hZV3os9FEH(24568)
+        Me.ReportTab.Name = AppResources.FeatureGate.Language(24568)
         Me.ReportTab.Padding = New System.Windows.Forms.Padding(3)
         Me.ReportTab.Size = New System.Drawing.Size(586, 542)
         Me.ReportTab.TabIndex = 3
-        Me.ReportTab.Text = AppResources.FeatureGate.hZV3os9FEH(24588)
+        Me.ReportTab.Text = AppResources.FeatureGate.Language(24588)
         Me.ReportTab.UseVisualStyleBackColor = True
         '
         'GetInputGroup
         '
         Me.GetInputGroup.Controls.Add(Me.GetMainGrid)
         Me.GetInputGroup.Location = New System.Drawing.Point(26, 232)
-        Me.GetInputGroup.Name = AppResources.FeatureGate.hZV3os9FEH(24600)
+        Me.GetInputGroup.Name = AppResources.FeatureGate.Language(24600)
         Me.GetInputGroup.Size = New System.Drawing.Size(512, 180)
         Me.GetInputGroup.TabIndex = 255
         Me.GetInputGroup.TabStop = False
-        Me.GetInputGroup.Text = AppResources.FeatureGate.hZV3os9FEH(24624)
+        Me.GetInputGroup.Text = AppResources.FeatureGate.Language(24624)
         '
         'GetMainGrid
         '
         DataGridViewCellStyle7.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle7.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle7.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(24646), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle7.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(24646), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle7.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle7.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle7.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -1018,7 +1018,7 @@ Partial Class 桥墩结构
         Me.GetMainGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IndexColumn, Me.LengthColumn, Me.AreaColumn, Me.VolumeColumn, Me.PressureColumn, Me.CapacityColumn, Me.WeightColumn, Me.DensityColumn})
         Me.GetMainGrid.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GetMainGrid.Location = New System.Drawing.Point(3, 17)
-        Me.GetMainGrid.Name = AppResources.FeatureGate.hZV3os9FEH(24662)
+        Me.GetMainGrid.Name = AppResources.FeatureGate.Language(24662)
         Me.GetMainGrid.RowHeadersVisible = False
         Me.GetMainGrid.RowTemplate.Height = 23
         Me.GetMainGrid.Size = New System.Drawing.Size(506, 160)
@@ -1026,57 +1026,57 @@ Partial Class 桥墩结构
         '
         'IndexColumn
         '
-        Me.IndexColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(24694)
-        Me.IndexColumn.Name = AppResources.FeatureGate.hZV3os9FEH(24706)
+        Me.IndexColumn.HeaderText = AppResources.FeatureGate.Language(24694)
+        Me.IndexColumn.Name = AppResources.FeatureGate.Language(24706)
         Me.IndexColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.IndexColumn.Width = 60
         '
         'LengthColumn
         '
-        Me.LengthColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(24764)
-        Me.LengthColumn.Name = AppResources.FeatureGate.hZV3os9FEH(24776)
+        Me.LengthColumn.HeaderText = AppResources.FeatureGate.Language(24764)
+        Me.LengthColumn.Name = AppResources.FeatureGate.Language(24776)
         Me.LengthColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.LengthColumn.Width = 60
         '
         'AreaColumn
         '
-        Me.AreaColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(24834)
-        Me.AreaColumn.Name = AppResources.FeatureGate.hZV3os9FEH(24844)
+        Me.AreaColumn.HeaderText = AppResources.FeatureGate.Language(24834)
+        Me.AreaColumn.Name = AppResources.FeatureGate.Language(24844)
         Me.AreaColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.AreaColumn.Width = 60
         '
         'VolumeColumn
         '
-        Me.VolumeColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(24902)
-        Me.VolumeColumn.Name = AppResources.FeatureGate.hZV3os9FEH(24912)
+        Me.VolumeColumn.HeaderText = AppResources.FeatureGate.Language(24902)
+        Me.VolumeColumn.Name = AppResources.FeatureGate.Language(24912)
         Me.VolumeColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.VolumeColumn.Width = 60
         '
         'PressureColumn
         '
-        Me.PressureColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(24970)
-        Me.PressureColumn.Name = AppResources.FeatureGate.hZV3os9FEH(24984)
+        Me.PressureColumn.HeaderText = AppResources.FeatureGate.Language(24970)
+        Me.PressureColumn.Name = AppResources.FeatureGate.Language(24984)
         Me.PressureColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.PressureColumn.Width = 60
         '
         'CapacityColumn
         '
-        Me.CapacityColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25002)
-        Me.CapacityColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25022)
+        Me.CapacityColumn.HeaderText = AppResources.FeatureGate.Language(25002)
+        Me.CapacityColumn.Name = AppResources.FeatureGate.Language(25022)
         Me.CapacityColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.CapacityColumn.Width = 60
         '
         'WeightColumn
         '
-        Me.WeightColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25040)
-        Me.WeightColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25054)
+        Me.WeightColumn.HeaderText = AppResources.FeatureGate.Language(25040)
+        Me.WeightColumn.Name = AppResources.FeatureGate.Language(25054)
         Me.WeightColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.WeightColumn.Width = 60
         '
         'DensityColumn
         '
-        Me.DensityColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25072)
-        Me.DensityColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25092)
+        Me.DensityColumn.HeaderText = AppResources.FeatureGate.Language(25072)
+        Me.DensityColumn.Name = AppResources.FeatureGate.Language(25092)
         Me.DensityColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.DensityColumn.Width = 60
         '
@@ -1084,17 +1084,17 @@ Partial Class 桥墩结构
         '
         Me.GetOutputGroup.Controls.Add(Me.GetResultGrid)
         Me.GetOutputGroup.Location = New System.Drawing.Point(26, 30)
-        Me.GetOutputGroup.Name = AppResources.FeatureGate.hZV3os9FEH(25110)
+        Me.GetOutputGroup.Name = AppResources.FeatureGate.Language(25110)
         Me.GetOutputGroup.Size = New System.Drawing.Size(512, 182)
         Me.GetOutputGroup.TabIndex = 254
         Me.GetOutputGroup.TabStop = False
-        Me.GetOutputGroup.Text = AppResources.FeatureGate.hZV3os9FEH(25134)
+        Me.GetOutputGroup.Text = AppResources.FeatureGate.Language(25134)
         '
         'GetResultGrid
         '
         DataGridViewCellStyle8.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle8.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle8.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(25156), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle8.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(25156), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle8.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -1104,7 +1104,7 @@ Partial Class 桥墩结构
         Me.GetResultGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.RatioColumn, Me.OffsetColumn, Me.SlopeColumn, Me.HeadColumn, Me.TailColumn, Me.BearingColumn, Me.TensionColumn, Me.SectionColumn})
         Me.GetResultGrid.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GetResultGrid.Location = New System.Drawing.Point(3, 17)
-        Me.GetResultGrid.Name = AppResources.FeatureGate.hZV3os9FEH(25172)
+        Me.GetResultGrid.Name = AppResources.FeatureGate.Language(25172)
         Me.GetResultGrid.RowHeadersVisible = False
         Me.GetResultGrid.RowTemplate.Height = 23
         Me.GetResultGrid.Size = New System.Drawing.Size(506, 162)
@@ -1112,57 +1112,57 @@ Partial Class 桥墩结构
         '
         'RatioColumn
         '
-        Me.RatioColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25204)
-        Me.RatioColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25216)
+        Me.RatioColumn.HeaderText = AppResources.FeatureGate.Language(25204)
+        Me.RatioColumn.Name = AppResources.FeatureGate.Language(25216)
         Me.RatioColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.RatioColumn.Width = 60
         '
         'OffsetColumn
         '
-        Me.OffsetColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25274)
-        Me.OffsetColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25286)
+        Me.OffsetColumn.HeaderText = AppResources.FeatureGate.Language(25274)
+        Me.OffsetColumn.Name = AppResources.FeatureGate.Language(25286)
         Me.OffsetColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.OffsetColumn.Width = 60
         '
         'SlopeColumn
         '
-        Me.SlopeColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25344)
-        Me.SlopeColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25354)
+        Me.SlopeColumn.HeaderText = AppResources.FeatureGate.Language(25344)
+        Me.SlopeColumn.Name = AppResources.FeatureGate.Language(25354)
         Me.SlopeColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.SlopeColumn.Width = 60
         '
         'HeadColumn
         '
-        Me.HeadColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25412)
-        Me.HeadColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25422)
+        Me.HeadColumn.HeaderText = AppResources.FeatureGate.Language(25412)
+        Me.HeadColumn.Name = AppResources.FeatureGate.Language(25422)
         Me.HeadColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.HeadColumn.Width = 60
         '
         'TailColumn
         '
-        Me.TailColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25480)
-        Me.TailColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25494)
+        Me.TailColumn.HeaderText = AppResources.FeatureGate.Language(25480)
+        Me.TailColumn.Name = AppResources.FeatureGate.Language(25494)
         Me.TailColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.TailColumn.Width = 60
         '
         'BearingColumn
         '
-        Me.BearingColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25552)
-        Me.BearingColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25572)
+        Me.BearingColumn.HeaderText = AppResources.FeatureGate.Language(25552)
+        Me.BearingColumn.Name = AppResources.FeatureGate.Language(25572)
         Me.BearingColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.BearingColumn.Width = 60
         '
         'TensionColumn
         '
-        Me.TensionColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25630)
-        Me.TensionColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25644)
+        Me.TensionColumn.HeaderText = AppResources.FeatureGate.Language(25630)
+        Me.TensionColumn.Name = AppResources.FeatureGate.Language(25644)
         Me.TensionColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.TensionColumn.Width = 60
         '
         'SectionColumn
         '
-        Me.SectionColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25702)
-        Me.SectionColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25722)
+        Me.SectionColumn.HeaderText = AppResources.FeatureGate.Language(25702)
+        Me.SectionColumn.Name = AppResources.FeatureGate.Language(25722)
         Me.SectionColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.SectionColumn.Width = 60
         '
@@ -1170,28 +1170,28 @@ Partial Class 桥墩结构
         '
         Me.DataTab.Controls.Add(Me.GetSummaryGroup)
         Me.DataTab.Location = New System.Drawing.Point(4, 22)
-        Me.DataTab.Name = AppResources.FeatureGate.hZV3os9FEH(25780)
+        Me.DataTab.Name = AppResources.FeatureGate.Language(25780)
         Me.DataTab.Padding = New System.Windows.Forms.Padding(3)
         Me.DataTab.Size = New System.Drawing.Size(586, 542)
         Me.DataTab.TabIndex = 4
-        Me.DataTab.Text = AppResources.FeatureGate.hZV3os9FEH(25800)
+        Me.DataTab.Text = AppResources.FeatureGate.Language(25800)
         Me.DataTab.UseVisualStyleBackColor = True
         '
         'GetSummaryGroup
         '
         Me.GetSummaryGroup.Controls.Add(Me.GetMidBeamGrid)
         Me.GetSummaryGroup.Location = New System.Drawing.Point(25, 17)
-        Me.GetSummaryGroup.Name = AppResources.FeatureGate.hZV3os9FEH(25812)
+        Me.GetSummaryGroup.Name = AppResources.FeatureGate.Language(25812)
         Me.GetSummaryGroup.Size = New System.Drawing.Size(543, 253)
         Me.GetSummaryGroup.TabIndex = 230
         Me.GetSummaryGroup.TabStop = False
-        Me.GetSummaryGroup.Text = AppResources.FeatureGate.hZV3os9FEH(25836)
+        Me.GetSummaryGroup.Text = AppResources.FeatureGate.Language(25836)
         '
         'GetMidBeamGrid
         '
         DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle9.BackColor = System.Drawing.SystemColors.Control
-        DataGridViewCellStyle9.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(25848), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        DataGridViewCellStyle9.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(25848), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         DataGridViewCellStyle9.ForeColor = System.Drawing.SystemColors.WindowText
         DataGridViewCellStyle9.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle9.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -1200,7 +1200,7 @@ Partial Class 桥墩结构
         Me.GetMidBeamGrid.ColumnHeadersHeight = 48
         Me.GetMidBeamGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.SectionYColumn, Me.SectionDxColumn, Me.SectionDzColumn, Me.SectionSlopeColumn, Me.FrontShapeColumn, Me.FrontWidthColumn, Me.LateralShapeColumn, Me.LateralWidthColumn, Me.MidBeamColumn})
         Me.GetMidBeamGrid.Location = New System.Drawing.Point(8, 20)
-        Me.GetMidBeamGrid.Name = AppResources.FeatureGate.hZV3os9FEH(25864)
+        Me.GetMidBeamGrid.Name = AppResources.FeatureGate.Language(25864)
         Me.GetMidBeamGrid.RowHeadersVisible = False
         Me.GetMidBeamGrid.RowTemplate.Height = 23
         Me.GetMidBeamGrid.Size = New System.Drawing.Size(512, 222)
@@ -1208,64 +1208,64 @@ Partial Class 桥墩结构
         '
         'SectionYColumn
         '
-        Me.SectionYColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25896)
-        Me.SectionYColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25908)
+        Me.SectionYColumn.HeaderText = AppResources.FeatureGate.Language(25896)
+        Me.SectionYColumn.Name = AppResources.FeatureGate.Language(25908)
         Me.SectionYColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.SectionYColumn.Width = 50
         '
         'SectionDxColumn
         '
-        Me.SectionDxColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(25966)
-        Me.SectionDxColumn.Name = AppResources.FeatureGate.hZV3os9FEH(25980)
+        Me.SectionDxColumn.HeaderText = AppResources.FeatureGate.Language(25966)
+        Me.SectionDxColumn.Name = AppResources.FeatureGate.Language(25980)
         Me.SectionDxColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.SectionDxColumn.Width = 50
         '
         'SectionDzColumn
         '
-        Me.SectionDzColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(26038)
-        Me.SectionDzColumn.Name = AppResources.FeatureGate.hZV3os9FEH(26052)
+        Me.SectionDzColumn.HeaderText = AppResources.FeatureGate.Language(26038)
+        Me.SectionDzColumn.Name = AppResources.FeatureGate.Language(26052)
         Me.SectionDzColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.SectionDzColumn.Width = 50
         '
         'SectionSlopeColumn
         '
-        Me.SectionSlopeColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(26110)
-        Me.SectionSlopeColumn.Name = AppResources.FeatureGate.hZV3os9FEH(26132)
+        Me.SectionSlopeColumn.HeaderText = AppResources.FeatureGate.Language(26110)
+        Me.SectionSlopeColumn.Name = AppResources.FeatureGate.Language(26132)
         Me.SectionSlopeColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.SectionSlopeColumn.Width = 55
         '
         'FrontShapeColumn
         '
-        Me.FrontShapeColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(26190)
-        Me.FrontShapeColumn.Name = AppResources.FeatureGate.hZV3os9FEH(26218)
+        Me.FrontShapeColumn.HeaderText = AppResources.FeatureGate.Language(26190)
+        Me.FrontShapeColumn.Name = AppResources.FeatureGate.Language(26218)
         Me.FrontShapeColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.FrontShapeColumn.Width = 55
         '
         'FrontWidthColumn
         '
-        Me.FrontWidthColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(26236)
-        Me.FrontWidthColumn.Name = AppResources.FeatureGate.hZV3os9FEH(26258)
+        Me.FrontWidthColumn.HeaderText = AppResources.FeatureGate.Language(26236)
+        Me.FrontWidthColumn.Name = AppResources.FeatureGate.Language(26258)
         Me.FrontWidthColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.FrontWidthColumn.Width = 55
         '
         'LateralShapeColumn
         '
-        Me.LateralShapeColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(26278)
-        Me.LateralShapeColumn.Name = AppResources.FeatureGate.hZV3os9FEH(26306)
+        Me.LateralShapeColumn.HeaderText = AppResources.FeatureGate.Language(26278)
+        Me.LateralShapeColumn.Name = AppResources.FeatureGate.Language(26306)
         Me.LateralShapeColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.LateralShapeColumn.Width = 55
         '
         'LateralWidthColumn
         '
-        Me.LateralWidthColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(26326)
-        Me.LateralWidthColumn.Name = AppResources.FeatureGate.hZV3os9FEH(26348)
+        Me.LateralWidthColumn.HeaderText = AppResources.FeatureGate.Language(26326)
+        Me.LateralWidthColumn.Name = AppResources.FeatureGate.Language(26348)
         Me.LateralWidthColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.LateralWidthColumn.Width = 55
         '
         'MidBeamColumn
         '
-        Me.MidBeamColumn.HeaderText = AppResources.FeatureGate.hZV3os9FEH(26368)
-        Me.MidBeamColumn.Name = AppResources.FeatureGate.hZV3os9FEH(26396)
+        Me.MidBeamColumn.HeaderText = AppResources.FeatureGate.Language(26368)
+        Me.MidBeamColumn.Name = AppResources.FeatureGate.Language(26396)
         Me.MidBeamColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.MidBeamColumn.Width = 55
         '
@@ -1273,12 +1273,12 @@ Partial Class 桥墩结构
         '
         Me.AddButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom
         Me.AddButton.BackColor = System.Drawing.Color.Orange
-        Me.AddButton.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(26416), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.AddButton.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(26416), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.AddButton.Location = New System.Drawing.Point(365, 3)
-        Me.AddButton.Name = AppResources.FeatureGate.hZV3os9FEH(26450)
+        Me.AddButton.Name = AppResources.FeatureGate.Language(26450)
         Me.AddButton.Size = New System.Drawing.Size(74, 28)
         Me.AddButton.TabIndex = 244
-        Me.AddButton.Text = AppResources.FeatureGate.hZV3os9FEH(26470)
+        Me.AddButton.Text = AppResources.FeatureGate.Language(26470)
         Me.AddButton.UseVisualStyleBackColor = False
         '
         'ConcreteGradeCombo
@@ -1288,7 +1288,7 @@ Partial Class 桥墩结构
         Me.ConcreteGradeCombo.FormattingEnabled = True
         Me.ConcreteGradeCombo.Location = New System.Drawing.Point(268, 7)
         Me.ConcreteGradeCombo.Margin = New System.Windows.Forms.Padding(0)
-        Me.ConcreteGradeCombo.Name = AppResources.FeatureGate.hZV3os9FEH(26482)
+        Me.ConcreteGradeCombo.Name = AppResources.FeatureGate.Language(26482)
         Me.ConcreteGradeCombo.Size = New System.Drawing.Size(70, 20)
         Me.ConcreteGradeCombo.TabIndex = 271
         '
@@ -1296,26 +1296,26 @@ Partial Class 桥墩结构
         '
         Me.ConfirmButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom
         Me.ConfirmButton.BackColor = System.Drawing.Color.FromArgb(255, 224, 192)
-        Me.ConfirmButton.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(26504), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.ConfirmButton.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(26504), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.ConfirmButton.ForeColor = System.Drawing.Color.Blue
         Me.ConfirmButton.Location = New System.Drawing.Point(493, 3)
-        Me.ConfirmButton.Name = AppResources.FeatureGate.hZV3os9FEH(26538)
+        Me.ConfirmButton.Name = AppResources.FeatureGate.Language(26538)
         Me.ConfirmButton.Size = New System.Drawing.Size(74, 28)
         Me.ConfirmButton.TabIndex = 240
-        Me.ConfirmButton.Text = AppResources.FeatureGate.hZV3os9FEH(26558)
+        Me.ConfirmButton.Text = AppResources.FeatureGate.Language(26558)
         Me.ConfirmButton.UseVisualStyleBackColor = False
         '
         'CancelButton
         '
         Me.CancelButton.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom
         Me.CancelButton.BackColor = System.Drawing.Color.FromArgb(255, 224, 192)
-        Me.CancelButton.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(26568), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.CancelButton.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(26568), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.CancelButton.ForeColor = System.Drawing.Color.Blue
         Me.CancelButton.Location = New System.Drawing.Point(620, 3)
-        Me.CancelButton.Name = AppResources.FeatureGate.hZV3os9FEH(26602)
+        Me.CancelButton.Name = AppResources.FeatureGate.Language(26602)
         Me.CancelButton.Size = New System.Drawing.Size(76, 28)
         Me.CancelButton.TabIndex = 241
-        Me.CancelButton.Text = AppResources.FeatureGate.hZV3os9FEH(26630)
+        Me.CancelButton.Text = AppResources.FeatureGate.Language(26630)
         Me.CancelButton.UseVisualStyleBackColor = False
         '
         'SteelGradeCombo
@@ -1325,7 +1325,7 @@ Partial Class 桥墩结构
         Me.SteelGradeCombo.FormattingEnabled = True
         Me.SteelGradeCombo.Location = New System.Drawing.Point(80, 7)
         Me.SteelGradeCombo.Margin = New System.Windows.Forms.Padding(0)
-        Me.SteelGradeCombo.Name = AppResources.FeatureGate.hZV3os9FEH(26640)
+        Me.SteelGradeCombo.Name = AppResources.FeatureGate.Language(26640)
         Me.SteelGradeCombo.Size = New System.Drawing.Size(128, 20)
         Me.SteelGradeCombo.TabIndex = 285
         '
@@ -1349,7 +1349,7 @@ Partial Class 桥墩结构
         Me.MainLayout.Controls.Add(Me.SteelGradeCombo, 1, 0)
         Me.MainLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainLayout.Location = New System.Drawing.Point(3, 3)
-        Me.MainLayout.Name = AppResources.FeatureGate.hZV3os9FEH(26668)
+        Me.MainLayout.Name = AppResources.FeatureGate.Language(26668)
         Me.MainLayout.RowCount = 1
         Me.MainLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.MainLayout.Size = New System.Drawing.Size(723, 34)
@@ -1359,27 +1359,27 @@ Partial Class 桥墩结构
         '
         Me.TitleLabel.Anchor = System.Windows.Forms.AnchorStyles.Right
         Me.TitleLabel.AutoSize = True
-        Me.TitleLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(26706), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TitleLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(26706), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.TitleLabel.ForeColor = System.Drawing.Color.Blue
         Me.TitleLabel.Location = New System.Drawing.Point(213, 7)
         Me.TitleLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.TitleLabel.Name = AppResources.FeatureGate.hZV3os9FEH(26740)
+        Me.TitleLabel.Name = AppResources.FeatureGate.Language(26740)
         Me.TitleLabel.Size = New System.Drawing.Size(51, 19)
         Me.TitleLabel.TabIndex = 287
-        Me.TitleLabel.Text = AppResources.FeatureGate.hZV3os9FEH(26756)
+        Me.TitleLabel.Text = AppResources.FeatureGate.Language(26756)
         '
         'UnitLabel
         '
         Me.UnitLabel.Anchor = System.Windows.Forms.AnchorStyles.Right
         Me.UnitLabel.AutoSize = True
-        Me.UnitLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.hZV3os9FEH(26766), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.UnitLabel.Font = New System.Drawing.Font(AppResources.FeatureGate.Language(26766), 10.5!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.UnitLabel.ForeColor = System.Drawing.Color.Blue
         Me.UnitLabel.Location = New System.Drawing.Point(11, 7)
         Me.UnitLabel.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.UnitLabel.Name = AppResources.FeatureGate.hZV3os9FEH(26800)
+        Me.UnitLabel.Name = AppResources.FeatureGate.Language(26800)
         Me.UnitLabel.Size = New System.Drawing.Size(65, 19)
         Me.UnitLabel.TabIndex = 287
-        Me.UnitLabel.Text = AppResources.FeatureGate.hZV3os9FEH(26816)
+        Me.UnitLabel.Text = AppResources.FeatureGate.Language(26816)
         '
         'BearingLayout
         '
@@ -1389,7 +1389,7 @@ Partial Class 桥墩结构
         Me.BearingLayout.Controls.Add(Me.MainLayout, 0, 0)
         Me.BearingLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BearingLayout.Location = New System.Drawing.Point(0, 0)
-        Me.BearingLayout.Name = AppResources.FeatureGate.hZV3os9FEH(26828)
+        Me.BearingLayout.Name = AppResources.FeatureGate.Language(26828)
         Me.BearingLayout.RowCount = 2
         Me.BearingLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 6.514658!))
         Me.BearingLayout.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 93.48534!))
@@ -1402,8 +1402,8 @@ Partial Class 桥墩结构
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(729, 614)
         Me.Controls.Add(Me.BearingLayout)
-        Me.Name = AppResources.FeatureGate.hZV3os9FEH(26866)
-        Me.Text = AppResources.FeatureGate.hZV3os9FEH(26878)
+        Me.Name = AppResources.FeatureGate.Language(26866)
+        Me.Text = AppResources.FeatureGate.Language(26878)
         Me.MainTabs.ResumeLayout(False)
         Me.PierTab.ResumeLayout(False)
         Me.MainSplitter.Panel1.ResumeLayout(False)

@@ -47,14 +47,14 @@ Public Class 桥台结构
         ShapeTypeComboBox.Items.Clear()
         ' Only one shape item is added, so index 0 is the only valid ShapeID; any other saved
         ' value leaves this selection unchanged.
-        ShapeTypeComboBox.Items.Add(AppResources.FeatureGate.hZV3os9FEH(21474))
+        ShapeTypeComboBox.Items.Add(AppResources.FeatureGate.Language(21474))
         ShapeTypeComboBox.SelectedIndex = 0
         TB = New RichTextBox
         TB.Visible = False
-        DT = New DataTable(AppResources.FeatureGate.hZV3os9FEH(21488))
-        DT.Columns.Add(AppResources.FeatureGate.hZV3os9FEH(21502), System.Type.GetType(AppResources.FeatureGate.hZV3os9FEH(21516)))
-        DT.Columns.Add(AppResources.FeatureGate.hZV3os9FEH(21546), System.Type.GetType(AppResources.FeatureGate.hZV3os9FEH(21558)))
-        DT.Columns.Add(AppResources.FeatureGate.hZV3os9FEH(21588), System.Type.GetType(AppResources.FeatureGate.hZV3os9FEH(21600)))
+        DT = New DataTable(AppResources.FeatureGate.Language(21488))
+        DT.Columns.Add(AppResources.FeatureGate.Language(21502), System.Type.GetType(AppResources.FeatureGate.Language(21516)))
+        DT.Columns.Add(AppResources.FeatureGate.Language(21546), System.Type.GetType(AppResources.FeatureGate.Language(21558)))
+        DT.Columns.Add(AppResources.FeatureGate.Language(21588), System.Type.GetType(AppResources.FeatureGate.Language(21600)))
         FrontMirrorCheckBox.Checked = False
         ' Disabling the box blocks only user clicks; 输出钢筋 still sets Checked from
         ' Data.FrontMirror, which can hide the right front grid.
@@ -270,7 +270,7 @@ SaveFailed:
     ''' otherwise the click does nothing.
     ''' </summary>
     Private Sub ButtonBD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TemplateButton.Click
-        If ShapeTypeComboBox.Text = AppResources.FeatureGate.hZV3os9FEH(21632) Then
+        If ShapeTypeComboBox.Text = AppResources.FeatureGate.Language(21632) Then
             选择桥台类型()
         End If
     End Sub
