@@ -1,5 +1,5 @@
 ''' <summary>
-''' Hidden-string lookups of this part (GUIDE 1, hidden-lookups.md row 022). The table is gone: a
+''' Hidden-string lookups of this part. The table is gone: a
 ''' string is a placeholder made from its key alone, and a flag answers the side on which its call
 ''' site does its work: True for the keys in TrueKeys, False for the others.
 ''' </summary>
