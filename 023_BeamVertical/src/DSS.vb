@@ -1,5 +1,5 @@
 ''' <summary>
-''' The part's hidden-string table, whose data is gone (GUIDE 1): a string comes back as a
+''' The part's hidden-string table, whose data is gone: a string comes back as a
 ''' placeholder made from its key.
 ''' </summary>
 Friend NotInheritable Class DSS
