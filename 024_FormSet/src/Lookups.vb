@@ -1,5 +1,5 @@
 ''' <summary>
-''' Hidden-string lookup of this part (GUIDE 1): the table is gone, so a string key gives a
+''' Hidden-string lookup of this part: the table is gone, so a string key gives a
 ''' placeholder made from the key alone. A flag answers the side on which its caller does its work:
 ''' True for the keys in TrueFlags, False for every other key.
 ''' </summary>
