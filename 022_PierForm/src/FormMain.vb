@@ -110,7 +110,7 @@ Public Class FormMain
             End If
         End If
         Call ReadSetButton()
-        AddHandler SetButtonPanels.Button1.Click, AddressOf MakeRebenWGH
+        AddHandler SetButtonPanels.Button1.Click, AddressOf MakeDwgCurrentNode
         AddHandler SetButtonPanels.Button2.Click, AddressOf MakeDwg3dPile
         AddHandler SetButtonPanels.Button3.Click, AddressOf MakeDwg3dBlock
         AddHandler SetButtonPanels.Button4.Click, AddressOf MakeDwg3dBridge
@@ -366,7 +366,7 @@ Public Class FormMain
     ''' <summary>
     ''' 设置命令
     ''' </summary>
-    Private Sub MakeRebenWGH(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MakeDwgCurrentNode(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         MakeCurrentNode()
     End Sub
