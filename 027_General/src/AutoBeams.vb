@@ -119,7 +119,7 @@ Public Class AutoBeams
                         For k = i To j
                             ' Each covered span records the beam directory and ID, joined by the
                             ' looked-up separator.
-                            Site.Datas(k).BeamDirFile = Size.BeamDir & ResourceStrings.ResourceLookup.IuJDkKVwYA(2832) & Size.BeamID
+                            Site.Datas(k).BeamDirFile = Size.BeamDir & ResourceStrings.ResourceLookup.GetString(2832) & Size.BeamID
                         Next
                     End If
                 End If

@@ -94,8 +94,8 @@ Public Class DimPierFront
                     ' The diameter goes through MySys.DimTextReplace for display and is held as
                     ' its text.
                     PileDiameter = MySys.DimTextReplace(.BaseSize.PileDiameter)
-                    txt.TextString = ResourceStrings.ResourceLookup.IuJDkKVwYA(0) & .BaseSize.PileNum & ResourceStrings.ResourceLookup.IuJDkKVwYA(10) & PileDiameter
-                    txt.TextStyle = ResourceStrings.ResourceLookup.IuJDkKVwYA(16)
+                    txt.TextString = ResourceStrings.ResourceLookup.GetString(0) & .BaseSize.PileNum & ResourceStrings.ResourceLookup.GetString(10) & PileDiameter
+                    txt.TextStyle = ResourceStrings.ResourceLookup.GetString(16)
                     ' The label is drawn at 1.25 times the dimension text height.
                     txt.Height = 1.25 * DimDefaultDis
                     Drawing.Texts.Add(txt)
@@ -137,7 +137,7 @@ Public Class DimPierFront
                     End If
                     ' PierLX is the width read from a late-bound property of the solid, with the
                     ' negated pier height passed as its argument.
-                    PierLX = CDbl(CallByName(CallByName(Solid, ResourceStrings.ResourceLookup.IuJDkKVwYA(24), CallType.Get), ResourceStrings.ResourceLookup.IuJDkKVwYA(38), CallType.Get, -.Site.PierHeight))
+                    PierLX = CDbl(CallByName(CallByName(Solid, ResourceStrings.ResourceLookup.GetString(24), CallType.Get), ResourceStrings.ResourceLookup.GetString(38), CallType.Get, -.Site.PierHeight))
                     Y = .CenterDesignY
                     Alt = New Block.Altitude(Dis)
                     Alt.BasePoint(0) = .CenterX
@@ -193,11 +193,11 @@ Public Class DimPierFront
                     ' The value read from the solid is passed to a late-bound shared member of the
                     ' type resolved above. If the binder reports the argument as copied back, the
                     ' possibly changed value is written into another property of the solid.
-                    Dim CheckArgs() As Object = {CallByName(CallByName(Solid, ResourceStrings.ResourceLookup.IuJDkKVwYA(80), CallType.Get), ResourceStrings.ResourceLookup.IuJDkKVwYA(94), CallType.Get)}
+                    Dim CheckArgs() As Object = {CallByName(CallByName(Solid, ResourceStrings.ResourceLookup.GetString(80), CallType.Get), ResourceStrings.ResourceLookup.GetString(94), CallType.Get)}
                     Dim CopyBack() As Boolean = {True}
-                    Dim CheckResult As Object = NewLateBinding.LateGet(Nothing, CheckType, ResourceStrings.ResourceLookup.IuJDkKVwYA(70), CheckArgs, Nothing, Nothing, CopyBack)
+                    Dim CheckResult As Object = NewLateBinding.LateGet(Nothing, CheckType, ResourceStrings.ResourceLookup.GetString(70), CheckArgs, Nothing, Nothing, CopyBack)
                     If CopyBack(0) Then
-                        CallByName(CallByName(Solid, ResourceStrings.ResourceLookup.IuJDkKVwYA(114), CallType.Get), ResourceStrings.ResourceLookup.IuJDkKVwYA(128), CallType.Let, CheckArgs(0))
+                        CallByName(CallByName(Solid, ResourceStrings.ResourceLookup.GetString(114), CallType.Get), ResourceStrings.ResourceLookup.GetString(128), CallType.Let, CheckArgs(0))
                     End If
                     ' The two branches build the same mid-height dimension and differ only in
                     ' TextDistance: 0.01 when the result is below 0.001, otherwise -2.

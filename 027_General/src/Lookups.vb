@@ -2,18 +2,13 @@ Namespace ResourceStrings
     ''' <summary>
     ''' Hidden-string table of this part (GUIDE 1): its data is gone, so a string key gives a
     ''' placeholder made from the key alone, and a flag key answers the side on which its call site
-    ''' does its work: True for the keys in TrueKeys, False for the others. GetString and
-    ''' IuJDkKVwYA share one key space.
+    ''' does its work: True for the keys in TrueKeys, False for the others.
     ''' </summary>
     Friend Class ResourceLookup
         Private Shared ReadOnly TrueKeys As Integer() = {128, 448, 452, 456}
 
         Friend Shared Function GetString(ByVal Key As Integer) As String
             Return "S" & Key
-        End Function
-
-        Friend Shared Function IuJDkKVwYA(ByVal Key As Integer) As String
-            Return GetString(Key)
         End Function
 
         Friend Shared Function i85DKlC6fl(ByVal Key As Integer) As Boolean

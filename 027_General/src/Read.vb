@@ -84,7 +84,7 @@ Public Class SupportPlane
                 ' sign of MinPt(0).
                 Pt(0) = LastX + Math.Abs(MinPt(0)) * mScaleK + 15
                 Pt(1) = 0
-                PlanePier.SupportLayer = ResourceStrings.ResourceLookup.IuJDkKVwYA(788)
+                PlanePier.SupportLayer = ResourceStrings.ResourceLookup.GetString(788)
                 ' Dimension rows are stacked in text heights. With DimTextH=2.5 the x offsets
                 ' are 5 and 10, and the y offsets are 8.75 and 13.75.
                 PlanePier.DimOffsetX0 = mSys.SetDWG.DimTextH * 2
@@ -101,7 +101,7 @@ Public Class SupportPlane
                 L.Pt1(1) = Pt(1) + MinPt(1) * mScaleK - 15
                 L.Pt2(0) = Pt(0)
                 L.Pt2(1) = Pt(1) + MaxPt(1) * mScaleK + 15
-                L.Layer = ResourceStrings.ResourceLookup.IuJDkKVwYA(808)
+                L.Layer = ResourceStrings.ResourceLookup.GetString(808)
                 L.LineTypeScale = 0.05
                 List.Lines.Add(L)
 
@@ -195,7 +195,7 @@ Public Class SupportPlane
             ' reassigned.
             Pl = Pl.Scale(SitePt, mScaleK)
             Pl = Pl.Move(SitePt, Ptmove)
-            Pl.Layer = ResourceStrings.ResourceLookup.IuJDkKVwYA(832)
+            Pl.Layer = ResourceStrings.ResourceLookup.GetString(832)
             List.PLines.Add(Pl)
 
             ' The pad index label sits half a text height plus 0.3 left of the vertical
@@ -283,7 +283,7 @@ Public Class TablePile
     Private Sub FillPileTable(ByRef Table As Table.Table, ByVal Sites() As PierAltitude, ByVal Pilecenter As List(Of Entity.Circle)())
         Dim A As Integer, B As Integer, Col As Integer
         If ResourceStrings.ResourceLookup.i85DKlC6fl(136) Then Exit Sub
-        Table.Title = ResourceStrings.ResourceLookup.IuJDkKVwYA(854)
+        Table.Title = ResourceStrings.ResourceLookup.GetString(854)
         Table.RowCount = UBound(Sites) + 4
         Dim str As String
         Dim Union As Table.UnionCell
@@ -315,7 +315,7 @@ Public Class TablePile
         Union.RightColumnID = 0
         Union.TopRowID = 0
         Union.LowRowID = 1
-        Union.TextString = ResourceStrings.ResourceLookup.IuJDkKVwYA(868)
+        Union.TextString = ResourceStrings.ResourceLookup.GetString(868)
         Union.Enable = True
         Table.Union.Add(Union)
         str = ""
@@ -331,13 +331,13 @@ Public Class TablePile
             Union.LowRowID = 0
             Union.LeftColumnID = A * 2 + 1
             Union.RightColumnID = Union.LeftColumnID + 1
-            Union.TextString = (A + 1) & ResourceStrings.ResourceLookup.IuJDkKVwYA(876)
+            Union.TextString = (A + 1) & ResourceStrings.ResourceLookup.GetString(876)
             Union.Enable = True
             Table.Union.Add(Union)
-            Table.Rows(0).Add(ResourceStrings.ResourceLookup.IuJDkKVwYA(884))
-            Table.Rows(0).Add(ResourceStrings.ResourceLookup.IuJDkKVwYA(890))
-            Table.Rows(1).Add(ResourceStrings.ResourceLookup.IuJDkKVwYA(896))
-            Table.Rows(1).Add(ResourceStrings.ResourceLookup.IuJDkKVwYA(916))
+            Table.Rows(0).Add(ResourceStrings.ResourceLookup.GetString(884))
+            Table.Rows(0).Add(ResourceStrings.ResourceLookup.GetString(890))
+            Table.Rows(1).Add(ResourceStrings.ResourceLookup.GetString(896))
+            Table.Rows(1).Add(ResourceStrings.ResourceLookup.GetString(916))
         Next
 
         ' Piers with fewer than Col piles get shorter rows; their remaining cells are never
@@ -385,7 +385,7 @@ Public Class TableSupport
     Private Sub FillSupportTable(ByRef Table As Table.Table, ByVal Sites() As PierAltitude)
         Dim A As Integer, B As Integer, ColA As Integer, ColB As Integer
         If ResourceStrings.ResourceLookup.i85DKlC6fl(140) Then Exit Sub
-        Table.Title = ResourceStrings.ResourceLookup.IuJDkKVwYA(936)
+        Table.Title = ResourceStrings.ResourceLookup.GetString(936)
         Table.RowCount = UBound(Sites) + 3
         Dim str As String
         ' Widths come from the largest pad counts; lists that are Nothing or empty are
@@ -414,13 +414,13 @@ Public Class TableSupport
         Next
         ' The header row is made 7 high, one unit taller than the data rows.
         Table.RowHeight(0) = 7
-        Table.Rows(0).Add(ResourceStrings.ResourceLookup.IuJDkKVwYA(950))
+        Table.Rows(0).Add(ResourceStrings.ResourceLookup.GetString(950))
         For A = 0 To ColA - 1
-            str = ResourceStrings.ResourceLookup.IuJDkKVwYA(958) & (A + 1) & ResourceStrings.ResourceLookup.IuJDkKVwYA(964)
+            str = ResourceStrings.ResourceLookup.GetString(958) & (A + 1) & ResourceStrings.ResourceLookup.GetString(964)
             Table.Rows(0).Add(str)
         Next
         For A = 0 To ColB - 1
-            str = ResourceStrings.ResourceLookup.IuJDkKVwYA(974) & (A + 1) & ResourceStrings.ResourceLookup.IuJDkKVwYA(980)
+            str = ResourceStrings.ResourceLookup.GetString(974) & (A + 1) & ResourceStrings.ResourceLookup.GetString(980)
             Table.Rows(0).Add(str)
         Next
         For A = 0 To UBound(Sites)
