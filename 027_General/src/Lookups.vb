@@ -28,13 +28,3 @@ Namespace InteropHelpers
         End Function
     End Class
 End Namespace
-
-''' <summary>
-''' Hidden strings of SelectedCompose, called there as chr(key) (keys 3212-3538, one key space with
-''' ResourceLookup): a placeholder made from the key alone, instead of VB's Chr, which refuses them.
-''' </summary>
-Friend Module HiddenChr
-    Friend Function chr(ByVal Key As Integer) As String
-        Return ResourceStrings.ResourceLookup.GetString(Key)
-    End Function
-End Module

@@ -37,7 +37,7 @@ Public Class SelectedCompose
         Get
             ' Input and Write both use this single path under RouteMain.GetDataPath, so the saved
             ' selection is tied to the route's data folder.
-            FileName = RouteMain.GetDataPath & chr(3212)
+            FileName = RouteMain.GetDataPath & ResourceStrings.ResourceLookup.GetString(3212)
         End Get
     End Property
 
@@ -108,7 +108,7 @@ Public Class SelectedCompose
                 FileGetObject(20, PierSupportID(i))
                 ' The derived arrays are rebuilt from the values just read, so they always match
                 ' the file and not any later GetData call.
-                FileDir_ID(i) = FileDir(i) + chr(3250) + FileID(i)
+                FileDir_ID(i) = FileDir(i) + ResourceStrings.ResourceLookup.GetString(3250) + FileID(i)
                 PierNum(i) = SelectedBeam.GetPierNum(PierNumSTR(i))
             Next
         End If
@@ -222,16 +222,16 @@ Public Class SelectedCompose
     Private Sub Check(ByVal SiteP As PiersSite, ByVal RowA As SpanData)
         ' An empty ComposeDir_ID means no model was matched, so only that is reported and no pad
         ' checks run.
-        If SiteP.ComposeDir_ID = "" Then MsgBox(chr(3304) & SiteP.PiernumID & chr(3312)) : Exit Sub '桩号为%1，%2没有建立墩台模型！
+        If SiteP.ComposeDir_ID = "" Then MsgBox(ResourceStrings.ResourceLookup.GetString(3304) & SiteP.PiernumID & ResourceStrings.ResourceLookup.GetString(3312)) : Exit Sub '桩号为%1，%2没有建立墩台模型！
 
         If RowA.PierType = PierTypeID.刚构墩 Then
             Dim A As Integer = If(SiteP.Pad Is Nothing OrElse SiteP.Pad.PadDataA Is Nothing OrElse SiteP.Pad.PadDataA.Count <= 0, 1, 0)
             Dim B As Integer = If(SiteP.Pad Is Nothing OrElse SiteP.Pad.PadDataB Is Nothing OrElse SiteP.Pad.PadDataB.Count <= 0, 1, 0)
             If (A Or B) Then
-                MsgBox(chr(3332) & SiteP.PiernumID & chr(3340) & SiteP.ComposeDir_ID & chr(3370)) '桩号为%1，%2的数据不完整,没有A和B块！
+                MsgBox(ResourceStrings.ResourceLookup.GetString(3332) & SiteP.PiernumID & ResourceStrings.ResourceLookup.GetString(3340) & SiteP.ComposeDir_ID & ResourceStrings.ResourceLookup.GetString(3370)) '桩号为%1，%2的数据不完整,没有A和B块！
             End If
         ElseIf SiteP.Pad Is Nothing Then
-            MsgBox(chr(3392) & SiteP.PiernumID & chr(3400))  '桩号为%1墩台没有墩台面！  
+            MsgBox(ResourceStrings.ResourceLookup.GetString(3392) & SiteP.PiernumID & ResourceStrings.ResourceLookup.GetString(3400))  '桩号为%1墩台没有墩台面！  
         ElseIf Not (RowA.PierType = PierTypeID.起点桥墩 Or RowA.PierType = PierTypeID.终点桥墩) Then
             If RowA.PierType = PierTypeID.边跨连接墩 Then
                 ' A and B are 1 when PadDataA or PadDataB is missing or empty; for example,
@@ -240,13 +240,13 @@ Public Class SelectedCompose
                 Dim A As Integer = If(SiteP.Pad.PadDataA Is Nothing OrElse SiteP.Pad.PadDataA.Count = 0, 1, 0)
                 Dim B As Integer = If(SiteP.Pad.PadDataB Is Nothing OrElse SiteP.Pad.PadDataB.Count = 0, 1, 0)
                 If (A Or B) Then
-                    MsgBox(chr(3420) & SiteP.PiernumID & chr(3428) & SiteP.ComposeDir_ID & chr(3462)) '桩号为%1，%2的数据不完整,没有A和B块！
+                    MsgBox(ResourceStrings.ResourceLookup.GetString(3420) & SiteP.PiernumID & ResourceStrings.ResourceLookup.GetString(3428) & SiteP.ComposeDir_ID & ResourceStrings.ResourceLookup.GetString(3462)) '桩号为%1，%2的数据不完整,没有A和B块！
                 End If
             Else
                 ' For pier types other than the rigid-frame, start, end and side-span connecting
                 ' kinds, any PadDataB rows trigger the message.
                 If Not SiteP.Pad.PadDataB Is Nothing AndAlso SiteP.Pad.PadDataB.Count > 0 Then
-                    MsgBox(chr(3480) & SiteP.PiernumID & chr(3488) & RowA.PierType.ToString & chr(3494) & SiteP.ComposeDir_ID & chr(3516)) '桩号为%1的%2,%3没有建立B墩台面，不能用于计算！
+                    MsgBox(ResourceStrings.ResourceLookup.GetString(3480) & SiteP.PiernumID & ResourceStrings.ResourceLookup.GetString(3488) & RowA.PierType.ToString & ResourceStrings.ResourceLookup.GetString(3494) & SiteP.ComposeDir_ID & ResourceStrings.ResourceLookup.GetString(3516)) '桩号为%1的%2,%3没有建立B墩台面，不能用于计算！
                 End If
             End If
         End If
@@ -281,7 +281,7 @@ Public Class SelectedCompose
                 If Not Name = "" Then
                     ' The separator goes only between names, so spans with left IDs "A" and "B"
                     ' give "A", then the separator, then "B".
-                    If Not STR = "" Then STR += chr(3538)
+                    If Not STR = "" Then STR += ResourceStrings.ResourceLookup.GetString(3538)
                     STR += Name
                 End If
             Next
