@@ -16,7 +16,7 @@ Public Class AutoBeams
     Public Sub AutoArrangeBeam()
         ' The arrangement runs only when the lookup at 444 returns False; otherwise the method
         ' does nothing.
-        If ResourceStrings.ResourceLookup.i85DKlC6fl(444) = False Then
+        If ResourceStrings.ResourceLookup.GetFlag(444) = False Then
 
             Dim Selected As General.SelectedBeam
             Selected = New General.SelectedBeam(RouteMain)
@@ -86,7 +86,7 @@ Public Class AutoBeams
     ''' it.
     ''' </summary>
     Friend Shared Sub ApplyBeamToSpans(ByVal Size As DataIO.BeamSize, ByRef Site As BeamsSite)
-        If ResourceStrings.ResourceLookup.i85DKlC6fl(448) = True Then
+        If ResourceStrings.ResourceLookup.GetFlag(448) = True Then
 
             Dim DistanceCenter() As Double
             Dim PierCenter() As Double
@@ -133,7 +133,7 @@ Public Class AutoBeams
     ''' 生成点号
     ''' </summary>
     Public Shared Sub AutoMile(ByRef Site As BeamsSite)
-        If ResourceStrings.ResourceLookup.i85DKlC6fl(452) = True Then
+        If ResourceStrings.ResourceLookup.GetFlag(452) = True Then
 
             Dim ControlID As String
             Dim MileX As Double
@@ -255,7 +255,7 @@ Public Class AutoBeams
     ''' example, "P12A" gives "P", 12 and "A". With no digits, Num is 0.
     ''' </summary>
     Public Shared Sub GetPrefix(ByVal PierIndex As String, ByRef PreFix As String, ByRef Num As Integer, ByRef suffix As String)
-        If ResourceStrings.ResourceLookup.i85DKlC6fl(456) = True Then
+        If ResourceStrings.ResourceLookup.GetFlag(456) = True Then
 
             Dim Chr As Char
             Dim i As Integer

@@ -11,7 +11,7 @@ Namespace ResourceStrings
             Return "S" & Key
         End Function
 
-        Friend Shared Function i85DKlC6fl(ByVal Key As Integer) As Boolean
+        Friend Shared Function GetFlag(ByVal Key As Integer) As Boolean
             Return Array.IndexOf(TrueKeys, Key) >= 0
         End Function
     End Class

@@ -37,7 +37,7 @@ Public Class SupportPlane
     Public Sub DrawingPlane(ByVal CurveData As DataIO.Datas, ByVal Sites() As PierAltitude, ByVal List As Entity.List, ByRef LastX As Double)
         Dim BeingH As Double
         ' Nothing is drawn when this lookup returns True.
-        If ResourceStrings.ResourceLookup.i85DKlC6fl(124) Then Exit Sub
+        If ResourceStrings.ResourceLookup.GetFlag(124) Then Exit Sub
         Dim Pt(2) As Double
         Dim PtA(2) As Double
         Dim PtB(2) As Double
@@ -142,7 +142,7 @@ Public Class SupportPlane
     ''' </summary>
     Private Sub DrawPads(ByVal List As Entity.List, ByVal PadA As List(Of DataIO.PadData), ByVal MinX As Double, ByVal MaxX As Double, ByVal SitePt As Double(), ByVal Ptmove As Double())
         ' Unlike the other guards, this one exits when the lookup returns False.
-        If Not ResourceStrings.ResourceLookup.i85DKlC6fl(128) Then Exit Sub
+        If Not ResourceStrings.ResourceLookup.GetFlag(128) Then Exit Sub
         If PadA Is Nothing Then Exit Sub
         If PadA.Count = 0 Then Exit Sub
         Dim I As Integer
@@ -246,7 +246,7 @@ Public Class TablePile
         Dim Sites As PierAltitude() = Nothing
         ' Data is gathered only when this lookup returns False. Otherwise Sites, Pilecenter
         ' and Table stay Nothing.
-        If Not ResourceStrings.ResourceLookup.i85DKlC6fl(132) Then
+        If Not ResourceStrings.ResourceLookup.GetFlag(132) Then
             Site = New SelectedCompose(mRouteMain)
             Sites = Site.GetPierAltitude(False)
             dts = New DataIO.Datas(mRouteMain)
@@ -282,7 +282,7 @@ Public Class TablePile
     ''' </summary>
     Private Sub FillPileTable(ByRef Table As Table.Table, ByVal Sites() As PierAltitude, ByVal Pilecenter As List(Of Entity.Circle)())
         Dim A As Integer, B As Integer, Col As Integer
-        If ResourceStrings.ResourceLookup.i85DKlC6fl(136) Then Exit Sub
+        If ResourceStrings.ResourceLookup.GetFlag(136) Then Exit Sub
         Table.Title = ResourceStrings.ResourceLookup.GetString(854)
         Table.RowCount = UBound(Sites) + 4
         Dim str As String
@@ -384,7 +384,7 @@ Public Class TableSupport
 
     Private Sub FillSupportTable(ByRef Table As Table.Table, ByVal Sites() As PierAltitude)
         Dim A As Integer, B As Integer, ColA As Integer, ColB As Integer
-        If ResourceStrings.ResourceLookup.i85DKlC6fl(140) Then Exit Sub
+        If ResourceStrings.ResourceLookup.GetFlag(140) Then Exit Sub
         Table.Title = ResourceStrings.ResourceLookup.GetString(936)
         Table.RowCount = UBound(Sites) + 3
         Dim str As String
