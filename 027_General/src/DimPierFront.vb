@@ -189,7 +189,7 @@ Public Class DimPierFront
                         End If
                         Alt.AddList(Drawing)
                     End If
-                    Dim CheckType As Type = Type.GetTypeFromHandle(InteropHelpers.TypeHandles.UeghHsV2F3oNR(16777269))
+                    Dim CheckType As Type = Type.GetTypeFromHandle(InteropHelpers.TypeHandles.GetTypeHandle(16777269))
                     ' The value read from the solid is passed to a late-bound shared member of the
                     ' type resolved above. If the binder reports the argument as copied back, the
                     ' possibly changed value is written into another property of the solid.

@@ -23,7 +23,7 @@ Namespace InteropHelpers
     ''' it decodes nothing and gives the same placeholder type for every key.
     ''' </summary>
     Friend Class TypeHandles
-        Friend Shared Function UeghHsV2F3oNR(ByVal Key As Integer) As RuntimeTypeHandle
+        Friend Shared Function GetTypeHandle(ByVal Key As Integer) As RuntimeTypeHandle
             Return GetType(Object).TypeHandle
         End Function
     End Class
