@@ -1,4 +1,4 @@
-' Layer, dimension-style and text names the drawings read but nothing defined (gaps list 027).
+' Layer, dimension-style and text names the drawings read but nothing defined.
 ' Their text is gone: placeholders made from their names; the hatch uses AutoCAD's STEEL pattern.
 Friend NotInheritable Class ConstCadField
     Public Const TopPier As String = "TopPier"

@@ -1,6 +1,6 @@
 Namespace ResourceStrings
     ''' <summary>
-    ''' Hidden-string table of this part (GUIDE 1): its data is gone, so a string key gives a
+    ''' Hidden-string table of this part: its data is gone, so a string key gives a
     ''' placeholder made from the key alone, and a flag key answers the side on which its call site
     ''' does its work: True for the keys in TrueKeys, False for the others.
     ''' </summary>
@@ -19,8 +19,8 @@ End Namespace
 
 Namespace InteropHelpers
     ''' <summary>
-    ''' Type-handle lookup by a metadata token of the original build (hidden-lookups.md, row 027):
-    ''' it decodes nothing and gives the same placeholder type for every key.
+    ''' Type-handle lookup by a metadata token of the original build: it decodes nothing and
+    ''' gives the same placeholder type for every key.
     ''' </summary>
     Friend Class TypeHandles
         Friend Shared Function GetTypeHandle(ByVal Key As Integer) As RuntimeTypeHandle
