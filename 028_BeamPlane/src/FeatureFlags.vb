@@ -4,9 +4,6 @@ Namespace FeatureRoot
     ''' placeholder made from its key, and every flag is False.
     ''' </summary>
     Friend NotInheritable Class FeatureFlags
-        Friend Shared Function l2A3pXistA(ByVal k As Integer) As String
-            Return "S" & k
-        End Function
         Friend Shared Function IdFindNum(ByVal k As Integer) As String
             Return "S" & k
         End Function

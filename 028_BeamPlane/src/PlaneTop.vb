@@ -344,7 +344,7 @@ Public Class WaterHole
         Dim TextString As String
         Dim PL As Pline
 
-        TextString = FeatureRoot.FeatureFlags.l2A3pXistA(358)
+        TextString = FeatureRoot.FeatureFlags.IdFindNum(358)
 
 
         ' Paper sizes are divided by ScaleK to get model lengths, because the conversion to
@@ -442,7 +442,7 @@ Public Class WaterHole
         R.Center() = Entity.Point.ChangeCoordinates(Center, Datas.ScaleK, Datas.BasePt)
         ' The radius is scaled by ScaleK, the same factor applied to the centre.
         R.Radius = dia / 2 * Datas.ScaleK
-        R.Layer = FeatureRoot.FeatureFlags.l2A3pXistA(368)
+        R.Layer = FeatureRoot.FeatureFlags.IdFindNum(368)
 
         List.Circles.Add(R)
 
@@ -457,7 +457,7 @@ Public Class WaterHole
 
         Pl = Range.Exchange.CoodinatesExchange(Pl)
         Pl = Entity.Pline.ChangeCoordinates(Pl, Datas.ScaleK, Datas.BasePt)
-        Pl.Layer = FeatureRoot.FeatureFlags.l2A3pXistA(388)
+        Pl.Layer = FeatureRoot.FeatureFlags.IdFindNum(388)
 
 
         List.PLines.Add(Pl)
@@ -485,9 +485,9 @@ Public Class WaterHole
         ' numeric.
         d2 = CDbl(Datas.DimTextReplace(Me.WDia))
 
-        LineStyle1 = FeatureRoot.FeatureFlags.l2A3pXistA(410)
+        LineStyle1 = FeatureRoot.FeatureFlags.IdFindNum(410)
 
-        TextString = FeatureRoot.FeatureFlags.l2A3pXistA(420) & CStr(d2)
+        TextString = FeatureRoot.FeatureFlags.IdFindNum(420) & CStr(d2)
 
         Line = Me.Range.Exchange.CoodinatesExchange(Line)
         Line = Entity.Line.ChangeCoordinates(Line, Datas.ScaleK, Datas.BasePt)
