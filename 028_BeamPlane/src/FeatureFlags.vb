@@ -9,7 +9,7 @@ Namespace FeatureRoot
         End Function
         ' The keys on whose True side the guarded code does its work; every other key answers False.
         Friend Shared ReadOnly TrueKeys As Integer() = {224, 228, 236, 240, 244, 252}
-        Friend Shared Function nIG3FHHHtM(ByVal k As Integer) As Boolean
+        Friend Shared Function GetFlag(ByVal k As Integer) As Boolean
             Return TrueKeys.Contains(k)
         End Function
     End Class

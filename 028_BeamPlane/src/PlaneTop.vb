@@ -51,7 +51,7 @@ Public Class DrawingWebTop
     ''' the geometry being cut.
     ''' </summary>
     Public Overrides Sub GetPierCenterTrimLine(ByRef LeftTrim As Pline, ByRef RightTrim As Pline)
-        If FeatureRoot.FeatureFlags.nIG3FHHHtM(224) = False Then
+        If FeatureRoot.FeatureFlags.GetFlag(224) = False Then
             Return
         End If
 
@@ -86,7 +86,7 @@ Public Class DrawingWebTop
     ''' </summary>
     Public Overrides Sub DrawingOutLine(List As List, AddHole As Boolean)
 
-        If FeatureRoot.FeatureFlags.nIG3FHHHtM(228) = False Then
+        If FeatureRoot.FeatureFlags.GetFlag(228) = False Then
             Return
         End If
 
@@ -231,7 +231,7 @@ Public Class WaterHole
     ''' </summary>
     Private Sub DrawWaterHole(ByVal Pl As Pline, ByVal List As List)
 
-        If FeatureRoot.FeatureFlags.nIG3FHHHtM(232) Then
+        If FeatureRoot.FeatureFlags.GetFlag(232) Then
             Return
         End If
 
@@ -329,7 +329,7 @@ Public Class WaterHole
     Private Sub DrawTopH(ByVal List As List, inf As Boolean, TopHLine As Pline, LeftTopH As Double(), rightTopH As Double())
 
 
-        If FeatureRoot.FeatureFlags.nIG3FHHHtM(236) = False Then
+        If FeatureRoot.FeatureFlags.GetFlag(236) = False Then
             Return
         End If
 
@@ -470,7 +470,7 @@ Public Class WaterHole
     ''' </summary>
     Public Sub AddText(Line As Line, List As List)
 
-        If FeatureRoot.FeatureFlags.nIG3FHHHtM(240) = False Then
+        If FeatureRoot.FeatureFlags.GetFlag(240) = False Then
             Return
         End If
 
@@ -575,7 +575,7 @@ Public Class GridLines
     ''' be set before GetWebLine, which reads them through GetLeftLine and GetRightLine.
     ''' </summary>
     Public Sub GetGridLine(TopWeb As TopWebLine, TopDeck As Boolean)
-        If FeatureRoot.FeatureFlags.nIG3FHHHtM(244) = False Then
+        If FeatureRoot.FeatureFlags.GetFlag(244) = False Then
             Return
         End If
         VGrid = New VGridLinePlaneTop(Side, Grid)
@@ -607,7 +607,7 @@ Public Class GridLines
     ''' </summary>
     Private Sub GetWebLine(ByVal TopWeb As TopWebLine)
 
-        If FeatureRoot.FeatureFlags.nIG3FHHHtM(248) Then
+        If FeatureRoot.FeatureFlags.GetFlag(248) Then
             Return
         End If
 
@@ -791,7 +791,7 @@ Public Class GridLines
                                      ByRef LowLine0 As Pline,
                                      ByRef LowLine1 As Pline)
 
-        If FeatureRoot.FeatureFlags.nIG3FHHHtM(252) = False Then
+        If FeatureRoot.FeatureFlags.GetFlag(252) = False Then
             Return
         End If
 
