@@ -1,7 +1,7 @@
 Namespace FeatureRoot
     ''' <summary>
-    ''' The part's hidden-string table, whose data is gone (GUIDE 1): a string comes back as a
-    ''' placeholder made from its key, and every flag is False.
+    ''' The part's hidden-string table, whose data is gone: a string comes back as a
+    ''' placeholder made from its key, and a flag is True only for the keys in TrueKeys.
     ''' </summary>
     Friend NotInheritable Class FeatureFlags
         Friend Shared Function IdFindNum(ByVal k As Integer) As String
