@@ -420,7 +420,7 @@ Namespace Autodesk.AutoCAD.Interop.Common
         End Function
     End Class
 
-    ''' <summary>ObjectName is "AcDbLwPolyline", the name ReadDrawing looks for (shared/host-api.md 1.3).</summary>
+    ''' <summary>ObjectName is "AcDbLwPolyline", the name ReadDrawing looks for.</summary>
     Public Class AcadLWPolyline
         Inherits AcadEntity
         Friend ReadOnly Vertices As New List(Of Double())

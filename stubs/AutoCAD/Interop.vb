@@ -1,6 +1,6 @@
 ' AutoCAD STAND-IN, not AutoCAD. BRM drives AutoCAD through its ActiveX interop
-' (Autodesk.AutoCAD.Interop and .Common); AutoCAD cannot run here (GUIDE 4), so this library takes
-' its place. It declares only the types, members and enums the parts call (shared/host-api.md),
+' (Autodesk.AutoCAD.Interop and .Common); AutoCAD cannot run here, so this library takes
+' its place. It declares only the types, members and enums the parts call,
 ' keeps every entity the code adds in a plain in-memory drawing, answers what the code reads back
 ' (coordinates, text, insertion points, bounding boxes, solid volumes) and appends one text line
 ' per entity drawn to the file named by the environment variable BRM_ACAD_DUMP (default:

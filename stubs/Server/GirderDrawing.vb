@@ -1,4 +1,4 @@
-' GirderDrawing.vb: the server's part of the girder structure drawing (构造图, shared/server-api.md 5.3) in the
+' GirderDrawing.vb: the server's part of the girder structure drawing (构造图) in the
 ' server stand-in. It draws the beam that the client uploaded with the program's own drawing classes: the
 ' elevation (017 vSection.GetOutline/GetCenterLine, 023 DimOutSection), the top and bottom slab plans
 ' (017 PlaneSide, DrawingRangeP, PlaneExchange; 028 PlaneTop/PlaneLow, DrawingTop/DrawingLow) and the cross

@@ -1,5 +1,6 @@
-' Server.vb: loopback stand-in for BRM's remote server (shared/server-api.md sections 1-4, 6, 7; section 5
-' gives the failure reply the client shows). Listens on 127.0.0.1 only.
+' Server.vb: loopback stand-in for BRM's remote server: file transfer, sign-in, version and account calls, the data-center
+' file tree, and the logging and browser calls; remote computing gives the failure reply the client shows.
+' Listens on 127.0.0.1 only.
 ' Start: mono Server.exe [port] [data-center root]   (defaults 9001 (the port of Http.My.Settings.RouteServerConfigUrl) and DataCenter beside Server.exe)
 ' Root: accounts.txt ("name=password" a line), _sysmsg\<MsgID>.txt (first line title, rest body),
 ' _profiles, _system\270|310|320 (the start-up packages), and one tree per account as the client sends it.
@@ -10,7 +11,7 @@ Module Program
     Dim Root, Base As String
     ReadOnly Json As New JavaScriptSerializer
     ReadOnly Lock As New Object
-    ' Section 5 (remote computing) and its polls: the reply the client takes as failure / "nothing yet".
+    ' Remote computing and its polls: the reply the client takes as failure / "nothing yet".
     ReadOnly Compute As New Dictionary(Of String, String) From {{"GetForceResult.ashx", "err"},
         {"PostGen_ForceData_KF.aspx", "False"}, {"Draw_Reinforced_Concrete_Beam_Cross_Section", "No_UserOperation"},
         {"BeamBarCommand", ""}, {"BeamTop.ashx", "HKCXltNsyL8"}, {"GetMsg.ashx", ""}, {"Get_Timer_Text", ""},
