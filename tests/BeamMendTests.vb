@@ -1,4 +1,4 @@
-''' <summary>上部 drawing pages (issue 28): settings the user picks reach the page as picked.</summary>
+''' <summary>上部 drawing pages: settings the user picks reach the page as picked.</summary>
 Public Class BeamMendTests
 
     ''' <summary>Raises a control's protected event method, as the mouse does.</summary>
@@ -6,7 +6,7 @@ Public Class BeamMendTests
         GetType(Control).GetMethod(Method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Target, {Args})
     End Sub
 
-    ''' <summary>J34 力筋图: the 上/下/塔 list writes back the items checked, and on reopening shows only those its box names.</summary>
+    ''' <summary>力筋图: the 上/下/塔 list writes back the items checked, and on reopening shows only those its box names.</summary>
     <Fact>
     Public Sub PrestressPartListWritesCheckedItems()
         Using Host As New Form

@@ -1,4 +1,4 @@
-''' <summary>J28: 上部, page 3, 力筋定位图 (箱梁定位): the beam's siting as the user saves and reopens it.</summary>
+''' <summary>上部, page 3, 力筋定位图 (箱梁定位): the beam's siting as the user saves and reopens it.</summary>
 Public Class BeamSiteTests
 
     ''' <summary>保存 writes the siting file (DataIO.BeamSite); reopening the page reads the start pier and road side back.</summary>

@@ -1,4 +1,4 @@
-''' <summary>上部 slips (issue 22): the page buttons, the folder-tree menu, templates and the force-data form.</summary>
+''' <summary>上部 slips: the page buttons, the folder-tree menu, templates and the force-data form.</summary>
 Public Class BeamSlipTests
 
     ''' <summary>Closes every modal box (warnings, confirmations) while a test clicks through the module.</summary>

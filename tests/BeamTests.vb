@@ -54,7 +54,7 @@ Public Class BeamTests
         Return String.Join(Separator, {CStr(Host.Tag), SysFormTests.Find(Of ComboBox)(Host, "ComboBox1").Text, SysFormTests.Find(Of ComboBox)(Host, "ComboBox2").Text, "False"})
     End Function
 
-    ''' <summary>J21: picking a group and beam in the combos makes it the user's current beam (DataIO.UserData).</summary>
+    ''' <summary>Picking a group and beam in the combos makes it the user's current beam (DataIO.UserData).</summary>
     <Fact>
     Public Sub PickedBeamIsSavedInUserRecord()
         Dim UP As String = NewUserPath()
@@ -70,7 +70,7 @@ Public Class BeamTests
         Assert.Equal({Picked, "B" & Picked.Substring(1)}, {Back.BeamDir, Back.BeamID})
     End Sub
 
-    ''' <summary>J23: the 钢筋表 node opens the rebar workbook with the current beam on the clipboard.</summary>
+    ''' <summary>The 钢筋表 node opens the rebar workbook with the current beam on the clipboard.</summary>
     <Fact>
     Public Sub RebarTableNodeHandsBeamToWorkbook()
         Using Host As New Form With {.Tag = NewUserPath()}
@@ -82,7 +82,7 @@ Public Class BeamTests
         End Using
     End Sub
 
-    ''' <summary>J24: the prestress elongation node opens its workbook with the current beam on the clipboard.</summary>
+    ''' <summary>The prestress elongation node opens its workbook with the current beam on the clipboard.</summary>
     <Fact>
     Public Sub PrestressNodeHandsBeamToWorkbook()
         Using Host As New Form With {.Tag = NewUserPath()}
@@ -94,7 +94,7 @@ Public Class BeamTests
         End Using
     End Sub
 
-    ''' <summary>J25: right-clicking a traction node opens the traction workbook for the current beam.</summary>
+    ''' <summary>Right-clicking a traction node opens the traction workbook for the current beam.</summary>
     <Fact>
     Public Sub TractionNodeHandsBeamToWorkbook()
         Using Host As New Form With {.Tag = NewUserPath()}
@@ -106,7 +106,7 @@ Public Class BeamTests
         End Using
     End Sub
 
-    ''' <summary>J29: 模板图 on a constant-height beam, then 确定, writes the bottom-slab tendon the form describes.</summary>
+    ''' <summary>模板图 on a constant-height beam, then 确定, writes the bottom-slab tendon the form describes.</summary>
     <Fact>
     Public Sub TemplateOkWritesBottomSlabTendon()
         Dim UP As String = NewUserPath()
@@ -157,7 +157,7 @@ Public Class BeamTests
         Assert.Equal({10.0, 20.0}, Back.Length)
     End Sub
 
-    ''' <summary>J29: a tendon the templates align to the web (AlignWeb -1) is still aligned when read back.</summary>
+    ''' <summary>A tendon the templates align to the web (AlignWeb -1) is still aligned when read back.</summary>
     <Fact>
     Public Sub WebAlignedTendonReadsBackAligned()
         Dim UP As String = NewUserPath()
@@ -170,7 +170,7 @@ Public Class BeamTests
 
 End Class
 
-''' <summary>J27: 普通钢筋数量表 uploads the beam and asks the server (stand-in) for the force analysis.</summary>
+''' <summary>普通钢筋数量表 uploads the beam and asks the server (stand-in) for the force analysis.</summary>
 <Collection("Server")>
 Public Class BeamServerTests
     Implements IClassFixture(Of ServerFixture)

@@ -1,7 +1,7 @@
-''' <summary>Jobs of issue 23: effective-width curves.</summary>
+''' <summary>Effective-width curves.</summary>
 Public Class DataCentreTests
 
-    ''' <summary>J17: 有效宽度 → 绘制 shows the right window and draws both curves into AutoCAD (stand-in).</summary>
+    ''' <summary>有效宽度 → 绘制 shows the right window and draws both curves into AutoCAD (stand-in).</summary>
     <Fact>
     Public Sub EffectiveWidthPageDrawsCurves()
         Dim App As AcadApplication = CreateObject("AutoCAD.Application")
@@ -16,7 +16,7 @@ Public Class DataCentreTests
 
 End Class
 
-''' <summary>Jobs of issue 23 that the server stand-in serves: the data centre's records, uploads, the system package's drawing frame.</summary>
+''' <summary>What the server stand-in serves: the data centre's records, uploads, the system package's drawing frame.</summary>
 <Collection("Server")>
 Public Class DataCentreServerTests
     Implements IClassFixture(Of ServerFixture)
@@ -28,7 +28,7 @@ Public Class DataCentreServerTests
         Http.HttpTool.ServerUrl = Server.Url
     End Sub
 
-    ''' <summary>J09: 数据中心 opens with the library's records under their categories, and a category lists its own.</summary>
+    ''' <summary>数据中心 opens with the library's records under their categories, and a category lists its own.</summary>
     <Fact>
     Public Sub DataCentreListsRecordsPerCategory()
         For Each Record In {"桥A主墩", "桥B台帽"}
@@ -59,7 +59,7 @@ Public Class DataCentreServerTests
         Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Server.Root, "demo", "钢梁", "D", "B", "sub", "a.txt")))
     End Sub
 
-    ''' <summary>J11: the frame of the system package is listed on 图框设置, stored again, and 出图 draws it.</summary>
+    ''' <summary>The frame of the system package is listed on 图框设置, stored again, and 出图 draws it.</summary>
     <Fact>
     Public Sub SystemFrameIsListedStoredAndDrawn()
         Http.InitUserPath.UserPath = SessionTests.TempDir()

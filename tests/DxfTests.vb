@@ -47,7 +47,7 @@ Public Class DxfTests
         Assert.DoesNotContain(Lines, Function(L) Text.RegularExpressions.Regex.IsMatch(L.Trim(), "^-?[0-9]+,[0-9]+$"))
     End Sub
 
-    ''' <summary>J43: 下部, tab 4 导出混凝土数量图 draws the footing, writes its DXF and opens it in AutoCAD (the stand-in).</summary>
+    ''' <summary>下部, tab 4 导出混凝土数量图 draws the footing, writes its DXF and opens it in AutoCAD (the stand-in).</summary>
     <Fact>
     Public Sub FootingDrawingWritesDxfAndOpensIt()
         Dim UP As String = Nothing

@@ -1,6 +1,6 @@
 Imports Word = Microsoft.Office.Interop.Word
 
-''' <summary>J31, the calculation report (003_ForceForm): the cover and the load-case headings.</summary>
+''' <summary>The calculation report (003_ForceForm): the cover and the load-case headings.</summary>
 Public Class ForceFormMendTests
 
     ''' <summary>The report's cover is laid into a new document, the department and the date lines in their own fonts.</summary>

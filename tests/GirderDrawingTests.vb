@@ -1,4 +1,4 @@
-''' <summary>J32 构造图: 绘图 uploads the beam, the server stand-in draws it and the form opens the drawing it downloads.</summary>
+''' <summary>构造图: 绘图 uploads the beam, the server stand-in draws it and the form opens the drawing it downloads.</summary>
 <Collection("Server")>
 Public Class GirderDrawingTests
     Implements IClassFixture(Of ServerFixture)

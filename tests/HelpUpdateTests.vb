@@ -51,7 +51,7 @@ Public Class HelpUpdateTests
         Assert.Equal("2.1 发现新版本，建议升级！", Shown)
     End Sub
 
-    ''' <summary>J02: an update download that fails is reported (the message is answered) and 立即更新 can be pressed again.</summary>
+    ''' <summary>An update download that fails is reported (the message is answered) and 立即更新 can be pressed again.</summary>
     <Fact>
     Public Sub FailedDownloadIsReportedAndCanBeRetried()
         Using V As New UserAction.Version(Server.Url & "Home/DownFile?path=_update/none.msi", "2.1", "4k", "false"), Answer As New Timer With {.Interval = 200, .Enabled = True}

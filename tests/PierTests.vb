@@ -21,7 +21,7 @@ Public Class PierTests
         Return Found
     End Function
 
-    ''' <summary>J37: picking 桥墩 in the type combo is saved in the pier record.</summary>
+    ''' <summary>Picking 桥墩 in the type combo is saved in the pier record.</summary>
     <Fact>
     Public Sub TypeComboSavesSupportType()
         Dim UP As String = Nothing
@@ -34,7 +34,7 @@ Public Class PierTests
         Assert.Equal(DataIO.PierSupportIndex.桥墩, Pier.PierSupportType)
     End Sub
 
-    ''' <summary>J39: the cap-beam page (tab-1 node 盖梁结构) saves its sections through DataBeam.</summary>
+    ''' <summary>The cap-beam page (tab-1 node 盖梁结构) saves its sections through DataBeam.</summary>
     <Fact>
     Public Sub CapBeamPageSavesSection()
         Dim UP As String = Nothing
@@ -49,7 +49,7 @@ Public Class PierTests
         Assert.Equal(2.2, Back.InputSec(0).Width0, 9)
     End Sub
 
-    ''' <summary>J41: tab 3's 【配置】 button builds the pier solid in AutoCAD (the stand-in).</summary>
+    ''' <summary>Tab 3's 【配置】 button builds the pier solid in AutoCAD (the stand-in).</summary>
     <Fact>
     Public Sub SolidButtonBuildsPierSolid()
         Dim UP As String = Nothing
@@ -81,7 +81,7 @@ Public Class PierTests
         Assert.NotEmpty(Picked.OfType(Of Common.Acad3DSolid)())
     End Sub
 
-    ''' <summary>J42: the footing rebar page (tab-4 node 承台钢筋) saves its bars through DataBase.</summary>
+    ''' <summary>The footing rebar page (tab-4 node 承台钢筋) saves its bars through DataBase.</summary>
     <Fact>
     Public Sub FootingRebarPageSavesBars()
         Dim UP As String = Nothing
@@ -96,7 +96,7 @@ Public Class PierTests
         Assert.Equal("12.5", CStr(Back.Bar(10, 5)))
     End Sub
 
-    ''' <summary>J44: the pile page (tab-5 node 桩基输入) saves the pile through DataPile.</summary>
+    ''' <summary>The pile page (tab-5 node 桩基输入) saves the pile through DataPile.</summary>
     <Fact>
     Public Sub PilePageSavesDiameter()
         Dim UP As String = Nothing
@@ -111,7 +111,7 @@ Public Class PierTests
         Assert.Equal(1.5, CDbl(Back.Diameter), 9)
     End Sub
 
-    ''' <summary>J45: the pile rebar form asks for the length when its box is left blank.</summary>
+    ''' <summary>The pile rebar form asks for the length when its box is left blank.</summary>
     <Fact>
     Public Sub PileRebarFormAsksForBlankLength()
         Dim UP As String = Nothing
@@ -135,7 +135,7 @@ Public Class PierTests
         Assert.True(Asked)
     End Sub
 
-    ''' <summary>J40: the column and pier templates space four columns one SpaceZ apart.</summary>
+    ''' <summary>The column and pier templates space four columns one SpaceZ apart.</summary>
     <Fact>
     Public Sub TemplatesSpaceFourColumnsEvenly()
         Dim Column As New DataIO.ModelColumn("U", "F", False) With {.ColumnNum = 4, .SpaceZ = 2}
@@ -144,7 +144,7 @@ Public Class PierTests
         Assert.Equal({-3.0, -1.0, 1.0, 3.0}, Pier.GetPierSec().Zi)
     End Sub
 
-    ''' <summary>J42: the footing size page rebuilds its pile grid while a spacing is being typed (".8").</summary>
+    ''' <summary>The footing size page rebuilds its pile grid while a spacing is being typed (".8").</summary>
     <Fact>
     Public Sub PileGridFollowsTypedSpacing()
         Dim UP As String = Nothing
@@ -162,7 +162,7 @@ Public Class PierTests
         End Using
     End Sub
 
-    ''' <summary>J44: a diameter typed with its unit ("1.8m") is refused on save, so the stored 1.5 stays.</summary>
+    ''' <summary>A diameter typed with its unit ("1.8m") is refused on save, so the stored 1.5 stays.</summary>
     <Fact>
     Public Sub PilePageRefusesTextInNumberBox()
         Dim UP As String = Nothing

@@ -1,7 +1,7 @@
 ''' <summary>上部 tab 5 (003_ForceForm.ResultMain): the chosen beam's analysis results, listed and shown.</summary>
 Public Class ResultTests
 
-    ''' <summary>J26: a stage result in the beam's 结果文件夹 is listed on tab 5 and shown in the right panel when clicked.</summary>
+    ''' <summary>A stage result in the beam's 结果文件夹 is listed on tab 5 and shown in the right panel when clicked.</summary>
     <Fact>
     Public Sub ResultPageShowsStageDisplacement()
         Using Host As New Form With {.Tag = BeamTests.NewUserPath()}

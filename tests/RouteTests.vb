@@ -29,7 +29,7 @@ Public Class RouteTests
         Return Application.OpenForms(Text)
     End Function
 
-    ''' <summary>J48: leaving a filled route box and a filled project box saves RouteMain and DataItem.</summary>
+    ''' <summary>Leaving a filled route box and a filled project box saves RouteMain and DataItem.</summary>
     <Fact>
     Public Sub PropertiesSaveRouteAndProject()
         Dim UP As String = NewUserPath()
@@ -49,7 +49,7 @@ Public Class RouteTests
         Assert.Equal("XCompany", DI.Company)
     End Sub
 
-    ''' <summary>J50: 绘桥型图's 保存 writes the drawing settings through General.SetDwg.</summary>
+    ''' <summary>绘桥型图's 保存 writes the drawing settings through General.SetDwg.</summary>
     <Fact>
     Public Sub BridgeDrawingSavesSettings()
         Dim UP As String = NewUserPath()
@@ -64,7 +64,7 @@ Public Class RouteTests
         Assert.Equal(250.0, CDbl(Back.ScaleK), 9)
     End Sub
 
-    ''' <summary>J47: a four-column cross-section file keeps each row's right bottom width and slope in their own cells.</summary>
+    ''' <summary>A four-column cross-section file keeps each row's right bottom width and slope in their own cells.</summary>
     <Fact>
     Public Sub SectionImportKeepsRightBottomWidthAndSlope()
         Dim File As String = IO.Path.GetTempFileName()
@@ -73,7 +73,7 @@ Public Class RouteTests
         Assert.Equal({"9", "0.02"}, {Rows(0)(15), Rows(0)(16)})
     End Sub
 
-    ''' <summary>J50: with the setting's end mileage between the piers, the elevation runs 10 past that end, not 10 short of it.</summary>
+    ''' <summary>With the setting's end mileage between the piers, the elevation runs 10 past that end, not 10 short of it.</summary>
     <Fact>
     Public Sub ElevationRunsPastSettingEnd()
         Dim RM As New DataIO.RouteMain(NewUserPath(), "P1", "R1", False)
@@ -84,7 +84,7 @@ Public Class RouteTests
         Assert.Equal(160.0, CDbl(GetType(General.DrawVertical).GetField("EndX", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Draw)), 6)
     End Sub
 
-    ''' <summary>J53: a bearing line rising across the pier leaves one pad height under its lower end, not two.</summary>
+    ''' <summary>A bearing line rising across the pier leaves one pad height under its lower end, not two.</summary>
     <Fact>
     Public Sub PierTopLineSitsOnePadHeightUnderLowerBearing()
         Dim Site As New General.PiersSite(New DataIO.RouteMain(NewUserPath(), "P1", "R1", False), "1") With {.CenterK = "K0+100", .Pad = New DataIO.Pad(Nothing)}
@@ -95,7 +95,7 @@ Public Class RouteTests
         Assert.Equal({99.8, 99.8}, {Math.Round(Top.Pt1(1), 6), Math.Round(Top.Pt2(1), 6)})
     End Sub
 
-    ''' <summary>J53: a pier row whose level cells are blank imports with zeros and is stored.</summary>
+    ''' <summary>A pier row whose level cells are blank imports with zeros and is stored.</summary>
     <Fact>
     Public Sub SiteImportTakesBlankLevelsAsZero()
         Dim RM As New DataIO.RouteMain(NewUserPath(), "P1", "R1", False)
@@ -105,7 +105,7 @@ Public Class RouteTests
         Assert.True(IO.File.Exists(Sites(0).FileName))
     End Sub
 
-    ''' <summary>J50: a span naming a beam that has no span lengths no longer hangs BeamsSite.GetPlusData.</summary>
+    ''' <summary>A span naming a beam that has no span lengths no longer hangs BeamsSite.GetPlusData.</summary>
     <Fact>
     Public Sub SpanWithoutBeamLengthsLetsPierDataFinish()
         Dim Site As New General.BeamsSite(New DataIO.RouteMain(NewUserPath(), "P1", "R1", False))

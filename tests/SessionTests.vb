@@ -1,4 +1,4 @@
-''' <summary>The session jobs (J01-J08) of the login form and Main (015_MainForm, 018_UserAction) against the server stand-in.</summary>
+''' <summary>The session jobs of the login form and Main (015_MainForm, 018_UserAction) against the server stand-in.</summary>
 <Collection("Server")>
 Public Class SessionTests
     Implements IClassFixture(Of ServerFixture)
@@ -20,7 +20,7 @@ Public Class SessionTests
         C.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>J01, J08: signing in opens Main with its menu; closing it runs Logout, which uploads the usage record one start higher.</summary>
+    ''' <summary>Signing in opens Main with its menu; closing it runs Logout, which uploads the usage record one start higher.</summary>
     <Fact>
     Public Sub SignInOpensMainAndClosingUploadsRecord()
         IO.File.WriteAllLines(IO.Path.Combine(Server.Root, "demo.txt"), {"3", "0", "0", "0", "", "", "True"})
@@ -44,7 +44,7 @@ Public Class SessionTests
         Assert.Equal("4", IO.File.ReadAllLines(IO.Path.Combine(Server.Root, "demo.txt"))(0))
     End Sub
 
-    ''' <summary>J01 first start: an empty user folder receives the system data package from the server.</summary>
+    ''' <summary>First start: an empty user folder receives the system data package from the server.</summary>
     <Fact>
     Public Sub FirstStartReceivesSystemData()
         Http.InitUserPath.UserPath = TempDir()
@@ -65,7 +65,7 @@ Public Class SessionTests
         Assert.Contains("服务器连接正常", M.Text)
     End Sub
 
-    ''' <summary>J03: the register form's button creates the account on the server.</summary>
+    ''' <summary>The register form's button creates the account on the server.</summary>
     <Fact>
     Public Sub RegisterCreatesAccount()
         Dim R As New UserAction.Register
@@ -77,7 +77,7 @@ Public Class SessionTests
         Assert.Contains("u3=secret1", IO.File.ReadAllLines(IO.Path.Combine(Server.Root, "accounts.txt")))
     End Sub
 
-    ''' <summary>J06: with a valid code, 更新 sends the profile, which the server keeps.</summary>
+    ''' <summary>With a valid code, 更新 sends the profile, which the server keeps.</summary>
     <Fact>
     Public Sub ProfileUpdateIsStored()
         Dim U As New UserAction.UpdateUserMsg("demo")

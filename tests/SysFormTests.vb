@@ -12,7 +12,7 @@ Public Class SysFormTests
         Return CType(Parent.Controls.Find(Name, True)(0), T)
     End Function
 
-    ''' <summary>J10: the CAD style page writes CADStyle.txt through SetDWG, and SetDWG reads the typed value back.</summary>
+    ''' <summary>The CAD style page writes CADStyle.txt through SetDWG, and SetDWG reads the typed value back.</summary>
     <Fact>
     Public Sub CadStylePageSavesArrowSize()
         Dim UP As String = NewUserPath()
@@ -33,7 +33,7 @@ Public Class SysFormTests
         Return New Panel With {.Parent = Host}
     End Function
 
-    ''' <summary>J10: saving with no angle unit picked must not store a unit that keeps the page from opening again.</summary>
+    ''' <summary>Saving with no angle unit picked must not store a unit that keeps the page from opening again.</summary>
     <Fact>
     Public Sub CadStylePageReopensAfterSaveWithNoAngleUnit()
         Dim UP As String = NewUserPath()
@@ -48,7 +48,7 @@ Public Class SysFormTests
         End Using
     End Sub
 
-    ''' <summary>J12: the default-values page writes DivideParams.txt through SetDivide.</summary>
+    ''' <summary>The default-values page writes DivideParams.txt through SetDivide.</summary>
     <Fact>
     Public Sub DefaultsPageSavesPierDivide()
         Dim UP As String = NewUserPath()
@@ -62,7 +62,7 @@ Public Class SysFormTests
         Assert.Equal(0.25, Back.PierHDivide, 9)
     End Sub
 
-    ''' <summary>J13: the rebar drawing page writes its settings through SetBar.</summary>
+    ''' <summary>The rebar drawing page writes its settings through SetBar.</summary>
     <Fact>
     Public Sub RebarDrawingPageSavesSampleLength()
         Dim UP As String = NewUserPath()
@@ -76,7 +76,7 @@ Public Class SysFormTests
         Assert.Equal(66.0, Back.SampleMaxLength, 9)
     End Sub
 
-    ''' <summary>J14: the rebar schedule page writes its layout through SetBarTable.</summary>
+    ''' <summary>The rebar schedule page writes its layout through SetBarTable.</summary>
     <Fact>
     Public Sub RebarTablePageSavesRowHeight()
         Dim UP As String = NewUserPath()
@@ -90,7 +90,7 @@ Public Class SysFormTests
         Assert.Equal(8.5, Back.RowHeight, 9)
     End Sub
 
-    ''' <summary>J15: the prestress drawing page writes PrestressParams.txt through SetPrestress.</summary>
+    ''' <summary>The prestress drawing page writes PrestressParams.txt through SetPrestress.</summary>
     <Fact>
     Public Sub PrestressDrawingPageSavesTensionEnd()
         Dim UP As String = NewUserPath()
@@ -104,7 +104,7 @@ Public Class SysFormTests
         Assert.Equal(0.9, Back.TenssionEndLength, 9)
     End Sub
 
-    ''' <summary>J16: the highway branch (the default) lists every action of LoadIDHeightWay.</summary>
+    ''' <summary>The highway branch (the default) lists every action of LoadIDHeightWay.</summary>
     <Fact>
     Public Sub HighwayLoadPageListsActions()
         Dim Hw As New SystemData.LoadIDHeightWay()
@@ -117,7 +117,7 @@ Public Class SysFormTests
         End Using
     End Sub
 
-    ''' <summary>J18: picking the railway ZK live load lists its axle positions and loads.</summary>
+    ''' <summary>Picking the railway ZK live load lists its axle positions and loads.</summary>
     <Fact>
     Public Sub VehiclePageListsPickedLoad()
         Using Host As New Form
@@ -128,7 +128,7 @@ Public Class SysFormTests
         End Using
     End Sub
 
-    ''' <summary>J18: a road vehicle load typed into the grid is saved under the picked type.</summary>
+    ''' <summary>A road vehicle load typed into the grid is saved under the picked type.</summary>
     <Fact>
     Public Sub VehiclePageSavesRoadLoad()
         Dim UP As String = NewUserPath()
@@ -145,7 +145,7 @@ Public Class SysFormTests
         Assert.Equal({3.5, 140.0}, {Back.XP(0), Back.P(0)})
     End Sub
 
-    ''' <summary>J11: a frame read from the drawing is what Save stores, also when 出图 was pressed in between.</summary>
+    ''' <summary>A frame read from the drawing is what Save stores, also when 出图 was pressed in between.</summary>
     <Fact>
     Public Sub FrameReadFromDrawingIsSavedAfterDrawing()
         Dim UP As String = NewUserPath()
@@ -168,7 +168,7 @@ Public Class SysFormTests
         Assert.Equal({50.0}, Back.Lines.Select(Function(L) L.Pt2(0)))
     End Sub
 
-    ''' <summary>J18: a column pasted into a load grid (PasteToColumnClick) gives one row per line.</summary>
+    ''' <summary>A column pasted into a load grid (PasteToColumnClick) gives one row per line.</summary>
     <Fact>
     Public Sub PastedColumnFillsOneRowPerLine()
         Dim Arr(10, 3) As String, Rows, Cols As Integer
@@ -176,7 +176,7 @@ Public Class SysFormTests
         Assert.Equal({"1.5", "2.5", "3"}, {Arr(0, 0), Arr(1, 0), Arr(2, 0)})
     End Sub
 
-    ''' <summary>J19: the prestress material page saves the record through SystemData.Prestress.</summary>
+    ''' <summary>The prestress material page saves the record through SystemData.Prestress.</summary>
     <Fact>
     Public Sub PrestressMaterialPageSavesFpk()
         Dim UP As String = NewUserPath()
@@ -190,7 +190,7 @@ Public Class SysFormTests
         Assert.Equal(1770.0, Back.fpk, 9)
     End Sub
 
-    ''' <summary>J19: saving the prestress record with a blank box warns and keeps the stored record.</summary>
+    ''' <summary>Saving the prestress record with a blank box warns and keeps the stored record.</summary>
     <Fact>
     Public Sub PrestressMaterialPageKeepsRecordOnBlankBox()
         Dim UP As String = NewUserPath()
@@ -216,7 +216,7 @@ Public Class SysFormTests
 
 End Class
 
-''' <summary>J20: 设计资料's feedback button packs the user's system folder, posts it to the server (stand-in) and confirms.</summary>
+''' <summary>设计资料's feedback button packs the user's system folder, posts it to the server (stand-in) and confirms.</summary>
 <Collection("Server")>
 Public Class SysFormFeedbackTests
     Implements IClassFixture(Of ServerFixture)

@@ -1,4 +1,4 @@
-''' <summary>Table.BarAmout: the rebar schedule that the footing drawing (J43) puts beside its views.</summary>
+''' <summary>Table.BarAmout: the rebar schedule that the footing drawing puts beside its views.</summary>
 Public Class TableMendTests
 
     ''' <summary>A schedule of three bars gets its header, one row a bar and the summary row, whose text is drawn inside it.</summary>
