@@ -1,4 +1,4 @@
-''' <summary>The session jobs of the login form and Main (015_MainForm, 018_UserAction) against the server stand-in.</summary>
+''' <summary>The session of the login form and Main: sign-in, start-up, heartbeat, registration and profile (015_MainForm, 018_UserAction) against the server stand-in.</summary>
 <Collection("Server")>
 Public Class SessionTests
     Implements IClassFixture(Of ServerFixture)
