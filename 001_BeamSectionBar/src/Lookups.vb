@@ -73,7 +73,8 @@ End Class
 
 ''' <summary>
 ''' GetSystemValue, called on a SystemData.Datas: one key space read both as a flag (compared with
-''' True/False, always False) and as a string (joined with &amp;, a placeholder made from the key).
+''' True/False, answered by the part's flag lookup TEST) and as a string (joined with &amp;, a
+''' placeholder made from the key).
 ''' </summary>
 Friend Module SystemValueLookup
     <System.Runtime.CompilerServices.Extension>

@@ -121,9 +121,8 @@ Partial Public Class 变高度梁模板
     End Sub
 
     ''' <summary>
-    ''' None of the anchor handlers has a Handles clause, so they run only if wired elsewhere. Each
-    ''' one passes the chosen file and its target combo boxes to PublicClass.GetAnchor, with Nothing
-    ''' where there is only one target.
+    ''' Each anchor handler runs when its combo box's selection changes, and passes the chosen file
+    ''' and its target combo boxes to PublicClass.GetAnchor, with Nothing where there is only one target.
     ''' </summary>
     Private Sub GetAnchor1(ByVal e As Object, ByVal o As EventArgs) Handles HeightSelector.SelectedIndexChanged
         PublicClass.GetAnchor(UserID, HeightSelector.Text, UnitSelector, Nothing)
