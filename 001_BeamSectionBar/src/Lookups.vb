@@ -1,9 +1,9 @@
 ''' <summary>
-''' Hidden-string lookups of this part (GUIDE 1, hidden-lookups.md row 001). The table is gone: a
-''' string is a placeholder made from its key alone and every flag reads False.
+''' Hidden-string lookups of this part, keyed by name. The table is gone: a string is a placeholder
+''' made from its key alone.
 ''' </summary>
-Friend Class DORVODEX
-    Friend NotInheritable Class KMDIMS
+Friend Class Lookups
+    Friend NotInheritable Class Strings
         Friend Shared ReadOnly CABright2000 As String = "SCABright2000"
         Friend Shared ReadOnly CABright2100 As String = "SCABright2100"
         Friend Shared ReadOnly CABright2200 As String = "SCABright2200"
@@ -73,7 +73,8 @@ End Class
 
 ''' <summary>
 ''' GetSystemValue, called on a SystemData.Datas: one key space read both as a flag (compared with
-''' True/False, always False) and as a string (joined with &amp;, a placeholder made from the key).
+''' True/False, answered by the part's flag lookup TEST) and as a string (joined with &amp;, a
+''' placeholder made from the key).
 ''' </summary>
 Friend Module SystemValueLookup
     <System.Runtime.CompilerServices.Extension>

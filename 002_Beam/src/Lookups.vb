@@ -1,6 +1,6 @@
 ''' <summary>
-''' Hidden-string lookups of this part (GUIDE 1, hidden-lookups.md row 002). The table is gone: a
-''' string is a placeholder made from its key alone. A flag answers the side on which its caller does
+''' Hidden-string lookups of this part. The table is gone: a string is a placeholder made from its
+''' key alone. A flag answers the side on which its caller does
 ''' its work: True for the keys in TrueFlags, False for every other key.
 ''' </summary>
 Friend Class ResourceLookup
@@ -11,11 +11,6 @@ Friend Class ResourceLookup
         End Function
         Friend Shared Function IsSet(ByVal Key As Integer) As Boolean
             Return Array.IndexOf(TrueFlags, Key) >= 0
-        End Function
-    End Class
-    Friend NotInheritable Class Hess4fyZyfoEo7qm5d
-        Friend Shared Function DKaBXsilce(ByVal Key As Integer) As String
-            Return "S" & Key
         End Function
     End Class
     Friend NotInheritable Class ApplyData
@@ -41,11 +36,5 @@ End Class
 Friend Class Authority
     Friend Shared Function NotActive(ByVal Key As Integer) As Boolean
         Return ResourceLookup.Table.IsSet(Key)
-    End Function
-End Class
-
-Friend Class DKBCls
-    Friend Shared Function GetS(ByVal Key As Integer) As String
-        Return "S" & Key
     End Function
 End Class

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The part's hidden-string and flag lookups (hidden-lookups.md, rows 010). Nothing is decoded:
+''' The part's hidden-string and flag lookups. Nothing is decoded:
 ''' a string is a placeholder made from its key. A flag answers the side on which its caller does its
 ''' work: True for the keys in TrueFlags, False for every other key.
 ''' </summary>
@@ -8,14 +8,6 @@ Friend Class Method
     Friend Shared Function Ispass(ByVal Key As Integer) As Boolean
         Return Array.IndexOf(TrueFlags, Key) >= 0
     End Function
-End Class
-
-Friend Class CRhTTfVKdQlXBE8fOD
-    Friend Class A3aCM9QDteFBOBJMCe
-        Friend Shared Function o6gnP5IFVs(ByVal Key As Integer) As String
-            Return "S" & Key
-        End Function
-    End Class
 End Class
 
 Namespace Global.FormSet

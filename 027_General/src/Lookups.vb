@@ -1,9 +1,8 @@
 Namespace ResourceStrings
     ''' <summary>
-    ''' Hidden-string table of this part (GUIDE 1): its data is gone, so a string key gives a
+    ''' Hidden-string table of this part: its data is gone, so a string key gives a
     ''' placeholder made from the key alone, and a flag key answers the side on which its call site
-    ''' does its work: True for the keys in TrueKeys, False for the others. GetString and
-    ''' IuJDkKVwYA share one key space.
+    ''' does its work: True for the keys in TrueKeys, False for the others.
     ''' </summary>
     Friend Class ResourceLookup
         Private Shared ReadOnly TrueKeys As Integer() = {128, 448, 452, 456}
@@ -12,11 +11,7 @@ Namespace ResourceStrings
             Return "S" & Key
         End Function
 
-        Friend Shared Function IuJDkKVwYA(ByVal Key As Integer) As String
-            Return GetString(Key)
-        End Function
-
-        Friend Shared Function i85DKlC6fl(ByVal Key As Integer) As Boolean
+        Friend Shared Function GetFlag(ByVal Key As Integer) As Boolean
             Return Array.IndexOf(TrueKeys, Key) >= 0
         End Function
     End Class
@@ -24,22 +19,12 @@ End Namespace
 
 Namespace InteropHelpers
     ''' <summary>
-    ''' Type-handle lookup by a metadata token of the original build (hidden-lookups.md, row 027):
-    ''' it decodes nothing and gives the same placeholder type for every key.
+    ''' Type-handle lookup by a metadata token of the original build: it decodes nothing and
+    ''' gives the same placeholder type for every key.
     ''' </summary>
     Friend Class TypeHandles
-        Friend Shared Function UeghHsV2F3oNR(ByVal Key As Integer) As RuntimeTypeHandle
+        Friend Shared Function GetTypeHandle(ByVal Key As Integer) As RuntimeTypeHandle
             Return GetType(Object).TypeHandle
         End Function
     End Class
 End Namespace
-
-''' <summary>
-''' Hidden strings of SelectedCompose, called there as chr(key) (keys 3212-3538, one key space with
-''' ResourceLookup): a placeholder made from the key alone, instead of VB's Chr, which refuses them.
-''' </summary>
-Friend Module HiddenChr
-    Friend Function chr(ByVal Key As Integer) As String
-        Return ResourceStrings.ResourceLookup.GetString(Key)
-    End Function
-End Module
