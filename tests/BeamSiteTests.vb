@@ -24,7 +24,7 @@ Public Class BeamSiteTests
         Size.GetData()
         Dim Site As New DataIO.BeamSite(Size)
         Site.Input()
-        Using BeamSlipTests.ModalCloser()
+        Using BeamPageTests.ModalCloser()
             Assert.True(Site.GetData(Size, Site.RouteData, Nothing))
         End Using
     End Sub

@@ -1,7 +1,7 @@
 Imports ElementForce
 
 ''' <summary>010_ElementForce: loads on elements turned into equivalent nodal forces.</summary>
-Public Class ForceComputationMendTests
+Public Class ForceComputationTests
 
     Private Shared Function NewElement(ByVal ID As Integer, ByVal Type As ElementType, ByVal X1 As Double, ByVal X2 As Double) As Element2D
         Dim E As New Element2D(New DataIO.BeamSize("u", "d", "b", False)) With {.ID = ID, .NI = ID, .NJ = ID + 1, .Type = Type}

@@ -1,7 +1,7 @@
 Imports Word = Microsoft.Office.Interop.Word
 
 ''' <summary>The calculation report (003_ForceForm): the cover and the load-case headings.</summary>
-Public Class ForceFormMendTests
+Public Class ForceFormTests
 
     ''' <summary>The report's cover is laid into a new document, the department and the date lines in their own fonts.</summary>
     <Fact>

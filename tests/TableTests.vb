@@ -1,5 +1,5 @@
 ''' <summary>Table.BarAmout: the rebar schedule that the footing drawing puts beside its views.</summary>
-Public Class TableMendTests
+Public Class TableTests
 
     ''' <summary>A schedule of three bars gets its header, one row a bar and the summary row, whose text is drawn inside it.</summary>
     <Fact>

@@ -1,5 +1,5 @@
-''' <summary>上部 slips: the page buttons, the folder-tree menu, templates and the force-data form.</summary>
-Public Class BeamSlipTests
+''' <summary>上部 pages: the page buttons, the folder-tree menu, templates and the force-data form.</summary>
+Public Class BeamPageTests
 
     ''' <summary>Closes every modal box (warnings, confirmations) while a test clicks through the module.</summary>
     Shared Function ModalCloser() As Timer
@@ -125,9 +125,9 @@ Public Class BeamSlipTests
 
 End Class
 
-''' <summary>The slips whose job goes through the server stand-in.</summary>
+''' <summary>The page jobs that go through the server stand-in.</summary>
 <Collection("Server")>
-Public Class BeamSlipServerTests
+Public Class BeamPageServerTests
     Implements IClassFixture(Of ServerFixture)
 
     ReadOnly Server As ServerFixture
@@ -145,7 +145,7 @@ Public Class BeamSlipServerTests
     ''' <summary>Page 3 Button1 预应力钢筋 sends the beam folder to the data centre.</summary>
     <Fact>
     Public Sub PrestressButtonSendsBeamToDataCentre()
-        Using Host As New Form, Closer As Timer = BeamSlipTests.ModalCloser()
+        Using Host As New Form, Closer As Timer = BeamPageTests.ModalCloser()
             BeamTests.OpenModule(Host, BeamTests.NewUserPath())
             Dim Dir As String = SysFormTests.Find(Of ComboBox)(Host, "ComboBox1").Text
             Dim ID As String = SysFormTests.Find(Of ComboBox)(Host, "ComboBox2").Text
@@ -163,7 +163,7 @@ Public Class BeamSlipServerTests
             Dim Right As Panel = BeamTests.OpenModule(Host, BeamTests.NewUserPath())
             BeamTests.ShowTab(Host, "TabPage2")
             SysFormTests.Find(Of Button)(Host, "布筋图配置").PerformClick()
-            BeamSlipTests.TypeName(BeamSlipTests.MenuOnNode(Right, "G1", "重命名节点"), "G7")
+            BeamPageTests.TypeName(BeamPageTests.MenuOnNode(Right, "G1", "重命名节点"), "G7")
         End Using
         Assert.True(IO.Directory.Exists(OnServer("sliptest", "钢梁", "G7")))
     End Sub
@@ -177,7 +177,7 @@ Public Class BeamSlipServerTests
         Using Host As New Form
             Dim Pane As Panel = SysFormTests.Pane(Host)
             Dim Trees As New PierForm.SetDirTree(UP, False, Pane, New ComboBox, New ComboBox)
-            BeamSlipTests.TypeName(BeamSlipTests.MenuOnNode(Pane, "P1", "重命名节点"), "P7")
+            BeamPageTests.TypeName(BeamPageTests.MenuOnNode(Pane, "P1", "重命名节点"), "P7")
         End Using
         Assert.True(IO.Directory.Exists(OnServer("sliptest_Pier", "P7")))
     End Sub

@@ -1,5 +1,5 @@
 ''' <summary>上部 girder cross-section bars (001_BeamSectionBar) and the spreads under them (014_Bar).</summary>
-Public Class BeamSectionBarMendTests
+Public Class BeamSectionBarTests
 
     ''' <summary>A guide over a single bar keeps the given mid point.</summary>
     <Fact>

@@ -1,5 +1,5 @@
 ''' <summary>010_ElementForce force computation: live-load placement, stage tendons and the creep factor.</summary>
-Public Class ElementForceCheckMendTests
+Public Class ElementForceCheckTests
 
     ''' <summary>A companion line resampled onto the deciding line's grid keeps its last ordinate, so its area under the load is whole.</summary>
     <Fact>

@@ -1,5 +1,5 @@
 ''' <summary>上部 drawing pages: settings the user picks reach the page as picked.</summary>
-Public Class BeamMendTests
+Public Class BeamDrawingPageTests
 
     ''' <summary>Raises a control's protected event method, as the mouse does.</summary>
     Shared Sub Raise(Target As Control, Method As String, Args As EventArgs)
