@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Hidden-string lookups of this part. The table is gone: a string is a placeholder made from its
-''' key alone. A flag answers the side on which its caller does
-''' its work: True for the keys in TrueFlags, False for every other key.
+''' key alone. A flag answers the side on which its caller does its work: True for the keys in
+''' TrueFlags, False for every other key.
 ''' </summary>
 Friend Class ResourceLookup
     Friend Shared ReadOnly TrueFlags As Integer() = {56, 68, 72, 128, 132, 136, 148}
