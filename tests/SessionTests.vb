@@ -44,6 +44,34 @@ Public Class SessionTests
         Assert.Equal("4", IO.File.ReadAllLines(IO.Path.Combine(Server.Root, "demo.txt"))(0))
     End Sub
 
+    ''' <summary>记住密码 keeps the password in the login's data file protected, not as typed; the next login form fills it in again.</summary>
+    <Fact>
+    Public Sub RememberedPasswordIsProtectedAndFilledIn()
+        IO.File.AppendAllText(IO.Path.Combine(Server.Root, "accounts.txt"), "keeper=pw4321" & vbLf)
+        IO.File.WriteAllLines(IO.Path.Combine(Server.Root, "keeper.txt"), {"3", "0", "0", "0", "", "", "True"})
+        Dim Cwd As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = TempDir()
+        IO.Directory.CreateDirectory("config")
+        IO.File.WriteAllText(IO.Directory.CreateDirectory("Config").FullName & "/AutoCad.xml", "<Configs><AutoCadVersion Version=""17""/></Configs>")
+        Http.InitUserPath.UserPath = TempDir()
+        Dim Login As New MainForm.用户登录
+        Login.Show()
+        SysFormTests.Find(Of TextBox)(Login, "tbx_username").Text = "keeper"
+        SysFormTests.Find(Of TextBox)(Login, "tbx_pwd").Text = "pw4321"
+        SysFormTests.Find(Of CheckBox)(Login, "Remember").Checked = True
+        SysFormTests.Find(Of Button)(Login, "btn_login").PerformClick()
+        Application.OpenForms.OfType(Of MainForm.Main)().Single().Close()
+        Application.DoEvents()
+        Dim Saved As String = IO.File.ReadAllText("oAfh4emxE8.dat")
+        Dim Again As New MainForm.用户登录
+        Again.Show()
+        Dim Filled As String = SysFormTests.Find(Of TextBox)(Again, "tbx_pwd").Text
+        Again.Close()
+        Environment.CurrentDirectory = Cwd
+        Assert.DoesNotContain("pw4321", Saved)
+        Assert.Equal("pw4321", Filled)
+    End Sub
+
     ''' <summary>First start: an empty user folder receives the system data package from the server.</summary>
     <Fact>
     Public Sub FirstStartReceivesSystemData()

@@ -33,6 +33,11 @@ Public Class 用户登录
             UsernameTextBox.Text = path_user
         End If
         If path_pwd IsNot Nothing Then
+            ' The password is kept protected for this user; a file written before that holds it as plain text.
+            Try
+                path_pwd = System.Text.Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(path_pwd), Nothing, DataProtectionScope.CurrentUser))
+            Catch ex As Exception
+            End Try
             PasswordTextBox.Text = path_pwd
         End If
         If path_line IsNot Nothing Then
@@ -143,7 +148,7 @@ Public Class 用户登录
                         If path_remember = True Then
                             FileOpen(11, StartPath, OpenMode.Binary)
                             FilePutObject(11, path_user)
-                            FilePutObject(11, path_pwd)
+                            FilePutObject(11, Convert.ToBase64String(ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(path_pwd), Nothing, DataProtectionScope.CurrentUser)))
                             FilePutObject(11, path_line - 4)
                             FilePutObject(11, path_remember)
                             FileClose(11)
