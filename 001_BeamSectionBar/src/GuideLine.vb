@@ -176,10 +176,12 @@ Public Class GuideLine
                 Me.AddRightWebSideHoop(hoopType, Data, DetailLine, List)
                 If hoopsCount > 1 Then
                     For p = 1 To hoopsCount - 1
-                        Data = .InWebHoop(p).Data
-                        DetailLine(0) = .InWebHoop(p).LeftSideLine.Copy
-                        DetailLine(1) = .InWebHoop(p).RightSideLine.Copy
-                        Me.AddMidWebHoop(hoopType, p, Data, DetailLine, List)
+                        If .InWebHoop(p) IsNot Nothing Then
+                            Data = .InWebHoop(p).Data
+                            DetailLine(0) = .InWebHoop(p).LeftSideLine.Copy
+                            DetailLine(1) = .InWebHoop(p).RightSideLine.Copy
+                            Me.AddMidWebHoop(hoopType, p, Data, DetailLine, List)
+                        End If
                     Next
                 End If
             End If
