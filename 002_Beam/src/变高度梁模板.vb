@@ -155,15 +155,15 @@ Partial Public Class 变高度梁模板
             Dim tFile As String
             tPath = UserID + ResourceLookup.Table.GetString(11374)
             tFile = ResourceLookup.Table.GetString(11402)
-            Maths.Files.DeleteFile(tPath, Me.FileID, Me.suffix, "", "", True)
+            Maths.Files.DeleteFile(tPath, Me.FileID, Me.suffix, tFile, "", True)
             tFile = ResourceLookup.Table.GetString(11422)
-            Maths.Files.DeleteFile(tPath, Me.FileID, Me.suffix, "", "", True)
+            Maths.Files.DeleteFile(tPath, Me.FileID, Me.suffix, tFile, "", True)
             tFile = ResourceLookup.Table.GetString(11442)
-            Maths.Files.DeleteFile(tPath, Me.FileID, Me.suffix, "", "", True)
+            Maths.Files.DeleteFile(tPath, Me.FileID, Me.suffix, tFile, "", True)
             tFile = ResourceLookup.Table.GetString(11462)
-            Maths.Files.DeleteFile(tPath, Me.FileID, Me.suffix, "", "", True)
+            Maths.Files.DeleteFile(tPath, Me.FileID, Me.suffix, tFile, "", True)
             tFile = ResourceLookup.Table.GetString(11482)
-            Maths.Files.DeleteFile(tPath, Me.FileID, Me.suffix, "", "", True)
+            Maths.Files.DeleteFile(tPath, Me.FileID, Me.suffix, tFile, "", True)
             Call ReloadFileList(True)
         End If
     End Sub
