@@ -28,4 +28,17 @@ Public Class ForceFormTests
         Part.GetData(New ElementForce.DataMain(Size), New ElementForce.DataElement(Size) With {.EleNum = 1, .Nodes = Nodes})
         Assert.Equal(120, Part.Title3.Length)
     End Sub
+
+    ''' <summary>With live loads asked for and unit loads not, the live-load chapter is still written.</summary>
+    <Fact>
+    Public Sub ReportWritesLiveLoadsWithoutUnitLoads()
+        Dim Size As New DataIO.BeamSize(BeamTests.NewUserPath(), "G1", "B1", False)
+        Dim Folder As String = DataIO.BeamMain.GetForceBookPath(Size.UserID, Size.BeamDir, Size.BeamID, Size.RailWay) & "\荷载图\"
+        IO.Directory.CreateDirectory(Folder)
+        IO.File.WriteAllText(Folder & "车辆.txt", "")
+        Dim Doc As Word.Document = New Word.Application().Documents.Add()
+        Dim Part As New ForceForm.Part3(Size) With {.OutLiveLoad = True, .DwgForce = True, .ForceID = {1}}
+        Call New ForceForm.AddPart3(Doc, Part, New FormSet.ShowMsg(New Panel)).AddWord1(Nothing)
+        Assert.Contains("车辆", Doc.Content.Text)
+    End Sub
 End Class

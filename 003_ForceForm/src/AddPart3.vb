@@ -147,10 +147,10 @@ Public Class AddPart3
         ' Each section reloads the list with the same pattern, so every loop walks the same
         ' files in the same order and the i + 1 numbering matches across sections.
         Files1 = Method.GetFiles(FilePath, FileExc)
-        ' Every section below, live-load ones included, is nested inside this block, so
-        ' nothing is output unless unit loads are on, files were found, ForceID is set and
-        ' DwgForce is on.
-        If P3P.OutUnitLoad And (Not Files1 Is Nothing) And (Not P3P.ForceID Is Nothing) And P3P.DwgForce Then
+        ' Every section below, live-load ones included, is nested inside this block, which
+        ' runs when unit-load or live-load output is on; each section applies its own
+        ' conditions.
+        If P3P.OutUnitLoad Or P3P.OutLiveLoad Then
             _titles(j) = "荷载作用下桥梁变形图"
             WordMethod.InsertTitle(Doc1, _titles(j), P3P.PageTitleFont, P3P.PageTitleSize, True)
             j = j + 1
@@ -250,8 +250,7 @@ Public Class AddPart3
             Dim iXXX As UsageLiveIO
             FileExc = "荷载图\*.txt"
             Files1 = Method.GetFiles(FilePath, FileExc)
-            ' Live-load force section: needs live output, files, DwgForce and ForceID, on top
-            ' of the outer unit-load condition.
+            ' Live-load force section: needs live output, files, DwgForce and ForceID.
             If P3P.OutLiveLoad And (Not Files1 Is Nothing) And P3P.DwgForce And (Not P3P.ForceID Is Nothing) Then
                 For i = 0 To UBound(Files1)
                     ' Live-load top numbers follow the unit-load ones: with three files and
@@ -335,8 +334,8 @@ Public Class AddPart3
                 outDt = Nothing
             End If
         End If
-        ' Only headings actually written are kept; when the outer block never ran, j is 0 and
-        ' no title file is written.
+        ' Only headings actually written are kept; with none written, j is 0 and no title
+        ' file is written.
         If j > 0 Then
             ' Shrinks the array to exactly j headings, keeping their order, before saving.
             ReDim Preserve _titles(j - 1)
