@@ -62,21 +62,23 @@ Public Class EditDataGridViewA
         ElseIf ContextMenu.Items(2).Selected Then
             SystemData.EditDataGridView.Clear(DataGridViewA, Nothing)
         ElseIf ContextMenu.Items(4).Selected Then
-            DataGridViewCopy(True)
+            DataGridViewA.SelectAll()
         ElseIf ContextMenu.Items(5).Selected Then
-            Paste()
+            DataGridViewCopy(True)
         ElseIf ContextMenu.Items(6).Selected Then
+            Paste()
+        ElseIf ContextMenu.Items(7).Selected Then
             ' Cut runs as the copy branch's call followed by the same Clear call the clear-table
             ' branch uses.
             DataGridViewCopy(True)
             SystemData.EditDataGridView.Clear(DataGridViewA, Nothing)
-        ElseIf ContextMenu.Items(8).Selected Then
+        ElseIf ContextMenu.Items(11).Selected Then
             ClearThisColumn()
         ElseIf ContextMenu.Items(9).Selected Then
             CopyThisColumn()
         ElseIf ContextMenu.Items(10).Selected Then
             PasteThisColumn()
-        ElseIf ContextMenu.Items(12).Selected Then
+        ElseIf ContextMenu.Items(13).Selected Then
             AddUnionCell()
         End If
 
