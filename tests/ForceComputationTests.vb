@@ -1,6 +1,6 @@
 Imports ElementForce
 
-''' <summary>010_ElementForce: loads on elements turned into equivalent nodal forces.</summary>
+''' <summary>010_ElementForce: loads on elements turned into equivalent nodal forces, and drawn on the stage sheets (006_ForceIO).</summary>
 Public Class ForceComputationTests
 
     Private Shared Function NewElement(ByVal ID As Integer, ByVal Type As ElementType, ByVal X1 As Double, ByVal X2 As Double) As Element2D
@@ -35,5 +35,17 @@ Public Class ForceComputationTests
         For i As Integer = 0 To 5
             Assert.Equal(Expected(i), F(0).Fij(i), 0.000001)
         Next
+    End Sub
+
+    ''' <summary>ForceIO.DwgStage draws a load of 10 to 20 over the whole element 0-10: an arrow a metre, labelled with both ends.</summary>
+    <Fact>
+    Public Sub ElementLoadIsDrawnOverItsElement()
+        Dim Q As New ForceElementQ(Nothing, 1)
+        Q.ForceI = {New ForceElementQ.DataQ With {.EleSTR = "1", .Qi = 10, .Qj = 20}}
+        Dim Ents As New Entity.List
+        Dim Draw As New ForceIO.DwgStage(Ents)
+        GetType(ForceIO.DwgStage).GetMethod("DrawingLoad", BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {GetType(ForceElementQ), GetType(List(Of Element2D))}, Nothing).Invoke(Draw, {Q, New List(Of Element2D) From {NewElement(1, ElementType.桥面单元, 0, 10)}})
+        Assert.Equal(11, Ents.Arrows.Count)
+        Assert.EndsWith("20", Ents.Texts.Single().TextString)
     End Sub
 End Class

@@ -258,12 +258,12 @@ Public Class DwgStage
             Dim Qj As Double = Forces(i).Qj
             For j = 0 To Eles.Count - 1
                 If Eles(j).ID = Forces(i).EleID Then
-                    lj = Math.Min(lj, Eles(j).PtJ(0) - Eles(j).PtI(0))
+                    lj = Distance(Eles(j).PtI, Eles(j).PtJ)
                     PtI = PointAtLine(li, Eles(j).PtI, Eles(j).PtJ)
                     PtJ = PointAtLine(lj, Eles(j).PtI, Eles(j).PtJ)
                 End If
             Next
-            DrawingQ(Qi, Qi, PtI, PtJ)
+            DrawingQ(Qi, Qj, PtI, PtJ)
         Next
     End Sub
 
