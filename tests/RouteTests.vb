@@ -73,6 +73,15 @@ Public Class RouteTests
         Assert.Equal({"9", "0.02"}, {Rows(0)(15), Rows(0)(16)})
     End Sub
 
+    ''' <summary>The other section format keeps a row whose station ends in 1 as data, not as a side marker.</summary>
+    <Fact>
+    Public Sub SectionImportKeepsStationEndingInOne()
+        Dim File As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(File, {"'", "100,1,2,3,4,5", "101,1,2,3,4,5"})
+        Dim Rows As List(Of String)() = GetType(Route.WeiDiSection).GetMethod("GetSection", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New Route.WeiDiSection(File), Nothing)
+        Assert.Equal({"100", "101"}, Rows.Select(Function(R) R(0)))
+    End Sub
+
     ''' <summary>With the setting's end mileage between the piers, the elevation runs 10 past that end, not 10 short of it.</summary>
     <Fact>
     Public Sub ElevationRunsPastSettingEnd()

@@ -55,13 +55,13 @@ Public Class WeiDiSection
 
             If arr IsNot Nothing Then
 
-                ' A marker line is recognised by the last character of its first field. An
-                ' apostrophe or 1 switches to the left block, and 2 or 3 switches to the right
-                ' block. The marker line itself is not stored.
-                If mychar = "'" Or mychar = "1" Then
+                ' A marker line has fewer than six fields and is recognised by the last character
+                ' of its first field. An apostrophe or 1 switches to the left block, and 2 or 3
+                ' switches to the right block. The marker line itself is not stored.
+                If arr.Length < 6 And (mychar = "'" Or mychar = "1") Then
                     LeftData = True
 
-                ElseIf mychar = "2" Or mychar = "3" Then
+                ElseIf arr.Length < 6 And (mychar = "2" Or mychar = "3") Then
                     LeftData = False
                 Else
                     ' A data row needs at least six fields, and only the first six are kept: the
