@@ -43,4 +43,11 @@ Public Class EntityTests
         Assert.Equal(8.0, Kept.Pts(Kept.PtNum - 1).Pt(0), 6)
     End Sub
 
+    ''' <summary>A line along +X dipping a hair below it counts as positive, as OrderLineDirecton keeps it.</summary>
+    <Fact>
+    Public Sub LineJustBelowXAxisIsPositive()
+        Dim L As New Entity.Line With {.Pt1 = {0.0, 0.0, 0.0}, .Pt2 = {10.0, -0.0001, 0.0}}
+        Assert.True(L.PositiveDir())
+    End Sub
+
 End Class

@@ -641,8 +641,8 @@ Public Class Line
         Dim Alf1 As Double = -Math.Atan(1) * 2 - 0.0001
         Dim Alf2 As Double = Math.Atan(1) * 2 + 0.0001
         Dim Alf3 As Double = Math.Atan(1) * 6 + 0.0001
-        Dim Alf4 As Double = Math.Atan(1) * 8 - 0.0001
-        ' The windows are (-Pi/2 - 0.0001, Pi/2 + 0.0001) and (3Pi/2 + 0.0001, 2Pi - 0.0001).
+        Dim Alf4 As Double = Math.Atan(1) * 8 + 0.0001
+        ' The windows are (-Pi/2 - 0.0001, Pi/2 + 0.0001) and (3Pi/2 + 0.0001, 2Pi + 0.0001).
         ' An angle of exactly Pi/2 counts as positive, while Pi or 3Pi/2 does not. Accepting
         ' both negative and near-2Pi values covers either angle convention.
         If (Alf > Alf1 And Alf < Alf2) Or (Alf > Alf3 And Alf < Alf4) Then
