@@ -49,4 +49,13 @@ Public Class ElementForceCheckTests
         Assert.Equal(1.26, ElementForce.ShrinkCreep.GetShrinkCreep(Sec, Mat).GetFai(600, 28), 2)
     End Sub
 
+    ''' <summary>Four days after installation the relaxation time factor is the 10-day 0.61, so low-loss steel at fcon 1395 (fpk 1860) loses 0.61*0.035*1395, not the full 48.8.</summary>
+    <Fact>
+    Public Sub EarlyRelaxationUsesTenDayFactor()
+        Dim Mat As New SystemData.Prestress("u", "p") With {.fcon = 1395, .fpk = 1860, .LowLoss = True}
+        Dim L As New ElementForce.StressLoss5(Nothing, Mat, True)
+        L.GetLoss5(4, {0.0}, Nothing, Nothing, Nothing)
+        Assert.Equal(29.78, L.Loss.Yi(0), 2)
+    End Sub
+
 End Class

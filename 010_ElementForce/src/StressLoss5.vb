@@ -147,7 +147,7 @@ Public Class StressLoss5
     End Sub
 
     ''' <summary>
-    ''' Step factor by elapsed days: up to 2 gives 0.5, over 5 to 10 gives 0.61, over 10 to 20
+    ''' Step factor by elapsed days: up to 2 gives 0.5, over 2 to 10 gives 0.61, over 10 to 20
     ''' gives 0.75, over 20 to 30 gives 0.87, and anything else gives 1.0; a negative count also
     ''' gives 0.5.
     ''' </summary>
@@ -161,7 +161,7 @@ Public Class StressLoss5
 
         If StageDay <= 2 Then
             Return Min2
-        ElseIf StageDay > 5 And StageDay <= 10 Then
+        ElseIf StageDay > 2 And StageDay <= 10 Then
             Return Min5
         ElseIf StageDay > 10 And StageDay <= 20 Then
             Return Min10
