@@ -11,6 +11,15 @@ Public Class MathsTests
         Assert.Equal(0.0, F.GetMidY(25), 9)
     End Sub
 
+    ''' <summary>Areas over 12..18 of a line with knots at 0, 10, 20, 30 count only that range: 6 up, and -6 once the line is flipped below zero.</summary>
+    <Fact>
+    Public Sub RangeAreasSkipSegmentsOutsideRange()
+        Dim F As New Fx With {.Xi = {0.0, 10.0, 20.0, 30.0}, .Yi = {1.0, 1.0, 1.0, 1.0}}
+        Assert.Equal(6.0, F.GetMaxArea(Nothing, Nothing, Nothing, 12, 18)(0), 9)
+        F.Yi = {-1.0, -1.0, -1.0, -1.0}
+        Assert.Equal(-6.0, F.GetMinArea(Nothing, Nothing, Nothing, 12, 18)(0), 9)
+    End Sub
+
     ''' <summary>OrderXi sorts by X and keeps each Y with its X.</summary>
     <Fact>
     Public Sub OrderXiKeepsPairs()

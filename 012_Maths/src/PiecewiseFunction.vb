@@ -144,9 +144,9 @@ Function GetMaxArea(AmplifyK As Fx, ByRef FA As Fx, ByRef FB As Fx, StartX As Do
         Areat = GetMidY(AreaA)
         AreaA0 = GetMidY(AreaB)
 
-        ' Only segments inside the clamped range are counted, and only those with an end above
-        ' zero.
-        If AreaA >= tmpStartX And AreaB <= tmpEndX And Not (Areat <= 0 And AreaA0 <= 0) Then
+        ' Only segments that overlap the clamped range are counted, and only those with an end
+        ' above zero.
+        If AreaA < AreaB And Not (Areat <= 0 And AreaA0 <= 0) Then
 
             x = AreaA
 
@@ -250,7 +250,7 @@ Function GetMinArea(AmplifyK As Fx, ByRef FA As Fx, ByRef FB As Fx, StartX As Do
 
         AreaA0 = GetMidY(AreaB)
 
-        If AreaA >= tmpStartX And AreaB <= tmpEndX And Not (Areat >= 0 And AreaA0 >= 0) Then
+        If AreaA < AreaB And Not (Areat >= 0 And AreaA0 >= 0) Then
 
             x = AreaA
 
