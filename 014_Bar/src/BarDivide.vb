@@ -215,7 +215,7 @@ Public Class BarHook
         If BarSetNum2 > 0 Then Data.GetBarIndex_Diameter(BarStrNum, BarStr, LeftArmHookBar, Nothing)
         If BarSetNum3 > 0 Then Data.GetBarIndex_Diameter(BarStrNum, BarStr, RightArmHookBar, Nothing)
         ' When nothing was collected, NoBar is raised and the method returns before the counting
-        ' loop and the right arm copy.
+        ' loop.
         If BarStrNum > 0 Then
             ReDim Preserve BarStr(BarStrNum - 1)
         Else
@@ -227,17 +227,15 @@ Public Class BarHook
         Dim BarNum As Integer
 
         BarNum = 0
-        ' BarNum is reset for each entry and then passed through four arrays in turn, so the count
-        ' can build up across them; the right arm array is not passed.
+        ' BarNum is reset for each entry and then passed through the five arrays in turn, so the
+        ' count can build up across them.
         For k = 0 To UBound(BarStr)
             BarNum = 0
             RebarLayout.BarSectionTools.CopyBar_Index(BarStr(k), TopHookBar, BarNum)
             RebarLayout.BarSectionTools.CopyBar_Index(BarStr(k), LowHookBar, BarNum)
             RebarLayout.BarSectionTools.CopyBar_Index(BarStr(k), WebHookBar, BarNum)
             RebarLayout.BarSectionTools.CopyBar_Index(BarStr(k), LeftArmHookBar, BarNum)
+            RebarLayout.BarSectionTools.CopyBar_Index(BarStr(k), RightArmHookBar, BarNum)
         Next
-        ' After the loop, the right arm array is replaced by a clone of the left arm array; an
-        ' array Clone copies the element references, not the DataHook objects.
-        RightArmHookBar = LeftArmHookBar.Clone
     End Sub
 End Class
