@@ -56,6 +56,7 @@ Public Class HoopSpread
         MidHoopSpace = GetMidSpace(OutHoopSpace, SysDatas.ScaleK)
         If SysDatas.SetBar.DoubleHoopStyle = SystemData.DoubleHoopStyleID.大箍套小箍 Then
             For i As Integer = 0 To UBound(MidHoopSpace)
+                If MidHoopSpace(i) Is Nothing Then Continue For
                 For j As Integer = 0 To MidHoopSpace(i).Count - 1
                     ' Index is a String, so + concatenates. For example, "N5" becomes "N51000" for
                     ' every paired hoop, so they are listed apart from the outer hoops.
