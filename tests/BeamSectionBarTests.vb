@@ -15,4 +15,13 @@ Public Class BeamSectionBarTests
         Assert.Equal({6.0, 4.0, 2.0, 0.0}, Spread.GetSpreadXi(True, True, 0, 0))
     End Sub
 
+    ''' <summary>A bar label with a diameter and no top text still gets its diameter symbol.</summary>
+    <Fact>
+    Public Sub LabelWithoutTopTextKeepsDiameter()
+        Dim Label As New Block.IndexAtLine(Nothing, {0.0, 0.0, 0.0}, {10.0, 0.0, 0.0}) With {.BarDiameter = 12}
+        Dim List As New Entity.List
+        Label.AddList(List)
+        Assert.Equal(12, List.FAIs.Single().Diameter)
+    End Sub
+
 End Class

@@ -215,8 +215,10 @@ Public Class IndexAtLine
             ' from Pt via LeftPoint.
             Pt = Geometry.PointAtLine((Line.Length / 2) - 0.5, Line.Pt1, Line.Pt2)
             Fai.InsertPt = Geometry.LeftPoint(Line.Pt1, Pt, Deta)
-            TextA.InsertPt = Geometry.LeftPoint(Line.Pt1, Pt, TextDY)
-            TextA.Alignment = Entity.Text.acAlignment.Left
+            If TopTextString <> "" Then
+                TextA.InsertPt = Geometry.LeftPoint(Line.Pt1, Pt, TextDY)
+                TextA.Alignment = Entity.Text.acAlignment.Left
+            End If
         End If
 
         If LowTextString <> "" Then
