@@ -388,12 +388,12 @@ Partial Public Class ActionsPaneA
     End Sub
 
     Private Sub ButtonAuto_Click(sender As Object, e As EventArgs) Handles ButtonAuto.Click
-        ' The designer starts this button at 自动生成, and this handler only ever sets it back to that
-        ' text. So in this class a click saves the cover and all three parts, and AutoGenerate
-        ' runs only once the text reads 直接编辑.
-        If Me.ButtonAuto.Text = "直接编辑" Then
+        ' The designer starts this button at 自动生成, so the first click runs AutoGenerate and
+        ' relabels the button 直接编辑; the label is never set back, so every later click saves
+        ' the cover and all three parts.
+        If Me.ButtonAuto.Text = "自动生成" Then
             Me.AutoGenerate()
-            Me.ButtonAuto.Text = "自动生成"
+            Me.ButtonAuto.Text = "直接编辑"
         Else
             Call getCover1()
             Call getPart1()
