@@ -146,6 +146,20 @@ Public Class BeamTests
         Assert.Equal(-3.0, Haunch.GetMidPt(2.0)(1), 6)
     End Sub
 
+    ''' <summary>The top chamfers of a mid web (BeamData.MidWebLine) run from each web face out into its cell.</summary>
+    <Fact>
+    Public Sub TopChamfersRunAwayFromTheWeb()
+        Dim Out As New BeamData.OutLine(Nothing, 2) With {.TopLine = New Entity.Pline, .BottomLine = New Entity.Pline}
+        For Each X In {-10.0, 10.0}
+            Out.TopLine.Pts.Add(New Entity.Point With {.Pt = {X, 0.0, 0.0}})
+            Out.BottomLine.Pts.Add(New Entity.Point With {.Pt = {X, -2.0, 0.0}})
+        Next
+        Dim Deck As New DataIO.DeckSecData With {.H = 0.25, .MidDX = 0.5, .MidDY = 0.1}
+        Dim Web As New BeamData.WebSec With {.ToBeamCenterD = 3, .WebH = 0.4}
+        Assert.Equal(2.3, BeamData.MidWebLine.GetWebTopLeftCharmferLine(Out, Deck, Deck, Web).Pt2(0), 6)
+        Assert.Equal(3.7, BeamData.MidWebLine.GetWebTopRightCharmferLine(Out, Deck, Deck, Web).Pt2(0), 6)
+    End Sub
+
     ''' <summary>The beam's construction segments (DataIO.DivideData) read back as they were saved.</summary>
     <Fact>
     Public Sub SegmentsReadBackAsSaved()

@@ -80,8 +80,9 @@ Public Class MidWebLine
         Dim WebRight As Entity.Line = MidWebLine.GetWebLeftWebSide(OutSec, TopSec, LowSec, Web)
         Dim CorH As Double
         ' Pt1 sits on the top line lowered by H + MidDY, and Pt2 on the top line lowered only by
-        ' H, so the chamfer rises MidDY over a run of MidDX. Example: face x 2.8, H 0.25, MidDY
-        ' 0.1, MidDX 0.5 and a flat top at y 0 give Pt1 (2.8, -0.35) and Pt2 (3.3, -0.25).
+        ' H, so the chamfer rises MidDY over a run of MidDX away from the web. Example: face x 2.8,
+        ' H 0.25, MidDY 0.1, MidDX 0.5 and a flat top at y 0 give Pt1 (2.8, -0.35) and Pt2 (2.3,
+        ' -0.25).
         CorH = -(TopSec.H + TopSec.MidDY)
         Dim LTop As Entity.Pline = OutSec.TopLine.MoveY(CorH)
         LTop = LTop.Extend(100, 100)
@@ -99,7 +100,7 @@ Public Class MidWebLine
 
         LTop = OutSec.TopLine.MoveY(-TopSec.H)
         LTop = LTop.Extend(100, 100)
-        Pt2(0) = Pt1(0) + TopSec.MidDX
+        Pt2(0) = Pt1(0) - TopSec.MidDX
         Pt2(1) = LTop.GetMidYFromX(Pt2(0))
 
         Dim Pline As New Entity.Line
@@ -115,7 +116,7 @@ Public Class MidWebLine
         Dim WebRight As Entity.Line = MidWebLine.GetWebRightWebSide(OutSec, TopSec, LowSec, Web)
         Dim CorH As Double
         ' Mirror of the left chamfer: Pt1 starts at the right face's upper end, and Pt2 steps
-        ' MidDX toward negative x.
+        ' MidDX toward positive x.
         CorH = -(TopSec.H + TopSec.MidDY)
 
         ReDim Pt1(2)
@@ -129,7 +130,7 @@ Public Class MidWebLine
 
         LTop = OutSec.TopLine.MoveY(-TopSec.H)
         LTop = LTop.Extend(100, 100)
-        Pt2(0) = Pt1(0) - TopSec.MidDX
+        Pt2(0) = Pt1(0) + TopSec.MidDX
         Pt2(1) = LTop.GetMidYFromX(Pt2(0))
 
         Dim Pline As New Entity.Line
