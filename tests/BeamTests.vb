@@ -160,6 +160,14 @@ Public Class BeamTests
         Assert.Equal(3.7, BeamData.MidWebLine.GetWebTopRightCharmferLine(Out, Deck, Deck, Web).Pt2(0), 6)
     End Sub
 
+    ''' <summary>A diaphragm hole with rounded top corners (DataIO.DataGrid) loses only the two corner fillets.</summary>
+    <Fact>
+    Public Sub RoundedHoleCornersTakeTheirFilletArea()
+        Dim Grid As New DataIO.DataGrid With {.Holes = {New DataIO.GridHole With {.HoleWidth = 400, .HoleHeight = 600, .HoleTopDy = 50}}}
+        ' 400 x 600, less two corners of 50 x 50 outside a quarter circle of radius 50.
+        Assert.Equal(238926.991, Grid.GetHoleArea(), 3)
+    End Sub
+
     ''' <summary>The beam's construction segments (DataIO.DivideData) read back as they were saved.</summary>
     <Fact>
     Public Sub SegmentsReadBackAsSaved()

@@ -175,7 +175,8 @@ Public Class DataGrid
     ''' Sums the net area of all holes. Each hole's area is HoleWidth times HoleHeight, minus a
     ''' top-corner and a bottom-corner deduction chosen by which chamfer legs exceed 0.001. For
     ''' example, a 400 by 600 hole with 50 by 50 top legs and no bottom legs gives 240000 minus
-    ''' 2500, which is 237500.
+    ''' 2500, which is 237500. A Dy alone rounds the two corners with radius Dy, each taking away
+    ''' Dy² (1 - π/4).
     ''' </summary>
     Public Function GetHoleArea() As Double
         Dim tmpArea As Double
@@ -191,12 +192,12 @@ Public Class DataGrid
                 If Holes(i).HoleTopDx > 0.001 And Holes(i).HoleTopDy > 0.001 Then
                     tmpCornerArea = Holes(i).HoleTopDx * Holes(i).HoleTopDy
                 ElseIf Holes(i).HoleTopDx < 0.001 And Holes(i).HoleTopDy > 0.001 Then
-                    tmpCornerArea = Holes(i).HoleTopDy * 4.0 * Math.Atan(1.0)
+                    tmpCornerArea = Holes(i).HoleTopDy * Holes(i).HoleTopDy * (2.0 - 2.0 * Math.Atan(1.0))
                 End If
                 If Holes(i).HoleLowDx > 0.001 And Holes(i).HoleLowDy > 0.001 Then
                     tmpCornerArea1 = Holes(i).HoleLowDx * Holes(i).HoleLowDy
                 ElseIf Holes(i).HoleLowDx < 0.001 And Holes(i).HoleLowDy > 0.001 Then
-                    tmpCornerArea1 = Holes(i).HoleLowDy * 4.0 * Math.Atan(1.0)
+                    tmpCornerArea1 = Holes(i).HoleLowDy * Holes(i).HoleLowDy * (2.0 - 2.0 * Math.Atan(1.0))
                 End If
                 ' Deductions are subtracted hole by hole into one running total. With no holes
                 ' the result is 0.
