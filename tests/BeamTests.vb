@@ -168,6 +168,12 @@ Public Class BeamTests
         Assert.Equal(238926.991, Grid.GetHoleArea(), 3)
     End Sub
 
+    ''' <summary>A copied diaphragm hole keeps the centre positions it was typed with.</summary>
+    <Fact>
+    Public Sub CopiedHoleKeepsItsCentres()
+        Assert.Equal("1,2", New DataIO.GridHole With {.HoleCenterSTR = "1,2"}.copy().HoleCenterSTR)
+    End Sub
+
     ''' <summary>The beam's construction segments (DataIO.DivideData) read back as they were saved.</summary>
     <Fact>
     Public Sub SegmentsReadBackAsSaved()

@@ -15,13 +15,15 @@ Public Class GridHole
     Public HoleLowDy As Double
 
     ''' <summary>
-    ''' Builds a new instance and assigns the eight Double fields one by one. Because these are
-    ''' value types, later edits to the copy leave this instance unchanged.
+    ''' Builds a new instance and assigns the centre string and the eight Double fields one by one.
+    ''' Strings are immutable and the rest are value types, so later edits to the copy leave this
+    ''' instance unchanged.
     ''' </summary>
     Public Function copy() As GridHole
 
         Dim temp As New GridHole
 
+        temp.HoleCenterSTR = Me.HoleCenterSTR
         temp.HoleCenterX = Me.HoleCenterX
         temp.HoleLowHy = Me.HoleLowHy
         temp.HoleWidth = Me.HoleWidth
