@@ -174,6 +174,14 @@ Public Class BeamTests
         Assert.Equal("1,2", New DataIO.GridHole With {.HoleCenterSTR = "1,2"}.copy().HoleCenterSTR)
     End Sub
 
+    ''' <summary>Bottom-slab model rows (DataIO.ModelLowDeck) sit L0 in from each end axis, the edge rows L0 + A0 in.</summary>
+    <Fact>
+    Public Sub LowDeckRowsSitInFromTheEndAxes()
+        Dim Deck As New DataIO.ModelLowDeck With {.L0 = 2, .A0 = 3}
+        Dim Rows = Deck.GetLowDeckData(New DataIO.BeamSize With {.SpanNum = 1, .SumL = 30.0})
+        Assert.Equal({"2", "5", "-5", "-2"}, Rows.Select(Function(r) r(1)))
+    End Sub
+
     ''' <summary>The beam's construction segments (DataIO.DivideData) read back as they were saved.</summary>
     <Fact>
     Public Sub SegmentsReadBackAsSaved()

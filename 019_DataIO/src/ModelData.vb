@@ -91,8 +91,9 @@ Public Class ModelLowDeck
 
         Dim Rec As New DeckSecData
         Rec.Axis = 0
-        ' With L0 = 2 this gives "A+2".
-        Rec.xSTR = "A+" & L0
+        ' Offsets are plain numbers from the row's axis, which GetTopDeckData reads with
+        ' ApartDouble; with L0 = 2 this row sits 2 past axis 0.
+        Rec.xSTR = L0
         Rec.H = Ha
         Rec.sDX = DX0
         Rec.sDY = DY0
@@ -123,8 +124,8 @@ Public Class ModelLowDeck
 
         Rec = New DeckSecData
         Rec.Axis = SpNum
-        ' Unary minus binds before &, so with L0 = 2 the result is "-2+B".
-        Rec.xSTR = -L0 & "+B"
+        ' With L0 = 2 this row sits 2 before the last axis.
+        Rec.xSTR = -L0
         Rec.H = Ha
         Rec.sDX = DX0
         Rec.sDY = DY0
