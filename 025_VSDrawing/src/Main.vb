@@ -441,7 +441,7 @@ Public Class Main
         AddDimAlign(Sys, List.Adims, g)
         ' Any existing file at FileName is removed before the bitmap is saved there.
         If System.IO.File.Exists(FileName) Then System.IO.File.Delete(FileName)
-        bmp.Save(FileName, System.Drawing.Imaging.ImageFormat.Wmf)
+        bmp.Save(FileName, System.Drawing.Imaging.ImageFormat.Png)
         g.Dispose()
         bmp.Dispose()
     End Sub
