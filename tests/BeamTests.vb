@@ -146,6 +146,42 @@ Public Class BeamTests
         Assert.Equal(-3.0, Haunch.GetMidPt(2.0)(1), 6)
     End Sub
 
+    ''' <summary>The top chamfers of a mid web (BeamData.MidWebLine) run from each web face out into its cell.</summary>
+    <Fact>
+    Public Sub TopChamfersRunAwayFromTheWeb()
+        Dim Out As New BeamData.OutLine(Nothing, 2) With {.TopLine = New Entity.Pline, .BottomLine = New Entity.Pline}
+        For Each X In {-10.0, 10.0}
+            Out.TopLine.Pts.Add(New Entity.Point With {.Pt = {X, 0.0, 0.0}})
+            Out.BottomLine.Pts.Add(New Entity.Point With {.Pt = {X, -2.0, 0.0}})
+        Next
+        Dim Deck As New DataIO.DeckSecData With {.H = 0.25, .MidDX = 0.5, .MidDY = 0.1}
+        Dim Web As New BeamData.WebSec With {.ToBeamCenterD = 3, .WebH = 0.4}
+        Assert.Equal(2.3, BeamData.MidWebLine.GetWebTopLeftCharmferLine(Out, Deck, Deck, Web).Pt2(0), 6)
+        Assert.Equal(3.7, BeamData.MidWebLine.GetWebTopRightCharmferLine(Out, Deck, Deck, Web).Pt2(0), 6)
+    End Sub
+
+    ''' <summary>A diaphragm hole with rounded top corners (DataIO.DataGrid) loses only the two corner fillets.</summary>
+    <Fact>
+    Public Sub RoundedHoleCornersTakeTheirFilletArea()
+        Dim Grid As New DataIO.DataGrid With {.Holes = {New DataIO.GridHole With {.HoleWidth = 400, .HoleHeight = 600, .HoleTopDy = 50}}}
+        ' 400 x 600, less two corners of 50 x 50 outside a quarter circle of radius 50.
+        Assert.Equal(238926.991, Grid.GetHoleArea(), 3)
+    End Sub
+
+    ''' <summary>A copied diaphragm hole keeps the centre positions it was typed with.</summary>
+    <Fact>
+    Public Sub CopiedHoleKeepsItsCentres()
+        Assert.Equal("1,2", New DataIO.GridHole With {.HoleCenterSTR = "1,2"}.copy().HoleCenterSTR)
+    End Sub
+
+    ''' <summary>Bottom-slab model rows (DataIO.ModelLowDeck) sit L0 in from each end axis, the edge rows L0 + A0 in.</summary>
+    <Fact>
+    Public Sub LowDeckRowsSitInFromTheEndAxes()
+        Dim Deck As New DataIO.ModelLowDeck With {.L0 = 2, .A0 = 3}
+        Dim Rows = Deck.GetLowDeckData(New DataIO.BeamSize With {.SpanNum = 1, .SumL = 30.0})
+        Assert.Equal({"2", "5", "-5", "-2"}, Rows.Select(Function(r) r(1)))
+    End Sub
+
     ''' <summary>The beam's construction segments (DataIO.DivideData) read back as they were saved.</summary>
     <Fact>
     Public Sub SegmentsReadBackAsSaved()
