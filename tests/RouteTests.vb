@@ -124,4 +124,22 @@ Public Class RouteTests
         Run.Start()
         Assert.True(Run.Join(10000))
     End Sub
+    ''' <summary>A pier drawn with no real height but a known pile length: the pier span carries the placeholder, the pile length its own figure.</summary>
+    <Fact>
+    Public Sub PierWithoutRealHeightMarksPierSpanNotPile()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = PierTests.NewPier(UP)
+        Dim Site As New General.PierAltitude(New General.PiersSite(New DataIO.RouteMain(NewUserPath(), "P1", "R1", False), "1") With {.CenterK = "K0+100", .Pad = New DataIO.Pad(Nothing)})
+        Site.TopBeamSolid = New DataIO.TopBeamSolid(Pier)
+        Site.BaseSolid = New DataIO.BaseSolid(New DataIO.DataBase(Pier))
+        Dim Sys As New SystemData.Datas(SysFormTests.NewUserPath())
+        Sys.GetData()
+        Dim Front As New General.FrontPier(Sys, Site, New Entity.List) With {.RealPierHeight = 0, .DwgPierHeight = 8, .RealPileLength = 30, .DwgPileLength = 30}
+        Dim Side As New General.LaterialPier(Sys, Site) With {.RealPierHeight = 0, .DwgPierHeight = 8, .RealPileLength = 30, .DwgPileLength = 30}
+        For Each Dims As List(Of Entity.DimAligned) In {Front.GetDimV(), Side.GetDimV()}
+            ' Pile length first, then the cap, then the pier span.
+            Assert.True(String.IsNullOrEmpty(Dims(0).TextReplace))
+            Assert.False(String.IsNullOrEmpty(Dims(2).TextReplace))
+        Next
+    End Sub
 End Class

@@ -801,9 +801,9 @@ Public Class FrontPier
         tDim.BaseLine.Pt2(0) = tDim.BaseLine.Pt1(0)
         tDim.BaseLine.Pt2(1) = -(Math.Abs(Me.DwgPierHeight) + Me._site.BaseSolid.Size.BaseHeight)
         tDim.TextDistance = -Me.DimOffset1
-        ' When RealPierHeight is zero, this dimension's text is replaced with
-        ' ConstField.NoChangeLongString.
-        If Me.RealPierHeight = 0 Then tDim.TextReplace = ConstField.NoChangeLongString
+        ' When RealPileLength is zero, this dimension's text is replaced with
+        ' ConstField.AllPileLength.
+        If Me.RealPileLength = 0 Then tDim.TextReplace = ConstField.AllPileLength
         tDims.Add(tDim)
 
         ' Cap height, from the cap bottom up to the pier bottom.
@@ -816,8 +816,8 @@ Public Class FrontPier
         tDim.TextDistance = -Me.DimOffset1
         tDims.Add(tDim)
 
-        ' From the pier bottom up to tBottomY. When RealPileLength is zero its text is replaced
-        ' with ConstField.AllPileLength.
+        ' From the pier bottom up to tBottomY. When RealPierHeight is zero its text is replaced
+        ' with ConstField.NoChangeLongString.
         tDim = New DimAligned(Me.M_Config)
         tDim.BaseLine = New Line
         tDim.BaseLine.Pt1(0) = Me.MinSideX
@@ -825,7 +825,7 @@ Public Class FrontPier
         tDim.BaseLine.Pt2(0) = tDim.BaseLine.Pt1(0)
         tDim.BaseLine.Pt2(1) = tBottomY
         tDim.TextDistance = -Me.DimOffset1
-        If Me.RealPileLength = 0 Then tDim.TextReplace = ConstField.AllPileLength
+        If Me.RealPierHeight = 0 Then tDim.TextReplace = ConstField.NoChangeLongString
         tDims.Add(tDim)
         ' The layer dimension below the cap is added only when the layer is thicker than 0.01,
         ' matching the condition used for the hatch.

@@ -892,8 +892,8 @@ Public Class LaterialPier
         Dim0.BaseLine.Pt2(0) = Dim0.BaseLine.Pt1(0)
         Dim0.BaseLine.Pt2(1) = -(Math.Abs(Me.DwgPierHeight) + Me.Base.Size.BaseHeight)
         Dim0.TextDistance = -Me.DimOffset1
-        ' When RealPierHeight is 0, this dimension's text is replaced by the fixed string.
-        If Me.RealPierHeight = 0 Then
+        ' When RealPileLength is 0, this dimension's text is replaced by the fixed string.
+        If Me.RealPileLength = 0 Then
             Dim0.TextReplace = "%%130"
         End If
         Dims.Add(Dim0)
@@ -915,7 +915,7 @@ Public Class LaterialPier
         ' Y0 is still 0 when there is no beam, so the pier dimension then reaches the top.
         Dim0.BaseLine.Pt2(1) = Y0
         Dim0.TextDistance = -Me.DimOffset1
-        If Me.RealPileLength = 0 Then
+        If Me.RealPierHeight = 0 Then
             Dim0.TextReplace = "%%130"
         End If
         Dims.Add(Dim0)
