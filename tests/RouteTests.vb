@@ -142,4 +142,14 @@ Public Class RouteTests
             Assert.False(String.IsNullOrEmpty(Dims(2).TextReplace))
         Next
     End Sub
+    ''' <summary>A site that ends inside the spans of its last beam stops AutoMile with the error instead of leaving half-worked chainages to be saved.</summary>
+    <Fact>
+    Public Sub AutoMileRaisesWhenBeamRunsPastSite()
+        Dim UP As String = BeamTests.NewUserPath()
+        IO.Directory.CreateDirectory(UP & "\线路\P1\R1")
+        Call New DataIO.BeamSize(UP, "G1", "B1", False) With {.DataID = "0", .BeamLength = "20,30"}.Write()
+        Dim Site As New General.BeamsSite(New DataIO.RouteMain(UP, "P1", "R1", False)) With {.ControlID = "0", .ControlK = "K0+100", .Count = 2}
+        Site.Datas = {New General.SpanData With {.LeftPierID = "0"}, New General.SpanData With {.LeftPierID = "1", .BeamDirFile = "G1\B1"}}
+        Assert.ThrowsAny(Of IndexOutOfRangeException)(Sub() General.AutoBeams.AutoMile(Site))
+    End Sub
 End Class

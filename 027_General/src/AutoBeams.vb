@@ -151,9 +151,8 @@ Public Class AutoBeams
 
             ControlID = Site.ControlID
             ControlK = Site.ControlK
-            ' From here, a runtime error moves on to the next statement, leaving the failed value
-            ' unchanged.
-            On Error Resume Next
+            ' A runtime error from here on is raised to the caller, so no half-worked chainages are
+            ' kept and saved.
             Data = New DataIO.Datas(Site.RouteMain)
             Data.GetDatas()
             ' When the first span already holds a beam, an empty entry is inserted at index 0. The
