@@ -24,4 +24,13 @@ Public Class BeamSectionBarTests
         Assert.Equal(12, List.FAIs.Single().Diameter)
     End Sub
 
+    ''' <summary>A circle-style label on a slanted leader turns its diameter symbol with the leader.</summary>
+    <Fact>
+    Public Sub CircleLabelSymbolFollowsSlantedLeader()
+        Dim Label As New Block.IndexInCircle(Nothing, {0.0, 0.0, 0.0}, {10.0, 10.0, 0.0}) With {.BarDiameter = 12, .Radius = 1.5, .TopTextString = "1"}
+        Dim List As New Entity.List
+        Label.AddList(List)
+        Assert.Equal(Math.PI / 4, List.FAIs.Single().Angle, 6)
+    End Sub
+
 End Class

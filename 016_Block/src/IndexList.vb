@@ -363,6 +363,7 @@ Public Class IndexInCircle
             Fai = New Entity.GreekF
             Dim textnew As Double = FaiHeight
             Fai.Diameter = BarDiameter
+            Fai.Angle = Line.Angle
             Fai.Height = FaiHeight
             Dim Deta As Double = TextDY
             ' The symbol goes 0.3 along the segment from Pt1, offset TextDY to the side.
