@@ -33,4 +33,15 @@ Public Class BeamSectionBarTests
         Assert.Equal(Math.PI / 4, List.FAIs.Single().Angle, 6)
     End Sub
 
+    ''' <summary>Hole boxes of two webs far from the axis each get their web's holes.</summary>
+    <Fact>
+    Public Sub HolesOfOuterWebFarFromAxisAreKept()
+        Dim Base As New Entity.Pline
+        Base.Pts.Add(New Entity.Point With {.Pt = {0.0, 0.0, 0.0}})
+        Base.Pts.Add(New Entity.Point With {.Pt = {4000.0, 0.0, 0.0}})
+        Dim Holes As New List(Of Entity.Point) From {New Entity.Point With {.Pt = {1500.0, -1.0, 0.0}, .ID = "1"}, New Entity.Point With {.Pt = {2800.0, -1.0, 0.0}, .ID = "2"}}
+        Dim Boxes As New Block.RectangleID({1200.0, 3000.0}, Holes, Base) With {.RectangleSize = 0.2, .MaxHoleDiameter = 0.5}
+        Assert.Equal(2, Boxes.GetRectangle(0).Count)
+    End Sub
+
 End Class

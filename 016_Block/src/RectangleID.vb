@@ -217,9 +217,9 @@ Public Class RectangleID
 
     ''' <summary>
     ''' Each web claims holes whose X lies strictly between the midpoints to its neighbouring webs.
-    ''' The outer webs reach a fixed −1000 or 1000, and a single web reaches ±10000. A hole exactly
-    ''' on a midpoint goes to no web. Example: webs at 0 and 200 give web 0 the range (−1000, 100)
-    ''' and web 1 the range (100, 1000).
+    ''' The outer webs reach without limit outward, and a single web takes every hole. A hole exactly
+    ''' on a midpoint goes to no web. Example: webs at 0 and 200 give web 0 the range (−∞, 100)
+    ''' and web 1 the range (100, ∞).
     ''' </summary>
     Private Function NeiBuJiSui() As List(Of Shape.Rectangle)()
         Dim MyHolesI(m_WebCenterX.Length - 1) As List(Of Shape.Rectangle)
@@ -227,14 +227,14 @@ Public Class RectangleID
         Dim Maxx As Double
         For i As Integer = 0 To m_WebCenterX.Length - 1
             If m_WebCenterX.Length = 1 Then
-                Minx = -10000
-                Maxx = 10000
+                Minx = Double.NegativeInfinity
+                Maxx = Double.PositiveInfinity
             ElseIf i = 0 Then
-                Minx = -1000
+                Minx = Double.NegativeInfinity
                 Maxx = (m_WebCenterX(i) + m_WebCenterX(i + 1)) / 2
             ElseIf i = m_WebCenterX.Length - 1 Then
                 Minx = (m_WebCenterX(i - 1) + m_WebCenterX(i)) / 2
-                Maxx = 1000
+                Maxx = Double.PositiveInfinity
             Else
                 Minx = (m_WebCenterX(i - 1) + m_WebCenterX(i)) / 2
                 Maxx = (m_WebCenterX(i) + m_WebCenterX(i + 1)) / 2
