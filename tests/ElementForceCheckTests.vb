@@ -58,4 +58,10 @@ Public Class ElementForceCheckTests
         Assert.Equal(29.78, L.Loss.Yi(0), 2)
     End Sub
 
+    ''' <summary>Nothing minus {1, 2} is {-1, -2}: a lone subtrahend comes back negated.</summary>
+    <Fact>
+    Public Sub SubtractFromNothingNegates()
+        Assert.Equal({-1.0, -2.0}, ElementForce.NodeDis.SubstractArrD(Nothing, {1.0, 2.0}))
+    End Sub
+
 End Class

@@ -533,8 +533,8 @@ Public Class NodeDis
     End Sub
     ''' <summary>
     ''' Subtracts Dj from Di element by element, padding the shorter array with zeros. For example,
-    ''' {1, 2, 3} − {1} gives {0, 2, 3}. When only one array exists, a copy of it is returned as is,
-    ''' so a lone Dj comes back with its sign unchanged.
+    ''' {1, 2, 3} − {1} gives {0, 2, 3}. A lone Di comes back as a copy; a missing Di counts as
+    ''' zeros, so a lone Dj comes back negated.
     ''' </summary>
     Public Shared Function SubstractArrD(ByVal Di() As Double, ByVal Dj() As Double) As Double()
         Dim Dk As Double() = Nothing
@@ -543,7 +543,7 @@ Public Class NodeDis
             Dk = Di.Clone : Return Dk
         End If
         If Di Is Nothing And Not Dj Is Nothing Then
-            Dk = Dj.Clone : Return Dk
+            ReDim Di(0 To UBound(Dj))
         End If
         Dim Li, Lj As Integer
         Dim L As Integer
