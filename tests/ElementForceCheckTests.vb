@@ -64,4 +64,16 @@ Public Class ElementForceCheckTests
         Assert.Equal({-1.0, -2.0}, ElementForce.NodeDis.SubstractArrD(Nothing, {1.0, 2.0}))
     End Sub
 
+    ''' <summary>Concrete above the line is taken from the transformed section's trapezoids that were tested: a 1 x 1 block over C30 (fcd 13.8) gives 13800, not the wider block of the other list.</summary>
+    <Fact>
+    Public Sub CompressedConcreteComesFromTestedTrapezoids()
+        Dim Sec As New ElementForce.EleSec(New DataIO.BeamSize("u", "d", "b", False), "", "", 0, "")
+        Sec.MainMat = New SystemData.Properties(SystemData.MaterialType.混凝土, "C30", False)
+        Sec.SecH = New ElementForce.SecProperty With {.Trapezoids = New List(Of Shape.Trapezoid) From {New Shape.Trapezoid With {.WidthTop = 1, .WidthLow = 1, .Height = 1, .LowY0 = 1}}}
+        Sec.SecV = New ElementForce.SecProperty With {.Trapezoids = New List(Of Shape.Trapezoid) From {New Shape.Trapezoid With {.WidthTop = 2, .WidthLow = 2, .Height = 1, .LowY0 = 1}}}
+        Dim Fc, Mc As Double, M As New ElementForce.SecMinM_HW(Sec)
+        M.GetTrapzoidForce(Sec, 13.8, 0, Fc, Mc)
+        Assert.Equal(13800.0, Fc, 6)
+    End Sub
+
 End Class

@@ -339,9 +339,9 @@ Public Class SecMinM_HW
             ' Trapezoids with LowY0 at or above Ym count whole; one crossing Ym is cut at Ym by
             ' GetMidTopTrapezoid.
             If Sec.SecH.Trapezoids(In0).LowY0 >= Ym Then
-                Traps.Add(Sec.SecV.Trapezoids(In0))
-            ElseIf Sec.SecV.Trapezoids(In0).LowY0 < Ym And Sec.SecV.Trapezoids(In0).TopY0 > Ym Then
-                Trap = Trapezoid.GetMidTopTrapezoid(Sec.SecV.Trapezoids(In0), Ym)
+                Traps.Add(Sec.SecH.Trapezoids(In0))
+            ElseIf Sec.SecH.Trapezoids(In0).LowY0 < Ym And Sec.SecH.Trapezoids(In0).TopY0 > Ym Then
+                Trap = Trapezoid.GetMidTopTrapezoid(Sec.SecH.Trapezoids(In0), Ym)
                 Traps.Add(Trap)
             End If
         Next
