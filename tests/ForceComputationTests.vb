@@ -48,4 +48,15 @@ Public Class ForceComputationTests
         Assert.Equal(11, Ents.Arrows.Count)
         Assert.EndsWith("20", Ents.Texts.Single().TextString)
     End Sub
+
+    ''' <summary>A Q235 steel element of area 0.01 cooled by 10 is held by E·α·A·T·1000 = 210000·1e-5·0.01·10·1000 = 210 along its axis.</summary>
+    <Fact>
+    Public Sub CooledSteelElementGetsAxialForce()
+        Dim Size As New DataIO.BeamSize("u", "d", "b", False)
+        Dim E = NewElement(1, ElementType.桥墩单元, 0, 4)
+        E.MainMat = New SystemData.Properties(SystemData.MaterialType.钢材, "Q235", False)
+        E.SectionI = New EleSec(Size, "", "", 0, "") With {.SecM = New SecProperty With {.A = 0.01}}
+        E.SectionJ = E.SectionI
+        Assert.Equal(-210.0, New ForceT1(Size, 1).GetElementNodeForces(10, New List(Of Element2D) From {E})(0).Fij(0), 6)
+    End Sub
 End Class

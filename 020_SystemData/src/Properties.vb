@@ -133,6 +133,9 @@ Public Class Properties '材料属性
         ' the two codes.
         Gama = 78.5
         PoSong = 0.2
+        ' E in MPa as the rebar tables (Reinforce) give it: 210000 for the mild Q235, 200000 for the
+        ' stronger grades; for Q235, G = 0.4 × 210000 = 84000.
+        E = If(MatID = "Q235", 210000.0#, 200000.0#)
         G = 0.4 * E
         If RailWay Then
             初始化铁路钢材材料参数()
