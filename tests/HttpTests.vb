@@ -44,4 +44,30 @@ Public Class HttpTests
         Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Dir, "out", "P-1", "a-b.txt")))
     End Sub
 
+    ''' <summary>A dashed folder under a dashed parent is packed; only its own name is encoded.</summary>
+    <Fact>
+    Public Sub PackageFolderUnderDashedParent()
+        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"), "P-1")
+        IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "ID-1"))
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "ID-1", "a.txt"), "pier")
+
+        Assert.True(Http.DataDeCompress.PackageFolder(IO.Path.Combine(Dir, "ID-1"), IO.Path.Combine(Dir, "p.zip"), True))
+        Http.DataDeCompress.UncompressFile(IO.Path.Combine(Dir, "out"), IO.Path.Combine(Dir, "p.zip"), True)
+
+        Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Dir, "out", "a.txt")))
+    End Sub
+
+    ''' <summary>Unpacking into a folder whose name holds _x002D_ decodes only the file's name.</summary>
+    <Fact>
+    Public Sub UncompressIntoEncodedFolder()
+        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "src"))
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "src", "a-b.txt"), "pier")
+
+        Assert.True(Http.DataDeCompress.PackageFolder(IO.Path.Combine(Dir, "src"), IO.Path.Combine(Dir, "p.zip"), True))
+        Http.DataDeCompress.UncompressFile(IO.Path.Combine(Dir, "ID_x002D_1"), IO.Path.Combine(Dir, "p.zip"), True)
+
+        Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Dir, "ID_x002D_1", "a-b.txt")))
+    End Sub
+
 End Class

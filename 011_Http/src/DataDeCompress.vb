@@ -77,8 +77,8 @@ Public Class DataDeCompress
 
         ' The file is written under its encoded name first, then renamed so each _x002D_
         ' becomes a dash.
-        If fullFileName.Contains("_x002D_") Then
-            Dim newname = fullFileName.Replace("_x002D_", "-")
+        If Path.GetFileName(fullFileName).Contains("_x002D_") Then
+            Dim newname = Path.Combine(Path.GetDirectoryName(fullFileName), Path.GetFileName(fullFileName).Replace("_x002D_", "-"))
             File.Move(fullFileName, newname)
         End If
 
@@ -109,8 +109,8 @@ Public Class DataDeCompress
             folderName = folderName.Remove(folderName.Length - 1)
         End If
 
-        If folderName.Contains("-") Then
-            Dim newname = folderName.Replace("-", "_x002D_")
+        If Path.GetFileName(folderName).Contains("-") Then
+            Dim newname = Path.Combine(Path.GetDirectoryName(folderName), Path.GetFileName(folderName).Replace("-", "_x002D_"))
             If Directory.Exists(newname) Then
                 ' Any folder already holding the encoded name is deleted with all its contents
                 ' before the move.
