@@ -44,4 +44,13 @@ Public Class BeamSectionBarTests
         Assert.Equal(2, Boxes.GetRectangle(0).Count)
     End Sub
 
+    ''' <summary>Splitting two differently named stirrups keeps each piece's own name.</summary>
+    <Fact>
+    Public Sub SplitStirrupsKeepTheirOwnNames()
+        Dim N1 As New Bar.DataHoop With {.Index = "N1", .StartXi = 0, .EndXi = 10, .MinSpace = 0.1, .MaxSpace = 0.1}
+        Dim N2 As New Bar.DataHoop With {.Index = "N2", .StartXi = 10, .EndXi = 20, .MinSpace = 0.1, .MaxSpace = 0.1}
+        Dim Pieces = Bar.DataHoop.GetDivideXBar({N1, N2}, {0.0, 10.0, 20.0}, {1, 2})
+        Assert.Equal({"N1a", "N2b"}, Pieces.Select(Function(P) P.Index).ToArray())
+    End Sub
+
 End Class

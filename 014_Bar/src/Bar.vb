@@ -236,8 +236,7 @@ Public Class DataHoop
     End Function
     ''' <summary>
     ''' Works like the longitudinal split, but drops a piece unless it is longer than the spread
-    ''' spacing of the first stirrup in XBar. It also names every kept piece after that first
-    ''' stirrup.
+    ''' spacing of the first stirrup in XBar.
     ''' </summary>
     Public Overloads Shared Function GetDivideXBar(ByRef XBar() As DataHoop, ByVal DivideXi() As Double, ByVal DivideNum() As Integer) As DataHoop()
         On Error Resume Next
@@ -255,9 +254,8 @@ Public Class DataHoop
                 If XBar(i).StartXi < DivideXi(ii + 1) And XBar(i).EndXi > DivideXi(ii) Then
                     NewBarName = Chr(DivideNum(ii) + 96)
                     Bars(k) = XBar(i).Copy
-                    ' The Index comes from XBar(0) and not from XBar(i), so all stirrup pieces
-                    ' share the first stirrup's base name plus the span letter.
-                    Bars(k).Index = XBar(0).Index & NewBarName
+                    ' Each piece keeps its own stirrup's base name plus the span letter.
+                    Bars(k).Index = XBar(i).Index & NewBarName
                     x = Math.Max(DivideXi(ii), XBar(i).StartXi)
                     X1 = Math.Min(DivideXi(ii + 1), XBar(i).EndXi)
                     ' Example: with SpreadSpace 200, a clipped span from 2900 to 3000 (length
