@@ -53,4 +53,12 @@ Public Class BeamSectionBarTests
         Assert.Equal({"N1a", "N2b"}, Pieces.Select(Function(P) P.Index).ToArray())
     End Sub
 
+    ''' <summary>With no hoop bars the hoop spread lays out nothing instead of throwing.</summary>
+    <Fact>
+    Public Sub HoopSpreadWithoutHoopBarsIsEmpty()
+        Dim Spread = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(Bar.HoopSpread)), Bar.HoopSpread)
+        Dim Mid = GetType(Bar.HoopSpread).GetMethod("GetMidSpace", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Assert.Empty(CType(Mid.Invoke(Spread, {Nothing, 1.0}), List(Of Bar.SpreadData)()))
+    End Sub
+
 End Class

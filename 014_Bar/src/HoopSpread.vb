@@ -566,6 +566,7 @@ Public Class HoopSpread
     ''' <remarks></remarks>
     Private Function GetMidSpace(ByRef ss() As List(Of SpreadData), ByVal v As Double) As List(Of SpreadData)()
         Dim Space As SpreadData
+        If ss Is Nothing Then Return New List(Of SpreadData)() {}
         Dim Spaces(UBound(ss)) As List(Of SpreadData)
         For i As Integer = 0 To UBound(ss)
             If ss(i) Is Nothing Then
