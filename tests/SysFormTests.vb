@@ -190,6 +190,19 @@ Public Class SysFormTests
         Assert.Equal(1770.0, Back.fpk, 9)
     End Sub
 
+    ''' <summary>Picking a class in the prestress material page fills its strand defaults, on the road and on the railway.</summary>
+    <Fact>
+    Public Sub PrestressMaterialPageClassFillsDefaults()
+        For Each Rail In {False, True}
+            Using Host As New Form
+                Dim Page As New SysForm.预应力材料(NewUserPath(), Rail, Pane(Host))
+                Find(Of TextBox)(Page, "TextBoxFpk").Text = "1770"
+                Find(Of ComboBox)(Page, "ComBoBoxClassify").SelectedIndex = 1
+                Assert.Equal("1860", Find(Of TextBox)(Page, "TextBoxFpk").Text)
+            End Using
+        Next
+    End Sub
+
     ''' <summary>Saving the prestress record with a blank box warns and keeps the stored record.</summary>
     <Fact>
     Public Sub PrestressMaterialPageKeepsRecordOnBlankBox()

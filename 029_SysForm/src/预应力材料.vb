@@ -99,7 +99,7 @@ Partial Public Class 预应力材料
         ' the fields as they were. 1.95 * 10 ^ 5 gives 195000.
         Select Case Me.ComBoBoxClassify.Text
 
-            Case "GB PRESTRESS SYSTEM", "GB PRESTRESS SYSTEM", "EC PRESTRESS SYSTEM", "AASTHO PRESTRESS SYSTEM", "Freyssinet PRESTRESS SYS"
+            Case "GB", "EC", "AASTHO", "MOT", "GB(1993)", "GB(2001)", "GB(2001)Low Loss"
 
                 Me.TextBoxFpk.Text = 1860
                 Me.TextBoxFpd.Text = 1260
