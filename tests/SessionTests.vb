@@ -105,6 +105,19 @@ Public Class SessionTests
         Assert.Contains("u3=secret1", IO.File.ReadAllLines(IO.Path.Combine(Server.Root, "accounts.txt")))
     End Sub
 
+    ''' <summary>A comma, an ampersand and a plus sign in the free text reach the server in their own field and shift no other.</summary>
+    <Fact>
+    Public Sub RegisterKeepsPunctuationInItsField()
+        Dim R As New UserAction.Register
+        R.Show()
+        For Each F In {"nickname=u4", "TextBox4=u4", "TextBox2=secret1", "TextBox3=secret1", "qq_number=x", "TextBox7=123456789012345", "TextBox5=abc@mail.cn", "TextBox8=d", "TextBox6=p", "RichTextBox1=a,b&c+d"}
+            SysFormTests.Find(Of Control)(R, F.Split("="c)(0)).Text = F.Split("="c)(1)
+        Next
+        SysFormTests.Find(Of Button)(R, "Button1").PerformClick()
+        Dim V = IO.File.ReadAllText(IO.Path.Combine(Server.Root, "_profiles", "u4.reg")).Split(","c).Select(Function(x) Uri.UnescapeDataString(x)).ToArray()
+        Assert.Equal({"a,b&c+d", "abc@mail.cn", "d"}, {V(10), V(11), V(12)})
+    End Sub
+
     ''' <summary>With a valid code, 更新 sends the profile, which the server keeps.</summary>
     <Fact>
     Public Sub ProfileUpdateIsStored()

@@ -56,7 +56,7 @@ Public Class Register
         End If
         Dim UrlPost As String
         UrlPost = "http://register.example/Authority/NewAPP/城市物流管理平台.APK"
-        Dim pustr As String = "values=" & TextBox2.Text & "," & qq_number.Text & "," & zip_code.Text & "," & graduate_school.Text & "," & graduate_year.Text & "," & TextBox7.Text & "," & Birth.Text & "," & sex & "," & nickname.Text & "," & TextBox4.Text & "," & RichTextBox1.Text & "," & TextBox5.Text & "," & TextBox8.Text & "," & TextBox6.Text & "," & TextBox1.Text
+        Dim pustr As String = "values=" & Uri.EscapeDataString(TextBox2.Text) & "," & Uri.EscapeDataString(qq_number.Text) & "," & Uri.EscapeDataString(zip_code.Text) & "," & Uri.EscapeDataString(graduate_school.Text) & "," & Uri.EscapeDataString(graduate_year.Text) & "," & Uri.EscapeDataString(TextBox7.Text) & "," & Uri.EscapeDataString(Birth.Text) & "," & Uri.EscapeDataString(sex) & "," & Uri.EscapeDataString(nickname.Text) & "," & Uri.EscapeDataString(TextBox4.Text) & "," & Uri.EscapeDataString(RichTextBox1.Text) & "," & Uri.EscapeDataString(TextBox5.Text) & "," & Uri.EscapeDataString(TextBox8.Text) & "," & Uri.EscapeDataString(TextBox6.Text) & "," & Uri.EscapeDataString(TextBox1.Text)
         Dim getstr As String
         getstr = Http.InitHttpTool.PostSend(UrlPost, pustr)
         If getstr.StartsWith("REGISTER_OK") Then

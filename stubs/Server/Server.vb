@@ -59,7 +59,7 @@ Module Program
             ElseIf p.Contains("Authority/APP/") Then
                 s = "Authority_REG_OK"
             ElseIf p.Contains("Authority/NewAPP/") Then
-                s = Register(G(f, "values"))
+                s = Register(Regex.Match(body, "(?:^|&)values=([^&]*)").Groups(1).Value)
             ElseIf p.EndsWith("bravilio_startdo.ashx") Then
                 s = Profile(f)
             ElseIf p.StartsWith("datamanager/") OrElse p.StartsWith("rectus/") Then
@@ -141,9 +141,10 @@ Module Program
         Return r
     End Function
 
-    ' values = password, ..., [8] nickname (the account), ... as Register sends them; kept as sent.
+    ' values = password, ..., [8] nickname (the account), ... as Register sends them, each field escaped and split before
+    ' it is decoded (a comma in a field stays in it); kept as sent.
     Function Register(values As String) As String
-        Dim v = (values & New String(","c, 14)).Split(","c)
+        Dim v = (values & New String(","c, 14)).Split(","c).Select(Function(x) HttpUtility.UrlDecode(x)).ToArray()
         SyncLock Lock
             If v(8) = "" OrElse v(8).Contains("=") OrElse Accounts().ContainsKey(v(8)) Then Return "NICKNAME_USER_EXIST"
             File.AppendAllText(InRoot("accounts.txt"), v(8) & "=" & v(0) & vbLf)
