@@ -41,4 +41,18 @@ Public Class ForceFormTests
         Call New ForceForm.AddPart3(Doc, Part, New FormSet.ShowMsg(New Panel)).AddWord1(Nothing)
         Assert.Contains("车辆", Doc.Content.Text)
     End Sub
+
+    ''' <summary>A road girder's strength table with forces heads all ten of its columns.</summary>
+    <Fact>
+    Public Sub StrengthForceTableHeadsEveryColumn()
+        Dim Size As New DataIO.BeamSize(BeamTests.NewUserPath(), "G1", "B1", False)
+        Dim Folder As String = DataIO.BeamMain.GetForceResultPath(Size.UserID, Size.BeamDir, Size.BeamID, Size.RailWay) & "\1\"
+        IO.Directory.CreateDirectory(Folder)
+        IO.File.WriteAllText(Folder & ".HwQ", String.Join(vbTab, {"1", "基本组合", "1", "2", "3", "4", "5", "6", "7", "8"}))
+        Dim Doc As Word.Document = New Word.Application().Documents.Add()
+        Dim Part As New ForceForm.Part3(Size) With {.GroupID = {1}, .StrengthID = {1}}
+        Call New ForceForm.AddPart3(Doc, Part, New FormSet.ShowMsg(New Panel)).AddWord2(Nothing)
+        Dim Head As String = Split(Doc.Content.Text, vbCr).First(Function(L) L.Contains("轴力N(kN)"))
+        Assert.Equal(10, Split(Head, vbTab).Length)
+    End Sub
 End Class

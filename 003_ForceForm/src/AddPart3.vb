@@ -706,7 +706,7 @@ Public Class AddPart3
         End If
         Dim TableTitle As String
         TableTitle = "表" & strID & "." & TableID & "  结构" & GroupID & "组合强度(正应力单位:MPa,剪应力单位:MPa)"
-        ' Ten widths against nine headers for non-railway beams.
+        ' Ten widths and ten headers for non-railway beams.
         ReDim ColWidth(9)
         ColWidth(0) = 28
         ColWidth(1) = 60
@@ -719,7 +719,7 @@ Public Class AddPart3
         ColWidth(8) = 52
         ColWidth(9) = 52
 
-        ReDim TitleRow(8)
+        ReDim TitleRow(9)
         TitleRow(0) = "截面号"
         TitleRow(1) = "计算工况"
         TitleRow(2) = "上缘正应力σ1"
@@ -729,9 +729,9 @@ Public Class AddPart3
         TitleRow(6) = "剪力Vy(kN)"
         TitleRow(7) = "主拉应力σp"
         TitleRow(8) = "主压应力σa"
+        TitleRow(9) = "主剪应力τpa"
 
-        ' For railway beams the widths are cut to nine to match the headers; the header ReDim
-        ' keeps the same size.
+        ' For railway beams the widths and headers are both cut to nine.
         If SizeA.RailWay Then
             ReDim Preserve ColWidth(8)
             ReDim Preserve TitleRow(8)
