@@ -183,4 +183,28 @@ Public Class PierTests
         Assert.Equal(1.5, CDbl(Back.Diameter), 9)
     End Sub
 
+    ''' <summary>A pile coordinate typed with its unit ("2.5m") on the footing size page is reported on save.</summary>
+    <Fact>
+    Public Sub FootingSizePageReportsTextInPileCell()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Dim Asked As Boolean = False
+        Using Host As New Form
+            Dim Page As New PierForm.承台尺寸(Pier, SysFormTests.Pane(Host))
+            Dim Grid = SysFormTests.Find(Of DataGridView)(Page, "DataGridView2")
+            Grid.Rows(0).SetValues(1, "2.5m", 0, 0, 0)
+            ' The message is answered as a user would.
+            Using Answer As New Timer With {.Interval = 200, .Enabled = True}
+                AddHandler Answer.Tick, Sub()
+                                            For Each F In Application.OpenForms.Cast(Of Form)().Where(Function(M) M.Modal).ToList()
+                                                Asked = True
+                                                F.Close()
+                                            Next
+                                        End Sub
+                SysFormTests.Find(Of Button)(Page, "Button3").PerformClick()
+            End Using
+        End Using
+        Assert.True(Asked)
+    End Sub
+
 End Class

@@ -252,7 +252,9 @@ Partial Public Class 承台尺寸
 
                 ' Only the count comes from EditDataGridView.GetDataRowCount on column 0; rows 0
                 ' to PileNum - 1 are then read in order, so counted rows are taken as the leading
-                ' grid rows.
+                ' grid rows. From here a pile cell that is no number, or a failed write, stops the
+                ' save with a message.
+                On Error GoTo SaveFailed
                 .PileNum = EditDataGridView.GetDataRowCount(DataGridView1, 0)
                 If (.PileNum > 0) Then
                     ' PileCenter is sized to four components per pile, matching the four data
@@ -277,7 +279,9 @@ Partial Public Class 承台尺寸
             Mydata.WriteSize()
             Mydata.WriteBar()
         End If
-
+        Exit Sub
+SaveFailed:
+        MsgBox(Err.Description)
     End Sub
     '阵列桩的数量和间距发生改变
     Private Sub OnGridParamChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetNameBox.TextChanged
