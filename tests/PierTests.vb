@@ -207,4 +207,22 @@ Public Class PierTests
         Assert.True(Asked)
     End Sub
 
+    ''' <summary>Saving the footing size page keeps the footing bars saved on the rebar page.</summary>
+    <Fact>
+    Public Sub FootingSizePageKeepsBars()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Using Host As New Form
+            Dim Page As New PierForm.承台钢筋(Pier, SysFormTests.Pane(Host))
+            SysFormTests.Find(Of TextBox)(Page, "TextBoxHL").Text = "12.5"
+            SysFormTests.Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Using Host As New Form
+            SysFormTests.Find(Of Button)(New PierForm.承台尺寸(Pier, SysFormTests.Pane(Host)), "Button3").PerformClick()
+        End Using
+        Dim Back As New DataIO.DataBase(Pier)
+        Back.InputBar()
+        Assert.Equal("12.5", CStr(Back.Bar(10, 5)))
+    End Sub
+
 End Class

@@ -194,9 +194,10 @@ Partial Public Class 承台尺寸
     '保存
     Private Sub OnSaveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim MyData As DataBase
-        ' Save fills every field it writes from the form, so no Input call is made on this new
-        ' object before saving.
+        ' Save fills every size field it writes from the form; the bars, which Save writes back
+        ' as they are, are read first so the rebar page's data is kept.
         MyData = New DataBase(_pierMain)
+        MyData.InputBar()
 
         Save(MyData)
     End Sub
