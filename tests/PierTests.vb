@@ -183,4 +183,46 @@ Public Class PierTests
         Assert.Equal(1.5, CDbl(Back.Diameter), 9)
     End Sub
 
+    ''' <summary>A pile coordinate typed with its unit ("2.5m") on the footing size page is reported on save.</summary>
+    <Fact>
+    Public Sub FootingSizePageReportsTextInPileCell()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Dim Asked As Boolean = False
+        Using Host As New Form
+            Dim Page As New PierForm.承台尺寸(Pier, SysFormTests.Pane(Host))
+            Dim Grid = SysFormTests.Find(Of DataGridView)(Page, "DataGridView2")
+            Grid.Rows(0).SetValues(1, "2.5m", 0, 0, 0)
+            ' The message is answered as a user would.
+            Using Answer As New Timer With {.Interval = 200, .Enabled = True}
+                AddHandler Answer.Tick, Sub()
+                                            For Each F In Application.OpenForms.Cast(Of Form)().Where(Function(M) M.Modal).ToList()
+                                                Asked = True
+                                                F.Close()
+                                            Next
+                                        End Sub
+                SysFormTests.Find(Of Button)(Page, "Button3").PerformClick()
+            End Using
+        End Using
+        Assert.True(Asked)
+    End Sub
+
+    ''' <summary>Saving the footing size page keeps the footing bars saved on the rebar page.</summary>
+    <Fact>
+    Public Sub FootingSizePageKeepsBars()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Using Host As New Form
+            Dim Page As New PierForm.承台钢筋(Pier, SysFormTests.Pane(Host))
+            SysFormTests.Find(Of TextBox)(Page, "TextBoxHL").Text = "12.5"
+            SysFormTests.Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Using Host As New Form
+            SysFormTests.Find(Of Button)(New PierForm.承台尺寸(Pier, SysFormTests.Pane(Host)), "Button3").PerformClick()
+        End Using
+        Dim Back As New DataIO.DataBase(Pier)
+        Back.InputBar()
+        Assert.Equal("12.5", CStr(Back.Bar(10, 5)))
+    End Sub
+
 End Class

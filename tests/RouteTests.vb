@@ -124,4 +124,32 @@ Public Class RouteTests
         Run.Start()
         Assert.True(Run.Join(10000))
     End Sub
+    ''' <summary>A pier drawn with no real height but a known pile length: the pier span carries the placeholder, the pile length its own figure.</summary>
+    <Fact>
+    Public Sub PierWithoutRealHeightMarksPierSpanNotPile()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = PierTests.NewPier(UP)
+        Dim Site As New General.PierAltitude(New General.PiersSite(New DataIO.RouteMain(NewUserPath(), "P1", "R1", False), "1") With {.CenterK = "K0+100", .Pad = New DataIO.Pad(Nothing)})
+        Site.TopBeamSolid = New DataIO.TopBeamSolid(Pier)
+        Site.BaseSolid = New DataIO.BaseSolid(New DataIO.DataBase(Pier))
+        Dim Sys As New SystemData.Datas(SysFormTests.NewUserPath())
+        Sys.GetData()
+        Dim Front As New General.FrontPier(Sys, Site, New Entity.List) With {.RealPierHeight = 0, .DwgPierHeight = 8, .RealPileLength = 30, .DwgPileLength = 30}
+        Dim Side As New General.LaterialPier(Sys, Site) With {.RealPierHeight = 0, .DwgPierHeight = 8, .RealPileLength = 30, .DwgPileLength = 30}
+        For Each Dims As List(Of Entity.DimAligned) In {Front.GetDimV(), Side.GetDimV()}
+            ' Pile length first, then the cap, then the pier span.
+            Assert.True(String.IsNullOrEmpty(Dims(0).TextReplace))
+            Assert.False(String.IsNullOrEmpty(Dims(2).TextReplace))
+        Next
+    End Sub
+    ''' <summary>A site that ends inside the spans of its last beam stops AutoMile with the error instead of leaving half-worked chainages to be saved.</summary>
+    <Fact>
+    Public Sub AutoMileRaisesWhenBeamRunsPastSite()
+        Dim UP As String = BeamTests.NewUserPath()
+        IO.Directory.CreateDirectory(UP & "\线路\P1\R1")
+        Call New DataIO.BeamSize(UP, "G1", "B1", False) With {.DataID = "0", .BeamLength = "20,30"}.Write()
+        Dim Site As New General.BeamsSite(New DataIO.RouteMain(UP, "P1", "R1", False)) With {.ControlID = "0", .ControlK = "K0+100", .Count = 2}
+        Site.Datas = {New General.SpanData With {.LeftPierID = "0"}, New General.SpanData With {.LeftPierID = "1", .BeamDirFile = "G1\B1"}}
+        Assert.ThrowsAny(Of IndexOutOfRangeException)(Sub() General.AutoBeams.AutoMile(Site))
+    End Sub
 End Class
