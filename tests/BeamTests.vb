@@ -160,6 +160,16 @@ Public Class BeamTests
         Assert.Equal(3.7, BeamData.MidWebLine.GetWebTopRightCharmferLine(Out, Deck, Deck, Web).Pt2(0), 6)
     End Sub
 
+    ''' <summary>A tension-end flat anchor B1 (BeamData.Anchor) draws its flat pipe from its own row: 60 by 19 for 3 strands.</summary>
+    <Fact>
+    Public Sub FlatAnchorB1DrawsItsOwnPipe()
+        Dim A As New BeamData.Anchor With {.Type = "张拉端扁锚B1", .Count = 3}
+        A.GetData()
+        A.GetSection(DataIO.PreLocation.顶板纵向束)
+        Assert.Equal(0.038, A.PipeCrossLX, 6)
+        Assert.Equal(0.12, A.PipeCrossHY, 6)
+    End Sub
+
     ''' <summary>A diaphragm hole with rounded top corners (DataIO.DataGrid) loses only the two corner fillets.</summary>
     <Fact>
     Public Sub RoundedHoleCornersTakeTheirFilletArea()

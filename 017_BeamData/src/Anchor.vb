@@ -53,8 +53,8 @@ Public Class Anchor
     ''' </summary>
     Public EdgeOffset As Double
     ''' <summary>
-    ''' Short side of the flat pipe in GetPipePLine. The A, G1 and D1 tables always set it to 19;
-    ''' the fixed-end C1 table sets it to values that stay below that row's PipeDiameter.
+    ''' Short side of the flat pipe in GetPipePLine. The A, B1, G1 and D1 tables always set it to
+    ''' 19; the fixed-end C1 table sets it to values that stay below that row's PipeDiameter.
     ''' </summary>
     Public PipeWidth As Double
     ''' <summary>
@@ -1689,24 +1689,31 @@ Public Class Anchor
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
 
-            ' This table sets only AnchorWidth and AnchorHeight. GetPipePLine still draws the flat
-            ' pipe for B1, from PipeDiameter and PipeWidth values left by an earlier call, or from
-            ' zeros.
+            ' This table sets the plate and the flat pipe; the pipe rows are those of the A and G1
+            ' tables for the same count.
             Case "张拉端扁锚B1"
 
                 Select Case Count
                     Case 2
                         AnchorWidth = 120
                         AnchorHeight = 75
+                        PipeDiameter = 50
+                        PipeWidth = 19
                     Case 3
                         AnchorWidth = 150
                         AnchorHeight = 75
+                        PipeDiameter = 60
+                        PipeWidth = 19
                     Case 4
                         AnchorWidth = 190
                         AnchorHeight = 80
+                        PipeDiameter = 70
+                        PipeWidth = 19
                     Case 5
                         AnchorWidth = 240
                         AnchorHeight = 80
+                        PipeDiameter = 90
+                        PipeWidth = 19
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
