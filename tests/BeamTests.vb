@@ -170,6 +170,18 @@ Public Class BeamTests
         Assert.Equal(0.12, A.PipeCrossHY, 6)
     End Sub
 
+    ''' <summary>Flat anchors E, C1 and C2 draw the flat pipe of the fixed-end flat table: 130 by 92 for 12 strands.</summary>
+    <Fact>
+    Public Sub FlatAnchorsEAndCDrawTheirOwnPipe()
+        For Each T In {"张拉端扁锚E", "张拉端扁锚C1", "张拉端扁锚C2"}
+            Dim A As New BeamData.Anchor With {.Type = T, .Count = 12}
+            A.GetData()
+            A.GetSection(DataIO.PreLocation.底板纵向束)
+            Assert.Equal(0.26, A.PipeCrossLX, 6)
+            Assert.Equal(0.184, A.PipeCrossHY, 6)
+        Next
+    End Sub
+
     ''' <summary>A diaphragm hole with rounded top corners (DataIO.DataGrid) loses only the two corner fillets.</summary>
     <Fact>
     Public Sub RoundedHoleCornersTakeTheirFilletArea()

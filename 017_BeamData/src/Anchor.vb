@@ -54,7 +54,8 @@ Public Class Anchor
     Public EdgeOffset As Double
     ''' <summary>
     ''' Short side of the flat pipe in GetPipePLine. The A, B1, G1 and D1 tables always set it to
-    ''' 19; the fixed-end C1 table sets it to values that stay below that row's PipeDiameter.
+    ''' 19; the fixed-end C1 table sets it to values that stay below that row's PipeDiameter, and
+    ''' the E, C1 and C2 tables take that table's values.
     ''' </summary>
     Public PipeWidth As Double
     ''' <summary>
@@ -1718,38 +1719,52 @@ Public Class Anchor
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
 
-            ' E rows set the plate and a length only; the flat pipe drawn for E again depends on
-            ' pipe fields left from earlier calls.
+            ' E rows set the plate, a length and the flat pipe; the pipe rows, like those of C1 and
+            ' C2 below, are the fixed-end C1 table's for the same count.
             Case "张拉端扁锚E"
                 Select Case Count
                     Case 3
                         AnchorWidth = 290
                         AnchorHeight = 90
                         AnchorLength = 950
+                        PipeDiameter = 75
+                        PipeWidth = 56
                     Case 4
                         AnchorWidth = 390
                         AnchorHeight = 90
                         AnchorLength = 1300
+                        PipeDiameter = 75
+                        PipeWidth = 56
                     Case 7
                         AnchorWidth = 450
                         AnchorHeight = 90
                         AnchorLength = 1300
+                        PipeDiameter = 100
+                        PipeWidth = 77
                     Case 12
                         AnchorWidth = 450
                         AnchorHeight = 230
                         AnchorLength = 1300
+                        PipeDiameter = 130
+                        PipeWidth = 92
                     Case 19
                         AnchorWidth = 570
                         AnchorHeight = 230
                         AnchorLength = 1300
+                        PipeDiameter = 140
+                        PipeWidth = 107
                     Case 31
                         AnchorWidth = 810
                         AnchorHeight = 260
                         AnchorLength = 1700
+                        PipeDiameter = 180
+                        PipeWidth = 132
                     Case 37
                         AnchorWidth = 1050
                         AnchorHeight = 370
                         AnchorLength = 2000
+                        PipeDiameter = 195
+                        PipeWidth = 142
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
@@ -1762,27 +1777,39 @@ Public Class Anchor
                         AnchorWidth = 190
                         AnchorHeight = 210
                         AnchorLength = 950
+                        PipeDiameter = 75
+                        PipeWidth = 56
                     Case 7
                         AnchorWidth = 210
                         AnchorHeight = 230
                         AnchorLength = 1150
+                        PipeDiameter = 100
+                        PipeWidth = 77
                     Case 12
                         AnchorWidth = 390
                         AnchorHeight = 330
                         AnchorLength = 1300
+                        PipeDiameter = 130
+                        PipeWidth = 92
                     Case 19
                         AnchorWidth = 390
                         AnchorHeight = 470
                         AnchorLength = 1300
+                        PipeDiameter = 140
+                        PipeWidth = 107
 
                     Case 31
                         AnchorWidth = 570
                         AnchorHeight = 510
                         AnchorLength = 1700
+                        PipeDiameter = 180
+                        PipeWidth = 132
                     Case 37
                         AnchorWidth = 690
                         AnchorHeight = 510
                         AnchorLength = 2000
+                        PipeDiameter = 195
+                        PipeWidth = 142
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
 
@@ -1795,27 +1822,39 @@ Public Class Anchor
                         AnchorWidth = 190
                         AnchorHeight = 210
                         AnchorLength = 950
+                        PipeDiameter = 75
+                        PipeWidth = 56
                     Case 7
                         AnchorWidth = 210
                         AnchorHeight = 230
                         AnchorLength = 1150
+                        PipeDiameter = 100
+                        PipeWidth = 77
                     Case 12
                         AnchorWidth = 390
                         AnchorHeight = 330
                         AnchorLength = 1300
+                        PipeDiameter = 130
+                        PipeWidth = 92
                     Case 19
                         AnchorWidth = 390
                         AnchorHeight = 470
                         AnchorLength = 1300
+                        PipeDiameter = 140
+                        PipeWidth = 107
 
                     Case 31
                         AnchorWidth = 570
                         AnchorHeight = 510
                         AnchorLength = 1700
+                        PipeDiameter = 180
+                        PipeWidth = 132
                     Case 37
                         AnchorWidth = 690
                         AnchorHeight = 510
                         AnchorLength = 2000
+                        PipeDiameter = 195
+                        PipeWidth = 142
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
