@@ -182,6 +182,18 @@ Public Class BeamTests
         Next
     End Sub
 
+    ''' <summary>Fixed-end flat anchors B1 and C1 draw a plate as wide as their own row's sleeve: 190 for 7 strands.</summary>
+    <Fact>
+    Public Sub FixedFlatAnchorPlateIsItsSleeveWide()
+        For Each T In {"固定端扁锚B1", "固定端扁锚C1"}
+            Dim A As New BeamData.Anchor With {.Type = T, .Count = 7}
+            A.GetData()
+            A.GetSection(DataIO.PreLocation.顶板纵向束)
+            Assert.Equal(0.285, A.AnchorCrossLX, 6)
+            Assert.Equal(0.285, A.AnchorCrossHY, 6)
+        Next
+    End Sub
+
     ''' <summary>A diaphragm hole with rounded top corners (DataIO.DataGrid) loses only the two corner fillets.</summary>
     <Fact>
     Public Sub RoundedHoleCornersTakeTheirFilletArea()

@@ -308,8 +308,7 @@ Public Class Anchor
     ''' </summary>
     Function GetOutLine(ByVal Location As PreLocation) As Pline
         ' The flat types get a rectangle that depends on location. Every other text, including
-        ' types whose GetData branch never assigns AnchorWidth, falls to the square built from
-        ' AnchorWidth.
+        ' one that GetData has no table for, falls to the square built from AnchorWidth.
         Select Case Type
             Case "张拉端扁锚A", "张拉端扁锚B1", "张拉端扁锚B2", "张拉端扁锚C1", "张拉端扁锚C2", "张拉端扁锚D1", "张拉端扁锚D2", "张拉端扁锚E", "张拉端扁锚G1"
                 ' Delegates to GetRectOutLine, which also writes AnchorCrossLX and AnchorCrossHY
@@ -1858,9 +1857,9 @@ Public Class Anchor
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
-            ' Fixed-end rows set length, offset, sleeve and pipe data but no AnchorWidth.
-            ' GetOutLine therefore draws a square from the AnchorWidth left by an earlier call,
-            ' and GetPipeCircle draws a round pipe from the PipeDiameter set here.
+            ' Fixed-end rows set length, offset, sleeve and pipe data. GetOutLine draws the plate
+            ' as a square as wide as the sleeve, and GetPipeCircle draws a round pipe from the
+            ' PipeDiameter set here.
             Case "固定端扁锚B1"
 
                 Select Case Count
@@ -1939,6 +1938,7 @@ Public Class Anchor
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
+                AnchorWidth = SleeveDiameter
 
 
             ' Same counts and sleeve values as the fixed-end B1 table. Here, though, the values
@@ -2024,6 +2024,7 @@ Public Class Anchor
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
+                AnchorWidth = SleeveDiameter
 
 
         End Select
