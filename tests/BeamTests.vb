@@ -194,6 +194,16 @@ Public Class BeamTests
         Next
     End Sub
 
+    ''' <summary>An InGLM1 anchor draws the round pipe of the GLY1 row for its count: 77 across for 7 strands.</summary>
+    <Fact>
+    Public Sub InGLM1AnchorDrawsItsOwnPipe()
+        Dim A As New BeamData.Anchor With {.Type = "张拉端扎花型锚InGLM1", .Count = 7}
+        A.GetData()
+        A.GetSection(DataIO.PreLocation.顶板纵向束)
+        Assert.Equal(0.0385, A.PipeCircle.Radius, 6)
+        Assert.Equal(0.077, A.PipeCrossLX, 6)
+    End Sub
+
     ''' <summary>A diaphragm hole with rounded top corners (DataIO.DataGrid) loses only the two corner fillets.</summary>
     <Fact>
     Public Sub RoundedHoleCornersTakeTheirFilletArea()

@@ -1419,15 +1419,13 @@ Public Class Anchor
                 End Select
 
 
-            ' This table never assigns PipeDiameter. GetPipeCircle therefore sizes the round pipe
-            ' from whatever PipeDiameter an earlier GetData call left, or zero on a fresh object.
+            ' GetPipeCircle sizes the round pipe from the PipeDiameter set here.
             Case "张拉端扎花型锚InGLM1"
                 Select Case Count
                     'InGLM1
                     Case 3
 
-                        ' Apart from the missing PipeDiameter, each row matches the GLY1 row for
-                        ' the same count.
+                        ' Each row matches the GLY1 row for the same count.
                         AnchorWidth = 120
                         AnchorLength = 180
                         EdgeOffset = 110
@@ -1435,6 +1433,7 @@ Public Class Anchor
                         Spacing = 200
                         BoxHeight = 180
                         PlateThickness = 10
+                        PipeDiameter = 56
                     Case 4
 
                         AnchorWidth = 150
@@ -1444,6 +1443,7 @@ Public Class Anchor
                         Spacing = 250
                         BoxHeight = 190
                         PlateThickness = 14
+                        PipeDiameter = 56
                         'InGLM2?
                     Case 5
 
@@ -1454,6 +1454,7 @@ Public Class Anchor
                         Spacing = 250
                         BoxHeight = 210
                         PlateThickness = 16
+                        PipeDiameter = 67
 
                         'InGLM-a3
 
@@ -1466,6 +1467,7 @@ Public Class Anchor
                         Spacing = 250
                         BoxHeight = 210
                         PlateThickness = 16
+                        PipeDiameter = 77
                         'InGLM3-a4
                     Case 8
 
@@ -1476,6 +1478,7 @@ Public Class Anchor
                         Spacing = 250
                         BoxHeight = 240
                         PlateThickness = 16
+                        PipeDiameter = 87
 
                         'InGLM4-a4
                     Case 9
@@ -1487,6 +1490,7 @@ Public Class Anchor
                         Spacing = 300
                         BoxHeight = 240
                         PlateThickness = 16
+                        PipeDiameter = 87
                         'InGLM4-a6
                     Case 12
 
@@ -1497,6 +1501,7 @@ Public Class Anchor
                         Spacing = 300
                         BoxHeight = 240
                         PlateThickness = 16
+                        PipeDiameter = 92
 
                         'InGLM4-a6
 
@@ -1509,6 +1514,7 @@ Public Class Anchor
                         Spacing = 360
                         BoxHeight = 270
                         PlateThickness = 20
+                        PipeDiameter = 107
                         'InGLM4-a10
                     Case 27
 
@@ -1519,6 +1525,7 @@ Public Class Anchor
                         Spacing = 360
                         BoxHeight = 270
                         PlateThickness = 20
+                        PipeDiameter = 117
 
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具。")
