@@ -44,6 +44,41 @@ Public Class DataCentreServerTests
         End Using
     End Sub
 
+    ''' <summary>Opening 数据中心 asks for the tree's records with the railway flag in a field of its own.</summary>
+    <Fact>
+    Public Sub TreeQuerySendsRailwayFlagAsItsOwnField()
+        ' A listener of this test records the bodies, as the stand-in does not read this field.
+        Dim L As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        L.Start()
+        Dim Url As String = "http://127.0.0.1:" & CType(L.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        L.Stop()
+        Dim Bodies As New Concurrent.ConcurrentQueue(Of String)
+        Using Listener As New Net.HttpListener
+            Listener.Prefixes.Add(Url)
+            Listener.Start()
+            Dim Answer As New Threading.Thread(Sub()
+                                                   Try
+                                                       Do
+                                                           Dim C = Listener.GetContext()
+                                                           Bodies.Enqueue(New IO.StreamReader(C.Request.InputStream, Text.Encoding.UTF8).ReadToEnd())
+                                                           Dim B As Byte() = Text.Encoding.UTF8.GetBytes("[]")
+                                                           C.Response.OutputStream.Write(B, 0, B.Length)
+                                                           C.Response.Close()
+                                                       Loop
+                                                   Catch
+                                                   End Try
+                                               End Sub) With {.IsBackground = True}
+            Answer.Start()
+            Http.HttpTool.ServerUrl = Url
+            Using Browser As New UserAction.文件管理(SysFormTests.NewUserPath(), Http.HttpTool.datacenteruser, False)
+                Browser.Show()
+            End Using
+            Http.HttpTool.ServerUrl = Server.Url
+        End Using
+        Assert.Equal(2, Bodies.Count)
+        Assert.All(Bodies, Sub(Body) Assert.Contains("RailWay=False", Body.Split("&"c)))
+    End Sub
+
     ''' <summary>The force job's upload (ForceForm.CheckSerFile) of a beam folder, given with "\", lands under the beam's own name.</summary>
     <Fact>
     Public Sub UploadedBeamFolderLandsUnderItsName()

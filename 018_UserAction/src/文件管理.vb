@@ -73,7 +73,7 @@ Partial Public Class 文件管理
         ' split them by filepath suffix.
         Dim pui_value As New List(Of Hashtable)
         Dim pUrl As String = HttpTool.ServerUrl + "/datamanager/SysSelect"
-        Dim ret As String = HttpTool.PostSend(pUrl, "주keyType=主墩&主keyname=" & UserName & "&RailWay=" & RailWay & "ridge_type")
+        Dim ret As String = HttpTool.PostSend(pUrl, "주keyType=主墩&主keyname=" & UserName & "&RailWay=" & RailWay & "&ridge_type")
         ' An error reply or an empty string shows the reply and leaves the method, so the second
         ' root is never built and the tree is not expanded. An empty reply shows an empty message
         ' box.
@@ -172,7 +172,7 @@ Partial Public Class 文件管理
         Dim pUrl1 As String = HttpTool.ServerUrl + "/datamanager/SysSelect"
         ' This uses the same endpoint and form fields as the first request, but the key name comes
         ' from HttpTool.keyname rather than UserName.
-        Dim ret1 As String = HttpTool.PostSend(pUrl1, "주keyType=主墩&主keyname=" & Http.HttpTool.keyname & "&RailWay=" & RailWay & "ridge_type")
+        Dim ret1 As String = HttpTool.PostSend(pUrl1, "주keyType=主墩&主keyname=" & Http.HttpTool.keyname & "&RailWay=" & RailWay & "&ridge_type")
         ' A failure here exits after the first root is complete and this root holds only its first
         ' category. That category has no leaves, and the tree stays collapsed.
         If ret1.StartsWith("error") = True Or ret1 = "" Then
