@@ -44,6 +44,20 @@ Public Class DataCentreServerTests
         End Using
     End Sub
 
+    ''' <summary>Selecting a 墩身 record of the library or a 三维展示 record of the account in the tree leaves the browser working.</summary>
+    <Fact>
+    Public Sub SelectingPierBodyOrDisplayRecordRaisesNothing()
+        IO.Directory.CreateDirectory(IO.Path.Combine(Server.Root, Http.HttpTool.datacenteruser, "桥C墩身"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Server.Root, "demo", "桥D三维展示"))
+        Http.HttpTool.keyname = "demo"
+        Using Browser As New UserAction.文件管理(SysFormTests.NewUserPath(), Http.HttpTool.datacenteruser, False)
+            Browser.Show()
+            For Each Leaf In {Browser.TreeView1.Nodes(0).Nodes("墩身").Nodes(0), Browser.TreeView1.Nodes(1).Nodes("三维展示").Nodes(0)}
+                Assert.Null(Record.Exception(Sub() Browser.TreeView1.SelectedNode = Leaf))
+            Next
+        End Using
+    End Sub
+
     ''' <summary>Opening 数据中心 asks for the tree's records with the railway flag in a field of its own.</summary>
     <Fact>
     Public Sub TreeQuerySendsRailwayFlagAsItsOwnField()

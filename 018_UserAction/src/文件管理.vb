@@ -449,7 +449,7 @@ Partial Public Class 文件管理
                                 ' local.
                                 If SelectedNode.Tag.ToString.EndsWith(pierBodyKey) = True And SelectedNode.Tag.ToString <> pierBodyKey Then
 
-                                    Dim Pict As String
+                                    Dim Pict As String = ""
                                     If (SelectedNode.Tag = pierBodySubKeyB) Then
                                         Pict = HttpTool.PostSend(HttpTool.ServerUrl + "/rectus/SingleFileSelect", "主keyType=墩身&主keyname=" & UserName & "&Filepath=" & SelectedNode.Name & "&RailWay=" & "rail" & "")
                                     ElseIf (SelectedNode.Tag = pierBodySubKeyA) Then
@@ -968,7 +968,7 @@ DownloadFailed:
                                 ' A display leaf follows the same pattern as a drawing leaf, with
                                 ' the path key type for display records.
                                 If (SelectedNode.Tag.ToString.EndsWith(displayKey) = True) And (SelectedNode.Tag.ToString <> displayKey) Then
-                                    Dim ret As String
+                                    Dim ret As String = ""
                                     If (SelectedNode.Tag = displaySubKeyB) Then
                                         ret = HttpTool.PostSend(HttpTool.ServerUrl & "/datamanager/SelectBuildModelPath", "主keyType=三维路径&主keyname=" & Http.HttpTool.keyname & "&Filepath=" & SelectedNode.Name & "&RailWay=rail")
 
