@@ -70,4 +70,19 @@ Public Class HttpTests
         Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Dir, "ID_x002D_1", "a-b.txt")))
     End Sub
 
+    ''' <summary>Unpacking again into a folder that already holds the dashed files replaces them.</summary>
+    <Fact>
+    Public Sub UncompressAgainReplacesDashedFiles()
+        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "src"))
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "src", "a-b.txt"), "pier")
+        IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "out"))
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "out", "a-b.txt"), "old")
+
+        Assert.True(Http.DataDeCompress.PackageFolder(IO.Path.Combine(Dir, "src"), IO.Path.Combine(Dir, "p.zip"), True))
+        Assert.True(Http.DataDeCompress.UncompressFile(IO.Path.Combine(Dir, "out"), IO.Path.Combine(Dir, "p.zip"), True))
+
+        Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Dir, "out", "a-b.txt")))
+    End Sub
+
 End Class

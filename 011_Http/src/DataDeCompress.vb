@@ -65,9 +65,9 @@ Public Class DataDeCompress
             Directory.CreateDirectory(Path.GetDirectoryName(fullFileName))
         End If
 
-        ' The directory has already been created by this point. An existing file is left
-        ' untouched and no dash renaming is done for it.
-        If Not overrideExisting AndAlso File.Exists(fullFileName) Then
+        ' The directory has already been created by this point. An existing file, under its
+        ' encoded or its dashed name, is left untouched and no dash renaming is done for it.
+        If Not overrideExisting AndAlso (File.Exists(fullFileName) OrElse File.Exists(Path.Combine(dirName, Path.GetFileName(fullFileName).Replace("_x002D_", "-")))) Then
             Return
         End If
 
@@ -76,9 +76,10 @@ Public Class DataDeCompress
         End Using
 
         ' The file is written under its encoded name first, then renamed so each _x002D_
-        ' becomes a dash.
+        ' becomes a dash; a file already under the dashed name is replaced.
         If Path.GetFileName(fullFileName).Contains("_x002D_") Then
             Dim newname = Path.Combine(Path.GetDirectoryName(fullFileName), Path.GetFileName(fullFileName).Replace("_x002D_", "-"))
+            If File.Exists(newname) Then File.Delete(newname)
             File.Move(fullFileName, newname)
         End If
 
