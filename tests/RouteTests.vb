@@ -152,4 +152,17 @@ Public Class RouteTests
         Site.Datas = {New General.SpanData With {.LeftPierID = "0"}, New General.SpanData With {.LeftPierID = "1", .BeamDirFile = "G1\B1"}}
         Assert.ThrowsAny(Of IndexOutOfRangeException)(Sub() General.AutoBeams.AutoMile(Site))
     End Sub
+    ''' <summary>Saving the route's segments while another program holds Route.mdb reports the failure to the caller.</summary>
+    <Fact>
+    Public Sub RouteSaveToLockedFileRaises()
+        Dim UP As String = NewUserPath()
+        Dim D As New DataIO.Datas(New DataIO.RouteMain(UP, "P1", "R1", False))
+        D.GetDatas()
+        D.Write()
+        Using Lock As New IO.FileStream(D.RouteFileName, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+            Assert.ThrowsAny(Of IO.IOException)(Sub() D.Write())
+        End Using
+        ' The file is closed again, so the next save goes through.
+        D.Write()
+    End Sub
 End Class

@@ -469,9 +469,9 @@ Loca1:
     '保存文件
     Public Sub Write()
         ' Nothing is written in DBFormat mode. Fields go out in the same order ReadFile reads them
-        ' back.
+        ' back. A write error closes the file and goes to the caller.
         If RouteMain.DBFormat Then Exit Sub
-        On Error Resume Next
+        On Error GoTo WriteFailed
         FileOpen(12, RouteFileName, OpenMode.Binary, OpenAccess.Write)
         FilePutObject(12, Prefix)
         FilePutObject(12, SegNum)
@@ -491,6 +491,11 @@ Loca1:
             Next
         End If
         FileClose(12)
+        Exit Sub
+WriteFailed:
+        Dim WriteError As Exception = Err.GetException()
+        FileClose(12)
+        Throw WriteError
     End Sub
 
 
