@@ -86,6 +86,34 @@ Public Class GirderDrawingTests
         Assert.Equal({400.0, -25.0}, Outline(Drawings(1)))
     End Sub
 
+    ''' <summary>钢筋图: a drawing reply is unpacked from the archive the form downloaded, and the drawing in it is copied and opened.</summary>
+    <Fact>
+    Public Sub RebarDrawingReplyOpensDownloadedDrawing()
+        Dim UP As String = SysFormTests.NewUserPath()
+        MakeBeam(UP, 30.0, 2.0, 12.0)
+        Http.InitUserPath.drawingpath = UP & "\rebartemp"
+        Dim Pack As String = IO.Path.Combine(UP, "pack")
+        IO.Directory.CreateDirectory(Pack)
+        IO.File.WriteAllText(IO.Path.Combine(Pack, "B1bar.dwg"), "rebar")
+        IO.Directory.CreateDirectory(IO.Path.Combine(Server.Root, "rebartest", "drawing"))
+        Assert.True(Http.DataDeCompress.PackageFolder(Pack, IO.Path.Combine(Server.Root, "rebartest", "drawing", "B1bar.dwg.down"), True))
+        Using Host As New Form With {.Size = New Size(1200, 800)}
+            Dim LeftPane As New Panel With {.Dock = DockStyle.Left, .Width = 600, .Parent = Host}
+            Dim Right As New Panel With {.Dock = DockStyle.Fill, .Parent = Host}
+            Host.Show()
+            Dim F As New Beam.绘箱梁钢筋图(New DataIO.BeamSize(UP, "G1", "B1", False), LeftPane, Right)
+            Dim Reply = Activator.CreateInstance(GetType(Net.UploadDataCompletedEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing,
+                {Text.Encoding.UTF8.GetBytes("rebartest\drawing\B1bar.dwg"), Nothing, False, Nothing}, Nothing)
+            ' As 下载DWG图 does before it posts.
+            F.SetControl()
+            F.UploadDataCallback(Nothing, Reply)
+        End Using
+        Dim Dwg As String = IO.Directory.GetFiles(UP & "/rebartemp", "G1B1钢筋加工图*.dwg").SingleOrDefault()
+        Assert.True(Dwg IsNot Nothing)
+        Assert.Equal("rebar", IO.File.ReadAllText(Dwg))
+        Assert.Empty(IO.Directory.GetFiles(UP & "/rebartemp", "*.down"))
+    End Sub
+
     ''' <summary>A right flange with a chamfer under a one-way cross slope hangs RightH1 below the top line at its own tip.</summary>
     <Fact>
     Public Sub ChamferedRightFlangeHangsFromItsTip()

@@ -172,7 +172,7 @@ Public Class 绘箱梁钢筋图
             End If
             ' The file name is built from the local time, so at 14:30 on 15 March DwgGzPath is
             ' "<dir>\03151430钢筋加工图.dwg.down". The download target appends a further ".down", and
-            ' SaveFile appends ".gz".
+            ' SaveFile names that downloaded file.
             Dim DwgGzPath As String = DwgFileDir & "\" & Date.Now.ToString("MMddHHmm") & "钢筋加工图.dwg.down"
             HttpTool.downFile(back & ".down", DwgGzPath & ".down", False)
             Dim DwgPath As String = back & ".dwg"
@@ -181,8 +181,9 @@ Public Class 绘箱梁钢筋图
             ' "c.dwg".
             Dim DwgLocalFile As String = DwgFileDir & "\" & back.Split("\"c)(2)
             Dim FileNametxt As String = DwgFileDir & "\fp1.txt"
-            Dim SaveFile As String = DwgGzPath & ".gz"
-            DataDeCompress.UncompressFile(FileNametxt, SaveFile, True)
+            Dim SaveFile As String = DwgGzPath & ".down"
+            ' The downloaded archive holds that file: it is unpacked into DwgFileDir, where DwgLocalFile looks for it.
+            DataDeCompress.UncompressFile(DwgFileDir, SaveFile, True)
             ' The compressed file is removed once it has been unpacked.
             System.IO.File.Delete(SaveFile)
             ' Two success entries record the reply path and its ".dwg" form. The third entry logs
