@@ -43,6 +43,20 @@ Public Class EntityTests
         Assert.Equal(8.0, Kept.Pts(Kept.PtNum - 1).Pt(0), 6)
     End Sub
 
+    ''' <summary>An open U that leaves the kept side and comes back keeps its first run, with no segment across the cut-away part.</summary>
+    <Fact>
+    Public Sub OpenPolylineLeavingAndReturningGetsNoClosingSegment()
+        Dim PL As New Entity.Pline
+        For Each P In {New Double() {0, 0, 0}, New Double() {4, 0, 0}, New Double() {8, 0, 0}, New Double() {8, 4, 0}, New Double() {4, 4, 0}, New Double() {0, 4, 0}}
+            PL.Pts.Add(New Entity.Point With {.Pt = P})
+        Next
+        Dim Cutter As New Entity.Line With {.Pt1 = {6.0, 10.0, 0.0}, .Pt2 = {6.0, -10.0, 0.0}}
+        Dim Kept As Entity.Pline = Entity.GetTrim.TrimLeft(PL, Cutter)
+        Assert.Equal(6.0, Kept.Length, 6)
+        Assert.Equal(0.0, Kept.Pts(0).Pt(1), 6)
+        Assert.Equal(6.0, Kept.Pts(Kept.PtNum - 1).Pt(0), 6)
+    End Sub
+
     ''' <summary>A line along +X dipping a hair below it counts as positive, as OrderLineDirecton keeps it.</summary>
     <Fact>
     Public Sub LineJustBelowXAxisIsPositive()

@@ -509,16 +509,20 @@ KeepLine:
         ElseIf bItersectLeft = True And bItersectRight = True Then
             TrimedPline = New Pline
             ' An exit recorded before the entry means the polyline starts on the kept side,
-            ' leaves, and comes back later. The result is stitched as entry point, tail vertices,
-            ' head vertices, exit point. Example: vertices 0 and 1 kept, 2 and 3 not, 4 and 5 kept
-            ' give LeftPtNumJ = 1 and LeftPtNumI = 4, so the result is PtI, 4, 5, 0, 1, PtJ.
+            ' leaves, and comes back later. A closed polyline (Closed, or its last vertex on its
+            ' first) runs on from its tail to its head, so the result is stitched as entry point,
+            ' tail vertices, head vertices, exit point. Example: vertices 0 and 1 kept, 2 and 3
+            ' not, 4 and 5 kept give LeftPtNumJ = 1 and LeftPtNumI = 4, so the result is PtI, 4,
+            ' 5, 0, 1, PtJ. An open one has no such segment and keeps its first run, 0, 1, PtJ.
             If LeftPtNumI > LeftPtNumJ Then
-                Dim TempP As New Point
-                TempP.Pt = PtI.Clone
-                TrimedPline.Pts.Add(TempP)
-                For i = LeftPtNumI To Pline1.PtNum - 1
-                    TrimedPline.Pts.Add(Pline1.Pts(i))
-                Next
+                If Pline1.Closed OrElse Maths.Geometry.Distance(Pline1.Pt1, Pline1.Pt2) < 0.0001 Then
+                    Dim TempP As New Point
+                    TempP.Pt = PtI.Clone
+                    TrimedPline.Pts.Add(TempP)
+                    For i = LeftPtNumI To Pline1.PtNum - 1
+                        TrimedPline.Pts.Add(Pline1.Pts(i))
+                    Next
+                End If
                 For i = 0 To LeftPtNumJ
                     TrimedPline.Pts.Add(Pline1.Pts(i))
                 Next
