@@ -96,6 +96,42 @@ Public Class PierTests
         Assert.Equal("12.5", CStr(Back.Bar(10, 5)))
     End Sub
 
+    ''' <summary>In the footing's side view the side dots are spread up to the top Y bars, which here lie deepest: the top dot stands one dot spacing below them.</summary>
+    <Fact>
+    Public Sub FootingSideViewDotsStopAtTopYBars()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = NewPier(UP)
+        Dim Footing As New DataIO.DataBase(Pier)
+        Footing.LengthX1 = 6 : Footing.WidthY1 = 6 : Footing.HeightZ1 = 2 : Footing.PileNum = 0
+        Footing.WriteSize()
+        Using Host As New Form
+            Dim Page As New PierForm.承台钢筋(Pier, SysFormTests.Pane(Host))
+            SysFormTests.Find(Of Button)(Page, "ButtonAuto").PerformClick()
+            Dim Grid = SysFormTests.Find(Of DataGridView)(Page, "RebarGrid")
+            ' Top X 28 over top Y 25, bottom bars 16, all single and 0.05 from the face.
+            For Each Row In {0, 1, 2, 3}
+                Grid.Rows(Row).Cells(1).Value = {28, 25, 16, 16}(Row)
+                Grid.Rows(Row).Cells(2).Value = 0
+                Grid.Rows(Row).Cells(5).Value = 0.05
+            Next
+            SysFormTests.Find(Of Button)(Page, "ButtonSave").PerformClick()
+        End Using
+        Dim Sys As New SystemData.Datas(Pier.UserID)
+        Sys.GetData()
+        Sys.ScaleK = 10
+        Dim Bars As New BaseDrawing.Reinforce(Footing, Sys.SetBar)
+        GetType(BaseDrawing.Reinforce).GetMethod("GetBaseBar", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Bars, Nothing)
+        Dim REC As New Shape.Rectangle With {.Width = 60, .Height = 20}
+        Dim List As New Entity.List
+        Dim Side As New BaseDrawing.DrawingLateral(REC, Bars, Sys)
+        GetType(BaseDrawing.DrawingLateral).GetMethod("GetDrawing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Side, {List})
+        Dim DotX As Double = 30 - (Bars.BaseSideXBar.NetCover + Bars.BaseSideXBar.OutDiameter / 2000) * 10
+        Dim DotY = List.Donuts.Where(Function(D) Math.Abs(D.Points(0).Pt(0) - DotX) < 0.0001).Select(Function(D) D.Points(0).Pt(1)).OrderByDescending(Function(Y) Y).ToList()
+        Dim TopYBarLine As Double = 10 - Bars.BaseTopYBar.LineCenterToPlane * 10
+        Assert.True(DotY.Count > 1)
+        Assert.Equal(DotY(0) - DotY(1), TopYBarLine - DotY(0), 6)
+    End Sub
+
     ''' <summary>The pile page (tab-5 node 桩基输入) saves the pile through DataPile.</summary>
     <Fact>
     Public Sub PilePageSavesDiameter()

@@ -145,7 +145,7 @@ Public Class DrawingLateral
         MyLine = m_REC.GetLowSideLine()
         XLabBar.GetDrawing(MyLine, MyList, DimSpace + 2, DonutX, False, True, False)
 
-        Dim MyDonut As New DrawingBlock.DonutV(m_DrawingBar, m_Bar.BaseSideXBar, m_Bar.BaseLowYBar, m_Bar.BaseTopXBar, m_Bar.BaseLowXBar)
+        Dim MyDonut As New DrawingBlock.DonutV(m_DrawingBar, m_Bar.BaseSideXBar, m_Bar.BaseTopYBar, m_Bar.BaseTopXBar, m_Bar.BaseLowXBar)
         MyLine = m_REC.GetRightSideLine()
 
         MyDonut.ScaleK = m_ScaleK
