@@ -142,6 +142,27 @@ Public Class RouteTests
             Assert.False(String.IsNullOrEmpty(Dims(2).TextReplace))
         Next
     End Sub
+    ''' <summary>In the side view a pad 2 m off the pier center stands at Zi, as its center line and the pier's columns do.</summary>
+    <Fact>
+    Public Sub SideViewPadStandsOnItsCenterLine()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = PierTests.NewPier(UP)
+        Dim Site As New General.PierAltitude(New General.PiersSite(New DataIO.RouteMain(NewUserPath(), "P1", "R1", False), "1") With {.CenterK = "K0+100", .Pad = New DataIO.Pad(Nothing)})
+        Site.Pad.Pads = New List(Of DataIO.PadData) From {New DataIO.PadData With {.Zi = 2, .LengthZ = 0.6, .WidthX = 0.6, .HeightY = 0.2,
+            .SupportData = New SystemData.SpData With {.LengthZ = 400, .WidthX = 400, .HeightY = 100}}}
+        Site.TopBeamSolid = New DataIO.TopBeamSolid(Pier)
+        Site.BaseSolid = New DataIO.BaseSolid(New DataIO.DataBase(Pier))
+        Dim Sys As New SystemData.Datas(SysFormTests.NewUserPath())
+        Sys.GetData()
+        Dim Side As New General.LaterialPier(Sys, Site)
+        Dim Lis As List(Of Entity.Line) = Nothing, PLs As List(Of Entity.Pline) = Nothing
+        Side.GetPadPLine(Site, Lis, PLs)
+        Dim CenterLines As List(Of Entity.Line) = GetType(General.LaterialPier).GetMethod("GetPadCenterLines", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Side, Nothing)
+        Assert.Equal(2.0, CenterLines(0).Pt1(0), 6)
+        For Each PL In PLs
+            Assert.Equal(2.0, (PL.Pts(0).Pt(0) + PL.Pts(2).Pt(0)) / 2, 6)
+        Next
+    End Sub
     ''' <summary>A site that ends inside the spans of its last beam stops AutoMile with the error instead of leaving half-worked chainages to be saved.</summary>
     <Fact>
     Public Sub AutoMileRaisesWhenBeamRunsPastSite()

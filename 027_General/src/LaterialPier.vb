@@ -650,21 +650,21 @@ Public Class LaterialPier
         For ii = 0 To Site.Pad.Pads.Count - 1 '支座个数
             PLV = New Entity.Pline
             PTV = New Entity.Point
-            PTV.Pt(0) = -Site.Pad.Pads(ii).Zi - Site.Pad.Pads(ii).LengthZ / 2
+            PTV.Pt(0) = Site.Pad.Pads(ii).Zi - Site.Pad.Pads(ii).LengthZ / 2
             ' The bottom corners follow the top slope: for LengthZ = 0.6 and TanValue = 0.02
             ' the left corner drops 0.006 and the right one rises 0.006.
             PTV.Pt(1) = Site.Pad.Pads(ii).PadBottomY - Ey - Site.Pad.Pads(ii).LengthZ / 2 * TanValue
             PLV.Pts.Add(PTV)
             PTV = New Entity.Point
-            PTV.Pt(0) = -Site.Pad.Pads(ii).Zi - Site.Pad.Pads(ii).LengthZ / 2
+            PTV.Pt(0) = Site.Pad.Pads(ii).Zi - Site.Pad.Pads(ii).LengthZ / 2
             PTV.Pt(1) = Site.Pad.Pads(ii).PadTopY - Ey
             PLV.Pts.Add(PTV)
             PTV = New Entity.Point
-            PTV.Pt(0) = -Site.Pad.Pads(ii).Zi + Site.Pad.Pads(ii).LengthZ / 2
+            PTV.Pt(0) = Site.Pad.Pads(ii).Zi + Site.Pad.Pads(ii).LengthZ / 2
             PTV.Pt(1) = Site.Pad.Pads(ii).PadTopY - Ey
             PLV.Pts.Add(PTV)
             PTV = New Entity.Point
-            PTV.Pt(0) = -Site.Pad.Pads(ii).Zi + Site.Pad.Pads(ii).LengthZ / 2
+            PTV.Pt(0) = Site.Pad.Pads(ii).Zi + Site.Pad.Pads(ii).LengthZ / 2
             PTV.Pt(1) = Site.Pad.Pads(ii).PadBottomY - Ey + Site.Pad.Pads(ii).LengthZ / 2 * TanValue
             PLV.Pts.Add(PTV)
             PLs.Add(PLV)
@@ -674,19 +674,19 @@ Public Class LaterialPier
 
             PLV = New Entity.Pline
             PTV = New Entity.Point
-            PTV.Pt(0) = -Site.Pad.Pads(ii).Zi - yy / 2 / 1000
+            PTV.Pt(0) = Site.Pad.Pads(ii).Zi - yy / 2 / 1000
             PTV.Pt(1) = Site.Pad.Pads(ii).PadTopY - Ey
             PLV.Pts.Add(PTV)
             PTV = New Entity.Point
-            PTV.Pt(0) = -Site.Pad.Pads(ii).Zi - yy / 2 / 1000
+            PTV.Pt(0) = Site.Pad.Pads(ii).Zi - yy / 2 / 1000
             PTV.Pt(1) = Site.Pad.Pads(ii).PadTopY + mm - Ey
             PLV.Pts.Add(PTV)
             PTV = New Entity.Point
-            PTV.Pt(0) = -Site.Pad.Pads(ii).Zi + yy / 2 / 1000
+            PTV.Pt(0) = Site.Pad.Pads(ii).Zi + yy / 2 / 1000
             PTV.Pt(1) = Site.Pad.Pads(ii).PadTopY + mm - Ey
             PLV.Pts.Add(PTV)
             PTV = New Entity.Point
-            PTV.Pt(0) = -Site.Pad.Pads(ii).Zi + yy / 2 / 1000
+            PTV.Pt(0) = Site.Pad.Pads(ii).Zi + yy / 2 / 1000
             PTV.Pt(1) = Site.Pad.Pads(ii).PadTopY - Ey
             PLV.Pts.Add(PTV)
             PLs.Add(PLV)
