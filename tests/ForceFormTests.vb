@@ -55,4 +55,25 @@ Public Class ForceFormTests
         Dim Head As String = Split(Doc.Content.Text, vbCr).First(Function(L) L.Contains("轴力N(kN)"))
         Assert.Equal(10, Split(Head, vbTab).Length)
     End Sub
+
+    ''' <summary>A group's prestress table, read from the file in its prestress folder, is written under its heading.</summary>
+    <Fact>
+    Public Sub PrestressTableIsWritten()
+        Assert.Contains("组合步骤预应力表", PrestressReport({1}))
+    End Sub
+
+    ''' <summary>Group 1's report with prestress output 1 asked for, and stress output as given, from one prestress file.</summary>
+    Private Shared Function PrestressReport(StressID As Integer()) As String
+        Dim Size As New DataIO.BeamSize(BeamTests.NewUserPath(), "G1", "B1", False)
+        Dim Book As String = DataIO.BeamMain.GetForceBookPath(Size.UserID, Size.BeamDir, Size.BeamID, Size.RailWay) & "\1\预应力\"
+        Dim Result As String = DataIO.BeamMain.GetForceResultPath(Size.UserID, Size.BeamDir, Size.BeamID, Size.RailWay) & "\1\预应力\"
+        IO.Directory.CreateDirectory(Book)
+        IO.Directory.CreateDirectory(Result)
+        IO.File.WriteAllText(Book & "1.txt", "")
+        IO.File.WriteAllText(Result & "1.LastPre", "0" & vbTab & "900" & vbTab & "1000" & vbCrLf & "40" & vbTab & "950" & vbTab & "1000")
+        Dim Doc As Word.Document = New Word.Application().Documents.Add()
+        Dim Part As New ForceForm.Part3(Size) With {.GroupID = {1}, .PreStressID = {1}, .StressID = StressID}
+        Call New ForceForm.AddPart3(Doc, Part, New FormSet.ShowMsg(New Panel)).AddWord2(Nothing)
+        Return Doc.Content.Text
+    End Function
 End Class

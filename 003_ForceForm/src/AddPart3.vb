@@ -954,8 +954,9 @@ Public Class AddPart3
         Dim s1() As String
         Dim tS As String
         ReDim s1(11)
-        ' First cell is the file name, which appears as the row's label.
-        s1(0) = FileName
+        ' First cell is the file name without its 预应力 folder, which appears as the row's
+        ' label and gives InserTable the number matched against PreStressID.
+        s1(0) = IO.Path.GetFileName(FileName)
         ' The sampling range runs from the first to the last Xi value; Xi must hold at least
         ' one element or these lookups fail.
         Dim xStart As Double = xForce.Xi(0)
