@@ -62,6 +62,12 @@ Public Class ForceFormTests
         Assert.Contains("组合步骤预应力表", PrestressReport({1}))
     End Sub
 
+    ''' <summary>The prestress table is written when prestress output is asked for and stress output is not.</summary>
+    <Fact>
+    Public Sub PrestressTableWrittenWithoutStressOutput()
+        Assert.Contains("组合步骤预应力表", PrestressReport(Nothing))
+    End Sub
+
     ''' <summary>Group 1's report with prestress output 1 asked for, and stress output as given, from one prestress file.</summary>
     Private Shared Function PrestressReport(StressID As Integer()) As String
         Dim Size As New DataIO.BeamSize(BeamTests.NewUserPath(), "G1", "B1", False)

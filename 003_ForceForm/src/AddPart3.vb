@@ -838,9 +838,8 @@ Public Class AddPart3
         Dim i, outDt1 As Integer
         Dim TitleRow() As String
         Dim ColWidth() As Integer
-        ' Requires P3P.StressID as well as the PreStressID that the caller checked; without it
-        ' no table is added and TableID stays unchanged.
-        If P3P.StressID Is Nothing Then Exit Sub
+        ' Without PreStressID no table is added and TableID stays unchanged.
+        If P3P.PreStressID Is Nothing Then Exit Sub
         ' The group id is appended as a subfolder, so group 2 reads from the force-book
         ' folder's \2 directory.
         FilePath = BeamMain.GetForceBookPath(SizeA.UserID, SizeA.BeamDir, SizeA.BeamID, SizeA.RailWay) & "\" & GroupID

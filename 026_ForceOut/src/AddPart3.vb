@@ -660,7 +660,7 @@ Partial Public Class AddPart3
     ''' <summary>
     ''' Final-tensioning table. It has one row per LastPrestress file in the group's PreStress
     ''' folder, made by PreStressRow from the curve that LastPrestressIO returns. Nothing is
-    ''' inserted when Para.StressID is Nothing or no file matches, and TableID1 then stays the
+    ''' inserted when Para.PreStressID is Nothing or no file matches, and TableID1 then stays the
     ''' same.
     ''' </summary>
     Private Sub PreStress(ByVal GroupID As Integer, ByVal Style As Word.Style, ByVal i As Integer)
@@ -674,7 +674,7 @@ Partial Public Class AddPart3
         Dim j, k As Integer
         Dim PreIO As LastPrestressIO
         Dim Title As String
-        If Para.StressID IsNot Nothing Then
+        If Para.PreStressID IsNot Nothing Then
             Path = BeamMain.GetForceBookPath(Size.UserID, Size.BeamDir, Size.BeamID, Size.RailWay) & "\PreStress\Group" & CStr(GroupID)
             Files = Method.GetFiles(Path, "LastPrestress[0-9]+.OUT")
             If Files Is Nothing Then Exit Sub
