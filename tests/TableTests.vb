@@ -42,4 +42,13 @@ Public Class TableTests
         End Using
     End Sub
 
+    ''' <summary>Table.UnionCell: the text it gives for a merged block carries the block's words at the height asked for.</summary>
+    <Fact>
+    Public Sub MergedCellTextKeepsWordsAndHeight()
+        Dim Cell As New Table.UnionCell With {.TextString = "合计"}
+        Dim T As Entity.Text = Cell.GetText(2.5)
+        Assert.Equal("合计", T.TextString)
+        Assert.Equal(2.5, T.Height)
+    End Sub
+
 End Class

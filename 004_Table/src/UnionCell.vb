@@ -160,8 +160,8 @@ Public Class UnionCell
         Return Left
     End Function
     ''' <summary>
-    ''' Places the text at the centre of the overlay in the grid's client coordinates. The third
-    ''' coordinate stays at its default of 0.
+    ''' Places TextString, TextH high, at the centre of the overlay in the grid's client
+    ''' coordinates. The third coordinate stays at its default of 0.
     ''' </summary>
     Public Function GetText(ByVal TextH As Double) As Entity.Text
         Dim InsertPt(2) As Double
@@ -169,6 +169,8 @@ Public Class UnionCell
         InsertPt(1) = RichTextBoxA.Top + RichTextBoxA.Height / 2
         Dim ATextPoint As New Entity.Text()
         ATextPoint.InsertPt = InsertPt
+        ATextPoint.TextString = TextString
+        ATextPoint.Height = TextH
         ATextPoint.Alignment = Entity.Text.acAlignment.BottomCenter
         Return ATextPoint
     End Function
