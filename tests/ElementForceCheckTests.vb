@@ -76,4 +76,12 @@ Public Class ElementForceCheckTests
         Assert.Equal(13800.0, Fc, 6)
     End Sub
 
+    ''' <summary>Each load direction turned into its text and back is the same direction.</summary>
+    <Fact>
+    Public Sub ForceDirectionTextReadsBack()
+        For Each D In {ElementForce.EquivalentForce.ForceDir.X方向, ElementForce.EquivalentForce.ForceDir.Y方向, ElementForce.EquivalentForce.ForceDir.MZ方向}
+            Assert.Equal(D, ElementForce.EquivalentForce.GetForceDir2D(ElementForce.EquivalentForce.GetForceDir2D(D)))
+        Next
+    End Sub
+
 End Class

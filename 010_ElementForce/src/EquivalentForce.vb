@@ -518,6 +518,7 @@ Public Class EquivalentForce
 
         If STR = "来自杆件坐标系X方向的力" Then GetForceDir2D = ForceDir.X方向
         If STR = "来自结构坐标系X方向的力" Then GetForceDir2D = ForceDir.X方向
+        If STR = "来自杆件坐标系Y方向的力" Then GetForceDir2D = ForceDir.Y方向
         If STR = "来自M方向的力" Then GetForceDir2D = ForceDir.MZ方向
     End Function
 
@@ -528,7 +529,7 @@ Public Class EquivalentForce
     Public Shared Function GetForceDir2D(ByVal Dir As ForceDir) As String
         GetForceDir2D = ""
         If Dir = ForceDir.X方向 Then GetForceDir2D = "来自杆件坐标系X方向的力"
-        If Dir = ForceDir.X方向 Then GetForceDir2D = "来自结构坐标系X方向的力"
+        If Dir = ForceDir.Y方向 Then GetForceDir2D = "来自杆件坐标系Y方向的力"
         If Dir = ForceDir.MZ方向 Then GetForceDir2D = "来自M方向的力"
     End Function
 End Class
