@@ -84,4 +84,32 @@ Public Class ElementForceCheckTests
         Next
     End Sub
 
+    ''' <summary>单元特性: saving an element with its weight box left empty asks the user to mend it instead of failing in the click.</summary>
+    <Fact>
+    Public Sub ElementSaveReportsEmptyWeight()
+        Dim Asked As Boolean = False
+        Using Page As New ElementForce.单元特性
+            Dim T As Type = GetType(ElementForce.单元特性), Flags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim Size As New DataIO.BeamSize("u", "d", "b", False)
+            T.GetField("giElement", Flags).SetValue(Page, New ElementForce.DataElement(Size) With {.Eles = New List(Of ElementForce.Element2D) From {New ElementForce.Element2D(Size)}})
+            ' Element 1 is the one shown, as after the form's Load.
+            T.GetProperty("NumericUpDown1", Flags).SetValue(Page, New NumericUpDown With {.Minimum = 1})
+            For Each Box In {"TextBoxNi", "TextBoxNj", "TextBoxSi", "TextBoxSj"}
+                SysFormTests.Find(Of TextBox)(Page, Box).Text = "1"
+            Next
+            SysFormTests.Find(Of ComboBox)(Page, "ComboBoxType").Text = "0箱型截面"
+            ' The message is answered as a user would.
+            Using Answer As New Timer With {.Interval = 200, .Enabled = True}
+                AddHandler Answer.Tick, Sub()
+                                            For Each F In Application.OpenForms.Cast(Of Form)().Where(Function(M) M.Modal).ToList()
+                                                Asked = True
+                                                F.Close()
+                                            Next
+                                        End Sub
+                T.GetMethod("BtnSave_Click", Flags).Invoke(Page, {Page, EventArgs.Empty})
+            End Using
+        End Using
+        Assert.True(Asked)
+    End Sub
+
 End Class

@@ -184,6 +184,7 @@ Public Class 单元特性
         '2获取界面数据
         Dim dateEle As Element2D = Me.giElement.Eles(EleID)
         '3写入界面数据
+        On Error GoTo BadInput
         dateEle.NI = CInt(Me.TextBoxNi.Text)
         dateEle.NJ = CInt(Me.TextBoxNj.Text)
         dateEle.SecI = Me.ComboBoxAi.Text
@@ -193,17 +194,21 @@ Public Class 单元特性
         ' Takes the leading digit of the type text, so "3L形截面" gives 3; text that does not start
         ' with a digit fails here.
         dateEle.Type = CInt(CStr(Microsoft.VisualBasic.Left(Me.ComboBoxType.Text, 1)))
-        ' CDbl and CInt throw on non-numeric text, and in that case the Write call below is never
-        ' reached.
+        ' CDbl and CInt fail on empty or non-numeric text; the failure is shown in a message, the
+        ' form stays open and the Write call below is not reached.
         dateEle.WeightK = CDbl(Me.TextBoxWeight.Text)
         dateEle.StartStage = CInt(Me.TextBoxSi.Text)
         dateEle.EndStage = CInt(Me.TextBoxSj.Text)
+        On Error GoTo 0
         '获取Element2D的Section信息
         Me.giElement.Eles(EleID) = dateEle
         '写入到设置的Access界面
         Me.giElement.Write()
         '设置Element的Section信息
         Me.giElement.GetElementStartSection()
+        Exit Sub
+BadInput:
+        MsgBox(Err.Description)
     End Sub
     ''' <summary>
     ''' Entering the up-down control runs the same refresh as a value change, so the shown element
