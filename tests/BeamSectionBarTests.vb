@@ -15,6 +15,15 @@ Public Class BeamSectionBarTests
         Assert.Equal({6.0, 4.0, 2.0, 0.0}, Spread.GetSpreadXi(True, True, 0, 0))
     End Sub
 
+    ''' <summary>Left or right spacing with a minimum space over a span of whole spaces ends its bars at the span's end.</summary>
+    <Fact>
+    Public Sub MinimumSpaceOnWholeSpacesStaysOnSpan()
+        Dim Left As New Bar.GetSpread(0, 900, Entity.Alignment.Left) With {.SpreadSpace = 300}
+        Dim Right As New Bar.GetSpread(0, 900, Entity.Alignment.Right) With {.SpreadSpace = 300}
+        Assert.Equal({0.0, 300.0, 600.0, 900.0}, Left.GetSpreadXi(True, True, 0, 100))
+        Assert.Equal({0.0, 300.0, 600.0, 900.0}, Right.GetSpreadXi(True, True, 0, 100))
+    End Sub
+
     ''' <summary>A bar label with a diameter and no top text still gets its diameter symbol.</summary>
     <Fact>
     Public Sub LabelWithoutTopTextKeepsDiameter()

@@ -258,11 +258,11 @@ L100:
         ElseIf StartSpace > 1 / 1000 And EndSpace = 0 Then
             Li = 0
             Lj = 0
-            ' With MinSpace set, the last space is never shorter than MinSpace; without it, a
-            ' remainder of 0.02 or less is merged with one whole space, so D=900, space 300 gives
-            ' 300, 300, 300 and not a zero-length tail.
+            ' With MinSpace set, a remainder shorter than MinSpace is merged with one whole space,
+            ' so the last space is never shorter than MinSpace; without it, a remainder of 0.02 or
+            ' less is merged, so D=900, space 300 gives 300, 300, 300 and not a zero-length tail.
             If (MinSpace > 1 / 1000) Then
-                Rs = Math.Max(Rs, MinSpace)
+                If Rs < MinSpace Then Rs = FormatNumber(SpreadSpace + Rs, 3) : N -= 1
                 GoTo L3
             ElseIf Rs <= 2 / 100 Then
                 Rs = FormatNumber(SpreadSpace + Rs, 3)
@@ -276,7 +276,7 @@ L3:
             Ri = 0
             Rj = 0
             If (MinSpace > 1 / 1000) Then
-                Rs = Math.Max(Rs, MinSpace)
+                If Rs < MinSpace Then Rs = FormatNumber(SpreadSpace + Rs, 3) : N -= 1
                 GoTo L4
             ElseIf Rs <= 2 / 100 Then
                 Rs = FormatNumber(SpreadSpace + Rs, 3)
