@@ -27,6 +27,28 @@ Public Class SysFormTests
         Assert.Equal(2.5, Back.ArrowSize, 9)
     End Sub
 
+    ''' <summary>Pasting a folder under a name whose folder already holds the same file is reported, not thrown, and leaves that file.</summary>
+    <Fact>
+    Public Sub PastedFolderOntoTakenNameIsReported()
+        Dim UP As String = NewUserPath()
+        For Each Name In {"A", "B"}
+            IO.Directory.CreateDirectory(IO.Path.Combine(UP, Name))
+            IO.File.WriteAllText(IO.Path.Combine(UP, Name, "a.txt"), Name)
+        Next
+        Using Host As New Form
+            Dim Tree As New TreeView With {.Parent = Pane(Host)}
+            Dim Edit As New FormSet.FolderEdit(New GroupBox, Tree, UP, New ComboBox) With {.CopyDir = "A", .LastDir = ""}
+            Edit.CurrentNode = Tree.Nodes.Add("")
+            Edit.TextBox.Text = "B"
+            ' The failure MsgBox is answered as a user would.
+            Using Answer As New Timer With {.Interval = 200, .Enabled = True}
+                AddHandler Answer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Modal).ToList().ForEach(Sub(F) F.Close())
+                Edit.SetDir()
+            End Using
+        End Using
+        Assert.Equal("B", IO.File.ReadAllText(IO.Path.Combine(UP, "B", "a.txt")))
+    End Sub
+
     ''' <summary>The right panel of a shown host form, which MainForm hands to each page it opens.</summary>
     Shared Function Pane(Host As Form) As Panel
         Host.Show()

@@ -322,7 +322,11 @@ Public Class FolderEdit
             Else '复制节点
                 Dim CopyCurrentDir As String = CurrentPath & "\" & CopyDir
                 ' The copy runs from the source folder to the new name under the same root path.
-                My.Computer.FileSystem.CopyDirectory(CopyCurrentDir, NewCurrentDir)
+                Try
+                    My.Computer.FileSystem.CopyDirectory(CopyCurrentDir, NewCurrentDir)
+                Catch Ex As Exception
+                    MsgBox("复制文件夹失败" + NewDir + "已存在或" + CopyDir + "无法读取")
+                End Try
             End If
             ' The combo box is refilled without auto-selecting, and its text is then set to the
             ' new or renamed folder.
