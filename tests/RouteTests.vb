@@ -73,6 +73,17 @@ Public Class RouteTests
         Assert.Equal({"9", "0.02"}, {Rows(0)(15), Rows(0)(16)})
     End Sub
 
+    ''' <summary>A cross-section file whose point row holds a field that is no number comes back as no data, not as rows with that value lost; a row without its slope is kept.</summary>
+    <Fact>
+    Public Sub SectionImportWithBadPointIsNoData()
+        Dim File As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(File, {"N", "1", "0,1,x,3", "100,1,2,3,4,5,6,7,8,9,0.02"})
+        Assert.Null(Route.EicadSection.GetData(File))
+        ' A row that leaves out its slope is still read.
+        IO.File.WriteAllLines(File, {"N", "1", "0,1,2,3", "100,1,2,3,4,5,6,7,8,9"})
+        Assert.Equal("100", Route.EicadSection.GetData(File)(0)(0))
+    End Sub
+
     ''' <summary>The other section format keeps a row whose station ends in 1 as data, not as a side marker.</summary>
     <Fact>
     Public Sub SectionImportKeepsStationEndingInOne()

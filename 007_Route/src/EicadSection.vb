@@ -4,9 +4,9 @@ Public Class EicadSection
     '线路横断面图形
     Public Shared Function GetData(ByVal FileName As String) As List(Of String)()
         If FileName = "" Or Not File.Exists(FileName) Then Return Nothing
-        ' On Error Resume Next makes a failing read or conversion skip only that statement, so a
-        ' bad field leaves its slot unchanged and reading goes on.
-        On Error Resume Next
+        ' A failing read or conversion closes the file and returns Nothing, as the other readers
+        ' do, so the caller reports the file as having no data.
+        On Error GoTo ReadFailed
 
         Dim i As Integer
         Dim LeftBottomFx As Fx = Nothing
@@ -57,7 +57,8 @@ Public Class EicadSection
                         LeftTopFx.Xi(i) = CDbl(s(0)) : LeftTopFx.Yi(i) = CDbl(s(3))
                     Next
                     ' This loop reads to end of file, so the outer loop ends after one block; rows
-                    ' with fewer than ten fields are skipped.
+                    ' with fewer than ten fields are skipped; the slope, the
+                    ' eleventh, may be left out.
                     Do While Not EOF(1)
                         ss = LineInput(1) : s = Array.ApartString(ss, False)
                         If s Is Nothing OrElse s.Length < 10 Then Continue Do
@@ -65,7 +66,7 @@ Public Class EicadSection
                             ReDim Preserve RightTopW(2 * k + 1) : ReDim Preserve RightTopH(2 * k + 1) : ReDim Preserve RightTopD(2 * k + 1) : ReDim Preserve RightBottomW(2 * k + 1) : ReDim Preserve Slope(2 * k + 1)
 
                         sx(k) = s(0) : LeftTopW(k) = s(1) : LeftTopH(k) = s(2) : LeftTopD(k) = s(3) : LeftBottomW(k) = s(4) : LeftBottomH(k) = s(5)
-                        RightTopW(k) = s(6) : RightTopH(k) = s(7) : RightTopD(k) = s(8) : RightBottomW(k) = s(9) : Slope(k) = s(10)
+                        RightTopW(k) = s(6) : RightTopH(k) = s(7) : RightTopD(k) = s(8) : RightBottomW(k) = s(9) : If s.Length > 10 Then Slope(k) = s(10)
                         k = k + 1
                     Loop
                 End If
@@ -85,14 +86,14 @@ Public Class EicadSection
                     Next
                     Do While Not EOF(1)
                         ss = LineInput(1) : s = Array.ApartString(ss, False)
-                        ' Rows with fewer than eight fields are skipped; LeftTopD is filled only in
-                        ' the other form.
+                        ' Rows with fewer than eight fields are skipped, the slope (ninth) may be left out;
+                        ' LeftTopD is filled only in the other form.
                         If s Is Nothing OrElse s.Length < 8 Then Continue Do
                         If k > UBound(sx) Then ReDim Preserve sx(2 * k + 1) : ReDim Preserve LeftTopW(2 * k + 1) : ReDim Preserve LeftTopH(2 * k + 1) : ReDim Preserve LeftTopD(2 * k + 1) : ReDim Preserve LeftBottomW(2 * k + 1) : ReDim Preserve LeftBottomH(2 * k + 1) : _
                             ReDim Preserve RightTopW(2 * k + 1) : ReDim Preserve RightTopH(2 * k + 1) : ReDim Preserve RightTopD(2 * k + 1) : ReDim Preserve RightBottomW(2 * k + 1) : ReDim Preserve Slope(2 * k + 1)
 
                         sx(k) = s(0) : LeftTopW(k) = s(1) : LeftTopH(k) = s(2) : LeftBottomW(k) = s(3) : LeftBottomH(k) = s(4)
-                        RightTopW(k) = s(5) : RightTopH(k) = s(6) : RightBottomW(k) = s(7) : Slope(k) = s(8)
+                        RightTopW(k) = s(5) : RightTopH(k) = s(6) : RightBottomW(k) = s(7) : If s.Length > 8 Then Slope(k) = s(8)
                         k = k + 1
                     Loop
                 End If
@@ -127,6 +128,9 @@ Public Class EicadSection
         ' result is returned.
         FileClose(1)
         Return REC
+ReadFailed:
+        FileClose(1)
+        Return Nothing
     End Function
 
 
