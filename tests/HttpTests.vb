@@ -31,7 +31,7 @@ Public Class HttpTests
         Assert.False(IO.File.Exists(IO.Path.Combine(Dir, "c.bin")))
     End Sub
 
-    ''' <summary>Packing keeps files that lie in a subfolder with a dash in its name (Http.DataDeCompress).</summary>
+    ''' <summary>Packing keeps files that lie in a subfolder with a dash in its name, and leaves their names on disk (Http.DataDeCompress).</summary>
     <Fact>
     Public Sub PackageKeepsDashedSubfolders()
         Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
@@ -42,9 +42,11 @@ Public Class HttpTests
         Http.DataDeCompress.UncompressFile(IO.Path.Combine(Dir, "out"), IO.Path.Combine(Dir, "p.zip"), True)
 
         Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Dir, "out", "P-1", "a-b.txt")))
+        ' The packed files keep their names on disk.
+        Assert.True(IO.File.Exists(IO.Path.Combine(Dir, "src", "P-1", "a-b.txt")))
     End Sub
 
-    ''' <summary>A dashed folder under a dashed parent is packed; only its own name is encoded.</summary>
+    ''' <summary>A dashed folder under a dashed parent is packed; only its own name is encoded, and only in the package.</summary>
     <Fact>
     Public Sub PackageFolderUnderDashedParent()
         Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"), "P-1")
@@ -55,6 +57,8 @@ Public Class HttpTests
         Http.DataDeCompress.UncompressFile(IO.Path.Combine(Dir, "out"), IO.Path.Combine(Dir, "p.zip"), True)
 
         Assert.Equal("pier", IO.File.ReadAllText(IO.Path.Combine(Dir, "out", "a.txt")))
+        ' The packed folder keeps its name on disk.
+        Assert.True(IO.File.Exists(IO.Path.Combine(Dir, "ID-1", "a.txt")))
     End Sub
 
     ''' <summary>Unpacking into a folder whose name holds _x002D_ decodes only the file's name.</summary>

@@ -110,7 +110,10 @@ Public Class DataDeCompress
             folderName = folderName.Remove(folderName.Length - 1)
         End If
 
+        ' Dashes are encoded on disk while packing; the folder and its files get their names back after.
+        Dim givenName As String = ""
         If Path.GetFileName(folderName).Contains("-") Then
+            givenName = folderName
             Dim newname = Path.Combine(Path.GetDirectoryName(folderName), Path.GetFileName(folderName).Replace("-", "_x002D_"))
             If Directory.Exists(newname) Then
                 ' Any folder already holding the encoded name is deleted with all its contents
@@ -165,6 +168,7 @@ Public Class DataDeCompress
                     Using stream = New FileStream(newRelName, FileMode.Open, FileAccess.Read)
                         stream.CopyTo(part.GetStream())
                     End Using
+                    If newRelName <> filePath Then File.Move(newRelName, filePath)
                 Next
             End Using
 
@@ -174,6 +178,7 @@ Public Class DataDeCompress
         Catch ex As Exception
 
         End Try
+        If givenName <> "" Then Directory.Move(folderName, givenName)
 
         Return success
 

@@ -208,7 +208,7 @@ Module Program
         Dim d = InRoot(If(q("d_path"), ""))
         If d IsNot Nothing AndAlso Not Directory.Exists(d) AndAlso Path.GetExtension(d) <> "" Then d = InRoot("_system/" & Path.GetExtension(d).Substring(1))
         If d Is Nothing OrElse Not Directory.Exists(d) Then Return Nothing
-        ' PackageFolder renames "-" on disk, so it packs a copy.
+        ' PackageFolder renames "-" on disk while it packs, so it packs a copy.
         Dim t = Path.Combine(Path.GetTempPath(), "brm" & Guid.NewGuid.ToString("N")), z = t & ".zip"
         Try
             FileIO.FileSystem.CopyDirectory(d, t)
