@@ -160,6 +160,50 @@ Public Class BeamTests
         Assert.Equal(3.7, BeamData.MidWebLine.GetWebTopRightCharmferLine(Out, Deck, Deck, Web).Pt2(0), 6)
     End Sub
 
+    ''' <summary>A tension-end flat anchor B1 (BeamData.Anchor) draws its flat pipe from its own row: 60 by 19 for 3 strands.</summary>
+    <Fact>
+    Public Sub FlatAnchorB1DrawsItsOwnPipe()
+        Dim A As New BeamData.Anchor With {.Type = "张拉端扁锚B1", .Count = 3}
+        A.GetData()
+        A.GetSection(DataIO.PreLocation.顶板纵向束)
+        Assert.Equal(0.038, A.PipeCrossLX, 6)
+        Assert.Equal(0.12, A.PipeCrossHY, 6)
+    End Sub
+
+    ''' <summary>Flat anchors E, C1 and C2 draw the flat pipe of the fixed-end flat table: 130 by 92 for 12 strands.</summary>
+    <Fact>
+    Public Sub FlatAnchorsEAndCDrawTheirOwnPipe()
+        For Each T In {"张拉端扁锚E", "张拉端扁锚C1", "张拉端扁锚C2"}
+            Dim A As New BeamData.Anchor With {.Type = T, .Count = 12}
+            A.GetData()
+            A.GetSection(DataIO.PreLocation.底板纵向束)
+            Assert.Equal(0.26, A.PipeCrossLX, 6)
+            Assert.Equal(0.184, A.PipeCrossHY, 6)
+        Next
+    End Sub
+
+    ''' <summary>Fixed-end flat anchors B1 and C1 draw a plate as wide as their own row's sleeve: 190 for 7 strands.</summary>
+    <Fact>
+    Public Sub FixedFlatAnchorPlateIsItsSleeveWide()
+        For Each T In {"固定端扁锚B1", "固定端扁锚C1"}
+            Dim A As New BeamData.Anchor With {.Type = T, .Count = 7}
+            A.GetData()
+            A.GetSection(DataIO.PreLocation.顶板纵向束)
+            Assert.Equal(0.285, A.AnchorCrossLX, 6)
+            Assert.Equal(0.285, A.AnchorCrossHY, 6)
+        Next
+    End Sub
+
+    ''' <summary>An InGLM1 anchor draws the round pipe of the GLY1 row for its count: 77 across for 7 strands.</summary>
+    <Fact>
+    Public Sub InGLM1AnchorDrawsItsOwnPipe()
+        Dim A As New BeamData.Anchor With {.Type = "张拉端扎花型锚InGLM1", .Count = 7}
+        A.GetData()
+        A.GetSection(DataIO.PreLocation.顶板纵向束)
+        Assert.Equal(0.0385, A.PipeCircle.Radius, 6)
+        Assert.Equal(0.077, A.PipeCrossLX, 6)
+    End Sub
+
     ''' <summary>A diaphragm hole with rounded top corners (DataIO.DataGrid) loses only the two corner fillets.</summary>
     <Fact>
     Public Sub RoundedHoleCornersTakeTheirFilletArea()

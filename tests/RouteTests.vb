@@ -73,6 +73,17 @@ Public Class RouteTests
         Assert.Equal({"9", "0.02"}, {Rows(0)(15), Rows(0)(16)})
     End Sub
 
+    ''' <summary>A cross-section file whose point row holds a field that is no number comes back as no data, not as rows with that value lost; a row without its slope is kept.</summary>
+    <Fact>
+    Public Sub SectionImportWithBadPointIsNoData()
+        Dim File As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(File, {"N", "1", "0,1,x,3", "100,1,2,3,4,5,6,7,8,9,0.02"})
+        Assert.Null(Route.EicadSection.GetData(File))
+        ' A row that leaves out its slope is still read.
+        IO.File.WriteAllLines(File, {"N", "1", "0,1,2,3", "100,1,2,3,4,5,6,7,8,9"})
+        Assert.Equal("100", Route.EicadSection.GetData(File)(0)(0))
+    End Sub
+
     ''' <summary>The other section format keeps a row whose station ends in 1 as data, not as a side marker.</summary>
     <Fact>
     Public Sub SectionImportKeepsStationEndingInOne()
@@ -142,6 +153,27 @@ Public Class RouteTests
             Assert.False(String.IsNullOrEmpty(Dims(2).TextReplace))
         Next
     End Sub
+    ''' <summary>In the side view a pad 2 m off the pier center stands at Zi, as its center line and the pier's columns do.</summary>
+    <Fact>
+    Public Sub SideViewPadStandsOnItsCenterLine()
+        Dim UP As String = Nothing
+        Dim Pier As DataIO.PierMain = PierTests.NewPier(UP)
+        Dim Site As New General.PierAltitude(New General.PiersSite(New DataIO.RouteMain(NewUserPath(), "P1", "R1", False), "1") With {.CenterK = "K0+100", .Pad = New DataIO.Pad(Nothing)})
+        Site.Pad.Pads = New List(Of DataIO.PadData) From {New DataIO.PadData With {.Zi = 2, .LengthZ = 0.6, .WidthX = 0.6, .HeightY = 0.2,
+            .SupportData = New SystemData.SpData With {.LengthZ = 400, .WidthX = 400, .HeightY = 100}}}
+        Site.TopBeamSolid = New DataIO.TopBeamSolid(Pier)
+        Site.BaseSolid = New DataIO.BaseSolid(New DataIO.DataBase(Pier))
+        Dim Sys As New SystemData.Datas(SysFormTests.NewUserPath())
+        Sys.GetData()
+        Dim Side As New General.LaterialPier(Sys, Site)
+        Dim Lis As List(Of Entity.Line) = Nothing, PLs As List(Of Entity.Pline) = Nothing
+        Side.GetPadPLine(Site, Lis, PLs)
+        Dim CenterLines As List(Of Entity.Line) = GetType(General.LaterialPier).GetMethod("GetPadCenterLines", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Side, Nothing)
+        Assert.Equal(2.0, CenterLines(0).Pt1(0), 6)
+        For Each PL In PLs
+            Assert.Equal(2.0, (PL.Pts(0).Pt(0) + PL.Pts(2).Pt(0)) / 2, 6)
+        Next
+    End Sub
     ''' <summary>A site that ends inside the spans of its last beam stops AutoMile with the error instead of leaving half-worked chainages to be saved.</summary>
     <Fact>
     Public Sub AutoMileRaisesWhenBeamRunsPastSite()
@@ -151,5 +183,18 @@ Public Class RouteTests
         Dim Site As New General.BeamsSite(New DataIO.RouteMain(UP, "P1", "R1", False)) With {.ControlID = "0", .ControlK = "K0+100", .Count = 2}
         Site.Datas = {New General.SpanData With {.LeftPierID = "0"}, New General.SpanData With {.LeftPierID = "1", .BeamDirFile = "G1\B1"}}
         Assert.ThrowsAny(Of IndexOutOfRangeException)(Sub() General.AutoBeams.AutoMile(Site))
+    End Sub
+    ''' <summary>Saving the route's segments while another program holds Route.mdb reports the failure to the caller.</summary>
+    <Fact>
+    Public Sub RouteSaveToLockedFileRaises()
+        Dim UP As String = NewUserPath()
+        Dim D As New DataIO.Datas(New DataIO.RouteMain(UP, "P1", "R1", False))
+        D.GetDatas()
+        D.Write()
+        Using Lock As New IO.FileStream(D.RouteFileName, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+            Assert.ThrowsAny(Of IO.IOException)(Sub() D.Write())
+        End Using
+        ' The file is closed again, so the next save goes through.
+        D.Write()
     End Sub
 End Class

@@ -838,9 +838,8 @@ Public Class AddPart3
         Dim i, outDt1 As Integer
         Dim TitleRow() As String
         Dim ColWidth() As Integer
-        ' Requires P3P.StressID as well as the PreStressID that the caller checked; without it
-        ' no table is added and TableID stays unchanged.
-        If P3P.StressID Is Nothing Then Exit Sub
+        ' Without PreStressID no table is added and TableID stays unchanged.
+        If P3P.PreStressID Is Nothing Then Exit Sub
         ' The group id is appended as a subfolder, so group 2 reads from the force-book
         ' folder's \2 directory.
         FilePath = BeamMain.GetForceBookPath(SizeA.UserID, SizeA.BeamDir, SizeA.BeamID, SizeA.RailWay) & "\" & GroupID
@@ -954,8 +953,9 @@ Public Class AddPart3
         Dim s1() As String
         Dim tS As String
         ReDim s1(11)
-        ' First cell is the file name, which appears as the row's label.
-        s1(0) = FileName
+        ' First cell is the file name without its 预应力 folder, which appears as the row's
+        ' label and gives InserTable the number matched against PreStressID.
+        s1(0) = IO.Path.GetFileName(FileName)
         ' The sampling range runs from the first to the last Xi value; Xi must hold at least
         ' one element or these lookups fail.
         Dim xStart As Double = xForce.Xi(0)

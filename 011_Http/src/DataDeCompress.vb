@@ -65,9 +65,9 @@ Public Class DataDeCompress
             Directory.CreateDirectory(Path.GetDirectoryName(fullFileName))
         End If
 
-        ' The directory has already been created by this point. An existing file is left
-        ' untouched and no dash renaming is done for it.
-        If Not overrideExisting AndAlso File.Exists(fullFileName) Then
+        ' The directory has already been created by this point. An existing file, under its
+        ' encoded or its dashed name, is left untouched and no dash renaming is done for it.
+        If Not overrideExisting AndAlso (File.Exists(fullFileName) OrElse File.Exists(Path.Combine(dirName, Path.GetFileName(fullFileName).Replace("_x002D_", "-")))) Then
             Return
         End If
 
@@ -76,9 +76,10 @@ Public Class DataDeCompress
         End Using
 
         ' The file is written under its encoded name first, then renamed so each _x002D_
-        ' becomes a dash.
+        ' becomes a dash; a file already under the dashed name is replaced.
         If Path.GetFileName(fullFileName).Contains("_x002D_") Then
             Dim newname = Path.Combine(Path.GetDirectoryName(fullFileName), Path.GetFileName(fullFileName).Replace("_x002D_", "-"))
+            If File.Exists(newname) Then File.Delete(newname)
             File.Move(fullFileName, newname)
         End If
 
@@ -109,7 +110,10 @@ Public Class DataDeCompress
             folderName = folderName.Remove(folderName.Length - 1)
         End If
 
+        ' Dashes are encoded on disk while packing; the folder and its files get their names back after.
+        Dim givenName As String = ""
         If Path.GetFileName(folderName).Contains("-") Then
+            givenName = folderName
             Dim newname = Path.Combine(Path.GetDirectoryName(folderName), Path.GetFileName(folderName).Replace("-", "_x002D_"))
             If Directory.Exists(newname) Then
                 ' Any folder already holding the encoded name is deleted with all its contents
@@ -164,6 +168,7 @@ Public Class DataDeCompress
                     Using stream = New FileStream(newRelName, FileMode.Open, FileAccess.Read)
                         stream.CopyTo(part.GetStream())
                     End Using
+                    If newRelName <> filePath Then File.Move(newRelName, filePath)
                 Next
             End Using
 
@@ -173,6 +178,7 @@ Public Class DataDeCompress
         Catch ex As Exception
 
         End Try
+        If givenName <> "" Then Directory.Move(folderName, givenName)
 
         Return success
 

@@ -53,8 +53,9 @@ Public Class Anchor
     ''' </summary>
     Public EdgeOffset As Double
     ''' <summary>
-    ''' Short side of the flat pipe in GetPipePLine. The A, G1 and D1 tables always set it to 19;
-    ''' the fixed-end C1 table sets it to values that stay below that row's PipeDiameter.
+    ''' Short side of the flat pipe in GetPipePLine. The A, B1, G1 and D1 tables always set it to
+    ''' 19; the fixed-end C1 table sets it to values that stay below that row's PipeDiameter, and
+    ''' the E, C1 and C2 tables take that table's values.
     ''' </summary>
     Public PipeWidth As Double
     ''' <summary>
@@ -307,8 +308,7 @@ Public Class Anchor
     ''' </summary>
     Function GetOutLine(ByVal Location As PreLocation) As Pline
         ' The flat types get a rectangle that depends on location. Every other text, including
-        ' types whose GetData branch never assigns AnchorWidth, falls to the square built from
-        ' AnchorWidth.
+        ' one that GetData has no table for, falls to the square built from AnchorWidth.
         Select Case Type
             Case "张拉端扁锚A", "张拉端扁锚B1", "张拉端扁锚B2", "张拉端扁锚C1", "张拉端扁锚C2", "张拉端扁锚D1", "张拉端扁锚D2", "张拉端扁锚E", "张拉端扁锚G1"
                 ' Delegates to GetRectOutLine, which also writes AnchorCrossLX and AnchorCrossHY
@@ -1419,15 +1419,13 @@ Public Class Anchor
                 End Select
 
 
-            ' This table never assigns PipeDiameter. GetPipeCircle therefore sizes the round pipe
-            ' from whatever PipeDiameter an earlier GetData call left, or zero on a fresh object.
+            ' GetPipeCircle sizes the round pipe from the PipeDiameter set here.
             Case "张拉端扎花型锚InGLM1"
                 Select Case Count
                     'InGLM1
                     Case 3
 
-                        ' Apart from the missing PipeDiameter, each row matches the GLY1 row for
-                        ' the same count.
+                        ' Each row matches the GLY1 row for the same count.
                         AnchorWidth = 120
                         AnchorLength = 180
                         EdgeOffset = 110
@@ -1435,6 +1433,7 @@ Public Class Anchor
                         Spacing = 200
                         BoxHeight = 180
                         PlateThickness = 10
+                        PipeDiameter = 56
                     Case 4
 
                         AnchorWidth = 150
@@ -1444,6 +1443,7 @@ Public Class Anchor
                         Spacing = 250
                         BoxHeight = 190
                         PlateThickness = 14
+                        PipeDiameter = 56
                         'InGLM2?
                     Case 5
 
@@ -1454,6 +1454,7 @@ Public Class Anchor
                         Spacing = 250
                         BoxHeight = 210
                         PlateThickness = 16
+                        PipeDiameter = 67
 
                         'InGLM-a3
 
@@ -1466,6 +1467,7 @@ Public Class Anchor
                         Spacing = 250
                         BoxHeight = 210
                         PlateThickness = 16
+                        PipeDiameter = 77
                         'InGLM3-a4
                     Case 8
 
@@ -1476,6 +1478,7 @@ Public Class Anchor
                         Spacing = 250
                         BoxHeight = 240
                         PlateThickness = 16
+                        PipeDiameter = 87
 
                         'InGLM4-a4
                     Case 9
@@ -1487,6 +1490,7 @@ Public Class Anchor
                         Spacing = 300
                         BoxHeight = 240
                         PlateThickness = 16
+                        PipeDiameter = 87
                         'InGLM4-a6
                     Case 12
 
@@ -1497,6 +1501,7 @@ Public Class Anchor
                         Spacing = 300
                         BoxHeight = 240
                         PlateThickness = 16
+                        PipeDiameter = 92
 
                         'InGLM4-a6
 
@@ -1509,6 +1514,7 @@ Public Class Anchor
                         Spacing = 360
                         BoxHeight = 270
                         PlateThickness = 20
+                        PipeDiameter = 107
                         'InGLM4-a10
                     Case 27
 
@@ -1519,6 +1525,7 @@ Public Class Anchor
                         Spacing = 360
                         BoxHeight = 270
                         PlateThickness = 20
+                        PipeDiameter = 117
 
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具。")
@@ -1689,60 +1696,81 @@ Public Class Anchor
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
 
-            ' This table sets only AnchorWidth and AnchorHeight. GetPipePLine still draws the flat
-            ' pipe for B1, from PipeDiameter and PipeWidth values left by an earlier call, or from
-            ' zeros.
+            ' This table sets the plate and the flat pipe; the pipe rows are those of the A and G1
+            ' tables for the same count.
             Case "张拉端扁锚B1"
 
                 Select Case Count
                     Case 2
                         AnchorWidth = 120
                         AnchorHeight = 75
+                        PipeDiameter = 50
+                        PipeWidth = 19
                     Case 3
                         AnchorWidth = 150
                         AnchorHeight = 75
+                        PipeDiameter = 60
+                        PipeWidth = 19
                     Case 4
                         AnchorWidth = 190
                         AnchorHeight = 80
+                        PipeDiameter = 70
+                        PipeWidth = 19
                     Case 5
                         AnchorWidth = 240
                         AnchorHeight = 80
+                        PipeDiameter = 90
+                        PipeWidth = 19
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
 
-            ' E rows set the plate and a length only; the flat pipe drawn for E again depends on
-            ' pipe fields left from earlier calls.
+            ' E rows set the plate, a length and the flat pipe; the pipe rows, like those of C1 and
+            ' C2 below, are the fixed-end C1 table's for the same count.
             Case "张拉端扁锚E"
                 Select Case Count
                     Case 3
                         AnchorWidth = 290
                         AnchorHeight = 90
                         AnchorLength = 950
+                        PipeDiameter = 75
+                        PipeWidth = 56
                     Case 4
                         AnchorWidth = 390
                         AnchorHeight = 90
                         AnchorLength = 1300
+                        PipeDiameter = 75
+                        PipeWidth = 56
                     Case 7
                         AnchorWidth = 450
                         AnchorHeight = 90
                         AnchorLength = 1300
+                        PipeDiameter = 100
+                        PipeWidth = 77
                     Case 12
                         AnchorWidth = 450
                         AnchorHeight = 230
                         AnchorLength = 1300
+                        PipeDiameter = 130
+                        PipeWidth = 92
                     Case 19
                         AnchorWidth = 570
                         AnchorHeight = 230
                         AnchorLength = 1300
+                        PipeDiameter = 140
+                        PipeWidth = 107
                     Case 31
                         AnchorWidth = 810
                         AnchorHeight = 260
                         AnchorLength = 1700
+                        PipeDiameter = 180
+                        PipeWidth = 132
                     Case 37
                         AnchorWidth = 1050
                         AnchorHeight = 370
                         AnchorLength = 2000
+                        PipeDiameter = 195
+                        PipeWidth = 142
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
@@ -1755,27 +1783,39 @@ Public Class Anchor
                         AnchorWidth = 190
                         AnchorHeight = 210
                         AnchorLength = 950
+                        PipeDiameter = 75
+                        PipeWidth = 56
                     Case 7
                         AnchorWidth = 210
                         AnchorHeight = 230
                         AnchorLength = 1150
+                        PipeDiameter = 100
+                        PipeWidth = 77
                     Case 12
                         AnchorWidth = 390
                         AnchorHeight = 330
                         AnchorLength = 1300
+                        PipeDiameter = 130
+                        PipeWidth = 92
                     Case 19
                         AnchorWidth = 390
                         AnchorHeight = 470
                         AnchorLength = 1300
+                        PipeDiameter = 140
+                        PipeWidth = 107
 
                     Case 31
                         AnchorWidth = 570
                         AnchorHeight = 510
                         AnchorLength = 1700
+                        PipeDiameter = 180
+                        PipeWidth = 132
                     Case 37
                         AnchorWidth = 690
                         AnchorHeight = 510
                         AnchorLength = 2000
+                        PipeDiameter = 195
+                        PipeWidth = 142
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
 
@@ -1788,33 +1828,45 @@ Public Class Anchor
                         AnchorWidth = 190
                         AnchorHeight = 210
                         AnchorLength = 950
+                        PipeDiameter = 75
+                        PipeWidth = 56
                     Case 7
                         AnchorWidth = 210
                         AnchorHeight = 230
                         AnchorLength = 1150
+                        PipeDiameter = 100
+                        PipeWidth = 77
                     Case 12
                         AnchorWidth = 390
                         AnchorHeight = 330
                         AnchorLength = 1300
+                        PipeDiameter = 130
+                        PipeWidth = 92
                     Case 19
                         AnchorWidth = 390
                         AnchorHeight = 470
                         AnchorLength = 1300
+                        PipeDiameter = 140
+                        PipeWidth = 107
 
                     Case 31
                         AnchorWidth = 570
                         AnchorHeight = 510
                         AnchorLength = 1700
+                        PipeDiameter = 180
+                        PipeWidth = 132
                     Case 37
                         AnchorWidth = 690
                         AnchorHeight = 510
                         AnchorLength = 2000
+                        PipeDiameter = 195
+                        PipeWidth = 142
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
-            ' Fixed-end rows set length, offset, sleeve and pipe data but no AnchorWidth.
-            ' GetOutLine therefore draws a square from the AnchorWidth left by an earlier call,
-            ' and GetPipeCircle draws a round pipe from the PipeDiameter set here.
+            ' Fixed-end rows set length, offset, sleeve and pipe data. GetOutLine draws the plate
+            ' as a square as wide as the sleeve, and GetPipeCircle draws a round pipe from the
+            ' PipeDiameter set here.
             Case "固定端扁锚B1"
 
                 Select Case Count
@@ -1893,6 +1945,7 @@ Public Class Anchor
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
+                AnchorWidth = SleeveDiameter
 
 
             ' Same counts and sleeve values as the fixed-end B1 table. Here, though, the values
@@ -1978,6 +2031,7 @@ Public Class Anchor
                     Case Else
                         MsgBox("设计过程暂时没有涉及" & Index & "锚具，计算孔道长度时用不到。")
                 End Select
+                AnchorWidth = SleeveDiameter
 
 
         End Select
